@@ -1,0 +1,549 @@
+Imports System.Security.Permissions
+Partial Public Class Form1
+    Inherits System.Windows.Forms.Form
+
+    Private Sub RenderPreview(ByRef g As Graphics, ByVal canvasSize() As Integer, ByVal useCustomSize As Boolean, ByVal customSize() As Integer)
+        Dim targetHeight As Single
+        Dim border As Int16
+        Dim canvasHeight, canvasWidth, targetWidth, offsetX As Single
+        Dim textShift As Int16 = 0
+        offsetX = 0
+        Dim offsetY As Single = 0
+        border = 5
+        Select Case ProjectStorage.GetOrientationCode()
+            Case 2
+                If LoadedImage IsNot Nothing Then
+                    If useCustomSize = True Then
+                        targetWidth = customSize(0)
+                        targetHeight = customSize(1)
+                    Else
+                        ' Without a custom size, the backup image is drawn at its own pixel size.
+                        targetWidth = BackupImage.Width : targetHeight = BackupImage.Height
+                    End If
+
+                    ' Offsets are computed only when the preset index is 0. Otherwise the image is
+                    ' drawn at 0,0.
+                    If GetPresetCombo.SelectedIndex = 0 Then _mark_align(offsetX, offsetY, targetWidth, targetHeight, canvasSize, WidthUpDown.Value)
+
+                    DrawEffectImage(g, BackupImage, canvasSize, offsetX, offsetY, targetWidth, targetHeight, DrawMode2.conv_Aux)
+
+                End If
+            Case 3
+                Dim textBitmap As Bitmap
+                Dim sourceRect As Rectangle
+                Dim textFont As Font
+                Dim textStyle As FontStyle
+                Dim textGraphics As Graphics
+                Dim angle As Single
+                Dim textSize As SizeF
+                Dim textValue As String
+                Dim alpha, diagonal, radA, radB As Single
+                Dim columns, rows As Int16
+
+                If GetRedEyeCheck.Checked = True Then
+                    textStyle = FontStyle.Italic
+                Else
+                    textStyle = FontStyle.Regular
+                End If
+                If UnderlineCheck.Checked = True Then
+                    textStyle = textStyle Or FontStyle.Underline
+                End If
+                If GetNoiseCheck.Checked = True Then
+                    textStyle = textStyle Or FontStyle.Bold
+                End If
+                'Create font and measure text
+                textFont = New Font(GetFilterCombo.Text, FontSizeNumeric.Value, textStyle)
+                textValue = Config.ec(GetNameTextBox.Text, 0, Nothing, True)
+                textSize = g.MeasureString(textValue, textFont)
+
+                'Transparency
+                alpha = 255.0# - ((255 * HScrollBar1.Value / 100))
+
+                diagonal = Math.Sqrt((canvasSize(0) ^ 2) + (canvasSize(1) ^ 2))
+                'Change 'new canvas' size according rotation angle
+                angle = 0
+                If GetPresetCombo.SelectedIndex = 0 Then 'If the image is not overlay
+                    If AutoRotateCheckBox.Checked = False Then
+                        ' Without auto-rotate the canvas is a square with the text width plus
+                        ' border on each side, even though the rotation is still applied below.
+                        canvasWidth = textSize.Width + (border * 2)
+                        canvasHeight = canvasWidth
+                    Else
+                        angle = GetContrastNumeric.Value
+                        ' Negative angles are mapped into 0-360 so the range tests below match,
+                        ' for example -30 becomes 330.
+                        If angle < 0 Then angle = 360 + GetContrastNumeric.Value
+                        If angle = 0 Or angle = 180 Or angle = 360 Then
+                            canvasWidth = textSize.Width + (border * 2)
+                            canvasHeight = textSize.Height + (border * 2)
+                        End If
+                        If angle = 90 Or angle = 270 Then
+                            canvasWidth = textSize.Height + (border * 2)
+                            canvasHeight = textSize.Width + (border * 2)
+                        End If
+                        If (angle > 0 And angle < 90) Or (angle > 180 And angle < 270) Then
+                            ' The bounding box repeats every 180°, so 180-270° uses the same
+                            ' formula as 0-90°.
+                            If angle > 180 And angle < 270 Then angle = angle - 180
+                            radA = Helpers.ca(angle)
+                            ' For angles strictly inside 0-90° (and 180-270° after the shift), the
+                            ' canvas is the bounding box of the rotated text rectangle: height =
+                            ' sin·W + cos·H and width = cos·W + sin·H, where W and H include the
+                            ' border and sin(π/2 − a) equals cos a. At 30°, with W = 110 and H =
+                            ' 30, this gives height 55 + 26 = 81 and width 95 + 15 = 110.
+                            canvasHeight = Math.Sin(radA) * (textSize.Width + (border * 2)) + Math.Sin((Math.PI / 2) - radA) * (textSize.Height + (border * 2))
+                            canvasWidth = Math.Cos(radA) * (textSize.Width + (border * 2)) + Math.Cos((Math.PI / 2) - radA) * (textSize.Height + (border * 2))
+                        End If
+                        If (angle > 90 And angle < 180) Or (angle > 270 And angle < 360) Then
+                            ' For 90-180° and 270-360° the angle is moved back by 90° and the sine
+                            ' and cosine roles are swapped. At 120°, with b = 30°, width = sin b·W
+                            ' + cos b·H, which equals |cos 120°|·W + |sin 120°|·H.
+                            If angle > 90 And angle < 180 Then angle = angle - 90
+                            If angle > 270 And angle < 360 Then angle = angle - 270
+                            radB = Helpers.ca(angle)
+                            canvasWidth = Math.Sin(radB) * (textSize.Width + (border * 2)) + Math.Sin((Math.PI / 2) - radB) * (textSize.Height + (border * 2))
+                            canvasHeight = Math.Cos(radB) * (textSize.Width + (border * 2)) + Math.Cos((Math.PI / 2) - radB) * (textSize.Height + (border * 2))
+                        End If
+                    End If
+                    targetWidth = canvasSize(0)
+                    targetHeight = canvasSize(1)
+                Else 'If image is overlay 
+                    ' Tiles are drawn on a square whose side is the canvas diagonal, so the
+                    ' rotated pattern still covers every corner of the preview at any angle.
+                    canvasWidth = diagonal
+                    canvasHeight = canvasWidth
+                    targetWidth = diagonal
+                    targetHeight = targetWidth
+                    ' This takes the centered canvas-sized area of the diagonal square. For a
+                    ' 300x400 canvas the diagonal is 500, so the source is (100, 50, 300, 400).
+                    sourceRect = New Rectangle(CInt((targetWidth - canvasSize(0)) / 2.0#), CInt((targetHeight - canvasSize(1)) / 2.0#), canvasSize(0), canvasSize(1))
+                End If
+
+                textBitmap = New Bitmap(canvasWidth, canvasHeight)
+                textGraphics = Graphics.FromImage(textBitmap)
+                ' The bitmap starts fully transparent so only the glyphs cover the picture when it
+                ' is composited onto g.
+                textGraphics.Clear(Color.Transparent)
+                textGraphics.SmoothingMode = Drawing2D.SmoothingMode.AntiAlias
+                textGraphics.TextRenderingHint = System.Drawing.Text.TextRenderingHint.AntiAlias
+
+
+                If GetPresetCombo.SelectedIndex = 0 Then
+                    ' The transform is translate to center, rotate, translate back, so the text
+                    ' turns about the canvas center and not the top-left corner.
+                    textGraphics.TranslateTransform(CSng(canvasWidth / 2.0#), CSng(canvasHeight / 2.0#))
+                    textGraphics.RotateTransform(GetContrastNumeric.Value) 'Rotate
+                    textGraphics.TranslateTransform(CSng(-(canvasWidth / 2.0#)), CSng(-(canvasHeight / 2.0#))) 'move to canvas
+                    _mark_align(offsetX, offsetY, canvasWidth, canvasHeight, {targetWidth, targetHeight}, WidthUpDown.Value)
+                    ' The alpha value comes from the scrollbar. At 40 it is 255 - 102 = 153.
+                    textGraphics.DrawString(textValue, textFont, New SolidBrush(Color.FromArgb(alpha, GetRotateButton.BackColor)), CSng((canvasWidth - textSize.Width) / 2.0#), CSng((canvasHeight - textSize.Height) / 2.0#))
+                    g.DrawImage(textBitmap, New Rectangle(CInt(offsetX), CInt(offsetY), CInt(canvasWidth), CInt(canvasHeight)), New Rectangle(0, 0, CInt(canvasWidth), CInt(canvasHeight)), GraphicsUnit.Pixel)
+                Else
+                    textGraphics.TranslateTransform(CSng(targetWidth / 2.0#), CSng(targetHeight / 2.0#))
+                    textGraphics.RotateTransform(GetContrastNumeric.Value)
+                    textGraphics.TranslateTransform(CSng(-(targetWidth / 2.0#)), CSng(-(targetHeight / 2.0#)))
+                    ' With empty text the measured size is zero and the division would not be
+                    ' finite, so tiling is skipped.
+                    If textSize.Width > 0 And textSize.Height > 0 Then
+                        ' Ceiling plus the inclusive 0 To loops below draw one extra row and
+                        ' column, so partial tiles at the right and bottom edges are filled.
+                        columns = Math.Ceiling(CSng(targetWidth / CSng(textSize.Width)))
+                        rows = Math.Ceiling(CSng(targetHeight / CSng(textSize.Height)))
+                        For row As Int16 = 0 To rows
+                            For col As Int16 = 0 To columns
+                                textGraphics.DrawString(textValue, textFont, New SolidBrush(Color.FromArgb(alpha, GetRotateButton.BackColor)), (CSng(col) * textSize.Width) + textShift, CSng(row) * textSize.Height)
+                            Next
+                        Next
+                    End If
+                    g.DrawImage(textBitmap, New Rectangle(0, 0, canvasSize(0), canvasSize(1)), sourceRect, GraphicsUnit.Pixel)
+                End If
+                textGraphics.Dispose()
+        End Select
+    End Sub
+
+    Public Sub _mark_prev()
+        ' Nothing is drawn before the form's handle exists.
+        If Created = True Then
+            Dim previewBitmap As Bitmap
+            Dim previewGraphics As Graphics
+            Dim game_dimension_canvas() As Integer = {GetImageDropBox.Width, GetImageDropBox.Height}
+            Dim aux_img_new_size() As Integer = {0, 0}
+            Dim choosed As Int16 = ProjectStorage.GetOrientationCode()
+            If choosed = 2 AndAlso LoadedImage IsNot Nothing Then aux_img_new_size = Config.ec(BackupImage.Width, BackupImage.Height, GetImageDropBox.Width, GetImageDropBox.Height, BackupImage.HorizontalResolution, BackupImage.VerticalResolution, False)
+            If choosed = 2 Or choosed = 3 Then 'If conversion is aux image or text
+
+                ' Image mode without a loaded image clears the box instead of drawing.
+                If choosed = 2 And LoadedImage Is Nothing Then
+                    GetImageDropBox.BackgroundImage = Nothing
+                    Exit Sub
+                End If
+                ' A Bitmap cannot have a zero side, so nothing is drawn while the drop box has no
+                ' area.
+                If Not game_dimension_canvas(0) = 0 And Not game_dimension_canvas(1) = 0 Then
+                    previewBitmap = New Bitmap(game_dimension_canvas(0), game_dimension_canvas(1))
+                    previewGraphics = Graphics.FromImage(previewBitmap)
+                    previewGraphics.SmoothingMode = Drawing2D.SmoothingMode.AntiAlias
+                    previewGraphics.TextRenderingHint = System.Drawing.Text.TextRenderingHint.AntiAliasGridFit
+                    If GetModeRadioC.Checked = True Then
+                        previewGraphics.Clear(Color.Transparent)
+                    ElseIf GetModeRadioB.Checked = True Then
+                        previewGraphics.Clear(Color.Black)
+                    Else
+                        previewGraphics.Clear(Color.White)
+                    End If
+                    RenderPreview(previewGraphics, game_dimension_canvas, True, aux_img_new_size)
+                    previewGraphics.Dispose()
+                    ' The preview is drawn off-screen and assigned in one step, so the box never
+                    ' shows a half-drawn frame.
+                    GetImageDropBox.BackgroundImage = previewBitmap
+                End If
+            Else
+                GetImageDropBox.BackgroundImage = Nothing
+            End If
+        End If
+    End Sub
+    Private Sub RotateImage(ByVal direction As RotateDirection)
+        Try
+            If FileListView.Items.Count > 0 Then
+                SetBusyState(True)
+                ' The Bitmap keeps the source file open until Dispose, so it is disposed before
+                ' the original is deleted.
+                Dim rotated As Bitmap = New Bitmap(FileListView.FocusedItem.Name)
+                Dim parameters As Imaging.EncoderParameters
+                Dim codec As Imaging.ImageCodecInfo
+                ' rrot turns 270° clockwise, which is a quarter turn counterclockwise. The other
+                ' direction turns 90° clockwise.
+                If direction = RotateDirection.rrot Then
+                    rotated.RotateFlip(RotateFlipType.Rotate270FlipNone)
+                Else
+                    rotated.RotateFlip(RotateFlipType.Rotate90FlipNone)
+                End If
+                Dim quality As Imaging.EncoderParameter = New Imaging.EncoderParameter(Imaging.Encoder.Quality, _jpegQuality)
+                codec = FindImageEncoder(StringTable.gz(464222079))
+                parameters = New Imaging.EncoderParameters(1)
+                parameters.Param(0) = quality
+                ' Saving goes to a second name first, so the original is deleted and replaced only
+                ' after a successful save.
+                rotated.Save(FileListView.FocusedItem.Name & StringTable.gz(464194459), codec, parameters)
+                rotated.Dispose()
+                If IO.File.Exists(FileListView.FocusedItem.Name & StringTable.gz(464194459)) = True Then
+                    IO.File.Delete(FileListView.FocusedItem.Name)
+                    IO.File.Move(FileListView.FocusedItem.Name & StringTable.gz(464194459), FileListView.FocusedItem.Name)
+                    SHOWimgPrev()
+                    ' When both menu items are checked, the selection moves back and then forward.
+                    If GetMenuItem04.Checked = True Then
+                        SelectPreviousItem()
+                    End If
+                    If GetMenuItem05.Checked = True Then
+                        SelectNextItem()
+                    End If
+
+                End If
+                SetBusyState(False)
+            End If
+        Catch ex As Exception
+            MessageBox.Show(ResourceTable.Messages(1003), Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
+            ' This resets the busy state taken at 188 when any step throws.
+            SetBusyState(False)
+        End Try
+    End Sub
+
+    Private Sub OnPreviewClick(ByVal sender As Object, ByVal e As System.EventArgs)
+        If FileListView.Items.Count > 0 Then
+            ' The timer state is saved first, so the same state is restored at 243 after the
+            ' preview.
+            Dim timerWasEnabled As Boolean = AutoSaveTimer.Enabled
+            If timerWasEnabled = True Then SetRunState(True)
+            UpdateCropSizes()
+            ' A preview runs with the first paper size, or with any other paper size only when
+            ' some padding is set.
+            If PaperSizeBox.SelectedIndex = 0 Or (PaperSizeBox.SelectedIndex > 0 And (PaddingX > 0 Or PaddingY > 0)) Then
+                If FileListView.SelectedItems.Count > 0 Then
+                    SetBusyState(True)
+                    ' Only the proved_befng result opens the preview window. Any other result
+                    ' shows a message instead.
+                    If proved_upravu(FileListView.FocusedItem.Name, Helpers.bz(Application.UserAppDataPath) & StringTable.gz(464194451), ProcessingMode.Preview, Nothing, False, -1) = ProcessResult.proved_befng Then
+                        Dim previewForm As New frmPrev
+                        previewForm.ShowDialog()
+                        SetBusyState(False)
+                        If previewForm.DialogResult = Windows.Forms.DialogResult.OK Then
+                            previewForm.Dispose()
+                        End If
+                    Else
+                        MessageBox.Show(ResourceTable.Messages(1032), Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Information)
+                        SetBusyState(False)
+                    End If
+                End If
+                If timerWasEnabled = True Then SetRunState(False)
+            Else
+                MessageBox.Show(ResourceTable.Messages(1002), Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Information)
+                SetBusyState(False)
+            End If
+        End If
+    End Sub
+    Private Sub OnEnableOptionsChanged(ByVal sender As Object, ByVal e As EventArgs)
+        If Created Then
+            ' Every dependent control follows AutoLevelCheck.
+            NumericUpDown1.Enabled = AutoLevelCheck.Checked
+            ApplyButton2.Enabled = AutoLevelCheck.Checked
+            Button2.Enabled = AutoLevelCheck.Checked
+            ComboBox4.Enabled = AutoLevelCheck.Checked
+            ComboBox5.Enabled = AutoLevelCheck.Checked
+            GetSharpenCheckBox.Enabled = AutoLevelCheck.Checked
+            GetComboBox1.Enabled = AutoLevelCheck.Checked
+            RefreshPreview()
+        End If
+    End Sub
+
+    Private Sub OnSetTextClick(ByVal sender As Object, ByVal e As EventArgs)
+        Helpers.bz(Helpers.LinkAction.Homepage, String.Empty)
+    End Sub
+
+    Private Sub OnClearTextClick(ByVal sender As Object, ByVal e As EventArgs)
+        Helpers.bz(Helpers.TextAction.Help)
+    End Sub
+    Private Sub SelectPreviousItem()
+        If FileListView.Items.Count > 0 Then
+            If FileListView.FocusedItem.Index > 0 Then
+                FileListView.SelectedItems.Clear()
+                ' Focus moves first, so FocusedItem on the next line already refers to the new
+                ' item that gets selected.
+                FileListView.Items.Item(FileListView.FocusedItem.Index - 1).Focused = True
+                FileListView.Items.Item(FileListView.FocusedItem.Index).Selected = True
+                SHOWimgPrev()
+            End If
+        End If
+    End Sub
+    Private Sub SelectNextItem()
+        If FileListView.Items.Count > 0 Then
+            If FileListView.FocusedItem.Index < FileListView.Items.Count - 1 Then
+                FileListView.SelectedItems.Clear()
+                FileListView.Items.Item(FileListView.FocusedItem.Index + 1).Focused = True
+                FileListView.Items.Item(FileListView.FocusedItem.Index).Selected = True
+                SHOWimgPrev()
+            End If
+        End If
+    End Sub
+    Private Sub OnModeChanged(ByVal sender As Object, ByVal e As EventArgs)
+        Dim unit As Helpers.SizeUnit = Config.ec(FilterBox, False, GetNumericUpDown01, GetNumericUpDown02, Nothing)
+        If Created Then _isInitialized = True
+        ' The px unit shows the second numeric and the DPI label. The procenta unit hides them.
+        If unit = Helpers.SizeUnit.px Then
+            DetailLabel.Text = ResourceTable.Messages(4) & StringTable.gz(464214173)
+            Helpers.bz(GetNumericUpDown01, DetailLabel, 0, True)
+            GetNumericUpDown02.Visible = True
+            HeaderLabel.Visible = True
+            DpiLabel.Visible = True
+        ElseIf unit = Helpers.SizeUnit.procenta Then
+            DetailLabel.Text = ResourceTable.Messages(30) & StringTable.gz(464214173)
+            Helpers.bz(GetNumericUpDown01, DetailLabel, 0, True)
+            GetNumericUpDown02.Visible = False
+            HeaderLabel.Visible = False
+            DpiLabel.Visible = False
+        End If
+        FooterLabel.Text = FilterBox.Items.Item(FilterBox.SelectedIndex)
+    End Sub
+    Private Sub OnPrimaryActionClick(ByVal sender As Object, ByVal e As EventArgs)
+        ShowColorMenu(RotateButton)
+    End Sub
+
+    Private Sub OnSecondaryActionClick(ByVal sender As Object, ByVal e As EventArgs)
+        ShowColorMenu(BackgroundColorButton)
+    End Sub
+    Private Sub OnBackgroundToggled(ByVal sender As Object, ByVal e As EventArgs)
+        BackgroundColorButton.Enabled = SharpenCheck.Checked
+        ' Texty is offset by one from QueueList. The flag is stored before _texty redraws.
+        If QueueList.Items.Count > 0 Then Texty(QueueList.SelectedIndex + 1)._Background = SharpenCheck.Checked
+        _texty()
+
+    End Sub
+    Private Sub DrawFontItem(ByVal sender As Object, ByVal e As DrawItemEventArgs)
+        Dim itemText As String = String.Empty
+        Try
+            e.DrawBackground()
+            Dim combo As ComboBox = DirectCast(sender, ComboBox)
+            itemText = combo.Items.Item(e.Index).ToString
+            ' Creating a Font in a style the family lacks throws, so the item is drawn in a style
+            ' the family has.
+            Dim family As FontFamily = New FontFamily(combo.Items.Item(e.Index).ToString)
+            Dim style As FontStyle
+            If family.IsStyleAvailable(FontStyle.Regular) Then
+                style = FontStyle.Regular
+            ElseIf family.IsStyleAvailable(FontStyle.Italic) = False Then
+                style = FontStyle.Bold
+            Else
+                style = FontStyle.Italic
+            End If
+            Dim itemFont As Font = New Font(itemText, 10, style)
+            e.Graphics.DrawString(itemText, itemFont, New SolidBrush(design.tabComboBoxTextColor), e.Bounds.X, e.Bounds.Y)
+        Catch ex As Exception
+            ' If drawing the item fails, the item is redrawn with a fixed bold font. If that also
+            ' fails, a black brush is used.
+            Try
+                e.Graphics.DrawString(itemText, New Font(StringTable.gz(464214888), 12, FontStyle.Bold), New SolidBrush(design.tabComboBoxTextColor), e.Bounds.X, e.Bounds.Y)
+            Catch ex2 As Exception
+                e.Graphics.DrawString(itemText, New Font(StringTable.gz(464214888), 12, FontStyle.Bold), Brushes.Black, e.Bounds.X, e.Bounds.Y)
+            End Try
+        End Try
+
+    End Sub
+    Private Sub OnFontFamilyChanged(ByVal sender As Object, ByVal e As EventArgs)
+        Try
+            Dim fontCombo As ComboBox = sender
+            Dim family As FontFamily = New FontFamily(fontCombo.Text)
+
+            If fontCombo.Name = StringTable.gz(464218720) Then
+                TextItalicCheck.Enabled = True
+                GrayscaleCheck.Enabled = True
+            Else
+                TextItalicCheck.Enabled = True
+                GrayscaleCheck.Enabled = True
+            End If
+            ' When a family has no regular style, the only available style is forced on and its
+            ' check box is locked, so the preview never requests a missing style.
+            If Not family.IsStyleAvailable(FontStyle.Regular) Then
+                If Not family.IsStyleAvailable(FontStyle.Italic) Then
+                    If family.IsStyleAvailable(FontStyle.Bold) Then
+                        If fontCombo.Name = StringTable.gz(464218720) Then
+                            GrayscaleCheck.Checked = True
+                            GrayscaleCheck.Enabled = False
+                        Else
+                            GetNoiseCheck.Checked = True
+                            GetNoiseCheck.Enabled = False
+
+                        End If
+                    End If
+                Else
+                    If fontCombo.Name = StringTable.gz(464218720) Then
+                        TextItalicCheck.Checked = True
+                        TextItalicCheck.Enabled = False
+                    Else
+                        GetRedEyeCheck.Checked = True
+                        GetRedEyeCheck.Enabled = False
+                    End If
+                End If
+            Else
+                If fontCombo.Name = StringTable.gz(464218720) Then
+                    TextItalicCheck.Checked = False
+                    TextItalicCheck.Enabled = True
+                Else
+                    GetRedEyeCheck.Checked = False
+                    GetRedEyeCheck.Enabled = True
+                End If
+            End If
+
+
+            If fontCombo.Name = StringTable.gz(464218720) Then
+                If QueueList.Items.Count > 0 AndAlso PresetBox.Items.Count > 0 Then
+                    ' Texty is indexed one above QueueList, so entry SelectedIndex + 1 belongs to
+                    ' the selected queue item.
+                    Texty(QueueList.SelectedIndex + 1)._FontFamily = PresetBox.Items.Item(PresetBox.SelectedIndex)
+                    Texty(QueueList.SelectedIndex + 1)._FontFamilyIndex = PresetBox.SelectedIndex
+                End If
+                _texty()
+            Else
+                _mark_prev()
+            End If
+        Catch ex As Exception
+
+        End Try
+    End Sub
+    Private Sub OnBoldChanged(ByVal sender As Object, ByVal e As EventArgs)
+        HighlightCheckedBoxes()
+        _texty()
+        If QueueList.Items.Count > 0 Then Texty(QueueList.SelectedIndex + 1)._Bold = GrayscaleCheck.Checked
+    End Sub
+
+    Private Sub OnUnderlineChanged(ByVal sender As Object, ByVal e As EventArgs)
+        HighlightCheckedBoxes()
+        _texty()
+        If QueueList.Items.Count > 0 Then Texty(QueueList.SelectedIndex + 1)._Underline = SepiaCheck.Checked
+    End Sub
+    Private Sub OnThumbnailTimerTick(ByVal sender As Object, ByVal e As EventArgs)
+        If GetSplitButton01.DropDownButtonPressed = False Then
+            CreateThumbnail(PageIndex)
+            ' One thumbnail is built per tick. After the last item the index wraps to 0 and the
+            ' timer stops.
+            PageIndex += 1
+            If PageIndex >= FileListView.Items.Count Then
+                PageIndex = 0
+                SetRunState(True)
+                AutoSaveTimer.Enabled = False
+            End If
+        End If
+    End Sub
+    'Pridá obrázok daného indexu do Image Listu pre lepšie vykreslenie listview 
+    Private Sub CreateThumbnail(ByVal index As Int16)
+        If FileListView.Items.Count > 0 Then
+            Try
+                Dim permission As FileIOPermission = New FileIOPermission(PermissionState.Unrestricted)
+                ' Demand throws when full file access is not granted. The catch then gives the
+                ' item the fallback image key.
+                permission.Demand()
+                Dim s As String
+                s = FileListView.Items.Item(index).Name
+
+                Dim original_image As Bitmap = New Bitmap(s) 'Original image
+                Dim new_image As Bitmap = New Bitmap(48, 48) 'New, small image
+                Dim gra As Graphics = Graphics.FromImage(new_image)
+                Dim ne_rozmer() As Integer = Config.ec(original_image.Width, original_image.Height, 48, 48, original_image.HorizontalResolution, original_image.VerticalResolution, False)
+                gra.InterpolationMode = Drawing2D.InterpolationMode.High
+                ' The thumbnail is centered in the 48x48 tile. With ne_rozmer at 48x32 it is drawn
+                ' at (0, 8), because 24 - 32/2 = 8.
+                gra.DrawImage(original_image, CSng(24.0# - (ne_rozmer(0) / 2.0#)), CSng(24.0# - (ne_rozmer(1) / 2.0#)), ne_rozmer(0), ne_rozmer(1)) 'Draw original image to new small image canvas
+                ' The same key is used in both image lists and as the item's ImageKey.
+                ToolIcons.Images.Add(StringTable.gz(464194517) & index.ToString, new_image)
+                ThumbnailImages.Images.Add(StringTable.gz(464194517) & index.ToString, new_image)
+                ' The tag is set on the last entry, which relies on the Add above having appended
+                ' the image at the end.
+                ToolIcons.Images.Item(ToolIcons.Images.Count - 1).Tag = ne_rozmer(0) & StringTable.gz(464221236) & ne_rozmer(1)
+                FileListView.Items.Item(index).ImageKey = StringTable.gz(464194517) & index.ToString
+                original_image.Dispose() 'Immediately free resource (garbage collector)
+                gra.Dispose() 'Immediately free resource (garbage collector)
+                new_image.Dispose() 'Immediately free resource (garbage collector)
+            Catch ex As Exception
+                ' The index may no longer exist if items were removed, so the fallback key is set
+                ' only when it is still in range.
+                If FileListView.Items.Count > index Then
+                    FileListView.Items.Item(index).ImageKey = StringTable.gz(464194492)
+                End If
+            End Try
+        Else
+            AutoSaveTimer.Enabled = False
+        End If
+
+    End Sub
+    Private Sub ClearItemHover(ByVal sender As Object, ByVal e As MouseEventArgs)
+        Try
+            If FileListView.GetItemAt(e.X, e.Y) Is Nothing Then
+                _previewEnabled = False
+            End If
+        Catch ex As Exception
+        End Try
+    End Sub
+    'Fired after end of RAISED MOUSE EVENT (MOUSE DOWN) in listview
+    Private Sub OnListMouseDown(ByVal sender As Object, ByVal e As MouseEventArgs)
+        If e.Button = Windows.Forms.MouseButtons.Right Then
+            If FileListView.GetItemAt(e.Location.X, e.Location.Y) IsNot Nothing Then
+                ' The context menu opens only when the right click lands on an item. The preview
+                ' flag is set on every mouse down.
+                ContextMenuStrip1.Show(FileListView, New Point(e.X, e.Y))
+            End If
+        End If
+        _previewEnabled = True
+    End Sub
+    Private Sub OnSelectionTimerTick(ByVal sender As Object, ByVal e As EventArgs)
+        If Created AndAlso _autoRefresh = True Then
+            RefreshStatus(LoadMode2.start_upd)
+            If FileListView.Items.Count > 0 Then
+                If FileListView.SelectedItems.Count > 0 Then
+                    ' The timer is paused while the preview loads, so thumbnail ticks do not
+                    ' interleave with it. It restarts only when the toolbar tag matches.
+                    AutoSaveTimer.Enabled = False
+                    SHOWimgPrev()
+                    If ToolbarSave.Tag = StringTable.gz(464194486) Then AutoSaveTimer.Enabled = True
+                End If
+            End If
+        End If
+    End Sub
+End Class

@@ -1,0 +1,186 @@
+Partial Public Class Form1
+    Inherits System.Windows.Forms.Form
+
+
+    Private Sub RefreshStatus(ByVal e As LoadMode2)
+        If e = LoadMode2.Normal Then
+            Dim AllSeq As String = String.Empty
+            If FileList.SelectedItems.Count > 0 Then
+                AllSeq = CStr(FormatLookup.GetString(CUShort(FileList.SelectedItems.Count), Localizer.GetString(464194123)) & Localizer.GetString(464213370) & ConfigValues.Entries(79) & Localizer.GetString(464213370))
+                AllSeq &= FormatLookup.GetString(CUShort(FileList.Items.Count), Localizer.GetString(464194137))
+            Else
+                AllSeq &= FormatLookup.GetString(CUShort(FileList.Items.Count), Localizer.GetString(464194413))
+            End If
+
+            Call RefreshFileSelection()
+            GetLabel02.Text = AllSeq
+        End If
+    End Sub
+
+    Private Sub OnSelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+        _texty()
+
+        If QueueList.Items.Count > 0 Then
+
+            ' Caption settings are indexed one above the list position, so queue item 0 uses
+            ' Texty(1) and slot 0 holds no item.
+            Texty(QueueList.SelectedIndex + 1)._Text = CaptionBox.Text
+        End If
+
+    End Sub
+
+    Public Sub _texty()
+        _texty_prev(0, 0, Nothing, 0)
+    End Sub
+
+    Public Sub _texty_prev(ByVal x As Short, ByVal y As Short,
+                    Optional ByVal gr As Graphics = Nothing, Optional ByVal i As Short = 0)
+
+        Dim bmp As New Drawing.Bitmap(Me.ThumbnailPicture.Width, Me.ThumbnailPicture.Height)
+        Dim ToDisplay As Boolean = True
+
+
+        Dim _FontStyle As FontStyle
+        ' Draws only when Texty has at least one slot past slot 0, that is, once an item's
+        ' settings exist.
+        If Texty.GetUpperBound(0) > 0 Then
+
+
+            Dim gr2 As Graphics
+            Dim bmp_txt As Bitmap
+            Dim tmf As Font
+            Dim _string As String
+
+
+            Dim R, G, b, _max As Byte
+
+
+            If gr Is Nothing Then
+
+                gr2 = Graphics.FromImage(bmp)
+                gr2.SmoothingMode = Drawing2D.SmoothingMode.AntiAlias
+                gr2.TextRenderingHint = Drawing.Text.TextRenderingHint.AntiAliasGridFit
+
+                R = Me.RotateButton.BackColor.R
+                G = Me.RotateButton.BackColor.G
+                b = Me.RotateButton.BackColor.B
+
+                _max = Math.Max(R, G)
+                _max = Math.Max(_max, b)
+
+                ' The background is a grey that mirrors the brightest channel of RotateButton's
+                ' colour. For example, (200, 100, 50) gives 255 - 200 = 55, so the fill is (55,
+                ' 55, 55).
+                gr2.FillRectangle(New SolidBrush(Color.FromArgb(255 - _max, 255 - _max, 255 - _max)),
+                                  0, 0, Me.ThumbnailPicture.Width, Me.ThumbnailPicture.Height)
+
+            Else
+                ' A caller that supplies its own Graphics gets the caption drawn into it, and the
+                ' preview image is left unchanged.
+                ToDisplay = False
+                gr2 = gr
+
+            End If
+
+
+            Try
+                If Me.ItalicCheck.Checked = True Then
+                    _FontStyle = FontStyle.Italic
+                Else
+                    _FontStyle = FontStyle.Regular
+                End If
+                If Me.GrayscaleCheck.Checked = True Then
+                    _FontStyle = _FontStyle Or FontStyle.Bold
+                End If
+                If Me.ItalicCheck.Checked = True Then
+                    _FontStyle = _FontStyle Or FontStyle.Italic
+                End If
+            Catch ex As Exception
+            End Try
+
+
+            ' The font size is in pixels, not points.
+            tmf = New Font(Me.PresetBox.Text,
+                           Convert.ToSingle(Me.StrengthPicker.Value), _FontStyle, GraphicsUnit.Pixel)
+
+            Dim _string_as_array As String = CaptionBox.Text
+            Dim size_of_text As SizeF
+            Dim index As Integer = 0
+
+            _string = CStr(FormatLookup.GetString(_string_as_array, CShort(index)))
+
+            size_of_text = gr2.MeasureString(_string, tmf)
+
+            bmp_txt = Nothing
+            FormatLookup.CreateText(bmp_txt, _string, tmf, _FontStyle, Me.SepiaCheck.Checked,
+                           Me.FormatComboBox.SelectedIndex, Me.SharpenCheck.Checked, Me.GetBrightnessScroll.Value,
+                           Me.TextColorButton.BackColor, Me.RotateButton.BackColor,
+                           255 - Me.PositionScroll.Value, 0,
+                           Me.ShowPreviewCheckBox.Checked, Convert.ToInt16(Me.QualityUpDown.Value),
+                           Me.ApplyButton.BackColor, New RectangleF(x, y, size_of_text.Width, size_of_text.Height))
+
+            If Not bmp_txt Is Nothing Then
+                gr2.DrawImage(bmp_txt, New PointF(0, 0))
+            End If
+        End If
+        If ToDisplay = True Then
+            Me.ThumbnailPicture.BackgroundImage = bmp
+        End If
+    End Sub
+
+    Private Sub OnFontSizeChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+        ' Skips changes raised before the window handle exists.
+        If Me.IsHandleCreated Then
+            _texty()
+            If QueueList.Items.Count > 0 Then Texty(QueueList.SelectedIndex + 1)._FontSize = CByte(StrengthPicker.Value)
+
+            ' QualityUpDown is capped at a tenth of the font size, rounded down: size 45 allows at
+            ' most 4.
+            Dim _max As Short = Math.Floor(StrengthPicker.Value / 10)
+            ' The value is lowered before the maximum, so it never sits above the new limit.
+            If QualityUpDown.Value > _max Then QualityUpDown.Value = _max
+            QualityUpDown.Maximum = _max
+        End If
+    End Sub
+
+
+    Private Sub OnItalicChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+        HighlightCheckedBoxes()
+
+        _texty()
+        If QueueList.Items.Count > 0 Then
+
+            Texty(QueueList.SelectedIndex + 1)._Italic = ItalicCheck.Checked
+        End If
+
+    End Sub
+
+    Private Sub OnStartClick2(ByVal sender As System.Object, ByVal e As System.EventArgs)
+        SetRunState(True)
+    End Sub
+
+    Private Sub SetRunState(ByVal e As Boolean)
+        If e Then
+            AutoSaveTimer.Enabled = False
+            ToolbarSave.Enabled = False
+            GetUndoButton.Enabled = True
+            GetExitMenuItem.Enabled = True
+            GetSaveMenuItem.Enabled = False
+            SetBusyState(False)
+        Else
+            ' Controls are restored only when files remain listed. With an empty list they stay as
+            ' they are.
+            If FileList.Items.Count > 0 Then
+                SetBusyState(True)
+                AutoSaveTimer.Enabled = True
+                ToolbarSave.Enabled = True
+
+                GetUndoButton.Enabled = False
+                GetExitMenuItem.Enabled = False
+                GetSaveMenuItem.Enabled = True
+
+            End If
+        End If
+    End Sub
+
+End Class

@@ -1,0 +1,654 @@
+Partial Public Class Form1
+    Inherits System.Windows.Forms.Form
+
+
+    Public Sub NactiOblibeneSlozky()
+        'Vymaz predchozi polozky mimo pevne pridanych
+        If GetExportSplitButton.DropDownItems.Count > 0 Then
+            ' Walks from the bottom up so RemoveAt never shifts an index not yet visited; it stops
+            ' at the last separator, so the items above it stay. With no separator, every item is
+            ' removed.
+            For a As Int16 = GetExportSplitButton.DropDownItems.Count - 1 To 0 Step -1
+                If TypeOf GetExportSplitButton.DropDownItems(a) Is ToolStripSeparator Then
+                    Exit For
+                Else
+                    GetExportSplitButton.DropDownItems.RemoveAt(a)
+                End If
+            Next
+        End If
+
+        LoadFavoriteFolders(LoadMode.Default, -1)
+
+        'Vytvoreni položky Vice..
+        Dim itm As ToolStripItem = GetExportSplitButton.DropDownItems.Add(CStr(ResourceTable.Messages(802)), Icons.FolderImage())
+
+        itm.ImageScaling = ToolStripItemImageScaling.None
+        AddHandler itm.Click, AddressOf OnSaveFavoriteClicked
+
+        RemoveHandler itm.Paint, AddressOf PaintHandlers.PaintItem
+        ' The custom paint handler is attached only when AppConfig.PaintOption is not empty.
+        If AppConfig.PaintOption <> String.Empty Then AddHandler itm.Paint, AddressOf PaintHandlers.PaintItem
+
+
+    End Sub
+
+    Private Sub OnFavoriteItemClicked(sender As Object, e As System.EventArgs)
+        Dim mc As ToolStripMenuItem = DirectCast(sender, ToolStripMenuItem)
+        CheckFavoriteItem(CInt(mc.Tag))
+    End Sub
+
+    ''' <summary>
+    ''' index is a position in FolderDropDown and must also be valid for ComboBox3. Only that item
+    ''' is checked and all others are unchecked; an index past the end checks nothing and leaves txt
+    ''' empty.
+    ''' </summary>
+    Private Sub CheckFavoriteItem(index As Byte)
+
+        Dim i As Int16 = 0
+        Dim txt As String = String.Empty
+
+        For Each mnu As ToolStripMenuItem In FolderDropDown.DropDownItems
+            If i = index Then
+                mnu.Checked = True
+                txt = mnu.Text
+            Else
+                mnu.Checked = False
+            End If
+            i += 1
+        Next
+
+
+        ComboBox3.SelectedIndex = index
+        FolderDropDown.Text = txt
+    End Sub
+
+#Region "Text"
+    Private Sub ShowSelectedFormat(ByVal sender As Object, ByVal e As System.EventArgs)
+
+        If QueueList.Items.Count > 0 AndAlso QueueList.SelectedIndex >= 0 Then
+
+
+            ' Texty is 1-based: slot 0 is never listed, so row r of QueueList is Texty(r + 1).
+            Dim index As Int32 = QueueList.SelectedIndex + 1
+            'Nastavení hodnot
+            Try
+                ' A failure here is ignored, so the remaining fields still load.
+                PresetBox.Text = Texty(index)._FontFamily
+            Catch ex As Exception
+
+            End Try
+
+            StrengthPicker.Value = Texty(index)._FontSize
+            CaptionBox.Text = Texty(index)._Text
+            SharpenCheck.Checked = Texty(index)._Background
+            BackgroundColorButton.BackColor = Texty(index)._BackgroundColor
+            GrayscaleCheck.Checked = Texty(index)._Bold
+            ItalicCheck.Checked = Texty(index)._Italic
+            SepiaCheck.Checked = Texty(index)._Underline
+            HighlightCheckedBoxes()
+            RotateButton.BackColor = Texty(index)._Color
+            ShowPreviewCheckBox.Checked = Texty(index)._StrokeOnly
+            ApplyButton.BackColor = Texty(index)._StrokeColor
+            ' NumericUpDown.Value throws outside Minimum..Maximum, so Maximum is raised first for
+            ' stored widths larger than the current limit.
+            If Texty(index)._StrokeWidth > QualityUpDown.Maximum Then QualityUpDown.Maximum = Texty(index)._StrokeWidth
+            QualityUpDown.Value = Texty(index)._StrokeWidth
+            PositionScroll.Value = Texty(index)._Transparency
+            GetBrightnessScroll.Value = Texty(index)._BackgroundTransparency
+            FormatComboBox.SelectedIndex = Texty(index)._Type
+            ' Same as the stroke width: raise Maximum before assigning Value.
+            If Texty(index)._Offset > HeightUpDown.Maximum Then HeightUpDown.Maximum = Texty(index)._Offset
+            HeightUpDown.Value = Texty(index)._Offset
+
+
+            ProjectStorage.SelectRadioByTag(AdjustmentsGroup, Texty(index)._Align)
+
+            _texty_prev(0, 0, Nothing, 0)
+
+        End If
+    End Sub
+
+    Private Sub HighlightCheckedBoxes()
+        With GrayscaleCheck
+            If .Checked Then
+
+                .BackColor = design.colorActivated
+            Else
+                .BackColor = Color.Transparent
+            End If
+        End With
+
+        With ItalicCheck
+            If .Checked Then
+                .BackColor = design.colorActivated
+            Else
+                .BackColor = Color.Transparent
+            End If
+        End With
+
+        With SepiaCheck
+            If .Checked Then
+                .BackColor = design.colorActivated
+            Else
+                .BackColor = Color.Transparent
+            End If
+        End With
+    End Sub
+
+
+    ''' <summary>
+    ''' The flag is inverted: True disables the editor, as done when no format exists.
+    ''' </summary>
+    Private Sub SetEditorEnabled(nastav As Boolean)
+        Dim temp As Boolean
+
+        temp = Not (nastav)
+        PresetBox.Enabled = temp
+        StrengthPicker.Enabled = temp
+        RotateButton.Enabled = temp
+        AdjustmentsGroup.Enabled = temp
+        For Each r As RadioButton In AdjustmentsGroup.Controls
+            r.Enabled = temp
+        Next
+        SharpenCheck.Enabled = temp
+        BackgroundColorButton.Enabled = temp
+        FormatComboBox.Enabled = temp
+        FormatComboBox.Enabled = temp
+        CaptionBox.Enabled = temp
+        InsertItemBox.Enabled = temp
+        Button1.Enabled = temp
+        PositionScroll.Enabled = temp
+
+        GrayscaleCheck.Enabled = temp
+        ItalicCheck.Enabled = temp
+        SepiaCheck.Enabled = temp
+        ShowPreviewCheckBox.Enabled = temp
+        SettingsGroup.Enabled = temp
+        GetBrightnessScroll.Enabled = temp
+        GetSaturationUpDown.Enabled = temp
+        GetContrastUpDown.Enabled = temp
+        GetButton3.Enabled = temp
+        HeightUpDown.Enabled = temp
+
+        _texty()
+    End Sub
+
+    Private Sub AddTextFormat()
+        ' Appends after the last slot; with only slot 0 present the first format lands at index 1.
+        Dim n As Short = Texty.GetUpperBound(0) + 1
+        Dim title As String = Config.ReadEntry(CStr(ResourceTable.Messages(166)), String.Empty)
+
+        ' Nothing is added when the returned title is empty.
+        If title <> String.Empty Then
+            ReDim Preserve Texty(n)
+            SaveTextFormat(n, title, True)
+            nacti_lvTexty()
+        End If
+    End Sub
+
+    Private Sub OnAddClick(ByVal sender As System.Object, ByVal e As System.EventArgs)
+        AddTextFormat()
+    End Sub
+
+    Private Sub SaveTextFormat(ByVal n As Int16, ByVal title As String, ByVal clear_tb As Boolean)
+        ' Saves when the form is created or no project is loading.
+        If Me.Created Or Not (ProjectStorage.IsLoading) Then
+            Try
+
+                Dim i As Int32 = n
+                'Nastaveni hodnot
+                For Each r As RadioButton In AdjustmentsGroup.Controls
+                    If r.Checked Then
+                        ' The first checked radio wins; if none is checked, _Align keeps its
+                        ' previous value.
+                        Texty(i)._Align = CType(r.Tag, _text_align)
+                        Exit For
+                    End If
+                Next
+                Texty(i)._Background = SharpenCheck.Checked
+                Texty(i)._BackgroundTransparency = GetBrightnessScroll.Value
+                Texty(i)._BackgroundColor = BackgroundColorButton.BackColor
+                Texty(i)._Bold = GrayscaleCheck.Checked
+                Texty(i)._Italic = ItalicCheck.Checked
+                Texty(i)._Underline = SepiaCheck.Checked
+                Texty(i)._Color = RotateButton.BackColor
+                Texty(i)._StrokeOnly = ShowPreviewCheckBox.Checked
+                Texty(i)._StrokeColor = ApplyButton.BackColor
+                Texty(i)._StrokeWidth = CShort(QualityUpDown.Value)
+                Texty(i)._Transparency = PositionScroll.Value
+
+                Texty(i)._FontFamily = PresetBox.Text
+                Texty(i)._FontFamilyIndex = PresetBox.SelectedIndex
+                Texty(i)._FontSize = StrengthPicker.Value
+                Texty(i)._Type = FormatComboBox.SelectedIndex
+                Texty(i)._Offset = HeightUpDown.Value
+                If (clear_tb) Then
+                    Texty(i)._Text = title
+                Else
+                    Texty(i)._Text = CaptionBox.Text
+                End If
+                ' An empty title keeps the existing list title.
+                If (title <> String.Empty) Then
+                    Texty(i)._TitleInList = title
+                End If
+
+            Catch ex As Exception
+                MessageBox.Show(CStr(ResourceTable.Messages(1027)), Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
+            End Try
+        End If
+    End Sub
+
+    Public Sub nacti_lvTexty()
+        Try
+
+            ' Upper bound 0 means only the unused slot exists, i.e. no formats.
+            If Texty.GetUpperBound(0) > 0 Then
+                Dim n As Int16 = Texty.GetUpperBound(0)
+                ' Outside debug mode at most two formats are listed. ReDim Preserve keeps upper
+                ' bound 3 and drops every entry above it.
+                If Not AppFlags.IsDebugMode AndAlso Texty.GetUpperBound(0) > 2 Then
+                    n = 2
+                    ReDim Preserve Texty(3)
+
+                    MessageBox.Show(CStr(ResourceTable.Messages(1019)), Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
+                End If
+
+                Dim s As String
+                QueueList.Items.Clear()
+                For i As Int16 = 1 To n
+                    If Texty(i)._TitleInList = String.Empty Then
+                        ' Untitled entries get a label built from message 22, a StringTable text
+                        ' and their number i.
+                        s = ResourceTable.Messages(22) & StringTable.GetText(464213370) & i
+                    Else
+                        s = Texty(i)._TitleInList
+                    End If
+                    QueueList.Items.Add(s)
+                Next
+                ' Selects the last row so a newly added format is the one shown.
+                QueueList.SelectedIndex = QueueList.Items.Count - 1
+
+                SetEditorEnabled(False)
+
+            Else
+                QueueList.Items.Clear()
+                CaptionBox.Text = String.Empty
+                SetEditorEnabled(True)
+            End If
+        Catch ex As Exception
+            MessageBox.Show(CStr(ResourceTable.Messages(1027)), Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
+        End Try
+
+    End Sub
+
+    Private Sub OnRemoveClick(ByVal sender As System.Object, ByVal e As System.EventArgs)
+        If QueueList.Items.Count > 0 Then
+            ' Shifts the entries above the selected one down by one. Example: 3 formats in
+            ' Texty(1..3) with row 0 selected copies 2→1 and 3→2, then the ReDim cuts the upper
+            ' bound to 2.
+            For i As Int16 = QueueList.SelectedIndex + 2 To QueueList.Items.Count
+                Texty(i - 1) = Texty(i)
+            Next
+            ReDim Preserve Texty(QueueList.Items.Count - 1)
+            nacti_lvTexty()
+        End If
+
+    End Sub
+
+    Public Sub TextBox_Insert(ByRef zdroj As TextBox, str As String)
+        ' Inserts at the caret. Selected text is kept, not replaced, and assigning Text moves the
+        ' caret to the start.
+        zdroj.Text = zdroj.Text.Substring(0, zdroj.SelectionStart) & str & zdroj.Text.Substring(zdroj.SelectionStart)
+    End Sub
+
+
+    Private Sub OnInsertSnippetClick(ByVal sender As System.Object, ByVal e As System.EventArgs)
+        ' Column 0 of act holds the text inserted for the chosen InsertItemBox row.
+        TextBox_Insert(CaptionBox, act(InsertItemBox.SelectedIndex, 0))
+        _texty_prev(0, 0, Nothing, 0)
+    End Sub
+
+#End Region
+
+    Private Sub OnInfoClick(ByVal sender As System.Object, ByVal e As System.EventArgs)
+        Helpers.ShowInformation()
+    End Sub
+
+    Private Sub OnNewListClick(ByVal sender As System.Object, ByVal e As System.EventArgs)
+        SetRunState(True)
+        Nacti(String.Empty, LoadMode3.Default)
+    End Sub
+
+    Private Sub OnSelectAllClick(ByVal sender As System.Object, ByVal e As System.EventArgs)
+        If FileList.Items.Count > 0 Then
+            ' Suspended so the preview is not recomputed per item; RefreshStatus runs once
+            ' afterwards, and the flag is restored after the loop.
+            _autoRefresh = False
+            SetBusyState(True)
+            For x As Int16 = 0 To FileList.Items.Count - 1
+                FileList.Items(x).Selected = True
+            Next
+            RefreshStatus(LoadMode2.Default)
+            SetBusyState(False)
+            _autoRefresh = True
+        End If
+    End Sub
+
+    Private Sub OnDeselectAllClick(ByVal sender As System.Object, ByVal e As System.EventArgs)
+        If FileList.Items.Count > 0 Then
+            _autoRefresh = False
+            SetBusyState(True)
+            For x As Int16 = 0 To FileList.Items.Count - 1
+                FileList.Items(x).Selected = False
+            Next
+            RefreshStatus(LoadMode2.Default)
+            SetBusyState(False)
+            _autoRefresh = True
+        End If
+    End Sub
+
+    Private Sub OnInvertSelectionClick(ByVal sender As System.Object, ByVal e As System.EventArgs)
+        If FileList.Items.Count > 0 Then
+            _autoRefresh = False
+            SetBusyState(True)
+            For x As Int16 = 0 To FileList.Items.Count - 1
+                FileList.Items(x).Selected = Not FileList.Items(x).Selected
+            Next
+            RefreshStatus(LoadMode2.Default)
+            SetBusyState(False)
+            _autoRefresh = True
+        End If
+    End Sub
+
+    Private Sub OnSettingsClick(ByVal sender As System.Object, ByVal e As System.EventArgs)
+        Dim f As New nastaveni()
+        f.ShowDialog()
+
+        If f.DialogResult = System.Windows.Forms.DialogResult.OK Then
+            f.Close()
+        End If
+    End Sub
+
+    Private Sub OnModeChanged2(ByVal sender As Object, ByVal e As System.EventArgs)
+        Dim i As Int32 = ComboBox2.SelectedIndex
+        ' Only mode 1 uses TextBox1; every other mode disables it together with GetButton2.
+        If i = 1 Then
+            TextBox1.Enabled = True
+            GetButton2.Enabled = True
+        Else
+            TextBox1.Enabled = False
+            GetButton2.Enabled = False
+        End If
+        RefreshFileSelection()
+    End Sub
+
+    Private Sub ValidateSelectedFiles(ByVal sender As System.Object, ByVal e As System.EventArgs)
+
+        ' Runs only in mode 1. Each name must contain "." plus an extension from column 2 of
+        ' ImageFormats. The name is lowercased, so only lowercase entries can match, and the
+        ' extension may appear anywhere in the name.
+        If ComboBox2.SelectedIndex = 1 AndAlso _effectList.Count > 0 Then
+            Dim done As Boolean
+            Dim i As Int16
+            Dim chyby As String
+            Dim k As Int16
+            Dim j As Byte
+            For i = 0 To _effectList.Count - 1
+                done = False
+
+                For k = 0 To ImageFormats.GetUpperBound(0)
+                    If _effectList(i).ToString.ToLower.IndexOf("." & ImageFormats(k, 2)) <> -1 Then
+                        done = True
+                        Exit For
+                    End If
+                Next
+
+                ' Builds the allowed list as 'a', 'b', 'c' for the warning.
+                chyby = "'"
+                For j = 0 To ImageFormats.GetUpperBound(0)
+                    If j > 0 Then chyby &= "', '"
+                    chyby &= ImageFormats(j, 2)
+                Next
+                chyby &= "'"
+
+                If Not done Then
+
+                    ' Warns only when OnRetryClick set _isBusy, then clears it, so each retry
+                    ' gives at most one message. The first bad name stops the check.
+                    If _isBusy Then
+
+
+                        MessageBox.Show(CStr(ResourceTable.Messages(1033) & StringTable.GetText(464213370) & chyby), Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
+                        TextBox1.Focus()
+                        _isBusy = False
+                    End If
+                    Exit For
+                End If
+            Next
+        End If
+    End Sub
+
+    Private Sub OnUnusedClick(ByVal sender As Object, ByVal e As System.EventArgs)
+
+    End Sub
+
+    Private Sub OnRetryClick(ByVal sender As Object, ByVal e As System.EventArgs)
+        _isBusy = True
+        RefreshFileSelection()
+    End Sub
+
+    Private Sub RefreshFileSelection()
+
+        Dim chck As Boolean = False
+        Label10.Text = String.Empty
+        If FileList.SelectedItems.Count > 0 Then
+            SavedNamesLabel.Text = String.Empty
+            _effectList.Clear()
+            Dim temp As String = Nothing
+            Dim i As Int16
+
+            ' Mode 0 reads each output name from Config per selected file; no duplicate check is
+            ' made.
+            If ComboBox2.SelectedIndex = 0 Then
+                For i = 0 To FileList.SelectedItems.Count - 1
+                    If Not SavedNamesLabel.Text = String.Empty Then SavedNamesLabel.Text &= ", " & vbNewLine
+                    temp = dodej_priponu(CStr(Config.ReadEntry(FileList.SelectedItems(i).Name)))
+                    SavedNamesLabel.Text &= temp
+                    _effectList.Add(temp)
+
+                Next
+            Else
+                Dim j As Int16
+                For i = 0 To FileList.SelectedItems.Count - 1
+                    If Not SavedNamesLabel.Text = String.Empty Then
+                        SavedNamesLabel.Text &= ", " & vbNewLine
+                    End If
+
+                    temp = Config.Compose(TextBox1.Text, i, Nothing, True)
+
+                    SavedNamesLabel.Text &= temp
+                    ' Empty names are shown but skipped in the duplicate check.
+                    If temp <> String.Empty Then
+                        For j = 0 To _effectList.Count - 1
+                            ' Compares as strings, case-sensitive under the default Option Compare
+                            ' Binary. The first duplicate sets Label10 and stops the preview
+                            ' there, and chck stays True so OpenButton is disabled.
+                            If _effectList.Item(j) = temp Then
+                                chck = True
+                                Exit For
+                            End If
+                        Next
+
+                        If Not chck Then
+                            _effectList.Add(temp)
+                        Else
+                            Label10.Text = CStr(ResourceTable.Messages(1007))
+                            Exit For
+                        End If
+                    End If
+                Next
+
+            End If
+
+        Else
+            ' With no selection, _effectList and SavedNamesLabel keep their previous contents.
+            PreviewPicture.BackgroundImage = Nothing
+        End If
+
+        If ComboBox2.SelectedIndex = 0 Then
+            OpenButton.Enabled = True
+        Else
+            ' Outside mode 0, opening needs pattern text, no duplicate name and a non-empty
+            ' preview.
+            If TextBox1.Text <> String.Empty And Not chck And SavedNamesLabel.Text <> String.Empty Then
+                OpenButton.Enabled = True
+
+            Else
+                OpenButton.Enabled = False
+            End If
+        End If
+    End Sub
+
+    Private Sub OnFavoriteIndexChanged(ByVal sender As Object, ByVal e As EventArgs)
+        If ComboBox3.Items.Count > 0 Then
+            CheckFavoriteItem(ComboBox3.SelectedIndex)
+        End If
+        RefreshFileSelection()
+    End Sub
+
+    Private Sub OnRefreshClick(ByVal sender As System.Object, ByVal e As System.EventArgs)
+        OpenFocusedFile()
+    End Sub
+
+    Private Sub OnOrderAscClick(ByVal sender As System.Object, ByVal e As System.EventArgs)
+        RotateImage(RotateDirection.Left)
+    End Sub
+
+    Private Sub OnOrderDescClick(ByVal sender As System.Object, ByVal e As System.EventArgs)
+        RotateImage(RotateDirection.Right)
+    End Sub
+
+
+    Private Sub DeleteSelectedFiles()
+
+        Dim smaz As Boolean = True
+        Try
+
+            ' The confirmation is asked before the selection count is checked.
+            If MessageBox.Show(CStr(String.Format(ResourceTable.Messages(507), Config.Compose(FileList.SelectedItems.Count, StringTable.GetText(464194413)))), Application.ProductName, MessageBoxButtons.YesNo, MessageBoxIcon.Question) = System.Windows.Forms.DialogResult.No Then
+                smaz = False
+            End If
+
+            If FileList.SelectedItems.Count > 0 Then
+                If smaz Then
+                    Dim i As Short
+                    ' Name holds the file path; missing files are skipped. A failing delete jumps
+                    ' to the catch, leaving the remaining files and skipping the reload.
+                    For i = FileList.SelectedItems.Count - 1 To 0 Step -1
+                        If System.IO.File.Exists(FileList.SelectedItems.Item(i).Name) Then
+                            IO.File.Delete(FileList.SelectedItems(i).Name)
+                        End If
+
+                    Next
+
+                    Nacti(String.Empty, LoadMode3.Default)
+                End If
+
+            End If
+            If FileList.Items.Count = 0 Then
+                PreviewPicture.BackgroundImage = Nothing
+            End If
+            RefreshStatus(LoadMode2.Default)
+        Catch ex As Exception
+            MessageBox.Show(CStr(ResourceTable.Messages(1027)), Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
+        End Try
+
+    End Sub
+
+    Private Sub BeginRenameSelected()
+        If FileList.SelectedItems.Count > 1 Then
+            Dim i As Int16
+            ' Runs from the end because deselecting removes items from SelectedItems; earlier
+            ' indices stay valid and only the first selection survives.
+            For i = FileList.SelectedItems.Count - 1 To 1 Step -1
+                FileList.SelectedItems(i).Selected = False
+            Next
+        End If
+
+
+        If FileList.SelectedItems.Count = 1 Then
+            ' ListViewItem.BeginEdit needs LabelEdit enabled on the ListView, otherwise it throws
+            ' InvalidOperationException.
+            FileList.SelectedItems(0).BeginEdit()
+
+        End If
+
+    End Sub
+
+    Private Sub OnDeleteClick(ByVal sender As Object, ByVal e As EventArgs)
+        DeleteSelectedFiles()
+    End Sub
+
+    Private Sub OnRenameClick(ByVal sender As Object, ByVal e As EventArgs)
+        BeginRenameSelected()
+    End Sub
+
+    Private Sub OnApplyClick(ByVal sender As Object, ByVal e As EventArgs)
+        UpdateRelatedControls(ComboBox4, ApplyButton2, Button2, ComboBox5, GetSharpenCheckBox)
+        RefreshPreview()
+    End Sub
+
+    ''' <summary>
+    ''' Ignored while ComboBox4 is disabled.
+    ''' </summary>
+    Private Sub OnApplyIfEnabledClick(ByVal sender As Object, ByVal e As EventArgs)
+        If ComboBox4.Enabled Then
+            UpdateRelatedControls(ComboBox4, ApplyButton2, Button2, ComboBox5, GetSharpenCheckBox)
+            RefreshPreview()
+        End If
+    End Sub
+
+    ''' <summary>
+    ''' Index 0: only primary is enabled, and only for the source whose Name matches the StringTable
+    ''' text; other sources get everything disabled. Index 1: all four are enabled for the matching
+    ''' source, otherwise only primary. Index 2: all four are enabled. Any other index, including
+    ''' -1, changes nothing.
+    ''' </summary>
+    Private Sub UpdateRelatedControls(ByVal source As ComboBox, ByRef primary As Button, ByRef secondary As Button, ByRef options As ComboBox, ByRef toggle As CheckBox)
+        Select Case source.SelectedIndex
+            Case 0
+                If source.Name = StringTable.GetText(464219852) Then
+                    primary.Enabled = True
+                    secondary.Enabled = False
+                    options.Enabled = False
+                    toggle.Enabled = False
+                Else
+                    primary.Enabled = False
+                    secondary.Enabled = False
+                    options.Enabled = False
+                    toggle.Enabled = False
+                End If
+            Case 1
+                If source.Name = StringTable.GetText(464219852) Then
+                    primary.Enabled = True
+                    secondary.Enabled = True
+                    options.Enabled = True
+                    toggle.Enabled = True
+                Else
+                    primary.Enabled = True
+                    secondary.Enabled = False
+                    options.Enabled = False
+                    toggle.Enabled = False
+                End If
+            Case 2
+                primary.Enabled = True
+                secondary.Enabled = True
+                options.Enabled = True
+                toggle.Enabled = True
+        End Select
+    End Sub
+
+    Private Sub OnSelectionRefresh(ByVal sender As Object, ByVal e As EventArgs)
+        RefreshPreview()
+    End Sub
+End Class

@@ -1,0 +1,479 @@
+Option Explicit On
+
+Imports Microsoft.VisualBasic.CompilerServices
+
+Partial Public Class Form1
+    Inherits Form
+
+    ''' <summary>
+    ''' Draws source into g at the destination rectangle with the colour matrix chosen by mode: the
+    ''' effect preview for kontrola, transparency and optional tiling for oriznout, and no matrix
+    ''' for nic.
+    ''' </summary>
+    Private Sub DrawEffectImage(ByRef g As Drawing.Graphics, ByVal source As Drawing.Bitmap, ByVal area() As Integer, ByVal destX As Single, ByVal destY As Single, ByVal destWidth As Single, ByVal destHeight As Single, ByVal mode As DrawMode2)
+        Dim attributes As Drawing.Imaging.ImageAttributes = New Imaging.ImageAttributes()
+        Dim matrix As Drawing.Imaging.ColorMatrix = Nothing
+
+        Dim tiled As Boolean = False
+        Dim imageWidth As Single
+        Dim imageHeight As Single
+        ' The tile sizes come from BackupImage and stay 0 while no image is loaded.
+        If LoadedImage IsNot Nothing Then
+            imageWidth = BackupImage.Width
+            imageHeight = BackupImage.Height
+        End If
+        Dim rows, columns, row, column As Short
+        Dim matrixRows()() As Single
+        If mode = DrawMode2.kontrola Then
+            Select Case pouzity_efekt
+                Case EffectType.RGB
+                    ' Each channel is scaled by its control's percentage, so 150 gives 1.5 times
+                    ' red. Alpha stays unchanged.
+                    matrixRows = New Single()() {
+                        New Single() {GetRedUpDown().Value / 100, 0, 0, 0, 0},
+                        New Single() {0, NumericUpDown3().Value / 100, 0, 0, 0},
+                        New Single() {0, 0, NumericUpDown5().Value / 100, 0, 0},
+                        New Single() {0, 0, 0, 1, 0},
+                        New Single() {0, 0, 0, 0, 0}}
+                    matrix = New Imaging.ColorMatrix(matrixRows)
+                Case EffectType.Sepia
+                    ' Sepia weights: each output channel mixes all three input channels.
+                    matrixRows = New Single()() {
+                        New Single() {0.393, 0.349, 0.272, 0, 0},
+                        New Single() {0.769, 0.686, 0.534, 0, 0},
+                        New Single() {0.189, 0.168, 0.131, 0, 0},
+                        New Single() {0, 0, 0, 1, 0},
+                        New Single() {0, 0, 0, 0, 1}}
+                    matrix = New Imaging.ColorMatrix(matrixRows)
+                Case EffectType.BW
+                    ' Every output channel receives the same equal-weight mix of red, green and
+                    ' blue, which gives grey.
+                    matrixRows = New Single()() {
+                        New Single() {0.33, 0.33, 0.33, 0, 0},
+                        New Single() {0.33, 0.33, 0.33, 0, 0},
+                        New Single() {0.33, 0.33, 0.33, 0, 0},
+                        New Single() {0, 0, 0, 1, 0},
+                        New Single() {0, 0, 0, 0, 0}}
+                    matrix = New Imaging.ColorMatrix(matrixRows)
+            End Select
+        End If
+        If mode = DrawMode2.oriznout Then
+            matrixRows = New Single()() {
+                New Single() {1.0F, 0, 0, 0, 0},
+                New Single() {0, 1.0F, 0, 0, 0},
+                New Single() {0, 0, 1.0F, 0, 0},
+                New Single() {0, 0, 0, (100 - HScrollBar1().Value) / 100, 0},
+                New Single() {0, 0, 0, 0, 0}}
+            matrix = New Imaging.ColorMatrix(matrixRows)
+        End If
+        ' Without a matrix the attributes stay empty and the image is drawn unchanged.
+        If mode <> DrawMode2.nic AndAlso matrix IsNot Nothing Then attributes.SetColorMatrix(matrix)
+        If mode = DrawMode2.oriznout AndAlso GetPresetCombo().SelectedIndex = 1 Then
+            If area IsNot Nothing Then
+                tiled = True
+                ' Tile counts round up so the whole area is covered. For example, an area 1000
+                ' wide over an image 300 wide gives 4 columns.
+                columns = CShort(Math.Ceiling(area(0) / imageWidth))
+                rows = CShort(Math.Ceiling(area(1) / imageHeight))
+                ' Both loops have inclusive bounds, so rows + 1 by columns + 1 copies are drawn,
+                ' each destWidth by destHeight, starting at the origin.
+                For row = 0 To rows
+                    For column = 0 To columns
+                        g.DrawImage(source, New Drawing.Rectangle(CInt(row * destWidth), CInt(column * destHeight), CInt(destWidth), CInt(destHeight)), 0, 0, source.Width, source.Height, Drawing.GraphicsUnit.Pixel, attributes)
+                    Next
+                Next
+            End If
+        End If
+        ' Without tiling, the whole source is scaled once into the destination rectangle.
+        If tiled = False Then g.DrawImage(source, New Drawing.Rectangle(CInt(destX), CInt(destY), CInt(destWidth), CInt(destHeight)), 0, 0, source.Width, source.Height, Drawing.GraphicsUnit.Pixel, attributes)
+    End Sub
+
+    Private Sub OnEffectChanged(ByVal sender As Object, ByVal e As EventArgs)
+        RefreshPreview()
+    End Sub
+
+    Private Sub OnOptionChanged(ByVal sender As Object, ByVal e As EventArgs)
+        RefreshPreview()
+    End Sub
+
+    Private Sub OnSizeChanged(ByVal sender As Object, ByVal e As EventArgs)
+        RefreshPreview()
+    End Sub
+
+    Private Sub RenderPreview()
+        If Me.Created AndAlso PreviewPicture().Image IsNot Nothing Then
+            Dim preview As New Bitmap(PreviewPicture().Image.Width, PreviewPicture().Image.Height)
+            Dim g As Graphics = Graphics.FromImage(preview)
+            ' The background colour shows wherever the effect leaves transparency.
+            g.Clear(BackgroundColor)
+            DrawEffectImage(g, PreviewPicture().Image, Nothing, 0, 0, PreviewPicture().Image.Width, PreviewPicture().Image.Height, DrawMode2.kontrola)
+            PictureBox2().BackgroundImage = preview
+            ' Only the Graphics object is released. The bitmap stays in use as the background of
+            ' PictureBox2.
+            g.Dispose()
+        End If
+    End Sub
+
+    Private Sub SaveSettings(ByVal sender As Object, ByVal e As EventArgs)
+        ' A scroll bar throws when given a value outside Minimum to Maximum, so its range must
+        ' cover the range of the matching up-down control.
+        GetHScrollBar3().Value = GetRedUpDown().Value
+        GetHScrollBar2().Value = NumericUpDown3().Value
+        GetBlueScrollBar().Value = NumericUpDown5().Value
+        RenderPreview()
+    End Sub
+
+    Private Sub ShowFilterDialog(ByVal sender As Object, ByVal e As EventArgs)
+        Dim dialog As FilterDialog = New FilterDialog()
+        If dialog.ShowDialog = System.Windows.Forms.DialogResult.OK Then
+            dialog.Close()
+        End If
+    End Sub
+
+    Private Sub ApplyFilter(ByVal sender As Object, ByVal e As EventArgs)
+        _filtr(filtr_vse)
+    End Sub
+
+    Public Sub _filtr(ByVal fltr As String)
+        Me.filtr = fltr
+        ' The text list is reloaded before the menu check marks change.
+        Nacti(String.Empty, LoadMode3.Texty)
+        ' Menu item 9 is checked only for the show-all filter. Item 10 is checked for any other
+        ' filter.
+        If fltr = filtr_vse Then
+            ToolStripMenuItem9().Checked = True
+            ToolStripMenuItem10().Checked = False
+        Else
+            ToolStripMenuItem9().Checked = False
+            ToolStripMenuItem10().Checked = True
+        End If
+    End Sub
+
+    Private Sub BrowseImage(ByVal sender As Object, ByVal e As EventArgs)
+        GetOpenImageDialog().Filter = _FILTR_OBRAZKY()
+        If GetOpenImageDialog().ShowDialog() = System.Windows.Forms.DialogResult.OK Then
+            TextBox3().Text = GetOpenImageDialog().FileName
+            LoadedImage = Image.FromFile(GetOpenImageDialog().FileName)
+            ' Both fields refer to the same Image object. GDI+ keeps the file locked until that
+            ' image is disposed.
+            BackupImage = LoadedImage
+            SetControlsEnabled2(True)
+            _mark_prev()
+        End If
+    End Sub
+
+    Public Function _FILTR_OBRAZKY()
+        Dim filter As String = ConfigValues.Entries(45) & Localizer.gz(464221236)
+        For index As Short = 0 To ImageFormats.GetUpperBound(0)
+            ' The separator goes only between formats, never before the first one.
+            If index > 0 Then
+                filter = filter & Localizer.gz(464221484)
+            End If
+            filter = filter & Localizer.gz(464221461) & ImageFormats(index, 2)
+        Next
+        Return filter
+    End Function
+
+    ''' <summary>
+    ''' Sets the position of Texty(index) and advances the stacking cursor for its alignment, so
+    ''' lines with the same alignment must be passed in display order.
+    ''' </summary>
+    Private Sub PositionText(ByRef textX As Single, ByRef textY As Single, ByVal areaWidth As Integer, ByVal areaHeight As Integer, ByVal index As Short)
+        Dim align As _text_align = Me.Texty(index)._Align
+        Dim extra As Integer = 0
+        ' With combo option 1, left and top positions move inward by twice NumericUpDown1. For
+        ' example, 5 gives 10 pixels.
+        If GetComboBox1().SelectedIndex = 1 Then extra = NumericUpDown1().Value * 2 Else extra = 0
+        If align = _text_align.TopLeft Or align = _text_align.MiddleLeft Or align = _text_align.BottomLeft Then textX = extra + LeftMargin + Me.Texty(index)._Offset
+        If align = _text_align.TopRight Or align = _text_align.MiddleRight Or align = _text_align.BottomRight Then textX = areaWidth - Me.Texty(index).LineWidth - LeftMargin - Me.Texty(index)._Offset
+        ' Centred text ignores both LeftMargin and the line offset.
+        If align = _text_align.TopCenter Or align = _text_align.MiddleCenter Or align = _text_align.BottomCenter Then textX = (areaWidth - Me.Texty(index).LineWidth) / 2
+        If align = _text_align.TopLeft Or align = _text_align.TopCenter Or align = _text_align.TopRight Then
+            ' A cursor of -1 means no line with this alignment has been placed yet. Nothing here
+            ' resets AlignCursors to -1, so that has to happen before each layout pass.
+            If AlignCursors(align) = -1 Then AlignCursors(align) = extra + VerticalMargin + Me.Texty(index)._Offset
+            textY = AlignCursors(align) : AlignCursors(align) += Me.Texty(index).LineHeight
+        End If
+        If align = _text_align.MiddleLeft Or align = _text_align.MiddleCenter Or align = _text_align.MiddleRight Then
+            ' The middle block is centred as a whole. With areaHeight 400 and a stored extent of
+            ' 100, the first middle line starts at 150. The value align - 3 must fall inside
+            ' MiddleExtents.
+            If AlignCursors(align) = -1 Then AlignCursors(align) = (areaHeight - MiddleExtents(align - 3)) / 2
+            textY = AlignCursors(align) : AlignCursors(align) += Me.Texty(index).LineHeight
+        End If
+        If align = _text_align.BottomLeft Or align = _text_align.BottomCenter Or align = _text_align.BottomRight Then
+            If AlignCursors(align) = -1 Then AlignCursors(align) = areaHeight - VerticalMargin - Me.Texty(index)._Offset
+            ' Bottom lines stack upward. The cursor moves before it is read, so each line sits
+            ' fully above the one placed before it.
+            AlignCursors(align) -= Me.Texty(index).LineHeight : textY = AlignCursors(align)
+        End If
+    End Sub
+
+    Private Sub ClearImage(ByVal sender As Object, ByVal e As EventArgs)
+        TextBox3().Text = String.Empty
+        GetOpenImageDialog().FileName = String.Empty
+        LoadedImage = Nothing
+        BackupImage = Nothing
+        NumericUpDown6().Value = 100
+        SetControlsEnabled2(False)
+        _mark_prev()
+    End Sub
+
+    Private Sub SetControlsEnabled2(ByVal enable As Boolean)
+        GroupBox1().Enabled = enable
+        NumericUpDown6().Enabled = enable
+        HScrollBar1().Enabled = enable
+        GetSharpnessUpDown().Enabled = enable
+        GetPresetCombo().Enabled = enable
+    End Sub
+
+    Private Sub OnPreviewRequested(ByVal sender As Object, ByVal e As EventArgs)
+        _mark_prev()
+    End Sub
+
+    Private Sub OnBackgroundTransparencyChanged(ByVal sender As Object, ByVal e As EventArgs)
+        ' Converts a percentage to a 0–255 alpha. For example, 20 gives 51.
+        GetBrightnessScroll().Value = GetSaturationUpDown().Value * 255 / 100
+        ' Texty entries are offset by one from the QueueList rows.
+        If QueueList().Items.Count > 0 Then Texty(QueueList().SelectedIndex + 1)._BackgroundTransparency = GetBrightnessScroll().Value
+        _texty()
+    End Sub
+
+    Private Sub OnTextTransparencyChanged(ByVal sender As Object, ByVal e As EventArgs)
+        PositionScroll().Value = GetContrastUpDown().Value * 255 / 100
+        If QueueList().Items.Count > 0 Then Texty(QueueList().SelectedIndex + 1)._Transparency = PositionScroll().Value
+        _texty()
+    End Sub
+
+    Private Sub OnHelpClicked(ByVal sender As Object, ByVal e As EventArgs)
+        Messages.bz(Messages.HelpTopic.Manual)
+    End Sub
+
+    Private Sub SyncPreviewValue(ByVal sender As Object, ByVal e As EventArgs)
+        HScrollBar1().Value = GetSharpnessUpDown().Value
+        _mark_prev()
+    End Sub
+
+    Private Sub SaveAllImages(ByVal sender As Object, ByVal e As EventArgs)
+        Dim running As Boolean = AutoSaveTimer().Enabled
+        ' The run state is switched only if AutoSaveTimer was enabled on entry, and it is switched
+        ' back afterwards.
+        If running Then SetRunState(True)
+        _uloz_jednotlive()
+        If running Then SetRunState(False)
+    End Sub
+
+    ''' <summary>
+    ''' Saves the focused file in a format the user picks. The dialog preselects either the source
+    ''' format or the format chosen in ComboBox3.
+    ''' </summary>
+    Public Sub _uloz_jednotlive()
+        If GetFileList().Items.Count > 0 Then
+            UpdateCropSizes()
+            ' This check depends on the values set by UpdateCropSizes. It returns before the busy
+            ' state is set.
+            If PaperSizeBox().SelectedIndex > 0 And (PaddingX = 0 And PaddingY = 0) Then MessageBox.Show(ConfigValues.Entries(511), Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Error) : Return
+
+            Try
+                SetBusyState(True)
+
+                Dim fltr As String = String.Empty
+                Dim extension As String = String.Empty
+                Dim formatIndex As Short = -1
+                Dim index As Short
+                If ComboBox3().SelectedIndex = 0 Then
+                    extension = FormatLookup.ec(GetFileList().FocusedItem.Name, CaseMode.source)
+                Else
+                    ' The first combo entry keeps the source format, so combo index n already
+                    ' equals the 1-based FilterIndex of ImageFormats row n - 1.
+                    formatIndex = ComboBox3().SelectedIndex
+                End If
+
+                For index = 0 To ImageFormats.GetUpperBound(0)
+                    fltr = fltr & NewLateBinding.LateGet(Nothing, GetType(String), Localizer.gz(464194400), New Object() {ConfigValues.Entries(43), ImageFormats(index, 0)}, Nothing, Nothing, Nothing) & Localizer.gz(464221236)
+                    fltr = fltr & Localizer.gz(464221461) & ImageFormats(index, 2)
+                    If index < ImageFormats.GetUpperBound(0) Then fltr = fltr & Localizer.gz(464221236)
+                    ' FilterIndex is 1-based, so the matching row is shifted by one. The first row
+                    ' with a matching extension wins.
+                    If formatIndex = -1 AndAlso extension = ImageFormats(index, 2) Then formatIndex = index + 1
+                Next
+
+                GetSaveImageDialog().Filter = fltr
+                If formatIndex <> -1 Then GetSaveImageDialog().FilterIndex = formatIndex
+
+                If GetSaveImageDialog().ShowDialog() = System.Windows.Forms.DialogResult.OK Then
+                    ' Converts the 1-based filter choice back to a 0-based ImageFormats row.
+                    Dim selectedFormat As Short = GetSaveImageDialog().FilterIndex - 1
+                    If proved_upravu(GetFileList().FocusedItem.Name, GetSaveImageDialog().FileName, ProcessingMode.file, Nothing, False, selectedFormat) = ProcessResult.pouzity_stejny_format Then
+                        MessageBox.Show(ConfigValues.Entries(510), Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Information)
+                    Else
+                        MessageBox.Show(ConfigValues.Entries(511), Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Error)
+                        Exit Sub
+                    End If
+                End If
+
+                SetBusyState(False)
+            Catch ex As Exception
+                MessageBox.Show(ConfigValues.Entries(1018), Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Warning)
+            End Try
+        End If
+    End Sub
+
+    Private Sub UpdateModeControls(ByVal sender As Object, ByVal e As EventArgs)
+        If Me.Created Then
+            If GetPresetCombo().SelectedIndex = 0 Then
+                GroupBox1().Enabled = True
+                Dim orientation As Byte = CByte(Platform.GetOrientationCode())
+                ' Width can be edited only with preset 0 and orientation code 1 or 2.
+                If orientation = 1 Or orientation = 2 Then
+                    WidthUpDown().Enabled = True
+                Else
+                    WidthUpDown().Enabled = False
+                End If
+            Else
+                GroupBox1().Enabled = False
+                WidthUpDown().Enabled = False
+            End If
+            _mark_prev()
+        End If
+    End Sub
+
+    Private Sub OnFileDragEnter(ByVal sender As Object, ByVal e As DragEventArgs)
+        HandleDrag(sender, e, DragStage.poradiTextu)
+    End Sub
+
+    Private Sub OnFileDrop(ByVal sender As Object, ByVal e As DragEventArgs)
+        HandleDrag(sender, e, DragStage.poradiTextu)
+    End Sub
+
+    Private Sub OnFileDragOver(ByVal sender As Object, ByVal e As DragEventArgs)
+        HandleDrag(sender, e, DragStage.tbTexty)
+    End Sub
+
+    Private Function CanAcceptDrop(ByVal e As DragEventArgs) As Boolean
+        If e.Data.GetDataPresent(DataFormats.FileDrop) Or e.Data.GetDataPresent(DataFormats.Text) Then Return True
+        Return False
+    End Function
+
+    ''' <summary>
+    ''' Serves enter, drop, over and leave for TextBox3. Enter and drop load a supported image, and
+    ''' over shows the hint.
+    ''' </summary>
+    Private Sub HandleDrag(ByVal sender As Object, ByVal e As DragEventArgs, ByVal stage As DragStage)
+        ' The empty Catch swallows every exception, including one from Image.FromFile on an
+        ' unreadable file. In that case LoadedImage keeps its previous value.
+        Try
+            If Me.Created Then
+                If stage = DragStage.poradiTextu Then
+                    If CanAcceptDrop(e) Then
+                        Dim fileName As String = String.Empty
+                        If e.Data.GetDataPresent(DataFormats.FileDrop) Then
+                            Dim files() As String = e.Data.GetData(DataFormats.FileDrop)
+                            For Each droppedFile As String In files
+                                ' Only the first dropped file is used.
+                                fileName = droppedFile : Exit For
+                            Next
+                        End If
+                        ' When text data is present, it replaces any dropped file name.
+                        If e.Data.GetDataPresent(DataFormats.Text) Then fileName = CStr(e.Data.GetData(DataFormats.Text))
+                        Dim supported As Boolean = False
+                        For index As Short = 0 To ImageFormats.GetUpperBound(0)
+                            ' Only the extension is compared, in lowercase, so column 2 of
+                            ' ImageFormats must hold lowercase extensions.
+                            If FormatLookup.ec(fileName, CaseMode.source).ToLower = ImageFormats(index, 2) Then supported = True : Exit For
+                        Next
+                        If supported Then
+                            TextBox3().Text = fileName
+                            GetOpenImageDialog().FileName = TextBox3().Text
+                            LoadedImage = Image.FromFile(TextBox3().Text)
+                            BackupImage = LoadedImage
+                            SetControlsEnabled2(True)
+                            _mark_prev()
+                        Else
+                            MessageBox.Show(ConfigValues.Entries(1009), Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
+                        End If
+                    End If
+                    SetDropHighlight(False, TextBox3())
+                End If
+                If stage = DragStage.tbTexty Then
+                    If CanAcceptDrop(e) Then
+                        ShowDropHint(True, TextBox3(), ConfigValues.Entries(20), e)
+                        e.Effect = DragDropEffects.Move
+                    Else
+                        SetDropHighlight(False, TextBox3())
+                        e.Effect = DragDropEffects.None
+                    End If
+                End If
+                If stage = DragStage.is_leave Then
+                    SetDropHighlight(False, TextBox3())
+                End If
+            End If
+        Catch : End Try
+    End Sub
+
+    Private Sub ShowDropHint(ByVal show As Boolean, ByVal target As Control, ByVal hint As String, ByVal e As DragEventArgs)
+        If show = True Then
+            GetFormatLabel().Text = hint
+            GetFormatLabel().Left = e.X
+            GetFormatLabel().Top = e.Y
+            GetFormatLabel().Visible = True
+            target.BackColor = Color.Khaki
+        Else
+            GetFormatLabel().Visible = False
+            target.BackColor = Color.FromKnownColor(KnownColor.Window)
+        End If
+    End Sub
+
+    Private Sub SetDropHighlight(ByVal show As Boolean, ByVal target As Control)
+        If show = True Then
+            GetFormatLabel().Visible = True
+            target.BackColor = Color.Khaki
+        Else
+            GetFormatLabel().Visible = False
+            target.BackColor = Color.FromKnownColor(KnownColor.Window)
+        End If
+    End Sub
+
+    Private Sub OnTextDragOver(ByVal sender As Object, ByVal e As DragEventArgs)
+        HandleDrag(sender, e, DragStage.tbTexty)
+    End Sub
+
+    Private Sub OnDragLeave(ByVal sender As Object, ByVal e As EventArgs)
+        ' The leave stage never reads e, so a Nothing from TryCast does no harm.
+        HandleDrag(sender, TryCast(e, DragEventArgs), DragStage.is_leave)
+    End Sub
+
+    Private Sub OnDragLeaveText(ByVal sender As Object, ByVal e As EventArgs)
+        HandleDrag(sender, TryCast(e, DragEventArgs), DragStage.is_leave)
+    End Sub
+
+    Private Sub OnButtonClick(ByVal sender As Object, ByVal e As EventArgs)
+        ShowColorMenu(CType(sender, Button))
+    End Sub
+
+    Private Sub OnButtonClickAlt(ByVal sender As Object, ByVal e As EventArgs)
+        ShowColorMenu(CType(sender, Button))
+    End Sub
+
+    Private Sub OnFirstCheckChanged(ByVal sender As Object, ByVal e As EventArgs)
+        ' Both dependent controls follow the checkbox state.
+        GetGammaUpDown().Enabled = GetAutoCorrectCheck().Checked
+        GetOpenButton2().Enabled = GetAutoCorrectCheck().Checked
+        RefreshPreview()
+    End Sub
+
+    Private Sub OnSecondCheckChanged(ByVal sender As Object, ByVal e As EventArgs)
+        GetTintUpDown().Enabled = GetTintCheck().Checked
+        GetSharpenButton().Enabled = GetTintCheck().Checked
+        RefreshPreview()
+    End Sub
+
+    Private Sub OnSettingsChanged(ByVal sender As Object, ByVal e As EventArgs)
+        RefreshPreview()
+    End Sub
+
+    Private Sub OnSettingsChangedAlt(ByVal sender As Object, ByVal e As EventArgs)
+        RefreshPreview()
+    End Sub
+
+End Class

@@ -1,0 +1,509 @@
+Option Explicit On
+Partial Public Class Form1
+    Inherits System.Windows.Forms.Form
+
+    Dim fileCount As Integer
+    Public f_dat As System.Collections.ArrayList
+    Dim customFiles As System.Collections.ArrayList
+
+    Dim markImage As System.Drawing.Image 'obrazek pro ulozeni (upraveny)
+    Dim scaledMarkImage As System.Drawing.Image 'obrazek pro ulozeni (upraveny)
+    Dim markMargin As Int16
+    Dim thumbCounter As Int16
+
+    Private Sub OnModeChanged(ByVal sender As Object, ByVal e As EventArgs)
+        Dim rb As RadioButton = CType(sender, RadioButton)
+        ' Tag 1 disables every option. Tag 2 enables the caption and overlay scale controls. Tag 3
+        ' enables tools, rotation, contrast and auto-rotation but disables the overlay scale. Any
+        ' other Tag changes nothing.
+        Select Case rb.Tag
+            Case 1
+                TextBox3.Enabled = False
+                Button3.Enabled = False
+                GroupBox1.Enabled = False
+                ' For Each casts every child to RadioButton, so GroupBox1 must contain only radio
+                ' buttons.
+                For Each tbn As Windows.Forms.RadioButton In GroupBox1.Controls
+                    tbn.Enabled = False
+                Next
+                NumericUpDown6.Enabled = False
+                GetToolsGroup.Enabled = False
+                HScrollBar1.Enabled = False
+                GetSharpnessUpDown.Enabled = False
+                GetPresetCombo.Enabled = False
+                GetRotateButton.Enabled = False
+                GetResultGroup.Enabled = False
+                GetContrastNumeric.Enabled = False
+                AutoRotateCheckBox.Enabled = False
+                WidthUpDown.Enabled = False
+            Case 2
+                TextBox3.Enabled = True
+                Button3.Enabled = True
+                GroupBox1.Enabled = True
+                For Each tbn As Windows.Forms.RadioButton In GroupBox1.Controls
+                    tbn.Enabled = True
+                Next
+                NumericUpDown6.Enabled = True
+                GetToolsGroup.Enabled = False
+                HScrollBar1.Enabled = True
+                GetSharpnessUpDown.Enabled = True
+                GetPresetCombo.Enabled = True
+                GetRotateButton.Enabled = False
+                GetResultGroup.Enabled = True
+                GetContrastNumeric.Enabled = False
+                AutoRotateCheckBox.Enabled = False
+                WidthUpDown.Enabled = True
+            ' TextBox3 and Button3 are not touched here and keep the state left by the previous
+            ' mode.
+            Case 3
+                GroupBox1.Enabled = True
+                For Each tbn As Windows.Forms.RadioButton In GroupBox1.Controls
+                    tbn.Enabled = True
+                Next
+                NumericUpDown6.Enabled = False
+                GetToolsGroup.Enabled = True
+                HScrollBar1.Enabled = True
+                GetSharpnessUpDown.Enabled = True
+                GetPresetCombo.Enabled = True
+                GetRotateButton.Enabled = True
+                GetResultGroup.Enabled = True
+                GetContrastNumeric.Enabled = True
+                AutoRotateCheckBox.Enabled = True
+                WidthUpDown.Enabled = True
+        End Select
+        ' The preview is redrawn after every mode switch so it reflects the enabled options.
+        _mark_prev()
+    End Sub
+
+    Private Sub LoadFontList(ByVal combo As ComboBox)
+        Try
+            combo.DrawMode = DrawMode.OwnerDrawFixed
+            combo.ItemHeight = 20
+            combo.DropDownHeight = 300
+            ' Cleared first so repeated calls do not duplicate the font names.
+            combo.Items.Clear()
+            Dim ioutFonts As New System.Drawing.Text.InstalledFontCollection
+            For Each ioutFont As System.Drawing.FontFamily In ioutFonts.Families
+                combo.Items.Add(ioutFont.Name)
+            Next
+            ' Throws when no fonts are installed. The Catch then shows the warning.
+            combo.SelectedIndex = 0
+        Catch exp As Exception
+            MessageBox.Show(CStr(ResourceTable.Messages(1029)), Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Warning)
+        End Try
+    End Sub
+
+    Private Sub OnMarkOptionChanged(ByVal sender As Object, ByVal e As EventArgs)
+        _mark_prev()
+    End Sub
+
+    Private Sub OnMarkSettingChanged(ByVal sender As Object, ByVal e As EventArgs)
+        _mark_prev()
+    End Sub
+
+    Private Sub OnColorButtonClick(ByVal sender As Object, ByVal e As EventArgs)
+        ShowColorMenu(CType(sender, Button))
+    End Sub
+
+    Private Sub OnMarkValueChanged(ByVal sender As Object, ByVal e As EventArgs)
+        _mark_prev()
+    End Sub
+
+    Private Sub OnHelpLinkClicked(ByVal sender As Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs)
+        Helpers.OpenLink(LinkAction.Open, StringTable.GetText(464194168))
+    End Sub
+#Region "Nacte obrazky"
+    Private Sub OnSpecialFolderClick(ByVal sender As Object, ByVal e As EventArgs)
+        Dim item As ToolStripItem = CType(sender, ToolStripItem)
+        Select Case item.Tag
+            Case StringTable.GetText(464199368)
+                LoadFolder(item.Text, item.Image, CStr(Helpers.NormalizePath(My.Computer.FileSystem.SpecialDirectories.MyDocuments)))
+            Case StringTable.GetText(464199413)
+                LoadFolder(item.Text, item.Image, CStr(Helpers.NormalizePath(My.Computer.FileSystem.SpecialDirectories.MyPictures)))
+        End Select
+    End Sub
+    Private Sub LoadFolder(ByVal caption As String, ByVal icon As System.Drawing.Image, ByVal folder As String)
+        ' The folder is kept in Tag so the export button can load it again later.
+        GetExportSplitButton.Tag = DirectCast(folder, Object)
+        GetExportSplitButton.Text = caption
+        GetExportSplitButton.Image = icon
+        ' Lets the button repaint with its new caption and icon before the load blocks the UI.
+        Application.DoEvents()
+        Nacti(folder, LoadMode3._k_analyze)
+    End Sub
+
+    Private Sub OnExportButtonClick(ByVal sender As Object, ByVal e As EventArgs)
+        ' An unset Tag compares equal to String.Empty, so nothing loads until a folder has been
+        ' chosen.
+        If Not (GetExportSplitButton.Tag = String.Empty) Then
+            Nacti(CType(GetExportSplitButton.Tag, String), LoadMode3._k_analyze)
+        End If
+    End Sub
+#End Region
+
+    ''' <summary>
+    ''' Places a mark of size wdt x hgt inside an area where wh(0) is the width and wh(1) the
+    ''' height. Left and top edges are offset by markMargin + posun, right and bottom edges by the
+    ''' same amount inward, and centred placement ignores both. For example, with wh = {800, 600}, a
+    ''' 200 x 50 mark, a margin of 10 and posun 5, the results are BottomRight (585, 535) and
+    ''' MiddleCenter (300, 275). If mark_align matches no case, x and y keep the values passed in.
+    ''' </summary>
+    Sub _mark_align(ByRef x As Single, ByRef y As Single, ByVal wdt As Single, ByVal hgt As Single, ByVal wh() As Int32, ByVal posun As Int16)
+
+        Select Case mark_align
+            Case _text_align.TopLeft, _text_align.MiddleLeft, _text_align.BottomLeft
+                ' CShort rounds the offset to a whole number and must stay within the Int16 range.
+                x = CShort(markMargin + posun)
+            Case _text_align.TopRight, _text_align.MiddleRight, _text_align.BottomRight
+                x = wh(0) - wdt - markMargin - posun
+            Case _text_align.TopCenter, _text_align.MiddleCenter, _text_align.BottomCenter
+                x = CSng((wh(0) - wdt) / 2)
+        End Select
+        Select Case mark_align
+            Case _text_align.BottomLeft, _text_align.BottomCenter, _text_align.BottomRight
+                y = wh(1) - hgt - markMargin - posun
+            Case _text_align.MiddleLeft, _text_align.MiddleCenter, _text_align.MiddleRight
+                y = CSng((wh(1) - hgt) / 2)
+            Case _text_align.TopLeft, _text_align.TopCenter, _text_align.TopRight
+                y = CShort(markMargin + posun)
+        End Select
+
+    End Sub
+
+
+#Region "Zmeni velikost obrazku - zmena velikosti nahledu"
+    Private Sub OnScaleChanged(ByVal sender As Object, ByVal e As EventArgs)
+        If Not (markImage Is Nothing) Then
+            SetBusyState(True)
+
+            Dim newHeight, newWidth As Integer
+            ' NumericUpDown6 is a percentage. At 50, a 400 x 200 mark becomes 200 x 100.
+            ' Convert.ToInt32 rounds the Decimal to the nearest integer, and Bitmap needs both
+            ' sides to be at least 1.
+            newWidth = Convert.ToInt32((markImage.Width * NumericUpDown6.Value / 100))
+            newHeight = Convert.ToInt32((markImage.Height * NumericUpDown6.Value / 100))
+
+            scaledMarkImage = New System.Drawing.Bitmap(newWidth, newHeight)
+            Using g As Graphics = Graphics.FromImage(scaledMarkImage)
+                g.DrawImage(markImage, New Rectangle(0, 0, newWidth, newHeight), New Rectangle(0, 0, markImage.Width, markImage.Height), GraphicsUnit.Pixel)
+            End Using
+
+            _mark_prev()
+            SetBusyState(False)
+        End If
+    End Sub
+#End Region
+
+
+    Private Sub OnSourceButtonClick(ByVal sender As Object, ByVal e As EventArgs)
+        Dim button As ToolStripButton = CType(sender, ToolStripButton)
+        ' Resets to 0 so that the next added file re-initialises the custom list in
+        ' _pridej_soubor.
+        My.Application.SourceMode = 0
+        thumbCounter = 0
+        SetRunState(True)
+
+        If button.Name = StringTable.GetText(464195913) Then
+            _slozka_mistni_vlastni(True)
+        Else
+            _slozka_mistni_vlastni(False)
+        End If
+
+    End Sub
+    Sub _slozka_mistni_vlastni(ByVal mistni As Boolean)
+        ' True reloads the local folder. False shows the custom file list and disables
+        ' ResultsList.
+        If mistni Then
+            AutoSaveTimer.Enabled = False
+            GetTimer01.Enabled = False
+            ToolIcons.Images.Clear()
+            ThumbnailImages.Images.Clear()
+            thumbCounter = 0
+            GetToolButton01.Checked = True
+            GetToolButton02.Checked = False
+            ResultsList.Enabled = True
+            ToolStripButton1.Enabled = True
+            Nacti(String.Empty, LoadMode3._k_analyze)
+        Else
+            AutoSaveTimer.Enabled = False
+            ToolIcons.Images.Clear()
+            ThumbnailImages.Images.Clear()
+            GetToolButton01.Checked = False
+            GetToolButton02.Checked = True
+            TitleLabel.Text = String.Empty
+
+            thumbCounter = 0
+
+            ResultsList.Items.Clear()
+            ResultsList.Items.Add(ResourceTable.Messages(1903))
+            ResultsList.Enabled = False
+            ToolStripButton1.Enabled = False
+            CheckedListBox2.Items.Clear()
+            ' The guard is needed because obf is sized Count - 1, which would be -1 on an empty
+            ' list.
+            If customFiles.Count > 0 Then
+                Dim obf(customFiles.Count - 1) As ListViewItem
+                ' The Int16 counter limits this loop to 32767 entries.
+                For u As Int16 = 0 To CShort(customFiles.Count - 1)
+                    obf(u) = New ListViewItem
+                    obf(u).Text = Config.FormatText(CStr(customFiles(u)(1)), CaseMode._nazev)
+                    obf(u).Tag = customFiles(u)(1)
+                    ' Name holds the full path, which _pridej_soubor compares when rejecting
+                    ' duplicates.
+                    obf(u).Name = CStr(customFiles(u)(0))
+
+                    obf(u).SubItems.Add(customFiles(u)(3))
+                    obf(u).SubItems.Add(Config.FormatDate(CStr(customFiles(u)(2))))
+                    obf(u).SubItems.Add(customFiles(u)(1))
+
+                    obf(u).ToolTipText = Config.FormatText(CStr(customFiles(u)(3)), CStr(customFiles(u)(1)), CStr(customFiles(u)(2)))
+
+                    f_dat.Add(customFiles(u)(2))
+                Next
+                CheckedListBox2.Items.AddRange(obf)
+
+                If CheckedListBox2.Items.Count > 0 Then
+                    createThumbs()
+                End If
+                ResultsList.Focus()
+            End If
+        End If
+    End Sub
+    Sub _pridej_soubor(ByVal [file] As String)
+        Try
+            Activate()
+
+            Dim file_proc As IO.FileInfo = New IO.FileInfo([file])
+            ' A project file is loaded as a whole and returns before any list switching happens.
+            If file_proc.Extension.ToLower = StringTable.GetText(464194074) Then
+                ProjectStorage.LoadProject(file_proc.FullName)
+                Exit Sub
+            End If
+            Dim jso As Boolean = False
+
+            ' Only the first file added after a source button click, when SourceMode is 0,
+            ' switches to the custom list and seeds the default thumbnail. Setting -1 makes later
+            ' files simply append.
+            If My.Application.SourceMode = 0 Then
+                _slozka_mistni_vlastni(False)
+                ToolIcons.Images.Clear()
+                ThumbnailImages.Images.Clear()
+                ToolIcons.Images.Add(StringTable.GetText(464194492), Icons.DefaultThumbnail)
+                ThumbnailImages.Images.Add(StringTable.GetText(464194492), Icons.DefaultThumbnail)
+                My.Application.SourceMode = -1
+            End If
+            Dim jose As Boolean = False
+            Dim ui As Byte
+            jose = False
+            ' ui is a Byte, so ImageFormats may hold at most 256 rows. Column 2 holds the
+            ' extension without its leading prefix.
+            For ui = 0 To CByte(ImageFormats.GetUpperBound(0))
+                If file_proc.Extension.ToLower = StringTable.GetText(464212278) & ImageFormats(ui, 2) Then
+                    jose = True
+                    Exit For
+                End If
+            Next
+
+            Dim jkj As String = String.Empty
+            Dim uh As Int16
+
+
+            If jose Then
+                For uh = 0 To CShort(CheckedListBox2.Items.Count - 1)
+                    jkj &= [file] & StringTable.GetText(464194088) & CheckedListBox2.Items.Item(uh).Name & StringTable.GetText(464214434)
+                    ' Duplicates are detected by full path, ignoring case, against the item Name
+                    ' set below.
+                    If [file].ToLower = CheckedListBox2.Items.Item(uh).Name.ToLower Then
+
+                        jso = True
+                        Exit For
+                    End If
+                Next
+
+                If Not jso Then
+                    Dim itm As System.Windows.Forms.ListViewItem = CheckedListBox2.Items.Add(Config.FormatText(file_proc.Name, CaseMode._nazev))
+                    itm.Tag = file_proc.Name
+                    itm.Name = file_proc.FullName
+                    Dim fg As String = GetFileTimestamp(file_proc)
+                    f_dat.Add(fg)
+                    itm.SubItems.Add(Config.FormatText(file_proc.Name, CaseMode._tip))
+                    itm.SubItems.Add(Config.FormatDate(fg))
+                    itm.SubItems.Add(file_proc.FullName)
+                    ' Extension is non-empty here because it matched a format, so Substring(1)
+                    ' only drops the leading character.
+                    itm.ToolTipText = Config.FormatText(file_proc.Extension.ToUpper.Substring(1), file_proc.Name, fg)
+
+                    ' Mirrored into customFiles as {full path, name, timestamp, extension}.
+                    ' _slozka_mistni_vlastni(False) rebuilds the list from this.
+                    customFiles.Add(New String() {file_proc.FullName, file_proc.Name, GetFileTimestamp(file_proc), file_proc.Extension.ToUpper.Substring(1)})
+
+                    fileCount += 1
+                End If
+
+            End If
+        Catch exp As Exception
+            MessageBox.Show(CStr(ResourceTable.Messages(1027)), Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Warning)
+        End Try
+    End Sub
+
+
+#Region "Nastavi otaceni vyvolacky"
+    Private Sub OnRotationChanged(ByVal sender As Object, ByVal e As EventArgs)
+        Dim rb As RadioButton = CType(sender, RadioButton)
+        ProjectStorage.SetRotation(CType(rb.Tag, otoceni))
+        RenderOutputImage()
+    End Sub
+#End Region
+    Private Sub OnRotateOptionsChanged(ByVal sender As Object, ByVal e As EventArgs)
+        GetRadioButton04.Enabled = GetCheckBox01.Checked
+        Label15.Enabled = GetCheckBox01.Checked
+        GetRadioButton03.Enabled = GetCheckBox01.Checked
+        GetRadioButton06.Enabled = GetCheckBox01.Checked
+        GetRadioButton02.Enabled = GetCheckBox01.Checked
+        GetRadioButton05.Enabled = GetCheckBox01.Checked
+        ' Switching rotation off resets the stored rotation to none. Switching it on clears
+        ' mirroring, so the two are never active together.
+        If Not GetCheckBox01.Checked Then
+            ProjectStorage.SetRotation(otoceni.None)
+        Else
+            If GetCheckBox02.Checked Then
+                GetCheckBox02.Checked = False
+            End If
+        End If
+        RenderOutputImage()
+    End Sub
+
+
+    Private Sub OnMirrorOptionsChanged(ByVal sender As Object, ByVal e As EventArgs)
+        GetCheckBox04.Enabled = GetCheckBox02.Checked
+        GetCheckBox03.Enabled = GetCheckBox02.Checked
+        ' Unchecking mirroring also clears both sub-options and their highlight.
+        If Not GetCheckBox02.Checked Then
+            GetCheckBox04.BackColor = Color.Transparent
+            GetCheckBox03.BackColor = Color.Transparent
+            GetCheckBox04.Checked = False
+            GetCheckBox03.Checked = False
+        Else
+            If GetCheckBox01.Checked Then
+                GetCheckBox01.Checked = False
+            End If
+        End If
+        RenderOutputImage()
+    End Sub
+
+
+    Private Sub OnEffectCheckChanged(ByVal sender As Object, ByVal e As EventArgs)
+        Dim box As CheckBox = CType(sender, CheckBox)
+        If box.Checked Then
+            box.BackColor = design.colorActivated
+        Else
+            box.BackColor = Color.Transparent
+        End If
+        RenderOutputImage()
+    End Sub
+#Region "Odebere vybranou polozku pro zpracovani"
+
+    Private Sub OnRemoveClick(ByVal sender As Object, ByVal e As EventArgs)
+        RemoveSelectedItems()
+    End Sub
+    Private Sub RemoveSelectedItems()
+        If CheckedListBox2.SelectedItems.Count > 0 Then
+
+            Dim odeb As Boolean = True
+            If MessageBox.Show(String.Concat(ResourceTable.Messages(CInt(&H200)), Config.FormatText(CUShort(CheckedListBox2.SelectedItems.Count), StringTable.GetText(464194413))).ToString, Application.ProductName, MessageBoxButtons.YesNo, MessageBoxIcon.Question) = Windows.Forms.DialogResult.No Then
+                odeb = False
+            End If
+            If odeb Then
+                Dim yi As Int16
+                ' Walks backwards because each RemoveAt also shrinks SelectedItems. Counting
+                ' upwards would skip entries and run past the end.
+                For yi = CShort(CheckedListBox2.SelectedItems.Count - 1) To 0 Step -1
+
+                    ' Both image lists share the item's ImageKey, so the thumbnail and the icon
+                    ' are dropped together.
+                    ToolIcons.Images.RemoveByKey(CheckedListBox2.SelectedItems.Item(yi).ImageKey)
+                    ThumbnailImages.Images.RemoveByKey(CheckedListBox2.SelectedItems.Item(yi).ImageKey)
+                    CheckedListBox2.Items.RemoveAt(CheckedListBox2.SelectedItems.Item(yi).Index)
+                Next
+            End If
+            ' With the list empty, the preview must not keep showing a removed picture.
+            If CheckedListBox2.Items.Count = 0 Then
+                PreviewPicture.BackgroundImage = Nothing
+            End If
+            RefreshStatus(LoadMode2._aktual)
+        End If
+    End Sub
+#End Region
+
+#Region "Prohodi si polozku s dalsi ve fronte"
+
+    Private Sub OnMoveDownClick(ByVal sender As Object, ByVal e As EventArgs)
+        RotateImage(RotateDirection._posun_dol)
+    End Sub
+#End Region
+
+#Region "Prohodi si polozku s predchozi ve fronte"
+
+    Private Sub OnMoveUpClick(ByVal sender As Object, ByVal e As EventArgs)
+        RotateImage(RotateDirection._posun_nahoru)
+    End Sub
+
+
+#End Region
+    Private Sub OnPreviousClick(ByVal sender As Object, ByVal e As EventArgs)
+        SelectPreviousItem()
+    End Sub
+
+    Private Sub OnNextClick(ByVal sender As Object, ByVal e As EventArgs)
+        SelectNextItem()
+    End Sub
+
+
+    Private Sub OnFirstOptionClick(ByVal sender As Object, ByVal e As EventArgs)
+        ' These three menu items behave as one choice. Each handler checks its own item and clears
+        ' the other two.
+        ToolStripMenuItem30.Checked = True
+        GetMenuItem04.Checked = False
+        GetMenuItem05.Checked = False
+    End Sub
+
+
+    Private Sub OnSecondOptionClick(ByVal sender As Object, ByVal e As EventArgs)
+        ToolStripMenuItem30.Checked = False
+        GetMenuItem04.Checked = True
+        GetMenuItem05.Checked = False
+    End Sub
+
+
+    Private Sub OnThirdOptionClick(ByVal sender As Object, ByVal e As EventArgs)
+        ToolStripMenuItem30.Checked = False
+        GetMenuItem04.Checked = False
+        GetMenuItem05.Checked = True
+    End Sub
+    ''' <summary>
+    ''' If the last folder of the path equals stary_nazev, ignoring case, it is replaced with
+    ''' AppConfig._up_folder. Otherwise, or on any error, the text is returned unchanged.
+    ''' </summary>
+    Public Function _tPath_obnova(Optional ByVal stary_nazev As String = "")
+        Dim hs As String = GetTextBox01.Text
+        Try
+            If GetTextBox01.Text <> String.Empty AndAlso stary_nazev <> String.Empty Then
+                Dim path As String = Helpers.NormalizePath(GetTextBox01.Text).ToString
+                ' Drops the trailing separator left by NormalizePath so the last folder name can
+                ' be cut out.
+                path = path.Substring(0, path.Length - 1)
+                Dim ii As String = path.Substring(path.LastIndexOf(StringTable.GetText(464215741)) + 1)
+                If ii.ToLower = stary_nazev.ToLower Then
+                    hs = CStr(Helpers.NormalizePath(path.Substring(0, path.LastIndexOf(StringTable.GetText(464215741)) + 1) & AppConfig._up_folder))
+                End If
+            End If
+        Catch exp As Exception
+
+        End Try
+        Return hs
+    End Function
+    Private Sub OnPathClick(ByVal sender As Object, ByVal e As EventArgs)
+        GetTextBox01.Text = CStr(Helpers.NormalizePath(StatusMessage.Text))
+
+    End Sub
+End Class

@@ -1,0 +1,584 @@
+Imports System.IO
+Partial Public Class Form1
+    Inherits System.Windows.Forms.Form
+
+    Private Sub RefreshDriveMenu(ByVal rebuild As Boolean)
+        Dim volumeText As String, item As ToolStripItem
+        Try
+            SetBusyState(True)
+            volumeText = String.Empty
+            If rebuild Then
+                GetSplitButton01.DropDownItems.Clear()
+                For Each drive As IO.DriveInfo In IO.DriveInfo.GetDrives
+                    item = GetSplitButton01.DropDownItems.Add(drive.Name)
+                    item.Tag = drive.Name
+                    ' Only the first fixed drive becomes the default; once set, later drives do
+                    ' not replace it. In VB, a Nothing string also compares equal to String.Empty
+                    ' here.
+                    If _defaultDrive = String.Empty And drive.DriveType = DriveType.Fixed Then
+                        _defaultDrive = drive.Name
+                    End If
+
+                    If rebuild = True Then
+                        Select Case drive.DriveType
+                            Case DriveType.CDRom
+                                item.Image = My.Resources.disk_medium
+                            Case DriveType.Fixed
+                                item.Image = My.Resources.disk_small
+                            Case DriveType.Network
+                                item.Image = My.Resources.plocha_network
+                            Case DriveType.Removable
+                                item.Image = My.Resources.plocha_floppy
+                        End Select
+                        AddHandler item.Click, AddressOf OnDriveItemClick
+                        RemoveHandler item.Paint, AddressOf PaintHandlers.DrawItemBackground
+                        ' The paint handler is attached only when a paint option is configured.
+                        If AppConfig.PaintOption <> String.Empty Then
+                            AddHandler item.Paint, AddressOf PaintHandlers.DrawItemBackground
+                        End If
+                    End If
+                Next
+            End If
+            ' Labels are filled in a separate pass that reads only ready drives, because
+            ' DriveInfo.VolumeLabel throws on a drive that is not ready.
+            If rebuild = False Then
+                For index As Int16 = 0 To GetSplitButton01.DropDownItems.Count - 1
+                    ' The Tag holds the drive name set when the menu was rebuilt.
+                    Dim info As New DriveInfo(GetSplitButton01.DropDownItems(index).Tag)
+                    If info.IsReady Then
+                        If info.VolumeLabel <> String.Empty Then volumeText = ResourceTable.Messages(1018) & info.VolumeLabel & ResourceTable.Messages(19) Else volumeText = String.Empty
+                    Else
+                        volumeText = String.Empty
+                    End If
+                    GetSplitButton01.DropDownItems(index).Text = info.Name & volumeText
+                Next
+                ' The flag is set only after labels are read, so RefreshDriveLabelsIfNeeded reads
+                ' them once.
+                _drivesLoaded = True
+            End If
+            SetBusyState(False)
+        Catch ex As Exception
+            SetBusyState(False)
+            MessageBox.Show(ResourceTable.Messages(1020), Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
+        End Try
+    End Sub
+    Private Sub OnDriveItemClick(ByVal sender As Object, ByVal e As System.EventArgs)
+        Dim item As ToolStripItem = sender
+        AutoSaveTimer.Enabled = False
+        GetSplitButton01.Text = item.Tag
+        GetSplitButton01.Tag = item.Tag
+        ' Lets the new button text paint before the load blocks the UI thread.
+        Application.DoEvents()
+        Nacti(item.Tag, LoadMode3.None)
+    End Sub
+    Private Sub ReloadCurrentDrive(ByVal sender As Object, ByVal e As System.EventArgs)
+        If GetSplitButton01.Tag <> String.Empty Then
+            ' SetRunState is called around the load only when the timer was running at entry.
+            Dim wasRunning As Boolean = AutoSaveTimer.Enabled
+            If wasRunning = True Then SetRunState(True)
+            Nacti(GetSplitButton01.Tag, LoadMode3.None)
+            If wasRunning = True Then SetRunState(False)
+        End If
+    End Sub
+    Private Sub AdjustPanelWidth(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Resize
+        ' The status message fills the width left after the other status items and a 20 px margin.
+        Me.StatusMessage.Width = Me.ClientSize.Width - 20 - (Me.GetStatusLabel01.Width + Me.TimeStatus.Width + Me.JobProgress.Width)
+        If Me.Created Then PaintHandlers.RefreshLayout(Me)
+    End Sub
+    Private Sub ShowLocalFolderPanel(ByVal sender As Object, ByVal e As System.EventArgs)
+        _slozka_mistni_vlastni(True)
+    End Sub
+    Private Sub ShowContextMenuBelowButton(ByVal sender As Object, ByVal e As System.EventArgs)
+        Me.GetContextMenu02.Show(Me.GetButton01, New Point(0, Me.GetButton01.Height))
+    End Sub
+    Private Sub InsertToolItemText(ByVal sender As Object, ByVal e As System.EventArgs)
+        Dim item As ToolStripItem = sender
+        TextBox_Insert(Me.GetNameTextBox, item.Text)
+    End Sub
+    Private Sub OpenInsertDialog(ByVal sender As Object, ByVal e As System.EventArgs)
+        Dim dialog As New ExportOptionsForm
+        dialog.ShowDialog()
+        Dim clicked As Button
+        clicked = sender
+
+        Dim target As TextBox
+        ' The target box is chosen from the sender's name; any sender other than these two buttons
+        ' writes into CaptionBox.
+        If clicked.Name = "Button37" Then
+            target = Me.TextBox1
+        ElseIf clicked.Name = "Button34" Then
+            target = Me.GetNameTextBox
+        Else
+            target = Me.CaptionBox
+        End If
+
+        ' The dialog is disposed on both branches, after it has been read.
+        If dialog.DialogResult = DialogResult.OK Then
+            If dialog.DetailsList.SelectedItems.Count > 0 Then
+                Dim insertText As String
+                insertText = dialog.DetailsList.SelectedItems(0).SubItems(0).Text
+                ' The caret must sit on an existing character, because the marker check below
+                ' reads the character at the caret.
+                If target.SelectionStart >= 0 And target.SelectionStart < target.Text.ToString.Length Then
+                    Dim openPos As Int16, closePos As Int16
+                    openPos = target.Text.IndexOf(ResourceTable.Messages(24), 0)
+                    closePos = target.Text.IndexOf(ResourceTable.Messages(1065), target.SelectionStart)
+                    ' When a closing marker lies after the caret and the caret is not on an
+                    ' opening marker, the inserted text has its markers removed.
+                    If closePos <> -1 And (openPos <> -1 Or openPos < closePos) Then
+                        If target.Text.Substring(target.SelectionStart, 1) <> ResourceTable.Messages(24) Then insertText = insertText.Replace(ResourceTable.Messages(24), String.Empty).Replace(ResourceTable.Messages(1065), String.Empty)
+                    End If
+                End If
+                TextBox_Insert(target, insertText)
+            End If
+            dialog.Dispose()
+        Else
+            dialog.Dispose()
+        End If
+    End Sub
+    Private Sub RefreshDriveLabelsIfNeeded(ByVal sender As Object, ByVal e As System.EventArgs)
+        If _drivesLoaded = False Then RefreshDriveMenu(False)
+    End Sub
+    Private Sub BrowseImageFile(ByVal sender As Object, ByVal e As System.EventArgs)
+        GetOpenImageDialog.Filter = ResourceTable.Messages(2200).ToString.Replace("...", String.Empty) & ResourceTable.Messages(1155)
+        If GetOpenImageDialog.ShowDialog = DialogResult.OK Then
+            ProjectStorage.CurrentFilePath = GetOpenImageDialog.FileName
+            ProjectStorage.LoadProject(String.Empty)
+        End If
+    End Sub
+    Private Sub ApplySourceFile(ByVal sender As Object, ByVal e As System.EventArgs)
+        ProjectStorage.SaveProject(String.Empty)
+        SaveMenuItem.Enabled = True
+        GetToolStripMenuItem2.Enabled = True
+        If ProjectStorage.CurrentFilePath <> String.Empty Then ProjectStorage.UpdateWindowTitle()
+    End Sub
+    Private Sub ReloadSourceFile(ByVal sender As Object, ByVal e As System.EventArgs)
+        ProjectStorage.SaveProject(ProjectStorage.CurrentFilePath)
+    End Sub
+    Private Sub BrowseFolder(ByVal sender As Object, ByVal e As System.EventArgs)
+        Me.GetFolderBrowserDialog1.ShowNewFolderButton = True
+        Me.GetFolderBrowserDialog1.Description = ResourceTable.Messages(513)
+        If Me.GetTextBox01.Text <> String.Empty Then
+            Dim previousPath As String = Me.GetFolderBrowserDialog1.SelectedPath
+            ' If the typed path is rejected, the dialog keeps its earlier folder.
+            Try
+                Me.GetFolderBrowserDialog1.SelectedPath = GetTextBox01.Text
+            Catch ex As Exception
+                Me.GetFolderBrowserDialog1.SelectedPath = previousPath
+            End Try
+        End If
+
+
+        If GetFolderBrowserDialog1.ShowDialog = DialogResult.OK Then GetTextBox01.Text = GetFolderBrowserDialog1.SelectedPath
+    End Sub
+    Private Sub LoadSettings()
+        AppConfig.OptionA = Config.ReadSetting(ResourceTable.Messages(1146), True)
+        AppConfig.LanguageName = Config.ReadSetting(ResourceTable.Messages(1153), ResourceTable.Messages(49))
+
+        AppConfig.OptionB = Config.ReadSetting(ResourceTable.Messages(1154), True)
+        AppConfig.OptionC = Config.ReadSetting(ResourceTable.Messages(1099), True)
+
+        Dim found As Boolean = False
+        ' The level must be numeric and between 1 and 5; otherwise level 1 is applied.
+        If IsNumeric(Config.ReadSetting(ResourceTable.Messages(1105), 1)) = True Then
+            Dim level As Int16 = Config.ReadSetting(ResourceTable.Messages(1105), 1)
+            If level >= 1 And level <= 5 Then
+                found = True
+                Config.ApplyLevel(level)
+            End If
+        End If
+        If found = False Then Config.ApplyLevel(1)
+
+        ' An unknown language name falls back to the default after loading.
+        If Config.LanguageExists(AppConfig.LanguageName) = False Then AppConfig.LanguageName = ResourceTable.Messages(49)
+    End Sub
+    Private Sub OnModeSelectionChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+        ' CheckBox2 is only available in the first mode.
+        If Me.GetComboBox1.SelectedIndex = 0 Then
+            Me.GetCheckBox2.Enabled = True
+        Else
+            Me.GetCheckBox2.Enabled = False
+        End If
+        RefreshPreview()
+    End Sub
+    Private Sub RefreshControlStates(ByVal sender As Object, ByVal e As System.EventArgs)
+        RefreshPreview()
+    End Sub
+    Private Sub HandleExtraButtonClick(ByVal sender As Object, ByVal e As System.EventArgs)
+        Helpers.ShowInfo()
+    End Sub
+    Private Sub OnEffectChanged2(ByVal sender As Object, ByVal e As System.EventArgs)
+        Dim radio As RadioButton
+        radio = sender
+        ' The radio's Tag holds the EffectType; only RGB enables the channel controls.
+        pouzity_efekt = radio.Tag
+        ProjectStorage.SetEffectButtons(pouzity_efekt)
+        If pouzity_efekt = EffectType.RGB Then
+            Me.NumericUpDown2.Enabled = True
+            Me.NumericUpDown3.Enabled = True
+            Me.NumericUpDown5.Enabled = True
+            Me.GetHScrollBar3.Enabled = True
+            Me.GetHScrollBar2.Enabled = True
+            Me.NumericUpDown9.Enabled = True
+        Else
+            Me.NumericUpDown2.Enabled = False
+            Me.NumericUpDown3.Enabled = False
+            Me.NumericUpDown5.Enabled = False
+            Me.GetHScrollBar3.Enabled = False
+            Me.GetHScrollBar2.Enabled = False
+            Me.NumericUpDown9.Enabled = False
+        End If
+        RenderPreview()
+    End Sub
+    Private Sub OnQualityChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+        Dim radio As RadioButton
+        radio = sender
+        ProjectStorage.SetMaskType(CShort(radio.Tag))
+    End Sub
+    Private Sub OnScaleChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+        Dim radio As RadioButton = sender
+        ProjectStorage.SetMaskMode(CShort(radio.Tag))
+    End Sub
+    Public Sub _mask_prev()
+        Dim preview As Bitmap, maskImage As Image
+        If Me.Created Then
+            If Me.PreviewPicture.Image Is Nothing = False Then
+                preview = New Bitmap(Me.PreviewPicture.Image.Width, Me.PreviewPicture.Image.Height)
+                Dim gfx As Graphics = Graphics.FromImage(preview)
+                gfx.Clear(BackgroundColor)
+                ' Index 0 has no fill, so its options are disabled and the opacity goes back to 0.
+                If Me.GetComboBox3.SelectedIndex = 0 Then
+                    Me.GetOptionsGroup.Enabled = False
+                    Me.GetNumericUpDown4.Value = 0
+                Else
+                    Me.GetOptionsGroup.Enabled = True
+                End If
+
+                maskImage = Nothing
+                ' With nothing selected in the list, the picture box keeps whatever background it
+                ' had.
+                If Me.ListView6.SelectedItems.Count > 0 Then
+                    ' Both output sizes must be positive, because the scale used by
+                    ' PaintMaskedImage divides by a value derived from them.
+                    If Me.PreviewPicture.Image Is Nothing = False And (_currentState.RightEdges(0) > 0 And _currentState.RightEdges(1) > 0) Then
+                        PaintMaskedImage(gfx, Me.PreviewPicture.Image, New Integer() {Me.PreviewPicture.Image.Width, Me.PreviewPicture.Image.Height}, New Integer() {Me.PreviewPicture.Image.Width, Me.PreviewPicture.Image.Height}, True, _currentState.LeftEdges)
+                        Me.GetPictureBox1.BackgroundImage = preview
+                    Else
+                        Me.GetPictureBox1.BackgroundImage = Nothing
+                    End If
+                End If
+                gfx.Dispose()
+            End If
+
+        End If
+    End Sub
+    Private Sub PaintMaskedImage(ByRef target As Graphics, ByVal source As Bitmap, ByVal drawSize As Integer(), ByVal canvasSize As Integer(), ByVal resized As Boolean, ByVal cropSize As Integer())
+        Dim DA As Single, DB As Single, DC As Single, DD As Single 'drobne
+        Dim layer As Bitmap = New Bitmap(canvasSize(0), canvasSize(1))
+        Dim layerGraphics As Graphics
+        layerGraphics = Graphics.FromImage(layer)
+        Dim gpat As System.Drawing.Drawing2D.GraphicsPath = New System.Drawing.Drawing2D.GraphicsPath
+        Dim fillArea As System.Drawing.Rectangle
+        Dim useOffset As Boolean = GetCheckBox5.Checked
+        layerGraphics.Clear(Color.Transparent)
+
+        Dim pp As Single = 1
+        If resized = True Then
+            Dim nw As Single
+            If _zoomMode = ZoomMode.pixely Then
+                nw = _currentState.RightEdges(0) * _zoomFactor / 100
+            Else
+                nw = _currentState.RightEdges(0) / _zoomFactor
+            End If
+            ' pp is how many preview pixels stand for 100 output pixels. For example, output 1000
+            ' wide shown 500 wide gives pp 50, so a 200 px mask becomes 100 px.
+            pp = (_currentState.LeftEdges(0) * 100) / nw 'reseni crop a neorizovani obrazek
+        Else
+            ' Without resizing, the crop is the drawn size and the scale is 100, so mask values
+            ' are used exactly as entered.
+            cropSize = drawSize 'reseni noresize
+            pp = 100 'reseni noresize
+        End If
+
+        fillArea = New System.Drawing.Rectangle(0, 0, canvasSize(0), canvasSize(1))
+        If pouzita_maska = _maska.oval Then
+            DC = Me.GetNumericUpDown1.Value
+            DD = Me.NumericUpDown11.Value
+            ' Index 0 means pixel values scaled by pp. Any other index means a percentage of the
+            ' crop, so 25 on an 800 wide crop gives 200.
+            If Me.GetComboBox4.SelectedIndex = 0 Then
+                DC = (DC * pp) / 100
+                DD = (DD * pp) / 100
+            Else
+                DC = cropSize(0) * (DC / 100)
+                DD = cropSize(1) * (DD / 100)
+            End If
+
+        ElseIf pouzita_maska = _maska.round Then
+            DC = Me.GetNumericUpDown6.Value
+            DD = Me.GetNumericUpDown5.Value
+            ' The same unit choice as the oval, but read from the round mask's own combo box.
+            If Me.GetComboBox5.SelectedIndex = 0 Then
+                DC = (DC * pp) / 100
+                DD = (DD * pp) / 100
+            Else
+                DC = cropSize(0) * (DC / 100)
+                DD = cropSize(1) * (DD / 100)
+            End If
+
+        End If
+
+
+        Select Case pouzita_maska
+            Case _maska.oval
+
+                ' With the height control hidden, the oval is a circle of width DC.
+                If Me.NumericUpDown11.Visible = False Then DD = DC
+                ComputeMaskOffset(DA, DB, cropSize, canvasSize, DC, DD, pp)
+                gpat.AddEllipse(New System.Drawing.Rectangle(DA, DB, DC, DD))
+
+                ' The fill area is the crop centred on the canvas. A 600x400 canvas with a 500x300
+                ' crop gives (50, 50, 500, 300).
+                If resized = True Then fillArea = New Rectangle(((canvasSize(0) - cropSize(0)) / 2), (canvasSize(1) - cropSize(1)) / 2, cropSize(0), cropSize(1))
+            Case _maska.round
+                Dim DE As Single, DF As Single, DG As Single
+                If Me.GetComboBox5.SelectedIndex = 0 Then
+                    DF = (Me.NumericUpDown8.Value * pp) / 100
+                Else
+                    DF = cropSize(0) * (Me.NumericUpDown8.Value / 100)
+                End If
+                DG = DF / 2
+                ' The body height is DD minus DG, and the strips added above and below are DG/2
+                ' each, so the total is DD again. For example, DD 100 and DF 40 give DG 20, a body
+                ' of 80 and two strips of 10.
+                DE = DD - DG
+                ' The body is centred using DE, not DD; because the strips are the same on both
+                ' sides, the whole shape stays centred.
+                ComputeMaskOffset(DA, DB, cropSize, canvasSize, DC, DE, pp)
+                ' Winding fill mode makes the overlapping rectangles and pies fill as one shape;
+                ' with the default alternate mode, the areas where they overlap would be left
+                ' empty.
+                gpat.FillMode = Drawing2D.FillMode.Winding
+
+
+                'nahore
+                gpat.AddRectangle(New System.Drawing.RectangleF(DA, DB, DC, DE))
+                ' The strips start DG/2 in from each side and are DG narrower than the body, so
+                ' they run between the centres of the corner pies, which are DG wide.
+                gpat.AddRectangle(New System.Drawing.RectangleF(DA + (DG / 2), DB - (DG / 2), DC - (DF / 2), DG / 2))
+                gpat.AddRectangle(New System.Drawing.RectangleF(DA + (DG / 2), DB + DE, DC - (DF / 2), DG / 2))
+                gpat.AddPie(DA, DB - (DG / 2), DG, DG, 180, 90)
+                gpat.AddPie(DA + DC - (DG), DB - (DG / 2), DG, DG, 270, 90)
+                gpat.AddPie(DA, DB + DE - (DG / 2), DG, DG, 90, 90)
+                gpat.AddPie(DA + DC - (DG), DB + DE - (DG / 2), DG, DG, 0, 90)
+
+                If resized = True Then fillArea = New Rectangle(((canvasSize(0) - cropSize(0)) / 2), (canvasSize(1) - cropSize(1)) / 2, cropSize(0), cropSize(1))
+            ' With no mask, the image is drawn and the method returns before any clip or fill is
+            ' applied.
+            Case _maska._nic
+                If resized = False Then
+                    DrawSourceImage(Nothing, drawSize, target, source, False, False)
+                    Exit Sub
+                End If
+                DrawEffectImage(target, source, drawSize, 0, 0, drawSize(0), drawSize(1), DrawMode2.stred)
+                Exit Sub
+        End Select
+        ' Mode 0 only clips the image itself. Modes 1 and 2 draw the whole image and then lay a
+        ' fill over it, clipped to the mask, from a separate transparent layer.
+        Select Case Me.GetComboBox3.SelectedIndex
+            Case 0
+                If Me.GetCheckBox3.Checked = True Then 'oriznuty je vnitek
+
+                    target.SetClip(New System.Drawing.Region(gpat), Drawing2D.CombineMode.Exclude)
+                Else ' oriznuty je okoli
+                    target.SetClip(New System.Drawing.Region(gpat), Drawing2D.CombineMode.Intersect)
+                End If
+                If resized = False Then
+                    DrawSourceImage(Nothing, drawSize, target, source, False, False)
+                Else
+                    DrawEffectImage(target, source, drawSize, 0, 0, drawSize(0), drawSize(1), DrawMode2.stred)
+                End If
+
+            Case 1
+                If resized = False Then
+                    DrawSourceImage(Nothing, drawSize, target, source, False, False)
+                Else
+                    DrawEffectImage(target, source, drawSize, 0, 0, drawSize(0), drawSize(1), DrawMode2.stred)
+                End If
+
+                If Me.GetCheckBox3.Checked = True Then
+                    layerGraphics.SetClip(New System.Drawing.Region(gpat), Drawing2D.CombineMode.Exclude)
+                Else
+                    layerGraphics.SetClip(New System.Drawing.Region(gpat), Drawing2D.CombineMode.Intersect)
+                End If
+                ' Alpha is 255 minus the scroll value, so 0 is fully opaque. Color.FromArgb throws
+                ' if the result leaves 0 to 255.
+                layerGraphics.FillRectangle(New SolidBrush(Color.FromArgb(255 - Me.GetHScrollBar4.Value, Me.GetButton5.BackColor)), fillArea)
+                ' The layer is stretched from canvasSize to drawSize; in the preview both are the
+                ' same.
+                target.DrawImage(layer, 0, 0, drawSize(0), drawSize(1))
+
+            Case 2
+                If resized = False Then
+                    DrawSourceImage(Nothing, drawSize, target, source, False, False)
+                Else
+                    DrawEffectImage(target, source, drawSize, 0, 0, drawSize(0), drawSize(1), DrawMode2.stred)
+                End If
+
+                Dim rezim As Drawing2D.LinearGradientMode
+                ' Any index other than 0 to 2 leaves the enum at its default, which is Horizontal.
+                Select Case Me.GetComboBox2.SelectedIndex
+                    Case 0
+                        rezim = Drawing2D.LinearGradientMode.Horizontal
+                    Case 1
+                        rezim = Drawing2D.LinearGradientMode.Vertical
+                    Case 2
+                        rezim = Drawing2D.LinearGradientMode.BackwardDiagonal
+                End Select
+
+
+                Dim brgr As Drawing2D.LinearGradientBrush, kes As Color, kes2 As Color
+                ' This check box swaps the two colours, which reverses the gradient direction.
+                If Me.GetCheckBox4.Checked = True Then
+                    kes = Me.GetButton5.BackColor
+                    kes2 = Me.GetButton6.BackColor
+                Else
+                    kes = Me.GetButton6.BackColor
+                    kes2 = Me.GetButton5.BackColor
+                End If
+                ' LinearGradientBrush throws on a rectangle with zero width or height, so fillArea
+                ' must not be empty.
+                brgr = New Drawing2D.LinearGradientBrush(fillArea, Color.FromArgb(255 - Me.GetHScrollBar4.Value, kes), Color.FromArgb(255 - Me.GetHScrollBar4.Value, kes2), rezim)
+
+                If Me.GetCheckBox3.Checked = True Then
+                    layerGraphics.SetClip(New System.Drawing.Region(gpat), Drawing2D.CombineMode.Exclude)
+                Else
+                    layerGraphics.SetClip(New System.Drawing.Region(gpat), Drawing2D.CombineMode.Intersect)
+                End If
+                layerGraphics.FillRectangle(brgr, fillArea)
+                target.DrawImage(layer, 0, 0, drawSize(0), drawSize(1))
+
+        End Select
+        layer.Dispose()
+    End Sub
+    ''' <summary>
+    ''' When CheckBox5 is checked, the X offset comes from GetHeightNumeric and the Y offset from
+    ''' GetWidthNumeric, either scaled by pp or taken as a percentage of the crop. Otherwise the
+    ''' mask is centred: canvas 600 and mask 200 give 200.
+    ''' </summary>
+    Private Sub ComputeMaskOffset(ByRef offsetX As Single, ByRef offsetY As Single, ByVal cropSize As Integer(), ByVal canvasSize As Integer(), ByVal maskWidth As Single, ByVal maskHeight As Single, ByVal scale As Single)
+        If Me.GetCheckBox5.Checked = True Then
+            If Me.GetModeComboBox.SelectedIndex = 0 Then
+                offsetX = (Me.GetHeightNumeric.Value * scale) / 100
+                offsetY = (Me.GetWidthNumeric.Value * scale) / 100
+            Else
+                offsetX = (cropSize(0) * Me.GetHeightNumeric.Value) / 100
+                offsetY = (cropSize(1) * Me.GetWidthNumeric.Value) / 100
+            End If
+        Else
+            offsetX = (canvasSize(0) - maskWidth) / 2
+            offsetY = (canvasSize(1) - maskHeight) / 2
+        End If
+    End Sub
+    Private Sub OnFirstShapeButtonClick(ByVal sender As Object, ByVal e As System.EventArgs)
+        ShowColorMenu(sender)
+    End Sub
+    Private Sub OnPreviewUpdate(ByVal sender As Object, ByVal e As System.EventArgs)
+        _mask_prev()
+    End Sub
+    Private Sub ApplyMaskSettings(ByVal sender As Object, ByVal e As System.EventArgs)
+        UpdateRelatedControls(Me.GetComboBox3, Me.GetButton5, Me.GetButton6, Me.GetComboBox2, Me.GetCheckBox4)
+
+
+        _mask_prev()
+    End Sub
+    Private Sub OnMaskControlChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+        _mask_prev()
+    End Sub
+    Private Sub UpdateScaleFactor(ByVal sender As Object, ByVal e As System.EventArgs)
+        ' Marks initialisation only once the form exists.
+        If Me.Created Then _isInitialized = True
+        If Me.PaperSizeBox.SelectedIndex = 0 Then
+            ' No paper size means no scaling: factor 1 in percent mode.
+            _zoomFactor = 1
+            _zoomMode = ZoomMode.procenta
+        Else
+            If Me.FilterBox.SelectedIndex = 0 Then 'resize
+                If _currentState.RightEdges(0) > 0 And _currentState.RightEdges(1) > 0 And (Me.GetNumericUpDown01.Value > 0 And Me.GetNumericUpDown02.Value > 0) Then
+
+                    Dim fitted As Integer()
+                    fitted = Config.FitSize(_currentState.RightEdges(0), _currentState.RightEdges(1), Me.GetNumericUpDown01.Value, Me.GetNumericUpDown02.Value, 0, 0, False)
+                    ' The factor is the original width divided by the fitted width. For example,
+                    ' 4000 fitted into 1000 gives 4, and the preview scale then divides by it.
+                    _zoomFactor = _currentState.RightEdges(0) / fitted(0)
+                    _zoomMode = ZoomMode.procenta
+                Else
+                    _zoomFactor = 1
+                    _zoomMode = ZoomMode.procenta
+                End If
+            Else
+                'pixely
+                _zoomFactor = Me.GetNumericUpDown01.Value
+                _zoomMode = ZoomMode.pixely
+            End If
+        End If
+
+    End Sub
+    Private Sub ResetOvalMask(ByVal sender As Object, ByVal e As System.EventArgs)
+        Config.ResetUnitValues(Me.GetComboBox4, False, Me.GetNumericUpDown1, Me.NumericUpDown11, Nothing)
+        _mask_prev()
+    End Sub
+    Private Sub OnMaskSizeChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+        _mask_prev()
+    End Sub
+    Private Sub OnOutlineToggled(ByVal sender As Object, ByVal e As System.EventArgs)
+        SetCheckBoxHighlight(Me.GetCheckBox4)
+        _mask_prev()
+    End Sub
+
+    Private Sub OnShadowChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+        _mask_prev()
+    End Sub
+    Private Sub OnOpacityPercentChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+        ' Turns a 0 to 100 percentage into the 0 to 255 scroll range. For example, 40 gives 102,
+        ' so the fill alpha becomes 153.
+        Me.GetHScrollBar4.Value = (Me.GetNumericUpDown4.Value * 255) / 100
+        _mask_prev()
+    End Sub
+    Private Sub ResetRoundMask(ByVal sender As Object, ByVal e As System.EventArgs)
+        Config.ResetUnitValues(Me.GetComboBox5, False, Me.GetNumericUpDown6, Me.GetNumericUpDown5, Nothing)
+        _mask_prev()
+    End Sub
+    Private Sub ResetGradientSize(ByVal sender As Object, ByVal e As System.EventArgs)
+        Config.ResetUnitValues(Me.GetModeComboBox, True, Me.GetHeightNumeric, Me.GetWidthNumeric, Nothing)
+        _mask_prev()
+    End Sub
+    Private Sub OnGradientEnabledChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+        Me.GetModeComboBox.Enabled = Me.GetCheckBox5.Checked
+        Me.GetHeightNumeric.Enabled = Me.GetCheckBox5.Checked
+        Me.GetWidthNumeric.Enabled = Me.GetCheckBox5.Checked
+        _mask_prev()
+    End Sub
+    Private Sub OnGradientStopChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+        _mask_prev()
+    End Sub
+    Private Sub OnFrameToggled(ByVal sender As Object, ByVal e As System.EventArgs)
+        SetCheckBoxHighlight(Me.GetSharpenCheckBox)
+        RefreshPreview()
+    End Sub
+    Private Sub SetCheckBoxHighlight(ByVal box As CheckBox)
+        If box.Checked Then
+            box.BackColor = Me.design.colorActivated
+        Else
+            box.BackColor = Color.Transparent
+        End If
+    End Sub
+    Public Sub nastaveni() 'nastaveni designu
+        ToolStrip_Top.RenderMode = ToolStripRenderMode.Professional
+        EditToolbar.RenderMode = ToolStripRenderMode.Professional
+        GetToolStrip01.RenderMode = ToolStripRenderMode.Professional
+    End Sub
+    Private Sub OnSecondShapeButtonClick(ByVal sender As Object, ByVal e As System.EventArgs)
+        ShowColorMenu(sender)
+    End Sub
+End Class

@@ -1,0 +1,474 @@
+Imports System.Math
+
+Partial Public Class Form1
+    Inherits Form
+
+    Public Sub DesignStart()
+        Dim i As Byte, ir As Byte, pt As Point
+        PaintHandlers.ApplyTheme(Me)
+        PaintHandlers.ApplyTheme(ViewToolStrip)
+        PaintHandlers.ApplyTheme(EditToolbar)
+        PaintHandlers.ApplyTheme(GetToolStrip01)
+        PaintHandlers.ApplyTheme(GetMainToolStrip)
+        PaintHandlers.ApplyTheme(GetContextMenu02)
+        PaintHandlers.ApplyTheme(GetContextMenu01)
+        PaintHandlers.ApplyTheme(ImageContextMenu)
+        PaintHandlers.ApplyTheme(ThumbnailContextMenu)
+        PaintHandlers.ApplyTheme(ContextMenuStrip1)
+        PaintHandlers.ApplyTheme(ListContextMenu)
+        PaintHandlers.ApplyTheme(GetExportSplitButton)
+        PaintHandlers.ApplyTheme(GetSplitButton01)
+        PaintHandlers.ApplyStyle(GetMainToolStrip)
+        PaintHandlers.ApplyStyle(EditToolbar)
+        PaintHandlers.ApplyStyle(ViewToolStrip)
+        PaintHandlers.ApplyStyle(GetToolStrip01)
+        PaintHandlers.ApplyStyle(GetMainMenu)
+        PaintHandlers.ApplyStyle(StatusToolStrip)
+        ' Tag holds the menu position, and OnModeItemClick passes it to ShowModePanel as a
+        ' MainTab. Menu order must therefore follow the MainTab values, and each preview panel
+        ' must be named after its MainTab.
+        For i = 0 To GetMainMenu.Items.Count - 1
+            Dim tsmi As ToolStripItem = GetMainMenu.Items.Item(i)
+            tsmi.Tag = i
+            tsmi.Name = "vid" & i + 1
+            ' The handler is removed before it may be added, so running DesignStart again never
+            ' attaches it twice. With no paint option set, the item keeps its default painting.
+            RemoveHandler tsmi.Paint, AddressOf PaintHandlers.ApplyStyle
+            If AppConfig.PaintOption <> String.Empty Then AddHandler tsmi.Paint, AddressOf PaintHandlers.ApplyStyle
+            tsmi = Nothing
+        Next i
+        For ir = 0 To _previewPanels.Length - 1
+            pt = New Point(10, 335)
+            With _previewPanels(ir)
+                .BackColor = design.tabBgColor
+                PaintHandlers.ApplyTheme(_previewPanels(ir))
+                ' Same remove-then-add pattern as for the menu items, so a repeat call does not
+                ' stack PaintTab handlers.
+                RemoveHandler .Paint, AddressOf PaintHandlers.PaintTab
+                If AppConfig.PaintOption <> String.Empty Then AddHandler .Paint, AddressOf PaintHandlers.PaintTab
+            End With
+        Next ir
+    End Sub
+    Private Sub OnModeItemClick(ByVal e As Object, ByVal i As EventArgs)
+        Dim g As ToolStripMenuItem = e, x As ToolStripMenuItem
+        ' Every item of GetMainMenu must be a ToolStripMenuItem, or this loop's cast fails. Items
+        ' are matched by the Name set in DesignStart.
+        For Each x In GetMainMenu.Items
+            If x.Name = g.Name Then
+                x.Checked = True
+            Else : x.Checked = False
+            End If
+        Next
+        ShowModePanel(g.Tag)
+    End Sub
+    Private Sub ShowModePanel(ByVal e As MainTab)
+        ' Only the panel whose Name equals the tab's name stays visible. If none matches, all
+        ' panels are hidden.
+        For i As Byte = 0 To _previewPanels.Length - 1
+            If _previewPanels(i).Name = e.ToString Then
+                _previewPanels(i).Visible = True
+            Else : _previewPanels(i).Visible = False
+            End If
+        Next i
+        _activeTab = e
+        RefreshActiveTab()
+    End Sub
+    Private Sub EnableFirstOption(ByVal e As System.Object, ByVal i As System.EventArgs)
+        ' Changing a dependent control switches its option on. Setting Checked only when it is off
+        ' avoids raising CheckedChanged again.
+        If AutoLevelCheck.Checked = False Then _
+            AutoLevelCheck.Checked = True
+    End Sub
+    Private Sub EnableSecondOption(ByVal e As System.Object, ByVal i As System.EventArgs)
+        If GetAutoCorrectCheck.Checked = False Then _
+            GetAutoCorrectCheck.Checked = True
+    End Sub
+    Private Sub EnableThirdOption(ByVal e As System.Object, ByVal i As System.EventArgs)
+        If OptionCheck3.Checked = False Then _
+            OptionCheck3.Checked = True
+    End Sub
+    Private Sub EnableFourthOption(ByVal e As System.Object, ByVal i As System.EventArgs)
+        If GetCheckBox01.Checked = False Then _
+            GetCheckBox01.Checked = True
+    End Sub
+    Private Sub EnableFifthOption(ByVal e As System.Object, ByVal i As System.EventArgs)
+        If GetCheckBox02.Checked = False Then _
+            GetCheckBox02.Checked = True
+    End Sub
+    Private Sub EnableSixthOption(ByVal e As System.Object, ByVal i As System.EventArgs)
+        If GetCheckBox5.Checked = False Then _
+            GetCheckBox5.Checked = True
+    End Sub
+
+    Private Sub OnPrevClick(ByVal e As System.Object, ByVal i As System.EventArgs)
+        _mark_prev()
+    End Sub
+    Private Sub SaveRecord(ByVal e As System.Object, ByVal i As System.EventArgs)
+        If _focusedIndex = -1 OrElse GetSearchTextBox.Text = String.Empty Then Exit Sub
+
+        Dim key As Microsoft.Win32.RegistryKey
+        ' If the subkey is missing it is created and then opened again writable. Every later
+        ' SetValue or DeleteValue needs write access.
+        key = Microsoft.Win32.Registry.CurrentUser.OpenSubKey("Software\" & Application.ProductName & StringTable.GetString(464193635), True)
+
+        If key Is Nothing Then
+            key = Microsoft.Win32.Registry.CurrentUser.CreateSubKey("Software\" & Application.ProductName & StringTable.GetString(464193635))
+            key = Microsoft.Win32.Registry.CurrentUser.OpenSubKey("Software\" & Application.ProductName & StringTable.GetString(464193635), True)
+        End If
+
+        Try
+            ' A preset is one string of four lines joined by CrLf: search text, the two numeric
+            ' values, then the filter index. Whatever reads it back must split it in this order.
+            ' The focused index is the value name, so saving replaces the selected preset in
+            ' place.
+            key.SetValue(_focusedIndex, GetSearchTextBox.Text & vbCrLf & _
+                         GetNumericUpDown01.Value & vbCrLf & GetNumericUpDown02.Value & vbCrLf & FilterBox.SelectedIndex)
+            MsgBox(ResourceTable.Messages(514), MsgBoxStyle.Information)
+            PopulateFolderList(GetSearchTextBox.Text)
+        Catch ex As Exception
+            MsgBox(ResourceTable.Messages(1034), MsgBoxStyle.Exclamation)
+        End Try
+        key.Close()
+    End Sub
+    Private Sub AddRecord(ByVal e As System.Object, ByVal i As System.EventArgs)
+        Dim aShellName As String = Config.AskText(ResourceTable.Messages(105), GetSearchTextBox.Text)
+        If aShellName = String.Empty Then GoTo c
+        Dim index As Short = 1
+        Dim key As Microsoft.Win32.RegistryKey
+        key = Microsoft.Win32.Registry.CurrentUser.OpenSubKey("Software\" & Application.ProductName & StringTable.GetString(464193635), True)
+
+        If key Is Nothing Then
+            key = Microsoft.Win32.Registry.CurrentUser.CreateSubKey("Software\" & Application.ProductName & StringTable.GetString(464193635))
+            key = Microsoft.Win32.Registry.CurrentUser.OpenSubKey("Software\" & Application.ProductName & StringTable.GetString(464193635), True)
+        End If
+
+        ' Value names are walked in the order the registry returns them, and each numeric name is
+        ' compared with its position (1, 2, 3 …) to find the first free slot. With names
+        ' "1","2","4", position 2 holds 4 instead of 3, so index becomes 3. That slot has no
+        ' value, so the loop stops and the preset is stored as "3". With no names at all, index
+        ' stays 1.
+        Dim names() As String = key.GetValueNames
+        Dim iName As Short, i1 As Exception
+        For iName = 0 To names.GetUpperBound(0)
+            If IsNumeric(names(iName)) Then
+                If CDbl(names(iName)) <> iName + 1 Then
+                    index = iName + 1
+                    If key.GetValue(index) = String.Empty Then
+                        Exit For
+                    End If
+                End If
+                ' Reached only when no gap stopped the loop. It appends after the last name, so
+                ' "1","2","3" gives index 4. It overrides any candidate gap whose slot still held
+                ' a value.
+                If iName = names.GetUpperBound(0) Then index = iName + 2
+            End If
+        Next
+        Try
+            key.SetValue(index, aShellName & vbCrLf & GetNumericUpDown01.Value & vbCrLf & GetNumericUpDown02.Value & _
+                         vbCrLf & FilterBox.SelectedIndex)
+            MsgBox(ResourceTable.Messages(514), MsgBoxStyle.Information)
+            PopulateFolderList(aShellName)
+        Catch i1
+            GoTo c
+        End Try
+
+        key.Close()
+        Exit Sub
+c:      MsgBox(ResourceTable.Messages(1034), MsgBoxStyle.Exclamation)
+    End Sub
+    Private Sub DeleteRecord(ByVal e As System.Object, ByVal i As System.EventArgs)
+        ' -1 means no preset is selected. The check is repeated after the confirmation dialog.
+        If _focusedIndex = -1 Then Exit Sub
+        Dim i1 As Exception
+        If MsgBox(String.Format(ResourceTable.Messages(515), GetSearchTextBox.Text), MsgBoxStyle.YesNo Or MsgBoxStyle.Question) = _
+            MsgBoxResult.Yes AndAlso _focusedIndex <> -1 Then
+            Dim key As Microsoft.Win32.RegistryKey
+            key = Microsoft.Win32.Registry.CurrentUser.OpenSubKey("Software\" & Application.ProductName & StringTable.GetString(464193635), True)
+
+            If key Is Nothing Then
+                key = Microsoft.Win32.Registry.CurrentUser.CreateSubKey("Software\" & Application.ProductName & StringTable.GetString(464193635))
+                key = Microsoft.Win32.Registry.CurrentUser.OpenSubKey("Software\" & Application.ProductName & StringTable.GetString(464193635), True)
+            End If
+            Try
+                key.DeleteValue(_focusedIndex)
+                MsgBox(ResourceTable.Messages(516), MsgBoxStyle.Information)
+                ' After a deletion the list is refreshed without a search text.
+                PopulateFolderList(String.Empty)
+            Catch i1
+                MsgBox(ResourceTable.Messages(1035), MsgBoxStyle.Exclamation)
+            End Try
+            key.Close()
+        End If
+    End Sub
+
+    Private Sub ApplySetting(ByVal e As System.Object, ByVal i As System.EventArgs)
+        AppConfig.SaveOption(AppConfig.PaintOption, True)
+    End Sub
+    Private Sub OnRadioChanged(ByVal e As System.Object, ByVal i As System.EventArgs)
+        Dim b As RadioButton = e
+        ' Each radio button's Tag must hold a number convertible to Short.
+        ProjectStorage.SetViewMode(CShort(b.Tag))
+    End Sub
+
+    Private Sub SyncFirstPercent(ByVal e As System.Object, ByVal i As System.EventArgs)
+        ' The scroll range 0–255 is shown as a percentage. For example, 128 gives 12800 / 255 =
+        ' 50.2, which rounds to 50.
+        GetContrastUpDown.Value = Round((PositionScroll.Value * 100) / 255)
+        _texty()
+    End Sub
+    Private Sub SyncSecondPercent(ByVal e As System.Object, ByVal i As System.EventArgs)
+        GetSaturationUpDown.Value = Round((GetBrightnessScroll.Value * 100) / 255)
+        _texty()
+    End Sub
+    Private Sub ProcessPhotos(ByVal e As System.Object, ByVal i As System.EventArgs)
+        Dim j As ListViewItem
+        ' With no output folder, the user may cancel. On OK the folder is taken from the status
+        ' text.
+        If GetTextBox01.Text = String.Empty Then
+            If MessageBox.Show(ResourceTable.Messages(1039).ToString.Replace(StringTable.GetString(464214256), "\"), Application.ProductName, _
+                               MessageBoxButtons.OKCancel, MessageBoxIcon.Question) = _
+                               DialogResult.Cancel Then
+                _isDirty = False : Exit Sub
+            Else : GetTextBox01.Text = Helpers.Resolve(StatusMessage.Text)
+            End If
+        End If
+        SetRunState(True)
+        ' The same button starts and stops the batch. While _isLocked is set, a second click only
+        ' stops it and disables the timer.
+        If Not _isLocked Then
+            If FileListView.Items.Count > 0 Then
+                FailedConversions.Clear() : GetTextBox01.Text = Helpers.Resolve(GetTextBox01.Text)
+                OriginalsFolder = GetTextBox01.Text & Helpers.Resolve(ResourceTable.Messages(27)) : PreviewFolder = GetTextBox01.Text & Helpers.Resolve(ResourceTable.Messages(26))
+                ' A file counts as existing if it is already in either the originals or the
+                ' preview folder.
+                For Each j In FileListView.Items
+                    If IO.File.Exists(OriginalsFolder & j.Text) Or IO.File.Exists(PreviewFolder & j.Text) Then _
+                        _existingFiles.Add(j.Text)
+                Next
+                If _existingFiles.Count > 0 Then
+                    Dim l As DialogResult = _
+                        MessageBox.Show(String.Format(ResourceTable.Messages(504), Environment.NewLine, Config.FormatText(CUShort(_existingFiles.Count), "souborů"), _
+                                        ResourceTable.Messages(27) & StringTable.GetString(464194504) & ResourceTable.Messages(26)), Application.ProductName, _
+                                        MessageBoxButtons.YesNoCancel, MessageBoxIcon.Question)
+                    ' Cancel clears the collected names and leaves _isLocked unset, so no batch
+                    ' starts. Yes sets _overwriteAll, and No leaves it unchanged.
+                    If l = DialogResult.Cancel Then
+                        _existingFiles.Clear() : Exit Sub
+                    ElseIf l = DialogResult.Yes Then
+                        _overwriteAll = True
+                    End If
+                End If
+                ' Processing restarts from the first list item and is driven by RefreshTimer,
+                ' which is disabled again on stop.
+                FileIndex = 0 : _isLocked = True : SetWorkingState() : RefreshTimer.Enabled = True
+            End If
+        Else : _isLocked = False : SetWorkingState() : RefreshTimer.Enabled = False
+        End If
+
+    End Sub
+    Private Sub OnLoadSettings(ByVal e As System.Object, ByVal i As System.EventArgs)
+        SetRunState(True)
+        Nacti(String.Empty, LoadMode3.None)
+    End Sub
+    Private Sub OnDisableOptions(ByVal e As System.Object, ByVal i As System.EventArgs)
+        SetRunState(False)
+    End Sub
+    Private Sub OnEnableOptions(ByVal e As System.Object, ByVal i As System.EventArgs)
+        SetRunState(True)
+    End Sub
+    Private Sub EnableAutoOption(ByVal e As System.Object, ByVal i As System.EventArgs)
+        If AutoLevelCheck.Checked = False Then _
+            AutoLevelCheck.Checked = True
+    End Sub
+    Private Sub EnableOtherOption(ByVal e As System.Object, ByVal i As System.EventArgs)
+        If GetScaleRadioA.Checked = False Then
+            GetScaleRadioA.Checked = True
+        End If
+    End Sub
+    Private Sub RefreshIfEmpty(ByVal e As System.Object, ByVal i As System.EventArgs)
+        ' When the queue is empty, a text format is added first.
+        If QueueList.Items.Count = 0 Then
+            AddTextFormat()
+        End If
+    End Sub
+    Private Sub OnDisableClick(ByVal e As System.Object, ByVal i As System.EventArgs)
+        SetRunState(False)
+    End Sub
+    Private Sub OnEnableToggled(ByVal e As System.Object, ByVal i As System.EventArgs)
+        ' The gamma value can be edited only while the mirror option is checked.
+        GetGammaNumeric.Enabled = GetMirrorCheckBox.Checked
+        RefreshPreview()
+    End Sub
+    Private Sub OnValueChanged(ByVal e As System.Object, ByVal i As System.EventArgs)
+        RefreshPreview()
+    End Sub
+    Private Sub OnCheckedEnableOther(ByVal e As System.Object, ByVal i As System.EventArgs)
+        If GetFlipCheckBox.Checked = False Then _
+            GetFlipCheckBox.Checked = True
+        RefreshPreview()
+    End Sub
+    Private Sub OnSecondaryToggle(ByVal e As System.Object, ByVal i As System.EventArgs)
+        ' NumericUpDown2 can be edited only while the flip option is checked.
+        NumericUpDown2.Enabled = GetFlipCheckBox.Checked
+        RefreshPreview()
+    End Sub
+    Private Sub OnResetClick(ByVal e As System.Object, ByVal i As System.EventArgs)
+        ProjectStorage.NewProject()
+        ResetAllControls()
+    End Sub
+    Private Sub OnResetAllClick(ByVal e As System.Object, ByVal i As System.EventArgs)
+        ProjectStorage.NewProject()
+        ResetAllControls()
+    End Sub
+    Private Sub ResetAllControls()
+        PaperSizeBox.SelectedIndex = 0
+        GetGrayscaleRadio.Checked = True
+        FilterBox.SelectedIndex = 0
+        GetCheckBox01.Checked = False
+        GetCheckBox02.Checked = False
+        QueueList.Items.Clear()
+        GrayscaleCheck.Checked = False
+        OptionCheck7.Checked = False
+        SepiaCheck.Checked = False
+        ShowPreviewCheckBox.Checked = False
+        ' Assigning a value outside Minimum–Maximum throws. These controls must allow 0, and
+        ' NumericUpDown3 to 6 must allow 100. The others are set to their Minimum.
+        QualityUpDown.Value = 0
+        FormatComboBox.SelectedIndex = 0
+        GetSaturationUpDown.Value = GetSaturationUpDown.Minimum
+        GetContrastUpDown.Value = GetContrastUpDown.Minimum
+        SharpenCheck.Checked = False
+        CaptionBox.Text = String.Empty
+        NumericUpDown1.Value = 0
+        GetRadioButton5.Checked = True
+        GetCheckBox5.Checked = False
+        GetRadioButton9.Checked = True
+        GetComboBox3.SelectedIndex = 0
+        GetCheckBox4.Checked = False
+        AutoLevelCheck.Checked = False
+        GetCheckBox2.Checked = False
+        GetFlipCheckBox.Checked = False
+        NumericUpDown2.Value = NumericUpDown2.Minimum
+        GetMirrorCheckBox.Checked = False
+        GetGammaNumeric.Value = GetGammaNumeric.Minimum
+        ComboBox4.SelectedIndex = 0
+        GetAutoCorrectCheck.Checked = False
+        OptionCheck3.Checked = False
+        GetSharpenCheckBox.Checked = False
+        GetScaleRadioC.Checked = True
+        GetPresetCombo.SelectedIndex = 0
+        GetNoiseCheck.Checked = False
+        GetRedEyeCheck.Checked = False
+        OptionCheck8.Checked = False
+        GetContrastNumeric.Value = 0
+        GetSharpnessUpDown.Value = GetSharpnessUpDown.Minimum
+        NumericUpDown6.Value = 100
+        GetModeRadioC.Checked = True
+        ResetColorsToBlack()
+        GetRadioButton4.Checked = True
+        NumericUpDown4.Value = 100
+        NumericUpDown3.Value = 100
+        NumericUpDown5.Value = 100
+        ComboBox2.SelectedIndex = 0
+        TextBox1.Text = String.Empty
+        ComboBox3.SelectedIndex = 0
+        ' Selects the last preset. With an empty list this is -1, which clears the selection.
+        GetPresetComboBox.SelectedIndex = GetPresetComboBox.Items.Count - 1
+        GetApplyButton2.BackColor = Color.Transparent
+        GetCheckBox1.Checked = False
+        ' Runs last so the active tab is redrawn from the reset values.
+        RefreshActiveTab()
+    End Sub
+    Private Sub ResetColorsToBlack()
+        GetRotateButton.BackColor = Color.Black
+        GetOpenButton2.BackColor = Color.Black
+        GetSharpenButton.BackColor = Color.Black
+        RotateButton.BackColor = Color.Black
+        ApplyButton.BackColor = Color.Black
+        ApplyButton2.BackColor = Color.Black
+    End Sub
+    Private Sub LoadFileMenu()
+        ExportMenuItem.DropDownItems.Clear()
+        Dim folder As String = Helpers.Resolve(Application.StartupPath) & StringTable.GetString(464194893)
+        ' Demand throws a SecurityException when read access is not granted. This happens before
+        ' the folder is even checked.
+        Dim permission As New System.Security.Permissions.FileIOPermission(System.Security.Permissions.FileIOPermissionAccess.Read, folder)
+        permission.Demand()
+        ' The menu was already cleared above, so a missing folder leaves it empty. An existing
+        ' folder with no matching files gets a single disabled placeholder item.
+        If IO.Directory.Exists(folder) Then
+            Dim dirInfo As New IO.DirectoryInfo(folder & StringTable.GetString(464215717))
+            Dim files() As IO.FileInfo = dirInfo.GetFiles(StringTable.GetString(464194883))
+            Dim items() As ToolStripMenuItem
+            Dim index As Short
+            Dim emptyItem As ToolStripMenuItem
+            If files.Length > 0 Then
+                ReDim items(files.Length - 1)
+                For index = 0 To files.Length - 1
+                    items(index) = New ToolStripMenuItem
+                    items(index).Text = Config.FormatText(files(index).Name, CaseMode.Proper)
+                    ' Tag carries the full path that OnFileMenuItemClick loads. Text shows only
+                    ' the file name.
+                    items(index).Tag = files(index).FullName
+                    AddHandler items(index).Click, AddressOf OnFileMenuItemClick
+                Next
+                ExportMenuItem.DropDownItems.AddRange(items)
+            Else
+                emptyItem = New ToolStripMenuItem
+                emptyItem.Text = ResourceTable.Messages(88)
+                emptyItem.Enabled = False
+                ExportMenuItem.DropDownItems.Add(emptyItem)
+            End If
+        End If
+    End Sub
+    Private Sub OnFileMenuItemClick(ByVal e As System.Object, ByVal i As System.EventArgs)
+        Dim item As ToolStripMenuItem
+        Dim path As String = Helpers.Resolve(Application.StartupPath) & StringTable.GetString(464194896)
+        item = e
+        ' The file at the fixed path is added and thumbnails rebuilt before the chosen project is
+        ' loaded.
+        If IO.File.Exists(path) Then
+            _pridej_soubor(path)
+            createThumbs()
+        End If
+        If item.Tag <> String.Empty Then
+            ProjectStorage.LoadProject(item.Tag)
+        Else
+            MsgBox(ResourceTable.Messages(1037), MsgBoxStyle.Exclamation)
+        End If
+    End Sub
+    Private Sub OnRecentItemClick(ByVal e As System.Object, ByVal i As System.EventArgs)
+        Dim item As ToolStripMenuItem = e
+        ' Tag must hold a number convertible to Short. It is stored as text and then passed on as
+        ' a number.
+        Config.SaveSetting(StringTable.GetString(464194216), CStr(item.Tag))
+        Config.FormatText(CShort(item.Tag))
+    End Sub
+    Private Sub OnShowFoldersClick(ByVal e As System.Object, ByVal i As System.EventArgs)
+        Dim dialog As New folders
+        ' A form shown with ShowDialog is not disposed on close, so it is disposed here.
+        dialog.ShowDialog()
+        dialog.Dispose()
+    End Sub
+    Private Sub OnLinkClicked2(ByVal e As System.Object, ByVal i As LinkLabelLinkClickedEventArgs)
+        Helpers.Resolve(LinkAction.Open, StringTable.GetString(464194939))
+    End Sub
+    Private Sub OnMarkPreviousClick(ByVal e As System.Object, ByVal i As System.EventArgs)
+        _mark_prev()
+    End Sub
+    Private Sub OnPreviewClick3(ByVal e As System.Object, ByVal i As System.EventArgs)
+        ShowColorMenu(ApplyButton)
+    End Sub
+
+    Private Sub OnStrokeWidthChanged(ByVal e As System.Object, ByVal i As System.EventArgs)
+        ' Texty is indexed one above the list position. With items but no selection, SelectedIndex
+        ' is -1, so the write goes to slot 0.
+        If QueueList.Items.Count > 0 Then Texty(QueueList.SelectedIndex + 1)._StrokeWidth = Convert.ToInt16(QualityUpDown.Value)
+        _texty()
+    End Sub
+    Private Sub OnStrokeOnlyChanged(ByVal e As System.Object, ByVal i As System.EventArgs)
+        _texty()
+        If QueueList.Items.Count > 0 Then Texty(QueueList.SelectedIndex + 1)._StrokeOnly = _
+            ShowPreviewCheckBox.Checked
+    End Sub
+End Class

@@ -1,0 +1,284 @@
+Partial Public Class Form1
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents InfoLabel As System.Windows.Forms.Label
+    Friend WithEvents OpenMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents OpenSeparator As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents SaveSeparator As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ExportMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ExportSeparator As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents PrintMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents PrintSeparator As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents RecentSeparator As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents UndoMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents RedoMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents CutMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents CopyMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents PasteMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents RotateMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ImageContextMenu As System.Windows.Forms.ContextMenuStrip
+    Friend WithEvents AutoRotateCheckBox As System.Windows.Forms.CheckBox
+    Friend WithEvents SettingsGroup As System.Windows.Forms.GroupBox
+    Friend WithEvents ApplyButton As System.Windows.Forms.Button
+    Friend WithEvents StatusLabel As System.Windows.Forms.Label
+    Friend WithEvents ShowPreviewCheckBox As System.Windows.Forms.CheckBox
+    Friend WithEvents FormatComboBox As System.Windows.Forms.ComboBox
+    Friend WithEvents WidthUpDown As System.Windows.Forms.NumericUpDown
+    Friend WithEvents WidthLabel As System.Windows.Forms.Label
+    Friend WithEvents HeightLabel As System.Windows.Forms.Label
+    Friend WithEvents HeightUpDown As System.Windows.Forms.NumericUpDown
+    Friend WithEvents ZoomLabel2 As System.Windows.Forms.Label
+    Friend WithEvents ListContextMenu As System.Windows.Forms.ContextMenuStrip
+    Friend WithEvents DeleteMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents DeleteSeparator As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents SelectAllMenuItem As System.Windows.Forms.ToolStripMenuItem
+
+#Region " ---CORE--- "
+
+#Region " STYL- MES"
+    ''' <summary>
+    ''' Escape drops both the dirty and the locked flag and restores the working state, and it
+    ''' always stops RefreshTimer. F5 saves the paint option only in style mode.
+    ''' </summary>
+    Private Sub HandleKeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles Me.KeyDown
+        If e.KeyCode = Keys.Escape Then
+            If _isDirty Or _isLocked Then
+                _isDirty = False
+                _isLocked = False
+                SetWorkingState()
+            End If
+            RefreshTimer.Enabled = False
+        End If
+        If rezim = _rezim.styl Then
+            If e.KeyCode = Keys.F5 Then AppConfig._Save(AppConfig.PaintOption, True)
+        End If
+    End Sub
+
+#End Region
+
+#End Region
+
+    ''' <summary>
+    ''' Called twice during load. With True it handles a "/" switch before the settings are loaded.
+    ''' With False it opens a file argument once the UI is ready. Only the first argument is
+    ''' inspected, and any exception, such as Substring on an empty argument, is swallowed.
+    ''' </summary>
+    Public Sub GetCommandLine(ByVal programove As Boolean)
+        Try
+
+            Dim _commandLine As String
+
+            If My.Application.CommandLineArgs.Count > 0 Then
+                _commandLine = String.Empty
+                If programove Then
+                    If My.Application.CommandLineArgs.Item(0).Substring(0, 1) = "/" Then
+                        ' The switch name is compared after the slash is removed and the name
+                        ' lowercased, so "/JAZYK" and "/jazyk" both match.
+                        Select Case My.Application.CommandLineArgs.Item(0).Substring(1).ToLower
+                            Case "jazyk"
+                                rezim = _rezim.Language
+                                ' Each pass rebuilds the interface for language i and appends its
+                                ' name and message count to the report. The program closes
+                                ' afterwards, so whichever language was built last never stays in
+                                ' use.
+                                For i As Short = 0 To ResourceTable.Languages.Count - 1
+                                    _commandLine &= ResourceTable.Languages.Item(i)(0) & ("; ")
+                                    ResourceTable._create_interface(CShort(i), True)
+
+                                    ResourceTable._prepare_data()
+
+                                    _commandLine &= ResourceTable.Messages.Count & _misc(1)
+                                Next
+                                If _commandLine <> String.Empty Then MessageBox.Show(_commandLine,
+                                     Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Information)
+                                Me.Close()
+                                Helpers.CloseProgram()
+                            Case "styl"
+                                rezim = _rezim.styl
+                                GetResetButton2.Visible = True
+                        End Select
+
+                    End If
+                Else
+
+                    ' Without a leading "/", the argument is treated as a file to add. Switches
+                    ' were already handled in the first pass.
+                    If My.Application.CommandLineArgs.Item(0).Substring(0, 1) <> "/" Then _pridej_soubor(My.Application.CommandLineArgs.Item(0))
+                End If
+            End If
+        Catch ex As Exception
+        End Try
+    End Sub
+
+    Private Sub HandleFormLoad(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
+        Dim _load As New loading
+        _load.Show()
+        SetBusyState(True)
+        ' The saved folder is read only when the window state was actually restored. Otherwise
+        ' CurrentFolder stays as it is and is replaced by the default drive further down.
+        If Helpers._restoreWindow(Me, reg, Helpers.DialogMode.Normal, True, Helpers.FolderKind.None) = Helpers.RestoreResult.Restored Then CurrentFolder = Config._Global(_misc(2), String.Empty)
+
+
+        _load.licence()
+        ' Captured before GetCommandLine, which can rebuild the message data for other languages.
+        ResourceTable.OriginalMessages = ResourceTable._prepare_data()
+
+        ' Each stage is followed by an IsClosing check. If any check fails, control falls through
+        ' to the hide-and-close at the end. Only the full path reaches Exit Sub.
+        If Not Helpers.IsClosing Then
+            GetCommandLine(True)
+            If Not Helpers.IsClosing Then
+                ' Blocks the UI thread for two seconds while the loading form is shown.
+                System.Threading.Thread.Sleep(2000)
+
+                Config._Global(_load, ResourceTable.Messages.Item(9990))
+                If Not Helpers.IsClosing Then
+
+                    GetSizeLabel.Text = String.Empty
+
+                    GetZoomLabel.Text = String.Empty
+
+                    GetLabel03.Text = String.Empty
+
+                    TitleLabel.Text = String.Empty
+
+                    GetLabel02.Text = String.Empty
+
+                    ' A stored width of 0 means no width was saved, so the defaults 200, 60, 120
+                    ' and 200 are used. CShort throws for stored values outside -32768..32767.
+                    Dim cs As Short = 0
+                    cs = CShort(Config._Global(_misc(3), 0))
+                    If cs <> 0 Then
+                        res.Columns.Add(_misc(4), cs)
+                    Else
+                        res.Columns.Add(_misc(4), 200)
+                    End If
+                    cs = CShort(Config._Global(_misc(5), 0))
+                    If cs <> 0 Then
+                        res.Columns.Add(_misc(6), cs)
+                    Else
+                        res.Columns.Add(_misc(6), 60)
+                    End If
+                    cs = CShort(Config._Global(_misc(7), 0))
+                    If cs <> 0 Then
+                        res.Columns.Add(_misc(8), cs)
+                    Else
+                        res.Columns.Add(_misc(8), 120)
+                    End If
+                    cs = CShort(Config._Global(_misc(9), 0))
+                    If cs <> 0 Then
+                        res.Columns.Add(_misc(10), cs)
+                    Else
+                        res.Columns.Add(_misc(10), 200)
+                    End If
+
+                    LoadSettings()
+                    If Not Helpers.IsClosing Then
+
+                        ' Joins one entry per row of ImageFormats with ";". Three formats give
+                        ' "Pa;Pb;Pc", where P is _misc(11) and a..c are the column 2 values.
+                        For i14 As Short = 0 To ImageFormats.GetUpperBound(0)
+                            If i14 > 0 Then filtr_vse &= ";"
+                            filtr_vse &= _misc(11) & ImageFormats(i14, 2)
+                        Next
+
+                        With _currentState
+                            .Scale = 1
+                            .LeftEdges = New Integer() {0, 0}
+                            .RightEdges = New Integer() {0, 0}
+                        End With
+
+                        Config._Global(_load, ResourceTable.Messages.Item(9991))
+
+                        Dim _int_date As String
+                        _int_date = Config._Global(_misc(12), String.Empty)
+
+
+                        ' If the saved font name cannot be turned into a FontFamily, a message is
+                        ' shown and active_font is left unchanged. The stored name is kept.
+                        If _int_date <> String.Empty Then
+                            Try
+                                active_font = New FontFamily(_int_date)
+                            Catch ex As Exception
+                                Helpers._message(active_font, 0, ResourceTable.Messages.Item(17), Helpers.MessageStyle.Normal, 0)
+                            End Try
+                        Else
+                            ' With no saved font, the current active_font name is stored so the
+                            ' next start has a value.
+                            Helpers._message(active_font, 0, ResourceTable.Messages.Item(17), Helpers.MessageStyle.Normal, 0)
+                            Config._Alter(_misc(12), active_font.Name)
+                        End If
+
+                        filtr = filtr_vse
+                        GetRadioButton9.Checked = True
+
+
+                        inicializace()
+                        If Not Helpers.IsClosing Then
+
+                            Config._Global(_load, ResourceTable.Messages.Item(9996))
+                            LoadFileMenu()
+
+                            If Not Helpers.IsClosing Then
+
+                                Config._Global(_load, ResourceTable.Messages.Item(9992))
+
+                                Dim fFa As String = Config._Global(_misc(13), String.Empty)
+
+                                PaintHandlers.FixPath(fFa)
+
+                                AppConfig._Save(fFa, True)
+
+                                If Not Helpers.IsClosing Then
+
+                                    Config._Global(_load, ResourceTable.Messages.Item(9993))
+
+                                    NactiTexty()
+
+                                    If Not Helpers.IsClosing Then
+                                        RefreshDriveMenu(True)
+
+                                        If CurrentFolder = String.Empty Then
+                                            CurrentFolder = _defaultDrive
+                                        Else
+                                            If Not System.IO.Directory.Exists(CurrentFolder) Then
+                                                CurrentFolder = _defaultDrive
+                                            End If
+                                        End If
+
+                                        ' The file argument is added only after CurrentFolder has
+                                        ' been settled and the texts have been loaded.
+                                        GetCommandLine(False)
+
+                                        ResetColorsToBlack()
+
+                                        Config._Global(_load, ResourceTable.Messages.Item(9994))
+                                        ' The schema is ensured before the recent-projects menu is
+                                        ' rebuilt from storage.
+                                        ProjectStorage.EnsureSchema()
+                                        ProjectStorage.RebuildRecentMenu()
+
+                                        GetSaveImageDialog.AddExtension = True
+                                        Config._Global(_load, ResourceTable.Messages.Item(9995))
+
+                                        ' The loading form is disposed, the busy state cleared and
+                                        ' the timer started only on this successful path.
+                                        _load.Dispose()
+                                        SetBusyState(False)
+
+                                        GetTimer01.Enabled = True
+                                        Exit Sub
+                                    End If
+                                End If
+                            End If
+                        End If
+                    End If
+                End If
+            End If
+        End If
+        ' Reached when any stage asked the program to close.
+        Visible = False
+        Helpers.CloseProgram()
+    End Sub
+
+End Class

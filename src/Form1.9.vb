@@ -1,0 +1,481 @@
+Imports System.IO
+Imports Microsoft.VisualBasic.CompilerServices
+
+Partial Public Class Form1
+    Inherits Form
+
+    Private Sub OnSelectedItemChanged(ByVal e As Object, ByVal i As System.EventArgs)
+        ' Each _itemList entry is read by position: field 0 picks the branch below, fields 2 and 3
+        ' hold the size and field 4 its unit. Field 5 goes to _focusedIndex and field 6 to the
+        ' search box.
+        _focusedIndex = CShort(_itemList.Item(PaperSizeBox.SelectedIndex)(5))
+        If _itemList.Item(PaperSizeBox.SelectedIndex)(6) <> String.Empty Then
+            GetSearchTextBox.Text = CStr(_itemList.Item(PaperSizeBox.SelectedIndex)(6))
+        Else
+            GetSearchTextBox.Text = String.Empty
+        End If
+        Select Case _itemList.Item(PaperSizeBox.SelectedIndex)(0)
+            Case StringTable.GetString(464193969)
+                GetNumericUpDown01.Enabled = False
+                GetNumericUpDown02.Enabled = False
+                FilterBox.Enabled = False
+                FilterBox.SelectedIndex = 0
+                ProjectStorage.SetPanelEnabled(False)
+                GetSearchTextBox.Enabled = False
+                GetOpenButton.Enabled = False
+                GetSaveButton.Enabled = False
+                FileNameButton.Enabled = False
+                ' This entry disables all size controls and fixes the zoom at 1.0 in pixels. Exit
+                ' Sub skips the zoom calculation and resizeVelikosti.
+                _zoomFactor = 1.0F
+                _zoomMode = ZoomMode.Pixels
+                PreviousIndex = CShort(PaperSizeBox.SelectedIndex)
+                Exit Sub
+            Case StringTable.GetString(464193624)
+                GetNumericUpDown01.Enabled = True
+                GetNumericUpDown02.Enabled = True
+                FilterBox.Enabled = True
+                FilterBox.SelectedIndex = 0
+                ProjectStorage.SetPanelEnabled(True)
+                GetSearchTextBox.Enabled = False
+                GetOpenButton.Enabled = False
+                GetSaveButton.Enabled = True
+                FileNameButton.Enabled = False
+            ' This entry cannot stay selected. The selection moves one further in the direction
+            ' the user moved, judged against PreviousIndex, and that change raises this handler
+            ' again. PreviousIndex is left unchanged so the second pass still sees the same
+            ' direction.
+            Case StringTable.GetString(464193654)
+                If PaperSizeBox.SelectedIndex > PreviousIndex Then
+                    PaperSizeBox.SelectedIndex = PaperSizeBox.SelectedIndex + 1
+                End If
+                If PaperSizeBox.SelectedIndex < PreviousIndex Then
+                    PaperSizeBox.SelectedIndex = PaperSizeBox.SelectedIndex - 1
+                End If
+                Exit Sub
+            Case Else
+                Dim mAddSizeIndex As Short = CShort(PaperSizeBox.SelectedIndex)
+                GetNumericUpDown01.Enabled = True
+                GetNumericUpDown02.Enabled = True
+                FilterBox.Enabled = True
+                If _itemList.Item(mAddSizeIndex)(0) = StringTable.GetString(464193544) Then
+                    GetSearchTextBox.Enabled = True
+                    GetOpenButton.Enabled = True
+                    GetSaveButton.Enabled = True
+                    FileNameButton.Enabled = True
+                    ProjectStorage.SetPanelEnabled(True)
+                Else
+                    GetSearchTextBox.Enabled = False
+                    GetOpenButton.Enabled = False
+                    GetSaveButton.Enabled = True
+                    FileNameButton.Enabled = False
+                    ProjectStorage.SetPanelEnabled(False)
+                End If
+                If _itemList.Item(mAddSizeIndex)(4) = SizeUnit.px Then
+                    FilterBox.SelectedIndex = 0
+                    ' Width and height are copied only when both are positive. Otherwise the spin
+                    ' boxes keep their previous values.
+                    If _itemList.Item(mAddSizeIndex)(2) > 0 And _itemList.Item(mAddSizeIndex)(3) > 0 Then
+                        GetNumericUpDown01.Value = CDec(_itemList.Item(mAddSizeIndex)(2))
+                        GetNumericUpDown02.Value = CDec(_itemList.Item(mAddSizeIndex)(3))
+                    End If
+                Else
+                    ' Any unit other than px switches to percent and copies only field 2.
+                    FilterBox.SelectedIndex = 1
+                    GetNumericUpDown01.Value = CDec(_itemList.Item(mAddSizeIndex)(2))
+                End If
+        End Select
+        If FilterBox.SelectedIndex = 0 Then
+            _zoomMode = ZoomMode.Pixels
+            Dim mGcd() As Integer
+            If _currentState.RightEdges(0) > 0 And _currentState.RightEdges(1) > 0 Then
+                If GetNumericUpDown01.Value > 0 And GetNumericUpDown02.Value > 0 Then
+                    mGcd = CType(Config.ScaleToFit(_currentState.RightEdges(0), _currentState.RightEdges(1), CInt(GetNumericUpDown01.Value), CInt(GetNumericUpDown02.Value), CSng(0), CSng(0), False), Integer())
+                    ' The factor is the source width divided by the first fitted value, so a 4000
+                    ' px source with a fitted width of 800 gives 5.0. A zero edge or a zero spin
+                    ' box gives 1.0 instead.
+                    _zoomFactor = CSng((_currentState.RightEdges(0) / mGcd(0)))
+                Else
+                    _zoomFactor = 1.0F
+                End If
+            Else
+                _zoomFactor = 1.0F
+            End If
+        Else
+            ' In percent mode the spin box value becomes the factor unchanged, so 50 gives 50.
+            _zoomFactor = CSng(GetNumericUpDown01.Value)
+            _zoomMode = ZoomMode.Percent
+        End If
+        PreviousIndex = CShort(PaperSizeBox.SelectedIndex)
+        resizeVelikosti()
+    End Sub
+    ''' <summary>
+    ''' This applies only to the two entry kinds tested below. ViewMode 1 locks the second spin box
+    ''' and ViewMode 2 locks the first, and both force pixel mode. ViewMode 0 enables both boxes,
+    ''' and other values change nothing.
+    ''' </summary>
+    Public Sub resizeVelikosti()
+        If _itemList.Item(PaperSizeBox.SelectedIndex)(0) = StringTable.GetString(464193624) _
+            Or _itemList.Item(PaperSizeBox.SelectedIndex)(0) = StringTable.GetString(464193544) _
+            Then
+            Select Case ProjectStorage.ViewMode
+                Case 0
+                    GetNumericUpDown01.Enabled = True
+                    GetNumericUpDown02.Enabled = True
+                Case 1
+                    FilterBox.SelectedIndex = 0
+                    GetNumericUpDown01.Enabled = True
+                    GetNumericUpDown02.Enabled = False
+
+                Case 2
+                    FilterBox.SelectedIndex = 0
+                    GetNumericUpDown01.Enabled = False
+                    GetNumericUpDown02.Enabled = True
+
+            End Select
+        End If
+
+    End Sub
+    ''' <summary>
+    ''' A disabled spin box counts as 0, so a locked dimension cannot pass the size check in
+    ''' OnStartClick.
+    ''' </summary>
+    Private Sub UpdateCropSizes()
+        If GetNumericUpDown01.Enabled Then
+            PaddingX = CInt(GetNumericUpDown01.Value)
+        Else
+            PaddingX = 0
+        End If
+        If GetNumericUpDown02.Enabled Then
+            PaddingY = CInt(GetNumericUpDown02.Value)
+        Else
+            PaddingY = 0
+        End If
+    End Sub
+    Private Sub OnStartClick(ByVal e As Object, ByVal i As System.EventArgs)
+        ' If no output folder is given, OK falls back to StatusMessage.Text with a trailing
+        ' backslash. Cancel ends the start here.
+        If GetTextBox01.Text = String.Empty Then
+            If MessageBox.Show(ResourceTable.Messages.Item(1039).ToString.Replace(StringTable.GetString(464214256), StringTable.GetString(464214434)), Application.ProductName, MessageBoxButtons.OKCancel, MessageBoxIcon.Question) = Windows.Forms.DialogResult.Cancel Then
+                _isDirty = False
+                Exit Sub
+            Else
+                GetTextBox01.Text = CStr(Helpers.AddBackslash(StatusMessage.Text))
+            End If
+        End If
+        ' The paths are compared without regard to case, and the job is refused when both folders
+        ' match.
+        If SourceFolder.ToLower = StatusMessage.Text.ToLower Then
+            MessageBox.Show(CStr(ResourceTable.Messages(1012)), Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Warning)
+            _isDirty = False
+            Exit Sub
+        Else
+            FailedConversions.Clear()
+            Config.WriteValue(StringTable.GetString(464194530), GetTextBox01.Text)
+            ' This is read once, so the SetRunState(False) near the end pairs with the
+            ' SetRunState(True) here.
+            Dim mOptionChecked As Boolean = AutoSaveTimer.Enabled
+            If mOptionChecked Then
+                SetRunState(True)
+            End If
+            GetTextBox01.Text = CStr(Helpers.AddBackslash(GetTextBox01.Text))
+            ' SourceFolder ends with a backslash, so names from _effectList can be appended to it
+            ' directly when the code checks for existing files.
+            SourceFolder = CStr(GetTextBox01.Text & Helpers.AddBackslash(AppConfig.SubfolderName))
+            Try
+                If Not Directory.Exists(SourceFolder) Then
+                    ' The inner catch reports a failure to create the folder. The outer catch
+                    ' reports any other failure in this block with a different message.
+                    Try
+                        System.IO.Directory.CreateDirectory(SourceFolder)
+                    Catch ex As Exception
+                        MessageBox.Show(CStr(ResourceTable.Messages.Item(1014)), Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Warning)
+                        Exit Sub
+                    End Try
+                End If
+            Catch y As Exception
+                MessageBox.Show(CStr(ResourceTable.Messages.Item(1013)), Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Warning)
+                Exit Sub
+            End Try
+            If OpenButton.Text <> ResourceTable.Messages.Item(29) Then
+                If FilesList.SelectedItems.Count > 0 Then
+                    If Not _isDirty Then
+
+                        UpdateCropSizes()
+                        'kontrola jestli jsou rozmery vetsi nez 0x0
+                        If ((PaperSizeBox.SelectedIndex = 0) Or ((PaperSizeBox.SelectedIndex > 0) And ((PaddingX > 0) Or (PaddingY > 0)))) Then
+                            ' This collects the target names that already exist, so the user
+                            ' answers once for the whole batch.
+                            _existingFiles.Clear()
+                            Dim mC As Integer = 0
+                            Dim mIndex As Short
+                            For mIndex = CShort(mC) To CShort(_effectList.Count - 1)
+                                If System.IO.File.Exists(CStr(SourceFolder & _effectList.Item(mIndex))) Then
+                                    _existingFiles.Add(_effectList.Item(mIndex))
+                                End If
+                            Next
+                            If _existingFiles.Count > 0 Then
+                                Dim mResult As DialogResult = MessageBox.Show(CStr(NewLateBinding.LateGet(Nothing, GetType(String), StringTable.GetString(464194400), New Object() {ResourceTable.Messages.Item(504), Environment.NewLine, Config.FormatCount(CUShort(_existingFiles.Count), StringTable.GetString(464194413)), AppConfig.SubfolderName, IIf(_existingFiles.Count = 1, ResourceTable.GetWordForm(CStr(ResourceTable.Messages.Item(38)), CByte(0)), ResourceTable.GetWordForm(CStr(ResourceTable.Messages.Item(38)), CByte(1)))}, Nothing, Nothing, Nothing)), Application.ProductName, System.Windows.Forms.MessageBoxButtons.YesNoCancel, System.Windows.Forms.MessageBoxIcon.Question)
+                                ' Cancel stops the start and empties the list, while Yes and No
+                                ' set _overwriteAll. If no file exists, _overwriteAll keeps its
+                                ' previous value.
+                                If mResult = Windows.Forms.DialogResult.Cancel Then
+                                    _existingFiles.Clear()
+                                    Exit Sub
+                                End If
+                                If mResult = Windows.Forms.DialogResult.No Then
+                                    _overwriteAll = False
+                                End If
+                                If mResult = Windows.Forms.DialogResult.Yes Then
+                                    _overwriteAll = True
+                                End If
+                            End If
+                            ' And binds tighter than Or here, so pixel mode (index 0) always
+                            ' passes. Percent mode (index 1) passes only with a nonzero value.
+                            If FilterBox.SelectedIndex = 0 Or FilterBox.SelectedIndex = 1 And GetNumericUpDown01.Value <> 0 Then
+                                LogBox.Clear()
+                                If FilterBox.SelectedIndex = 1 Then
+                                    ' A percent value above 100 starts nothing and shows no
+                                    ' message.
+                                    If GetNumericUpDown01.Value <= 100 Then
+                                        FileIndex = 0
+                                        ' _isDirty must be set before SetWorkingState, which reads
+                                        ' it to pick the busy layout and to create SourceFolder.
+                                        ' The timer then runs the job from FileIndex 0.
+                                        _isDirty = True
+                                        SetWorkingState()
+                                        RefreshTimer.Enabled = True
+                                    End If
+                                Else
+                                    FileIndex = 0
+                                    _isDirty = True
+                                    SetWorkingState()
+                                    RefreshTimer.Enabled = True
+                                End If
+                            Else
+                                MessageBox.Show(CStr(ResourceTable.Messages.Item(1004)), Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Warning)
+                            End If
+                        Else
+                            MessageBox.Show(CStr(ResourceTable.Messages.Item(1002) & StringTable.GetString(464213314)), Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Asterisk)
+                        End If
+                    End If
+                End If
+            Else
+                ' When the button shows Messages(29), this branch stops the job: it clears both
+                ' flags, restores the idle layout and halts the timer.
+                _isDirty = False
+                _isLocked = False
+                SetWorkingState()
+                RefreshTimer.Enabled = False
+            End If
+            If mOptionChecked Then
+                SetRunState(False)
+            End If
+        End If
+    End Sub
+    Private Sub SetNavigationEnabled(ByVal e As Boolean)
+        ToolStripButton1.Enabled = e
+        GetPrintMenuItem.Enabled = e
+    End Sub
+    Private Sub SetToolsEnabled(ByVal e As Boolean)
+        GetToolButton04.Enabled = e
+        ToolButton05.Enabled = e
+        GetToolButton06.Enabled = e
+        GetToolButton07.Enabled = e
+    End Sub
+    Private Sub LayoutButtons()
+        ' OpenButton sits 10 px from the right edge, and the other buttons follow it with a 5 px
+        ' gap. The fourth button is placed only in styl mode.
+        OpenButton.Left = ClientSize.Width - OpenButton.Width - 10
+        Helpers.PlaceBeside(ResetButton, OpenButton, 5, False)
+        Helpers.PlaceBeside(GetResetButton, ResetButton, 5, False)
+        If rezim = _rezim.styl Then
+            Helpers.PlaceBeside(GetResetButton2, GetResetButton, 5, False)
+        End If
+    End Sub
+    Private Sub SetWorkingState()
+        If _isDirty Or _isLocked Then
+            SetBusyState(True)
+            If _isDirty Then
+                GetSizeLabel.Text = CStr(ResourceTable.Messages(502))
+            End If
+            ' If both flags are set, this later assignment decides the label.
+            If _isLocked Then
+                GetSizeLabel.Text = CStr(ResourceTable.Messages(503))
+            End If
+            SetControlsEnabled(False)
+            OpenButton.Text = CStr(ResourceTable.Messages(29) & StringTable.GetString(464194444))
+            ResetButton.Enabled = False
+            SetToolsEnabled(False)
+            SetNavigationEnabled(False)
+            If _isDirty Then
+                If Not Directory.Exists(SourceFolder) Then
+                    Directory.CreateDirectory(SourceFolder)
+                End If
+            End If
+            ' Progress runs from 0 up to the number of selected files.
+            JobProgress.Maximum = FilesList.SelectedItems.Count
+        Else
+            SetBusyState(False)
+            SetControlsEnabled(True)
+            ' The idle state clears all three folder fields, and OnStartClick rebuilds
+            ' SourceFolder on the next start.
+            OriginalsFolder = String.Empty
+            PreviewFolder = String.Empty
+            SourceFolder = String.Empty
+            GetSizeLabel.Text = Nothing
+            SetToolsEnabled(True)
+            SetNavigationEnabled(True)
+            ResetButton.Enabled = True
+            OpenButton.Text = CStr(ResourceTable.Messages(8))
+            TimeStatus.Text = StringTable.GetString(464194432) & CStr(FilesList.Items.Count)
+            JobProgress.Value = 0
+            ' In this branch both flags are False, so both loads always run.
+            If _isDirty = False Then
+                Nacti(String.Empty, LoadMode3.vyfiltrovane)
+            End If
+            If _isLocked = False Then
+                Nacti(String.Empty, LoadMode3.help)
+            End If
+        End If
+        LayoutButtons()
+        ' This lets the form repaint the new state before the method returns.
+        Application.DoEvents()
+    End Sub
+    Private Sub SetControlsEnabled(ByVal e As Boolean)
+        ResultsList.Enabled = e
+        FilesList.Enabled = e
+        ResultsList.Enabled = e
+        GetTextBox01.Enabled = e
+        GetMainMenu.Enabled = e
+        EditToolbar.Enabled = e
+        GetToolStrip01.Enabled = e
+        InputPanel.Enabled = e
+        Dim mIndexStat As Byte
+        ' _previewPanels must hold between 1 and 256 panels, because a Byte counter cannot hold
+        ' other bounds.
+        For mIndexStat = CByte(0) To CByte(_previewPanels.Length - 1)
+            _previewPanels(mIndexStat).Enabled = e
+        Next
+    End Sub
+    Private Sub OnSizePresetChanged(ByVal e As Object, ByVal i As System.EventArgs)
+        ' Index 0 leaves the value editable. Indexes 1 to 3 set 50, 75 or 100 and lock the value.
+        Select Case GetPresetComboBox.SelectedIndex
+            Case Is = 0
+                GetBrightnessNumeric.Enabled = True
+            Case Is = 1
+                GetBrightnessNumeric.Value = 50
+            Case Is = 2
+                GetBrightnessNumeric.Value = 75
+            Case Is = 3
+                GetBrightnessNumeric.Value = 100
+        End Select
+        If GetPresetComboBox.SelectedIndex <> 0 Then
+            GetBrightnessNumeric.Enabled = False
+        End If
+    End Sub
+    Private Sub OnPresetButtonClick(ByVal e As Object, ByVal i As System.EventArgs)
+        ShowColorMenu(CType(e, Button))
+    End Sub
+    Private Sub RenderOutputImage()
+        If FilesList.SelectedItems.Count = 1 Then
+            ' This works on a copy, so the turns and flips below never change
+            ' PreviewPicture.Image.
+            Dim mSource As Drawing.Bitmap = New Drawing.Bitmap(PreviewPicture.Image)
+            If Not mSource Is Nothing Then
+                If GetCheckBox01.Checked Then
+                    Select Case pouzite_otoceni
+                        Case otoceni.R90
+                            mSource.RotateFlip(RotateFlipType.Rotate90FlipNone)
+                        Case otoceni.R180
+                            mSource.RotateFlip(RotateFlipType.Rotate180FlipNone)
+                        Case otoceni.R270
+                            mSource.RotateFlip(RotateFlipType.Rotate270FlipNone)
+                        Case otoceni.L90
+                            ' Each left turn maps to the opposite right turn: L90 is R270 and L270
+                            ' is R90.
+                            mSource.RotateFlip(RotateFlipType.Rotate270FlipNone)
+                        Case otoceni.L180
+                            mSource.RotateFlip(RotateFlipType.Rotate180FlipNone)
+                        Case otoceni.L270
+                            mSource.RotateFlip(RotateFlipType.Rotate90FlipNone)
+                    End Select
+                End If
+                If GetCheckBox02.Checked Then
+                    ' A flip on both axes is the same as a 180 degree turn.
+                    If GetCheckBox04.Checked And GetCheckBox03.Checked Then
+                        mSource.RotateFlip(RotateFlipType.Rotate180FlipNone)
+                    Else
+                        If GetCheckBox04.Checked Then
+                            mSource.RotateFlip(RotateFlipType.RotateNoneFlipX)
+                        End If
+                        If GetCheckBox03.Checked Then
+                            ' Rotate180FlipX gives the same result as a vertical flip.
+                            mSource.RotateFlip(RotateFlipType.Rotate180FlipX)
+                        End If
+                    End If
+                End If
+                Dim mHH() As Integer = CType(Config.ScaleToFit(mSource.Width, mSource.Height, GetImagePicture.Width, GetImagePicture.Height, mSource.HorizontalResolution, mSource.VerticalResolution, False), Integer())
+                Dim mTemp As New Drawing.Bitmap(GetImagePicture.Width, GetImagePicture.Height)
+                Dim mGr As Drawing.Graphics = Drawing.Graphics.FromImage(mTemp)
+                ' This centres the fitted image in the box. A 400 px wide box with a fitted width
+                ' of 300 gives an offset of 50.
+                Dim xbitmap11 As Single = CSng(((GetImagePicture.Width - mHH(0)) / 2))
+                Dim ybitmap11 As Single = CSng(((GetImagePicture.Height - mHH(1)) / 2))
+                mGr.Clear(BackgroundColor)
+                DrawEffectImage(mGr, mSource, mHH, xbitmap11, ybitmap11, mHH(0), mHH(1), DrawMode2.draw2)
+                GetImagePicture.Image = CType(mTemp, Image)
+                mSource.Dispose()
+                mGr.Dispose()
+            End If
+        End If
+    End Sub
+    Private Sub RefreshPreview()
+        ' Nothing runs until the form has been created, so changes raised during setup have no
+        ' effect.
+        If Me.Created Then
+            ' And binds tighter than Or, so the histogram controls are enabled for index 1, or for
+            ' index 0 with GetCheckBox2 checked.
+            If GetComboBox1.SelectedIndex = 0 And GetCheckBox2.Checked Or GetComboBox1.SelectedIndex = 1 Then
+                GetHistogramGroup.Enabled = True
+                GetAutoCorrectCheck.Enabled = True
+            Else
+                GetHistogramGroup.Enabled = False
+                GetAutoCorrectCheck.Enabled = False
+            End If
+            If ComboBox4.SelectedIndex = 1 Then
+                GetMirrorCheckBox.Enabled = True
+            Else
+                GetMirrorCheckBox.Enabled = False
+            End If
+            If PreviewPicture.Image IsNot Nothing Then
+                Dim mNewWH(1) As Integer
+                mNewWH(0) = _currentState.RightEdges(0)
+                mNewWH(1) = _currentState.RightEdges(1)
+                If GetComboBox1.SelectedIndex = 1 Then
+                    mNewWH(0) = _currentState.RightEdges(0)
+                    mNewWH(1) = _currentState.RightEdges(1)
+                Else
+                    mNewWH(0) = _currentState.RightEdges(0)
+                    mNewWH(1) = _currentState.RightEdges(1)
+                End If
+                ' The canvas takes its size from LeftEdges, and the content drawn on it takes its
+                ' size from RightEdges.
+                Dim mTemp As New Drawing.Bitmap(_currentState.LeftEdges(0), _currentState.LeftEdges(1))
+                Dim mGr As Drawing.Graphics = Drawing.Graphics.FromImage(mTemp)
+                mGr.Clear(BackgroundColor)
+                If FilesList.SelectedItems.Count > 0 Then
+                    ' The detail view is drawn only when both edges are positive. Otherwise the
+                    ' background image is cleared.
+                    If Not PreviewPicture.Image Is Nothing And (_currentState.RightEdges(0) > 0 And _currentState.RightEdges(1) > 0) Then
+                        zobrazDetaily(PictureBox1, New Integer() {mNewWH(0), mNewWH(1)}, mGr, PreviewPicture.Image, True, True)
+                        PictureBox1.BackgroundImage = CType(mTemp, Image)
+                    Else
+                        PictureBox1.BackgroundImage = Nothing
+                    End If
+                End If
+                mGr.Dispose()
+            End If
+        End If
+    End Sub
+End Class

@@ -1,0 +1,941 @@
+Module ProjectStorage
+
+    ''' <summary>
+    ''' Built once when the module is first used. The file sits in the common application data
+    ''' folder, and its name includes the application value with one substring removed.
+    ''' </summary>
+    Public SettingsFilePath As String = Helpers.EnsureFolder(Application.CommonAppDataPath) & StringTable.GetString(464192474) & Helpers.GetAppValue(FolderKind.Application).ToString().Replace(StringTable.GetString(464212278), String.Empty) & StringTable.GetString(464192488)
+    ''' <summary>
+    ''' The DataSet name becomes the root element of the XML that WriteXml produces.
+    ''' </summary>
+    Public SettingsDataSet As New System.Data.DataSet(StringTable.GetString(464192506))
+    Public CurrentFilePath As String = String.Empty
+    ''' <summary>
+    ''' MaskMode and ViewMode are set by SetMaskMode and SetViewMode and saved as polozka(95) and
+    ''' polozka(5).
+    ''' </summary>
+    Public MaskMode As Byte = 0
+    Public ViewMode As Byte = 0
+    Public IsLoading As Boolean = False
+
+    ''' <summary>
+    ''' Builds the project table only when the settings file is missing; otherwise the schema is
+    ''' read back from that file, so editing this column list has no effect where the file already
+    ''' exists. Column order is the save format: SaveProject fills a row by position, so column i
+    ''' receives polozka(i), and these 103 columns must stay paired with polozka(0) to polozka(102).
+    ''' </summary>
+    Public Sub EnsureSchema()
+
+        If IO.File.Exists(SettingsFilePath) = False Then
+            Dim Tabulka As DataTable = SettingsDataSet.Tables.Add(StringTable.GetString(464192384))
+            With Tabulka.Columns
+                .Add(StringTable.GetString(464223767))
+                .Add(StringTable.GetString(464192406))
+                .Add(StringTable.GetString(464192420))
+                .Add(StringTable.GetString(464212291))
+                .Add(StringTable.GetString(464192438))
+                .Add(StringTable.GetString(464192065))
+                .Add(StringTable.GetString(464192087))
+                .Add(StringTable.GetString(464192103))
+                .Add(StringTable.GetString(464192118))
+                .Add(StringTable.GetString(464192007))
+                .Add(StringTable.GetString(464192017))
+                .Add(StringTable.GetString(464192062))
+                .Add(StringTable.GetString(464192201))
+                .Add(StringTable.GetString(464192215))
+                .Add(StringTable.GetString(464192228))
+                .Add(StringTable.GetString(464192143))
+                .Add(StringTable.GetString(464192148))
+                .Add(StringTable.GetString(464192164))
+                .Add(StringTable.GetString(464192185))
+                .Add(StringTable.GetString(464192836))
+                .Add(StringTable.GetString(464192848))
+                .Add(StringTable.GetString(464192865))
+                .Add(StringTable.GetString(464192781))
+                .Add(StringTable.GetString(464192770))
+                .Add(StringTable.GetString(464192813))
+                .Add(StringTable.GetString(464192828))
+                .Add(StringTable.GetString(464192973))
+                .Add(StringTable.GetString(464192985))
+                .Add(StringTable.GetString(464192992))
+                .Add(StringTable.GetString(464193008))
+                .Add(StringTable.GetString(464192896))
+                .Add(StringTable.GetString(464192912))
+                .Add(StringTable.GetString(464192929))
+                .Add(StringTable.GetString(464192944))
+                .Add(StringTable.GetString(464192604))
+                .Add(StringTable.GetString(464192623))
+                .Add(StringTable.GetString(464192629))
+                .Add(StringTable.GetString(464192515))
+                .Add(StringTable.GetString(464192528))
+                .Add(StringTable.GetString(464192547))
+                .Add(StringTable.GetString(464192566))
+                .Add(StringTable.GetString(464192704))
+                .Add(StringTable.GetString(464192722))
+                .Add(StringTable.GetString(464192766))
+                .Add(StringTable.GetString(464192649))
+                .Add(StringTable.GetString(464192666))
+                .Add(StringTable.GetString(464192679))
+                .Add(StringTable.GetString(464193358))
+                .Add(StringTable.GetString(464193375))
+                .Add(StringTable.GetString(464193380))
+                .Add(StringTable.GetString(464193294))
+                .Add(StringTable.GetString(464193310))
+                .Add(StringTable.GetString(464193317))
+                .Add(StringTable.GetString(464193334))
+                .Add(StringTable.GetString(464193502))
+                .Add(StringTable.GetString(464193510))
+                .Add(StringTable.GetString(464193523))
+                .Add(StringTable.GetString(464193435))
+                .Add(StringTable.GetString(464193443))
+                .Add(StringTable.GetString(464193103))
+                .Add(StringTable.GetString(464193116))
+                .Add(StringTable.GetString(464193133))
+                .Add(StringTable.GetString(464193122))
+                .Add(StringTable.GetString(464193139))
+                .Add(StringTable.GetString(464193027))
+                .Add(StringTable.GetString(464193042))
+                .Add(StringTable.GetString(464193085))
+                .Add(StringTable.GetString(464193074))
+                .Add(StringTable.GetString(464193219))
+                .Add(StringTable.GetString(464193260))
+                .Add(StringTable.GetString(464193273))
+                .Add(StringTable.GetString(464193157))
+                .Add(StringTable.GetString(464193178))
+                .Add(StringTable.GetString(464193189))
+                .Add(StringTable.GetString(464193201))
+                .Add(StringTable.GetString(464206145))
+                .Add(StringTable.GetString(464206184))
+                .Add(StringTable.GetString(464206200))
+                .Add(StringTable.GetString(464206084))
+                .Add(StringTable.GetString(464206103))
+                .Add(StringTable.GetString(464206116))
+                .Add(StringTable.GetString(464206134))
+                .Add(StringTable.GetString(464206273))
+                .Add(StringTable.GetString(464206319))
+                .Add(StringTable.GetString(464206332))
+                .Add(StringTable.GetString(464206216))
+                .Add(StringTable.GetString(464206235))
+                .Add(StringTable.GetString(464206250))
+                .Add(StringTable.GetString(464206256))
+                .Add(StringTable.GetString(464205890))
+                .Add(StringTable.GetString(464205935))
+                .Add(StringTable.GetString(464205947))
+                .Add(StringTable.GetString(464205831))
+                .Add(StringTable.GetString(464205868))
+                .Add(StringTable.GetString(464205877))
+                .Add(StringTable.GetString(464206020))
+                .Add(StringTable.GetString(464206034))
+                .Add(StringTable.GetString(464206069))
+                .Add(StringTable.GetString(464205980))
+                .Add(StringTable.GetString(464205994))
+                .Add(StringTable.GetString(464206000))
+                .Add(StringTable.GetString(464206687))
+                .Add(StringTable.GetString(464206693))
+            End With
+            ' The first column is the key, so the table holds at most one row per key value;
+            ' SaveProject clears the table before adding its single row.
+            Tabulka.PrimaryKey = New System.Data.DataColumn() {Tabulka.Columns(StringTable.GetString(464223767))}
+            SettingsDataSet.WriteXmlSchema(SettingsFilePath)
+        Else
+            SettingsDataSet.ReadXmlSchema(SettingsFilePath)
+        End If
+
+    End Sub
+
+    ''' <summary>
+    ''' The separator text, the path and a closing text are appended to whatever Text holds after
+    ''' RefreshForm.
+    ''' </summary>
+    Public Sub UpdateWindowTitle()
+        Helpers.RefreshForm(My.Forms.Form1)
+        My.Forms.Form1.Text &= StringTable.GetString(464206705) & CurrentFilePath & StringTable.GetString(464213330)
+    End Sub
+
+    ''' <summary>
+    ''' Clears rows only, so the columns stay for the next save. The Save item and the second menu
+    ''' item stay disabled until LoadProject enables them again.
+    ''' </summary>
+    Public Sub NewProject()
+        My.Forms.Form1.GetSaveImageDialog().FileName = Nothing
+        CurrentFilePath = String.Empty
+        SettingsDataSet.Tables(StringTable.GetString(464192384)).Clear()
+        Helpers.RefreshForm(My.Forms.Form1)
+        My.Forms.Form1.SaveMenuItem().Enabled = False
+        My.Forms.Form1.GetToolStripMenuItem2().Enabled = False
+    End Sub
+
+    Public Sub RebuildRecentMenu()
+        Dim zmenit As Boolean = False
+        Dim vnorenyKlic As Microsoft.Win32.RegistryKey = Microsoft.Win32.Registry.CurrentUser.OpenSubKey(StringTable.GetString(464212014) & Application.ProductName & StringTable.GetString(464206602), True)
+
+        ' The menu is emptied first so that repeated rebuilds do not stack entries.
+        My.Forms.Form1.PrintMenuItem().DropDownItems.Clear()
+        If vnorenyKlic Is Nothing Then
+            'Vytvorime klic do reestru, pokud neexistuje
+            vnorenyKlic = Microsoft.Win32.Registry.CurrentUser.CreateSubKey(StringTable.GetString(464212014) & Application.ProductName & StringTable.GetString(464206602), Microsoft.Win32.RegistryKeyPermissionCheck.ReadWriteSubTree)
+            'otevreme klic reestru jako zapisovatelny
+            vnorenyKlic = Microsoft.Win32.Registry.CurrentUser.OpenSubKey(StringTable.GetString(464212014) & Application.ProductName & StringTable.GetString(464206602), Microsoft.Win32.RegistryKeyPermissionCheck.ReadWriteSubTree, System.Security.AccessControl.RegistryRights.FullControl)
+        Else
+            Dim _Count As Short = 1
+            Dim reestr_hodnoty As String
+
+            ' Names are read from 6 down to 1, so higher-numbered entries come first in the menu.
+            ' Menu numbers count only non-empty entries; values under 6 and 4 become items 1 and
+            ' 2. The Short j is converted to its text to serve as the value name.
+            For j As Short = 6 To 1 Step -1
+                reestr_hodnoty = vnorenyKlic.GetValue(j, String.Empty)
+
+                If reestr_hodnoty = String.Empty Then
+                    'N/A
+                Else
+                    zmenit = True
+                    Dim nove_tlacitko As New ToolStripMenuItem
+                    nove_tlacitko.Text = (_Count) & StringTable.GetString(464213370) & reestr_hodnoty
+                    ' Tag holds the full path; recentFileClick passes it straight to LoadProject.
+                    nove_tlacitko.Tag = reestr_hodnoty
+                    AddHandler nove_tlacitko.Click, AddressOf recentFileClick
+
+                    ' The item is new, so RemoveHandler has nothing to remove. The painter is
+                    ' attached only while AppConfig.PaintOption is non-empty.
+                    RemoveHandler nove_tlacitko.Paint, AddressOf PaintHandlers.MenuItemPaint
+                    If AppConfig.PaintOption <> String.Empty Then AddHandler nove_tlacitko.Paint, AddressOf PaintHandlers.MenuItemPaint
+
+                    My.Forms.Form1.PrintMenuItem().DropDownItems.Add(nove_tlacitko)
+
+                    _Count += 1
+                End If
+            Next
+        End If
+
+        ' Closes the key in both branches, including the one that had to create it.
+        vnorenyKlic.Close()
+
+        ' With no entries, a single disabled item with the ResourceTable text is shown. It gets no
+        ' Click handler, so LoadProject is never reached with its empty Tag.
+        If zmenit = False Then
+            Dim nove_tlacitko As New ToolStripMenuItem
+            nove_tlacitko.Text = ResourceTable.Messages(88)
+            nove_tlacitko.Enabled = False
+            nove_tlacitko.Tag = String.Empty
+
+            RemoveHandler nove_tlacitko.Paint, AddressOf PaintHandlers.MenuItemPaint
+            If AppConfig.PaintOption <> String.Empty Then AddHandler nove_tlacitko.Paint, AddressOf PaintHandlers.MenuItemPaint
+
+            My.Forms.Form1.PrintMenuItem().DropDownItems.Add(nove_tlacitko)
+        End If
+
+    End Sub
+
+    ''' <summary>
+    ''' Tag is typed Object; it holds the path string set in RebuildRecentMenu.
+    ''' </summary>
+    Private Sub recentFileClick(ByVal sender As System.Object, ByVal e As System.EventArgs)
+        Dim _tlacitko As ToolStripMenuItem = CType(sender, ToolStripMenuItem)
+        LoadProject(_tlacitko.Tag)
+    End Sub
+
+    ''' <summary>
+    ''' Keeps at most six entries under numeric value names, and the highest name holds the newest
+    ''' path.
+    ''' </summary>
+    Private Sub pridejSchranku(ByVal path As String)
+        Dim vnorenyKlic As Microsoft.Win32.RegistryKey = Microsoft.Win32.Registry.CurrentUser.OpenSubKey(StringTable.GetString(464212014) & Application.ProductName & StringTable.GetString(464206602), True)
+
+        If vnorenyKlic Is Nothing Then
+            'Vytvorime klic do reestru, pokud neexistuje
+            vnorenyKlic = Microsoft.Win32.Registry.CurrentUser.CreateSubKey(StringTable.GetString(464212014) & Application.ProductName & StringTable.GetString(464206602), Microsoft.Win32.RegistryKeyPermissionCheck.ReadWriteSubTree)
+            'otevreme klic reestru jako zapisovatelny
+            vnorenyKlic = Microsoft.Win32.Registry.CurrentUser.OpenSubKey(StringTable.GetString(464212014) & Application.ProductName & StringTable.GetString(464206602), Microsoft.Win32.RegistryKeyPermissionCheck.ReadWriteSubTree, System.Security.AccessControl.RegistryRights.FullControl)
+        Else
+            Dim radek As String
+            Dim vnorene_hodnoty() As String = vnorenyKlic.GetValueNames
+
+            If vnorene_hodnoty.Length > 0 Then
+                ' Only the value under the first returned name is compared. A path equal to it
+                ' leaves the list unchanged and skips the menu rebuild.
+                Dim posledniZaznam As String = vnorenyKlic.GetValue(vnorene_hodnoty(0), String.Empty)
+
+                If posledniZaznam <> String.Empty Then
+                    If posledniZaznam = path Then
+                        vnorenyKlic.Close()
+                        Exit Sub
+                    End If
+                End If
+
+                ' With six names, each value moves down one name (the value under x + 1 goes to x)
+                ' and the last name is reused for the new path. Example: names 1 to 6 holding A to
+                ' F, new path P, gives B, C, D, E, F, P. Names that are not numeric are skipped in
+                ' the shift.
+                If vnorene_hodnoty.Length = 6 Then
+                    For x As Short = 0 To vnorene_hodnoty.GetUpperBound(0) - 1
+                        If IsNumeric(vnorene_hodnoty(x)) = True Then
+                            vnorenyKlic.SetValue(vnorene_hodnoty(x), vnorenyKlic.GetValue(vnorene_hodnoty(x + 1), String.Empty))
+                        End If
+                    Next
+                    radek = vnorene_hodnoty(vnorene_hodnoty.GetUpperBound(0))
+                Else
+                    ' With fewer than six names, the new name is the last name plus one; e.g. last
+                    ' name "3" gives "4". A non-numeric last name makes CDbl throw, and nothing
+                    ' here catches it.
+                    radek = CDbl(vnorene_hodnoty(vnorene_hodnoty.GetUpperBound(0))) + 1
+                End If
+
+            Else
+                ' With no values yet, the list starts at name 1.
+                radek = 1
+            End If
+
+            vnorenyKlic.SetValue(radek, path)
+            RebuildRecentMenu()
+        End If
+        vnorenyKlic.Close()
+    End Sub
+
+    Public Sub LoadProject(Optional ByVal cesta As String = "")
+        Dim buffer2() As String
+        Dim rozdelovac As String
+        Dim pocet_textu As Short
+        Dim buffer() As String
+        Dim sirka As Integer
+
+        Try
+            ' With no path given, the current file is read again; with neither a path nor a
+            ' current file, nothing happens. A given path becomes CurrentFilePath before reading,
+            ' and both handlers clear it through NewProject when loading fails.
+            If CurrentFilePath = String.Empty And cesta = String.Empty Then Exit Sub
+
+            If cesta <> String.Empty Then
+                CurrentFilePath = cesta
+            End If
+
+            ' Dropping all tables lets ReadXml rebuild the table and its columns from the project
+            ' file itself. After a load the columns therefore come from that file rather than from
+            ' EnsureSchema, and the next save adds its row into that column set.
+            SettingsDataSet.Tables.Clear()
+            SettingsDataSet.ReadXml(CurrentFilePath)
+
+            ' This column holds what SaveProject stores in polozka(3). Its first dot-separated
+            ' part is compared with the running major version; e.g. "3.1.0" gives 3 and is refused
+            ' by a build whose major version is 2. A non-numeric first part makes CDbl throw,
+            ' which ends in the outer handler.
+            buffer = SettingsDataSet.Tables(StringTable.GetString(464192384)).Rows(0).Item(StringTable.GetString(464212291)).ToString.Split("."c)
+
+            If CDbl(buffer(0)) > My.Application.Info.Version.Major Then
+                MsgBox(ResourceTable.Messages(1040), MsgBoxStyle.Exclamation)
+                Exit Sub
+            End If
+
+            My.Forms.Form1.SaveMenuItem().Enabled = True
+            My.Forms.Form1.GetToolStripMenuItem2().Enabled = True
+
+            UpdateWindowTitle()
+
+            rozdelovac = StringTable.GetString(464221236)
+
+            ' The overlay count is the Texty upper bound saved in polozka(16). ReDim gives indices
+            ' 0 to pocet_textu; overlays live in 1 to pocet_textu, and index 0 is neither saved
+            ' nor loaded.
+            pocet_textu = CInt(SettingsDataSet.Tables(StringTable.GetString(464192384)).Rows(0).Item(StringTable.GetString(464192148)))
+            ReDim My.Forms.Form1.Texty(pocet_textu)
+            ' IsLoading stays True across all control assignments and the overlay loop. It is
+            ' cleared only just before the overlay list is refreshed.
+            IsLoading = True
+
+            ' Any conversion or range failure in this block ends in the handler below, which shows
+            ' the message and starts a new project. Examples are a SelectedIndex beyond the item
+            ' count or a Value outside a NumericUpDown's Minimum to Maximum.
+            Try
+                With My.Forms.Form1
+                    .PaperSizeBox().SelectedIndex = CInt(SettingsDataSet.Tables(StringTable.GetString(464192384)).Rows(0).Item(StringTable.GetString(464192438)))
+                    .GetNumericUpDown01().Value = CDec(SettingsDataSet.Tables(StringTable.GetString(464192384)).Rows(0).Item(StringTable.GetString(464192087)))
+                    .GetNumericUpDown02().Value = CDec(SettingsDataSet.Tables(StringTable.GetString(464192384)).Rows(0).Item(StringTable.GetString(464192103)))
+                    .FilterBox().SelectedIndex = CInt(SettingsDataSet.Tables(StringTable.GetString(464192384)).Rows(0).Item(StringTable.GetString(464192118)))
+                    .GetPresetComboBox().SelectedIndex = CInt(SettingsDataSet.Tables(StringTable.GetString(464192384)).Rows(0).Item(StringTable.GetString(464192007)))
+                    .GetBrightnessNumeric().Value = CInt(SettingsDataSet.Tables(StringTable.GetString(464192384)).Rows(0).Item(StringTable.GetString(464192017)))
+                    ' A checkbox is checked only when the stored text equals the entry SaveProject
+                    ' writes for a checked box. Any other value, including an empty one, unchecks
+                    ' it.
+                    .AutoLevelCheck().Checked = IIf(SettingsDataSet.Tables(StringTable.GetString(464192384)).Rows(0).Item(StringTable.GetString(464192547)) = StringTable.GetString(464216013), True, False)
+                    .GetCheckBox01().Checked = IIf(SettingsDataSet.Tables(StringTable.GetString(464192384)).Rows(0).Item(StringTable.GetString(464192062)) = StringTable.GetString(464216013), True, False)
+                    SetRotation(CType(CInt(SettingsDataSet.Tables(StringTable.GetString(464192384)).Rows(0).Item(StringTable.GetString(464192201))), Form1.otoceni))
+                    .GetCheckBox02().Checked = IIf(SettingsDataSet.Tables(StringTable.GetString(464192384)).Rows(0).Item(StringTable.GetString(464192215)) = StringTable.GetString(464216013), True, False)
+                    .GetCheckBox04().Checked = IIf(SettingsDataSet.Tables(StringTable.GetString(464192384)).Rows(0).Item(StringTable.GetString(464192228)) = StringTable.GetString(464216013), True, False)
+                    .GetCheckBox03().Checked = IIf(SettingsDataSet.Tables(StringTable.GetString(464192384)).Rows(0).Item(StringTable.GetString(464192143)) = StringTable.GetString(464216013), True, False)
+                    .NumericUpDown1().Value = CInt(SettingsDataSet.Tables(StringTable.GetString(464192384)).Rows(0).Item(StringTable.GetString(464192566)))
+                    .ComboBox4().SelectedIndex = CInt(SettingsDataSet.Tables(StringTable.GetString(464192384)).Rows(0).Item(StringTable.GetString(464192766)))
+                    ' Colors are stored as the signed Int32 from ToArgb and restored with
+                    ' FromArgb, alpha included; opaque white, for example, is stored as -1.
+                    .ApplyButton2().BackColor = Color.FromArgb(CInt(SettingsDataSet.Tables(StringTable.GetString(464192384)).Rows(0).Item(StringTable.GetString(464192649))))
+                    .Button2().BackColor = Color.FromArgb(CInt(SettingsDataSet.Tables(StringTable.GetString(464192384)).Rows(0).Item(StringTable.GetString(464192666))))
+                    .ComboBox5().SelectedIndex = CInt(SettingsDataSet.Tables(StringTable.GetString(464192384)).Rows(0).Item(StringTable.GetString(464193358)))
+                    .GetMirrorCheckBox().Checked = IIf(SettingsDataSet.Tables(StringTable.GetString(464192384)).Rows(0).Item(StringTable.GetString(464193375)) = StringTable.GetString(464216013), True, False)
+                    .GetGammaNumeric().Value = CInt(SettingsDataSet.Tables(StringTable.GetString(464192384)).Rows(0).Item(StringTable.GetString(464193380)))
+                    .GetFlipCheckBox().Checked = IIf(SettingsDataSet.Tables(StringTable.GetString(464192384)).Rows(0).Item(StringTable.GetString(464193294)) = StringTable.GetString(464216013), True, False)
+                    .NumericUpDown2().Value = CInt(SettingsDataSet.Tables(StringTable.GetString(464192384)).Rows(0).Item(StringTable.GetString(464193310)))
+                    .GetAutoCorrectCheck().Checked = (True = IIf(SettingsDataSet.Tables(StringTable.GetString(464192384)).Rows(0).Item(StringTable.GetString(464193317)) = StringTable.GetString(464216013), True, False))
+                    .GetGammaUpDown().Value = CInt(SettingsDataSet.Tables(StringTable.GetString(464192384)).Rows(0).Item(StringTable.GetString(464193334)))
+                    .GetOpenButton2().BackColor = Color.FromArgb(CInt(SettingsDataSet.Tables(StringTable.GetString(464192384)).Rows(0).Item(StringTable.GetString(464193502))))
+                    .GetCheckBox7().Checked = (True = IIf(SettingsDataSet.Tables(StringTable.GetString(464192384)).Rows(0).Item(StringTable.GetString(464193510)) = StringTable.GetString(464216013), True, False))
+                    .GetTintUpDown().Value = CInt(SettingsDataSet.Tables(StringTable.GetString(464192384)).Rows(0).Item(StringTable.GetString(464193523)))
+                    .GetSharpenButton().BackColor = Color.FromArgb(CInt(SettingsDataSet.Tables(StringTable.GetString(464192384)).Rows(0).Item(StringTable.GetString(464193435))))
+                    SetViewMode(CInt(SettingsDataSet.Tables(StringTable.GetString(464192384)).Rows(0).Item(StringTable.GetString(464192065))))
+                    SetMaskType(CInt(SettingsDataSet.Tables(StringTable.GetString(464192384)).Rows(0).Item(StringTable.GetString(464206319))))
+                    SetMaskMode(CInt(SettingsDataSet.Tables(StringTable.GetString(464192384)).Rows(0).Item(StringTable.GetString(464206020))))
+                    .GetComboBox1().SelectedIndex = CInt(SettingsDataSet.Tables(StringTable.GetString(464192384)).Rows(0).Item(StringTable.GetString(464192704)))
+                    .GetCheckBox2().Checked = IIf(SettingsDataSet.Tables(StringTable.GetString(464192384)).Rows(0).Item(StringTable.GetString(464192722)) = StringTable.GetString(464216013), True, False)
+                    .GetSharpenCheckBox().Checked = IIf(SettingsDataSet.Tables(StringTable.GetString(464192384)).Rows(0).Item(StringTable.GetString(464192679)) = StringTable.GetString(464216013), True, False)
+                    .GetApplyButton2().BackColor = Color.FromArgb(CInt(SettingsDataSet.Tables(StringTable.GetString(464192384)).Rows(0).Item(StringTable.GetString(464206273))))
+                    .GetContrastNumeric().Value = CInt(SettingsDataSet.Tables(StringTable.GetString(464192384)).Rows(0).Item(StringTable.GetString(464206184)))
+                    .GetComboBox3().SelectedIndex = CInt(SettingsDataSet.Tables(StringTable.GetString(464192384)).Rows(0).Item(StringTable.GetString(464206332)))
+                    .GetComboBox2().SelectedIndex = CInt(SettingsDataSet.Tables(StringTable.GetString(464192384)).Rows(0).Item(StringTable.GetString(464206256)))
+                    .GetCheckBox3().Checked = IIf(SettingsDataSet.Tables(StringTable.GetString(464192384)).Rows(0).Item(StringTable.GetString(464205877)) = StringTable.GetString(464216013), True, False)
+                    .GetButton5().BackColor = Color.FromArgb(CInt(SettingsDataSet.Tables(StringTable.GetString(464192384)).Rows(0).Item(StringTable.GetString(464206216))))
+                    .GetButton6().BackColor = Color.FromArgb(CInt(SettingsDataSet.Tables(StringTable.GetString(464192384)).Rows(0).Item(StringTable.GetString(464206235))))
+                    .GetNumericUpDown7().Value = CInt(SettingsDataSet.Tables(StringTable.GetString(464192384)).Rows(0).Item(StringTable.GetString(464205994)))
+                    .GetNumericUpDown6().Value = CInt(SettingsDataSet.Tables(StringTable.GetString(464192384)).Rows(0).Item(StringTable.GetString(464206000)))
+                    .GetNumericUpDown5().Value = CInt(SettingsDataSet.Tables(StringTable.GetString(464192384)).Rows(0).Item(StringTable.GetString(464206687)))
+                    .GetComboBox5().SelectedIndex = CInt(SettingsDataSet.Tables(StringTable.GetString(464192384)).Rows(0).Item(StringTable.GetString(464206693)))
+                    .GetCheckBox4().Checked = IIf(SettingsDataSet.Tables(StringTable.GetString(464192384)).Rows(0).Item(StringTable.GetString(464206250)) = StringTable.GetString(464216013), True, False)
+                    .GetCheckBox5().Checked = IIf(SettingsDataSet.Tables(StringTable.GetString(464192384)).Rows(0).Item(StringTable.GetString(464205890)) = StringTable.GetString(464216013), True, False)
+                    .GetHeightNumeric().Value = CInt(SettingsDataSet.Tables(StringTable.GetString(464192384)).Rows(0).Item(StringTable.GetString(464205935)))
+                    .GetWidthNumeric().Value = CInt(SettingsDataSet.Tables(StringTable.GetString(464192384)).Rows(0).Item(StringTable.GetString(464205947)))
+                    .GetModeComboBox().SelectedIndex = CInt(SettingsDataSet.Tables(StringTable.GetString(464192384)).Rows(0).Item(StringTable.GetString(464205831)))
+                    .GetNumericUpDown4().Value = CInt(SettingsDataSet.Tables(StringTable.GetString(464192384)).Rows(0).Item(StringTable.GetString(464205868)))
+                    .GetNumericUpDown1().Value = CInt(SettingsDataSet.Tables(StringTable.GetString(464192384)).Rows(0).Item(StringTable.GetString(464206034)))
+                    .GetMarginUpDown().Value = CInt(SettingsDataSet.Tables(StringTable.GetString(464192384)).Rows(0).Item(StringTable.GetString(464206069)))
+                    .GetComboBox4().SelectedIndex = CInt(SettingsDataSet.Tables(StringTable.GetString(464192384)).Rows(0).Item(StringTable.GetString(464205980)))
+                    .pouzity_efekt = CType(CInt(SettingsDataSet.Tables(StringTable.GetString(464192384)).Rows(0).Item(StringTable.GetString(464193443))), Form1.EffectType)
+                    SetEffectButtons(.pouzity_efekt)
+                    .GetNumericUpDown2().Value = CInt(SettingsDataSet.Tables(StringTable.GetString(464192384)).Rows(0).Item(StringTable.GetString(464193103)))
+                    .NumericUpDown3().Value = CInt(SettingsDataSet.Tables(StringTable.GetString(464192384)).Rows(0).Item(StringTable.GetString(464193116)))
+                    .NumericUpDown5().Value = CInt(SettingsDataSet.Tables(StringTable.GetString(464192384)).Rows(0).Item(StringTable.GetString(464193133)))
+                    .ComboBox2().SelectedIndex = CInt(SettingsDataSet.Tables(StringTable.GetString(464192384)).Rows(0).Item(StringTable.GetString(464206103)))
+                    .TextBox1().Text = CStr(SettingsDataSet.Tables(StringTable.GetString(464192384)).Rows(0).Item(StringTable.GetString(464206116)))
+                    .ComboBox3().SelectedIndex = CInt(SettingsDataSet.Tables(StringTable.GetString(464192384)).Rows(0).Item(StringTable.GetString(464206134)))
+
+                    ' Reads the code GetOrientationCode wrote into polozka(62). 2 selects B, 3
+                    ' selects A, and any other value, including 1, selects C.
+                    Select Case CInt(SettingsDataSet.Tables(StringTable.GetString(464192384)).Rows(0).Item(StringTable.GetString(464193122)))
+                        Case 2
+                            .GetScaleRadioB().Checked = True
+                        Case 3
+                            .GetScaleRadioA().Checked = True
+                        Case Else
+                            .GetScaleRadioC().Checked = True
+                    End Select
+
+                    .TextBox3().Text = CStr(SettingsDataSet.Tables(StringTable.GetString(464192384)).Rows(0).Item(StringTable.GetString(464193042)))
+                    .NumericUpDown6().Value = CInt(SettingsDataSet.Tables(StringTable.GetString(464192384)).Rows(0).Item(StringTable.GetString(464193085)))
+                    .GetNameTextBox().Text = CStr(SettingsDataSet.Tables(StringTable.GetString(464192384)).Rows(0).Item(StringTable.GetString(464193074)))
+                    .GetFilterCombo().SelectedIndex = CInt(SettingsDataSet.Tables(StringTable.GetString(464192384)).Rows(0).Item(StringTable.GetString(464193219)))
+                    .GetNumericUpDown3().Value = CInt(SettingsDataSet.Tables(StringTable.GetString(464192384)).Rows(0).Item(StringTable.GetString(464193260)))
+                    SelectRadioByTag(.GroupBox1(), CStr(SettingsDataSet.Tables(StringTable.GetString(464192384)).Rows(0).Item(StringTable.GetString(464193139))))
+                    .GetPresetCombo().SelectedIndex = CInt(SettingsDataSet.Tables(StringTable.GetString(464192384)).Rows(0).Item(StringTable.GetString(464193027)))
+                    .GetRotateButton().BackColor = Color.FromArgb(CInt(SettingsDataSet.Tables(StringTable.GetString(464192384)).Rows(0).Item(StringTable.GetString(464193273))))
+                    .GetNoiseCheck().Checked = IIf(SettingsDataSet.Tables(StringTable.GetString(464192384)).Rows(0).Item(StringTable.GetString(464193157)) = StringTable.GetString(464216013), True, False)
+                    .GetRedEyeCheck().Checked = IIf(SettingsDataSet.Tables(StringTable.GetString(464192384)).Rows(0).Item(StringTable.GetString(464193178)) = StringTable.GetString(464216013), True, False)
+                    .GetCheckBox6().Checked = IIf(SettingsDataSet.Tables(StringTable.GetString(464192384)).Rows(0).Item(StringTable.GetString(464193189)) = StringTable.GetString(464216013), True, False)
+                    .HScrollBar1().Value = CInt(SettingsDataSet.Tables(StringTable.GetString(464192384)).Rows(0).Item(StringTable.GetString(464193201)))
+                    .AutoRotateCheckBox().Checked = IIf(SettingsDataSet.Tables(StringTable.GetString(464192384)).Rows(0).Item(StringTable.GetString(464206200)) = StringTable.GetString(464216013), True, False)
+
+                    ' The stored width may exceed the control's current Maximum, so Maximum is
+                    ' raised first; assigning a Value beyond Maximum would throw and abort the
+                    ' whole load.
+                    sirka = CInt(SettingsDataSet.Tables(StringTable.GetString(464192384)).Rows(0).Item(StringTable.GetString(464206084)))
+                    If sirka > .WidthUpDown().Maximum Then
+                        .WidthUpDown().Maximum = sirka
+                    End If
+                    .WidthUpDown().Value = sirka
+
+                    ' 1 selects C, 2 selects B, and any other number selects A. SaveProject fills
+                    ' this slot, polozka(75), from three StringTable entries rather than from
+                    ' these numbers.
+                    Select Case CInt(SettingsDataSet.Tables(StringTable.GetString(464192384)).Rows(0).Item(StringTable.GetString(464206145)))
+                        Case 1
+                            .GetModeRadioC().Checked = True
+                        Case 2
+                            .GetModeRadioB().Checked = True
+                        Case Else
+                            .GetModeRadioA().Checked = True
+                    End Select
+
+                    ' Each overlay field is one column holding every overlay's value joined by the
+                    ' separator, and overlay a reads element a - 1. Splitting uses only the first
+                    ' character of rozdelovac. A column with fewer than pocet_textu elements
+                    ' raises in buffer2(a - 1), and the inner handler then starts a new project.
+                    For a As Short = 1 To pocet_textu
+                        buffer2 = SettingsDataSet.Tables(StringTable.GetString(464192384)).Rows(0).Item(StringTable.GetString(464192164)).ToString.Split(CChar(rozdelovac))
+                        .Texty(a)._Text = buffer2(a - 1)
+                        buffer2 = SettingsDataSet.Tables(StringTable.GetString(464192384)).Rows(0).Item(StringTable.GetString(464192185)).ToString.Split(CChar(rozdelovac))
+                        .Texty(a).LineHeight = CSng(buffer2(a - 1))
+                        buffer2 = SettingsDataSet.Tables(StringTable.GetString(464192384)).Rows(0).Item(StringTable.GetString(464192836)).ToString.Split(CChar(rozdelovac))
+                        .Texty(a).LineWidth = CSng(buffer2(a - 1))
+                        buffer2 = SettingsDataSet.Tables(StringTable.GetString(464192384)).Rows(0).Item(StringTable.GetString(464192848)).ToString.Split(CChar(rozdelovac))
+                        .Texty(a)._FontFamily = buffer2(a - 1)
+                        buffer2 = SettingsDataSet.Tables(StringTable.GetString(464192384)).Rows(0).Item(StringTable.GetString(464192865)).ToString.Split(CChar(rozdelovac))
+                        .Texty(a)._FontFamilyIndex = CShort(buffer2(a - 1))
+                        buffer2 = SettingsDataSet.Tables(StringTable.GetString(464192384)).Rows(0).Item(StringTable.GetString(464192781)).ToString.Split(CChar(rozdelovac))
+                        .Texty(a)._FontSize = CByte(buffer2(a - 1))
+                        buffer2 = SettingsDataSet.Tables(StringTable.GetString(464192384)).Rows(0).Item(StringTable.GetString(464192770)).ToString.Split(CChar(rozdelovac))
+                        .Texty(a)._Color = Color.FromArgb(CInt(buffer2(a - 1)))
+                        buffer2 = SettingsDataSet.Tables(StringTable.GetString(464192384)).Rows(0).Item(StringTable.GetString(464192828)).ToString.Split(CChar(rozdelovac))
+                        .Texty(a)._Background = CBool(buffer2(a - 1))
+                        buffer2 = SettingsDataSet.Tables(StringTable.GetString(464192384)).Rows(0).Item(StringTable.GetString(464192973)).ToString.Split(CChar(rozdelovac))
+                        .Texty(a)._BackgroundColor = Color.FromArgb(CInt(buffer2(a - 1)))
+                        buffer2 = SettingsDataSet.Tables(StringTable.GetString(464192384)).Rows(0).Item(StringTable.GetString(464192985)).ToString.Split(CChar(rozdelovac))
+                        .Texty(a)._BackgroundTransparency = CShort(buffer2(a - 1))
+                        buffer2 = SettingsDataSet.Tables(StringTable.GetString(464192384)).Rows(0).Item(StringTable.GetString(464192992)).ToString.Split(CChar(rozdelovac))
+                        .Texty(a)._TitleInList = buffer2(a - 1)
+                        buffer2 = SettingsDataSet.Tables(StringTable.GetString(464192384)).Rows(0).Item(StringTable.GetString(464193008)).ToString.Split(CChar(rozdelovac))
+                        .Texty(a)._Align = CType(CInt(buffer2(a - 1)), Form1._text_align)
+                        buffer2 = SettingsDataSet.Tables(StringTable.GetString(464192384)).Rows(0).Item(StringTable.GetString(464192896)).ToString.Split(CChar(rozdelovac))
+                        .Texty(a)._Transparency = CByte(buffer2(a - 1))
+                        buffer2 = SettingsDataSet.Tables(StringTable.GetString(464192384)).Rows(0).Item(StringTable.GetString(464192912)).ToString.Split(CChar(rozdelovac))
+                        .Texty(a)._Bold = CBool(buffer2(a - 1))
+                        buffer2 = SettingsDataSet.Tables(StringTable.GetString(464192384)).Rows(0).Item(StringTable.GetString(464192929)).ToString.Split(CChar(rozdelovac))
+                        .Texty(a)._Italic = CBool(buffer2(a - 1))
+                        buffer2 = SettingsDataSet.Tables(StringTable.GetString(464192384)).Rows(0).Item(StringTable.GetString(464192944)).ToString.Split(CChar(rozdelovac))
+                        .Texty(a)._Underline = CBool(buffer2(a - 1))
+                        buffer2 = SettingsDataSet.Tables(StringTable.GetString(464192384)).Rows(0).Item(StringTable.GetString(464192604)).ToString.Split(CChar(rozdelovac))
+                        .Texty(a)._StrokeOnly = CBool(buffer2(a - 1))
+                        buffer2 = SettingsDataSet.Tables(StringTable.GetString(464192384)).Rows(0).Item(StringTable.GetString(464192623)).ToString.Split(CChar(rozdelovac))
+                        .Texty(a)._StrokeWidth = CShort(buffer2(a - 1))
+                        buffer2 = SettingsDataSet.Tables(StringTable.GetString(464192384)).Rows(0).Item(StringTable.GetString(464192629)).ToString.Split(CChar(rozdelovac))
+                        .Texty(a)._StrokeColor = Color.FromArgb(CInt(buffer2(a - 1)))
+                        buffer2 = SettingsDataSet.Tables(StringTable.GetString(464192384)).Rows(0).Item(StringTable.GetString(464192515)).ToString.Split(CChar(rozdelovac))
+                        .Texty(a)._Type = CByte(buffer2(a - 1))
+                        buffer2 = SettingsDataSet.Tables(StringTable.GetString(464192384)).Rows(0).Item(StringTable.GetString(464192528)).ToString.Split(CChar(rozdelovac))
+                        .Texty(a)._Offset = CShort(buffer2(a - 1))
+                    Next
+
+                    IsLoading = False
+                    .nacti_lvTexty()
+                End With
+
+            Catch ex As Exception
+                MsgBox(ResourceTable.Messages(1024), MsgBoxStyle.Exclamation)
+
+                NewProject()
+
+            End Try
+
+            pridejSchranku(CurrentFilePath)
+        Catch ex As Exception
+            MessageBox.Show(CStr(ResourceTable.Messages(1024)), Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
+
+            NewProject()
+
+        End Try
+    End Sub
+
+    Public Sub SaveProject(Optional ByVal nic As String = "")
+        Dim zamena As Boolean = False
+        Dim pocet As Short = 0
+        Dim cesta As String = String.Empty
+
+        If nic = String.Empty Then
+            With My.Forms.Form1
+                .GetSaveImageDialog().Filter = ResourceTable.Messages(2200).ToString.Replace(StringTable.GetString(464223814), String.Empty) & StringTable.GetString(464194082)
+
+                If .GetSaveImageDialog().ShowDialog = Windows.Forms.DialogResult.OK Then
+                    cesta = .GetSaveImageDialog().FileName
+                    CurrentFilePath = .GetSaveImageDialog().FileName
+                End If
+            End With
+        Else
+            cesta = nic
+        End If
+
+        ' The table is emptied before the path is known, so cancelling the dialog still leaves the
+        ' in-memory table without a row.
+        SettingsDataSet.Tables(StringTable.GetString(464192384)).Clear()
+
+        If cesta <> String.Empty Then
+            Dim vlastniZnacka As String = StringTable.GetString(464221236)
+            Dim seznam As New ArrayList
+
+            ' One accumulator per overlay field; seznam(0) to seznam(21) end up in polozka(17) to
+            ' polozka(38).
+            For b As Short = 0 To 21
+                seznam.Add(String.Empty)
+            Next
+
+            With My.Forms.Form1
+                For a As Short = 1 To .Texty.GetUpperBound(0)
+                    ' A separator goes in front of a value only when the accumulator already holds
+                    ' text; e.g. "A" then "B" become A, separator, B.
+                    seznam(0) &= IIf(seznam(0) <> String.Empty, vlastniZnacka, String.Empty) & .Texty(a)._Text
+                    seznam(1) &= IIf(seznam(1) <> String.Empty, vlastniZnacka, String.Empty) & .Texty(a).LineHeight
+                    seznam(2) &= IIf(seznam(2) <> String.Empty, vlastniZnacka, String.Empty) & .Texty(a).LineWidth
+                    seznam(3) &= IIf(seznam(3) <> String.Empty, vlastniZnacka, String.Empty) & .Texty(a)._FontFamily
+                    seznam(4) &= IIf(seznam(4) <> String.Empty, vlastniZnacka, String.Empty) & .Texty(a)._FontFamilyIndex
+                    seznam(5) &= IIf(seznam(5) <> String.Empty, vlastniZnacka, String.Empty) & .Texty(a)._FontSize
+                    seznam(6) &= IIf(seznam(6) <> String.Empty, vlastniZnacka, String.Empty) & .Texty(a)._Color.ToArgb
+                    ' Slot 7 writes only separators, which keeps its column's position in the row.
+                    ' LoadProject does not read that column.
+                    seznam(7) &= IIf(seznam(7) <> String.Empty, vlastniZnacka, String.Empty) & String.Empty
+                    seznam(8) &= IIf(seznam(8) <> String.Empty, vlastniZnacka, String.Empty) & .Texty(a)._Background
+                    seznam(9) &= IIf(seznam(9) <> String.Empty, vlastniZnacka, String.Empty) & .Texty(a)._BackgroundColor.ToArgb
+                    seznam(10) &= IIf(seznam(10) <> String.Empty, vlastniZnacka, String.Empty) & .Texty(a)._BackgroundTransparency
+                    seznam(11) &= IIf(seznam(11) <> String.Empty, vlastniZnacka, String.Empty) & .Texty(a)._TitleInList
+                    seznam(12) &= IIf(seznam(12) <> String.Empty, vlastniZnacka, String.Empty) & .Texty(a)._Align
+                    seznam(13) &= IIf(seznam(13) <> String.Empty, vlastniZnacka, String.Empty) & .Texty(a)._Transparency
+                    seznam(14) &= IIf(seznam(14) <> String.Empty, vlastniZnacka, String.Empty) & .Texty(a)._Bold
+                    seznam(15) &= IIf(seznam(15) <> String.Empty, vlastniZnacka, String.Empty) & .Texty(a)._Italic
+                    seznam(16) &= IIf(seznam(16) <> String.Empty, vlastniZnacka, String.Empty) & .Texty(a)._Underline
+                    seznam(17) &= IIf(seznam(17) <> String.Empty, vlastniZnacka, String.Empty) & .Texty(a)._StrokeOnly
+                    seznam(18) &= IIf(seznam(18) <> String.Empty, vlastniZnacka, String.Empty) & .Texty(a)._StrokeWidth
+                    seznam(19) &= IIf(seznam(19) <> String.Empty, vlastniZnacka, String.Empty) & .Texty(a)._StrokeColor.ToArgb
+                    seznam(20) &= IIf(seznam(20) <> String.Empty, vlastniZnacka, String.Empty) & .Texty(a)._Type
+                    seznam(21) &= IIf(seznam(21) <> String.Empty, vlastniZnacka, String.Empty) & .Texty(a)._Offset
+                Next
+
+                ' 103 values, one per column in EnsureSchema order; polozka(i) goes to column i.
+                ' Numbers are turned into text with the current culture, and the CInt, CDec and
+                ' CSng calls in LoadProject parse them with the current culture too, so values
+                ' with a decimal part read back only under a culture with the same decimal
+                ' separator.
+                Dim polozka(102) As String
+                polozka(0) = String.Empty
+                polozka(1) = String.Format(StringTable.GetString(464206616), Date.Now.Day, Date.Now.Month, Date.Now.Year)
+                polozka(2) = String.Empty
+                polozka(3) = Helpers.GetAppValue(FolderKind.Application)
+                polozka(4) = .PaperSizeBox().SelectedIndex
+                polozka(5) = ViewMode
+                polozka(6) = .GetNumericUpDown01().Value
+                polozka(7) = .GetNumericUpDown02().Value
+                polozka(8) = .FilterBox().SelectedIndex
+                polozka(9) = .GetPresetComboBox().SelectedIndex
+                polozka(10) = .GetBrightnessNumeric().Value
+                polozka(11) = IIf(.GetCheckBox01().Checked, StringTable.GetString(464216013), StringTable.GetString(464215837))
+                polozka(12) = CStr(.pouzite_otoceni)
+                polozka(13) = IIf(.GetCheckBox02().Checked, StringTable.GetString(464216013), StringTable.GetString(464215837))
+                polozka(14) = IIf(.GetCheckBox04().Checked, StringTable.GetString(464216013), StringTable.GetString(464215837))
+                polozka(15) = IIf(.GetCheckBox03().Checked, StringTable.GetString(464216013), StringTable.GetString(464215837))
+                'TEXTY
+                polozka(16) = .Texty.GetUpperBound(0)
+                polozka(17) = seznam(0)
+                polozka(18) = seznam(1)
+                polozka(19) = seznam(2)
+                polozka(20) = seznam(3)
+                polozka(21) = seznam(4)
+                polozka(22) = seznam(5)
+                polozka(23) = seznam(6)
+                polozka(24) = seznam(7)
+                polozka(25) = seznam(8)
+                polozka(26) = seznam(9)
+                polozka(27) = seznam(10)
+                polozka(28) = seznam(11)
+                polozka(29) = seznam(12)
+                polozka(30) = seznam(13)
+                polozka(31) = seznam(14)
+                polozka(32) = seznam(15)
+                polozka(33) = seznam(16)
+                polozka(34) = seznam(17)
+                polozka(35) = seznam(18)
+                polozka(36) = seznam(19)
+                polozka(37) = seznam(20)
+                polozka(38) = seznam(21)
+                polozka(39) = IIf(.AutoLevelCheck().Checked, StringTable.GetString(464216013), StringTable.GetString(464215837))
+                polozka(40) = .NumericUpDown1().Value
+                polozka(41) = .GetComboBox1().SelectedIndex
+                polozka(42) = IIf(.GetCheckBox2().Checked, StringTable.GetString(464216013), StringTable.GetString(464215837))
+                polozka(43) = .ComboBox4().SelectedIndex
+                polozka(44) = .ApplyButton2().BackColor.ToArgb
+                polozka(45) = .Button2().BackColor.ToArgb
+                polozka(46) = IIf(.GetSharpenCheckBox().Checked, StringTable.GetString(464216013), StringTable.GetString(464215837))
+                polozka(47) = .ComboBox5().SelectedIndex
+                polozka(48) = IIf(.GetMirrorCheckBox().Checked, StringTable.GetString(464216013), StringTable.GetString(464215837))
+                polozka(49) = .GetGammaNumeric().Value
+                polozka(50) = IIf(.GetFlipCheckBox().Checked, StringTable.GetString(464216013), StringTable.GetString(464215837))
+                polozka(51) = .NumericUpDown2().Value
+                polozka(52) = IIf(.GetAutoCorrectCheck().Checked, StringTable.GetString(464216013), StringTable.GetString(464215837))
+                polozka(53) = .GetGammaUpDown().Value
+                polozka(54) = .GetOpenButton2().BackColor.ToArgb
+                polozka(55) = IIf(.GetCheckBox7().Checked, StringTable.GetString(464216013), StringTable.GetString(464215837))
+                polozka(56) = .GetTintUpDown().Value
+                polozka(57) = .GetSharpenButton().BackColor.ToArgb
+                polozka(58) = CStr(.pouzity_efekt)
+                polozka(59) = .GetNumericUpDown2().Value
+                polozka(60) = .NumericUpDown3().Value
+                polozka(61) = .NumericUpDown5().Value
+                polozka(62) = GetOrientationCode()
+                polozka(63) = CStr(.mark_align)
+                polozka(64) = .GetPresetCombo().SelectedIndex
+                polozka(65) = .TextBox3().Text
+                polozka(66) = .NumericUpDown6().Value
+                polozka(67) = .GetNameTextBox().Text
+                polozka(68) = .GetFilterCombo().SelectedIndex
+                polozka(69) = .GetNumericUpDown3().Value
+                polozka(70) = .GetRotateButton().BackColor.ToArgb
+                polozka(71) = IIf(.GetNoiseCheck().Checked, StringTable.GetString(464216013), StringTable.GetString(464215837))
+                polozka(72) = IIf(.GetRedEyeCheck().Checked, StringTable.GetString(464216013), StringTable.GetString(464215837))
+                polozka(73) = IIf(.GetCheckBox6().Checked, StringTable.GetString(464216013), StringTable.GetString(464215837))
+                polozka(74) = IIf(.GetSharpnessUpDown().Value >= 0, .GetSharpnessUpDown().Value, StringTable.GetString(464215837))
+                polozka(75) = IIf(.GetModeRadioB().Checked, StringTable.GetString(464215829), IIf(.GetModeRadioA().Checked, StringTable.GetString(464215853), StringTable.GetString(464216013)))
+                polozka(76) = .GetContrastNumeric().Value
+                polozka(77) = IIf(.AutoRotateCheckBox().Checked, StringTable.GetString(464216013), StringTable.GetString(464215837))
+                polozka(78) = .WidthUpDown().Value
+                polozka(79) = .ComboBox2().SelectedIndex
+                polozka(80) = .TextBox1().Text
+                polozka(81) = .ComboBox3().SelectedIndex
+                polozka(82) = .GetApplyButton2().BackColor.ToArgb
+                polozka(83) = CStr(Int(.pouzita_maska))
+                polozka(84) = .GetComboBox3().SelectedIndex
+                polozka(85) = .GetButton5().BackColor.ToArgb
+                polozka(86) = .GetButton6().BackColor.ToArgb
+                polozka(87) = IIf(.GetCheckBox4().Checked, StringTable.GetString(464216013), StringTable.GetString(464215837))
+                polozka(88) = .GetComboBox2().SelectedIndex
+                polozka(89) = IIf(.GetCheckBox5().Checked, StringTable.GetString(464216013), StringTable.GetString(464215837))
+                polozka(90) = .GetHeightNumeric().Value
+                polozka(91) = .GetWidthNumeric().Value
+                polozka(92) = .GetModeComboBox().SelectedIndex
+                polozka(93) = .GetNumericUpDown4().Value
+                polozka(94) = IIf(.GetCheckBox3().Checked, StringTable.GetString(464216013), StringTable.GetString(464215837))
+                polozka(95) = MaskMode
+                polozka(96) = .GetNumericUpDown1().Value
+                polozka(97) = .GetMarginUpDown().Value
+                polozka(98) = .GetComboBox4().SelectedIndex
+                polozka(99) = .GetNumericUpDown7().Value
+                polozka(100) = .GetNumericUpDown6().Value
+                polozka(101) = .GetNumericUpDown5().Value
+                polozka(102) = .GetComboBox5().SelectedIndex
+
+                ' The old file is removed before the new one is written. If Rows.Add or WriteXml
+                ' then fails, nothing is left at that path.
+                If IO.File.Exists(cesta) = True Then
+                    IO.File.Delete(cesta)
+                End If
+                ' Rows.Add maps the array onto columns by position and throws if the array is
+                ' longer than the table's column count, as it is after loading a file that had
+                ' fewer columns.
+                SettingsDataSet.Tables(StringTable.GetString(464192384)).Rows.Add(polozka)
+                SettingsDataSet.WriteXml(cesta)
+            End With
+
+            pridejSchranku(CurrentFilePath)
+        End If
+    End Sub
+
+    ''' <summary>
+    ''' Highlights the radio whose Tag equals nazev and unchecks the rest, leaving the matching
+    ''' radio's Checked as it is. The value goes to pouzite_otoceni, which SaveProject writes to
+    ''' polozka(12).
+    ''' </summary>
+    Public Sub SetRotation(ByVal nazev As Form1.otoceni)
+        Dim _RadioButton As New RadioButton
+        For Each _castItem As Control In My.Forms.Form1.GetGroupBox01().Controls
+            If TypeOf (_castItem) Is RadioButton Then
+                _RadioButton = CType(_castItem, RadioButton)
+                If _RadioButton.Tag = nazev Then
+                    _RadioButton.BackColor = My.Forms.Form1.design.colorActivated
+                Else
+                    _RadioButton.Checked = False
+                    _RadioButton.BackColor = Color.Transparent
+                End If
+            End If
+        Next
+
+        My.Forms.Form1.pouzite_otoceni = nazev
+    End Sub
+
+    ''' <summary>
+    ''' 0, 1 and 2 highlight grayscale, invert and sepia. Any other value leaves the highlights as
+    ''' they were but is still stored in ViewMode, which SaveProject writes to polozka(5).
+    ''' </summary>
+    Public Sub SetViewMode(ByVal jaky As Short)
+        With My.Forms.Form1
+            Select Case jaky
+                Case 0
+                    .GetGrayscaleRadio().BackColor = .design.colorActivated
+                    .GetInvertRadio().BackColor = Color.Transparent
+                    .GetSepiaRadio().BackColor = Color.Transparent
+                Case 1
+                    .GetGrayscaleRadio().BackColor = Color.Transparent
+                    .GetInvertRadio().BackColor = .design.colorActivated
+                    .GetSepiaRadio().BackColor = Color.Transparent
+                Case 2
+                    .GetGrayscaleRadio().BackColor = Color.Transparent
+                    .GetInvertRadio().BackColor = Color.Transparent
+                    .GetSepiaRadio().BackColor = .design.colorActivated
+            End Select
+
+            ViewMode = jaky
+        End With
+
+        My.Forms.Form1.resizeVelikosti()
+    End Sub
+
+    ''' <summary>
+    ''' Always checks the grayscale radio, whether the panel is being enabled or disabled.
+    ''' </summary>
+    Public Sub SetPanelEnabled(ByVal povoleno As Boolean)
+        With My.Forms.Form1
+            .GetGrayscaleRadio().Enabled = povoleno
+            .GetInvertRadio().Enabled = povoleno
+            .GetSepiaRadio().Enabled = povoleno
+            .GetGrayscaleRadio().Checked = True
+        End With
+    End Sub
+
+    ''' <summary>
+    ''' Any mask above 0 enables the options group. The oval and round groups share the spot at (6,
+    ''' 96), and only the one matching the mask is shown. SaveProject writes pouzita_maska to
+    ''' polozka(83).
+    ''' </summary>
+    Public Sub SetMaskType(ByVal jemyto As Short)
+        With My.Forms.Form1
+            .pouzita_maska = CType(jemyto, Form1._maska)
+
+            If .pouzita_maska > 0 Then
+                .GetOptionsGroup().Enabled = True
+            Else
+                .GetOptionsGroup().Enabled = False
+            End If
+
+            If .pouzita_maska = Form1._maska.oval Then
+                .GetGroupBox1().Visible = True
+                .GetGroupBox1().Left = 6
+                .GetGroupBox1().Top = 96
+            Else
+                .GetGroupBox1().Visible = False
+            End If
+
+            If .pouzita_maska = Form1._maska.round Then
+                .GetGroupBox2().Visible = True
+                .GetGroupBox2().Left = 6
+                .GetGroupBox2().Top = 96
+            Else
+                .GetGroupBox2().Visible = False
+            End If
+
+            SetMaskButtons(.pouzita_maska)
+            ._mask_prev()
+        End With
+    End Sub
+
+    ''' <summary>
+    ''' 0 is one mode and every other value the second; only mode 0 rebinds NumericUpDown1 and hides
+    ''' the margin control. The value is kept in MaskMode and saved to polozka(95).
+    ''' </summary>
+    Public Sub SetMaskMode(ByVal rezim As Short)
+
+        With My.Forms.Form1
+
+            Select Case rezim
+                Case 0
+                    .GetRadioButton9().BackColor = .design.colorActivated
+                    .GetRadioButton8().BackColor = Color.Transparent
+
+                    ' The control goes through a local variable and is stored back with
+                    ' SetNumericUpDown1, so whatever BindControl leaves in ovladac becomes the
+                    ' form's NumericUpDown1.
+                    Dim ovladac As Control = .GetNumericUpDown1()
+                    Helpers.BindControl(ovladac, .GetLabel1(), 0, True)
+                    .SetNumericUpDown1(CType(ovladac, NumericUpDown))
+                    .GetMarginUpDown().Visible = False
+                    .GetLabel2().Visible = False
+
+                Case Else
+                    .GetRadioButton9().BackColor = Color.Transparent
+                    .GetRadioButton8().BackColor = .design.colorActivated
+
+                    .GetMarginUpDown().Visible = True
+                    .GetLabel2().Visible = True
+
+            End Select
+
+            MaskMode = rezim
+
+            .maska_polomery()
+
+            ._mask_prev()
+        End With
+    End Sub
+
+    ''' <summary>
+    ''' Every child of the container must be a RadioButton, because For Each casts each one, and any
+    ''' other control throws InvalidCastException. Only the container whose name is tested below
+    ''' also updates mark_align from the matching Tag and refreshes that preview.
+    ''' </summary>
+    Public Sub SelectRadioByTag(ByVal text As Control, ByVal jake As String)
+        Dim radio As RadioButton
+
+        For Each radio In text.Controls
+            If radio.Tag <> jake Then
+                radio.BackColor = Color.Transparent
+                radio.Checked = False
+            Else
+                radio.BackColor = My.Forms.Form1.design.colorActivated
+                radio.Checked = True
+
+                If text.Name = StringTable.GetString(464217592) Then
+                    My.Forms.Form1.mark_align = CType(CInt(radio.Tag), Form1._text_align)
+                    My.Forms.Form1._mark_prev()
+                End If
+            End If
+        Next
+    End Sub
+
+    ''' <summary>
+    ''' EffectType values 0 to 3 map to controls named with suffixes 1 to 4; e.g. value 2 highlights
+    ''' the control ending in 3. A missing control makes Controls(name) return Nothing, and the
+    ''' BackColor assignment then throws.
+    ''' </summary>
+    Public Sub SetEffectButtons(ByVal rezim As Form1.EffectType)
+        For cisloefektu As Byte = 1 To 4
+            If cisloefektu = CInt(rezim) + 1 Then
+                My.Forms.Form1.GetFilterPanel().Controls(StringTable.GetString(464206634) & cisloefektu).BackColor = My.Forms.Form1.design.colorActivated
+            Else
+                My.Forms.Form1.GetFilterPanel().Controls(StringTable.GetString(464206634) & cisloefektu).BackColor = Color.Transparent
+            End If
+        Next
+    End Sub
+
+    ''' <summary>
+    ''' Enabling and disabling are skipped until the form is created, but the highlight loop always
+    ''' runs. Mask values 0 to 2 map to controls with suffixes 0 to 2; a value outside that range
+    ''' highlights none.
+    ''' </summary>
+    Public Sub SetMaskButtons(ByVal rezim As Form1._maska)
+        If My.Forms.Form1.Created = True Then
+            If rezim = Form1._maska._nic Then
+                My.Forms.Form1.GetCheckBox3().Enabled = False
+                My.Forms.Form1.GetComboBox3().Enabled = False
+                My.Forms.Form1.GetGroupBox4().Enabled = False
+
+                If My.Forms.Form1.GetComboBox3().Items.Count > 0 Then
+                    My.Forms.Form1.GetComboBox3().SelectedIndex = 0
+                End If
+            Else
+                My.Forms.Form1.GetCheckBox3().Enabled = True
+                My.Forms.Form1.GetComboBox3().Enabled = True
+                My.Forms.Form1.GetGroupBox4().Enabled = True
+            End If
+        End If
+
+        For cisloefektu As Byte = 0 To 2
+            If cisloefektu = CInt(rezim) Then
+                My.Forms.Form1.GetAdjustPanel().Controls(StringTable.GetString(464206651) & cisloefektu).BackColor = My.Forms.Form1.design.colorActivated
+            Else
+                My.Forms.Form1.GetAdjustPanel().Controls(StringTable.GetString(464206651) & cisloefektu).BackColor = Color.Transparent
+            End If
+        Next
+    End Sub
+
+    ''' <summary>
+    ''' Returns 1, 2 or 3 for radio C, B or A. LoadProject maps these codes back when it reads
+    ''' polozka(62).
+    ''' </summary>
+    Function GetOrientationCode() As Object
+        If My.Forms.Form1.GetScaleRadioC().Checked = True Then
+            GetOrientationCode = 1
+        ElseIf My.Forms.Form1.GetScaleRadioB().Checked = True Then
+            GetOrientationCode = 2
+        Else
+            GetOrientationCode = 3
+        End If
+    End Function
+
+End Module

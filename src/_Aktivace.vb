@@ -1,0 +1,666 @@
+Imports Microsoft.Win32
+
+Public Class _Aktivace
+    Private Enum NumberShift
+        Encode = 0
+        Decode = 1
+    End Enum
+
+    Private Enum CodeDirection
+        ToCode = 0
+        FromCode = 1
+    End Enum
+
+    Private Enum SegmentMode
+        Compose = 0
+        Parse = 1
+        ParseLong = 2
+        Tail = 3
+    End Enum
+
+    Dim sHostKey, sFlag, sProductCode, sActCode As String
+    Dim sSD As String
+    Dim sCheck1, sCheck2 As String
+    Dim reg As RegistryKey
+    Dim iTrvani As Byte = 5
+    Dim FileName As String = Helpers.ca(Application.UserAppDataPath) & "MIATAX.8a0x"
+    Dim cd As Short = 23
+    Dim cr As Short = 148
+    Dim ca As Short = 83
+    Dim cy As Integer() _
+    = {5, 9, 7, 1, 0, 2, 3, 4, _
+    7, 8, 9, 5, 4, 1, 2, 8, _
+    7, 3, 4, 6, 7, 5, 0, 4}
+    Dim sBoki As String = String.Empty
+    Dim SBStructure As String()() = { _
+        New String() {"B", "I", "H", "D", "A", "F", "G", "J", _
+        "C", "P", "Q", "O", "R", "X", "Y", "E", _
+        "U", "S", "0", "T", "W", "V", "Z", "N", _
+        "K", "R", "W", "H", "B", "G", "M", "D", _
+        "I", "3", "A", "E", "P", "Z", "U", "J", _
+        "1", "8", "Q", "X", "5", "V", "S", "K", _
+        "N", "2", "7", "L", "Y", "4", "F", "O", _
+        "C", "6", "T", "8", "W", "3", "G", "X", _
+        "U", "I", "S", "N", "J", "9", "P", "K", _
+        "M", "7", "6", "B", "H", "Q", "A", "L", _
+        "F", "D", "C", "4", "T", "Z", "E", "V", _
+        "Y", "O", "1", "2", "0", "8", "9", "5", _
+        "3", "X", "Y", "Z"}, _
+        New String() {"Y", "C", "S", "V", "W", "A", "Y", "8", _
+        "I", "3", "4", "8", "Z", "6", "N", "P", _
+        "G", "N", "I", "U", "E", "2", "I", "J", _
+        "D", "F", "H", "Z", "T", "K", "X", "V", _
+        "B", "6", "9", "N", "K", "L", "R", "K", _
+        "W", "G", "R", "0", "G", "E", "Z", "P", _
+        "U", "3", "H", "F", "C", "1", "Z", "L", _
+        "Q", "B", "5", "5", "J", "T", "U", "X", _
+        "T", "H", "O", "F", "Y", "X", "J", "C", _
+        "Q", "W", "0", "8", "B", "P", "7", "D", _
+        "E", "D", "V", "9", "X", "3", "A", "O", _
+        "S", "2", "O", "S", "A", "Y", "1", "M", _
+        "M", "Q", "4", "7"}, _
+        New String() {"1", "M", "Z", "6", "A", "U", "O", "2", _
+        "G", "9", "P", "D", "W", "8", "1", "S", _
+        "Z", "X", "X", "I", "L", "F", "Z", "G", _
+        "K", "Y", "Q", "D", "E", "U", "U", "K", _
+        "V", "W", "O", "N", "J", "V", "K", "R", _
+        "7", "3", "O", "D", "J", "A", "Y", "S", _
+        "E", "J", "9", "E", "H", "T", "7", "V", _
+        "T", "F", "N", "P", "5", "H", "0", "B", _
+        "L", "0", "X", "P", "S", "C", "C", "8", _
+        "Y", "H", "I", "Y", "G", "M", "T", "B", _
+        "F", "Z", "C", "B", "Q", "3", "4", "R", _
+        "5", "I", "N", "A", "2", "4", "W", "X", _
+        "6", "Q", "8", "3"}, _
+        New String() {"-1", "O", "D", "Z", "Y", "B", "G", "0", "S", "5"}}
+    Dim arrNumbers As Byte() = {0, 0, 0, 0}
+    Dim sUD As String = String.Empty
+    Dim sO As String = String.Empty
+    Dim sAdresa As String
+
+    Private Sub Aktivace_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Load
+        Dim i, nKod As Byte
+        ' Must be set before anything calls CopyIniFromRes or Relok, because they all open this
+        ' path.
+        sAdresa = Helpers.ca(Application.UserAppDataPath) & "setting.ini"
+        Helpers.bz(Me, reg, CType(1, Helpers.DialogMode), True, CType(0, Helpers.FolderKind))
+        Me.Text = Application.ProductName & " " & ResourceTable.cy(16)
+        VersionLabel.Text = ResourceTable.cy(12).ToLower() & " " & Helpers.bz(CType(1, Helpers.FolderKind))
+        IconBox.Image = Me.Icon.ToBitmap()
+        NameLabel.Text = Application.ProductName
+        InfoLabel.Text = ResourceTable.cy(17) & " " & ResourceTable.cy(18)
+        TitleLabel.Text = ResourceTable.cy(19)
+        ActivateLink.Text = Helpers.bz(CType(2, Helpers.LinkAction))
+        MoreInfoLabel.Text = ResourceTable.cy(31) & ":"
+        ActivationLabel.Text = ResourceTable.cy(21) & ":"
+        KeyLabel.Text = ResourceTable.cy(22) & ":"
+        ActivateButton.Text = ResourceTable.cy(23)
+        ExitButton.Text = ResourceTable.cy(3)
+        PlayButton.Text = ResourceTable.cy(24)
+        ' Shows the starting count before the first timer tick.
+        Tmr_Tick()
+
+        Dim sTMP As String
+        Dim rdr As System.IO.StreamReader
+        Dim sRadka As String
+        Dim bNacitani(3) As Boolean
+        bNacitani(0) = False
+        bNacitani(1) = False
+        bNacitani(2) = False
+        bNacitani(3) = False
+        Dim arr As System.Collections.ArrayList = New System.Collections.ArrayList()
+        Dim sSP(4) As String
+        sSP(0) = "FYTQ9W0RTU"
+        sSP(1) = "BFXUL4QPNR"
+        sSP(2) = "ZZYX96SVOP"
+        sSP(3) = "RJDOMUE01S"
+        sSP(4) = "MIDFGYPLKZ"
+        Dim sKey As String = "#"
+        Dim sMD As String = String.Empty
+        Dim sStatus As String = String.Empty
+        Dim sEndStatus As String = "#"
+        Dim sEnd As String = "#"
+        Dim bOK As Boolean = True
+        ' Each pass reads setting.ini and runs four checks. When any check fails, Lab deletes the
+        ' file, copies it again from the resource and loops. Exit Do is taken only when the file
+        ' cannot be replaced, and it ends in the error box and ExitThread.
+        Do
+            If Not System.IO.File.Exists(sAdresa) Then bOK = CopyIniFromRes()
+            ' A file under 200 bytes is treated as damaged and is recreated along with the
+            ' registry state.
+            If System.IO.File.Exists(sAdresa) AndAlso FileLen(sAdresa) < 200 Then bOK = CopyIniFromRes()
+            If Not bOK Then Exit Do
+            If System.IO.File.Exists(sAdresa) Then
+                If FileLen(sAdresa) > 0 Then
+                    rdr = New System.IO.StreamReader(sAdresa, System.Text.Encoding.UTF8)
+                    sRadka = String.Empty
+                    arr.Clear()
+                    Dim iR As Byte
+                    ' Always adds 21 entries. ReadLine returns Nothing past the end of the file,
+                    ' so a short file leaves Nothing in the later entries. arr(1) must hold at
+                    ' least three characters.
+                    For iR = 0 To 20
+                        sRadka = rdr.ReadLine()
+                        arr.Add(sRadka)
+                    Next
+                    rdr.Close()
+                    If arr.Count > 0 Then
+                        If arr(0).IndexOf(Application.ProductName) > -1 Then bNacitani(0) = True
+                        Dim sKodLict As String = reg.GetValue("PL_Seriovy", String.Empty)
+                        If sKodLict = String.Empty Then
+                            Randomize()
+                            i = CByte(Math.Round(Rnd() * (sSP.Length - 1)))
+                            sKey = sSP(i)
+                            sMD = CStr(1)
+                        Else
+                            If sKodLict.Length > 0 Then
+                                Dim sKodiky() As String
+                                ' Parts 2 and 3 are read here. The value written at 505 must
+                                ' therefore split into at least four dot-separated parts.
+                                sKodiky = sKodLict.Split(".")
+                                If sKodiky.Length > 0 Then
+                                    If sKodiky(2) <> String.Empty Then
+                                        If IsNumeric(sKodiky(2)) Then
+                                            i = System.Byte.Parse(sKodiky(2))
+                                            ' Clamps the index to the last sSP entry, so a large
+                                            ' stored number still selects a valid key.
+                                            If i > sSP.Length - 1 Then i = sSP.Length - 1
+                                            sKey = sSP(i)
+                                        End If
+                                    End If
+                                    sMD = sKodiky(3)
+                                End If
+                            End If
+                        End If
+                    End If
+                    If bNacitani(0) = False Then GoTo Lab
+                    Dim sHe As String = arr(1).ToString().Substring(0, 3)
+                    If sHe = sEnd & sEnd & sEnd Then
+                        If sKey <> String.Empty Then
+                            If reg.GetValue("PL_Kulc", String.Empty) = String.Empty Then
+                                rdr = New System.IO.StreamReader(sAdresa, System.Text.Encoding.UTF8)
+                                sRadka = rdr.ReadToEnd
+                                sRadka = sRadka.Replace(sEnd, sKey)
+                                rdr.Close()
+                                Dim writer As New System.IO.StreamWriter(sAdresa)
+                                writer.Write(sRadka)
+                                writer.Close()
+                                sMD = "5"
+                                bNacitani(1) = True
+                                bNacitani(2) = True
+                                GenerateCode()
+                                Relok(sO)
+                                reg.SetValue("PL_Kulc", Relok(sO, NumberShift.Encode))
+                            Else
+                                bNacitani(1) = False
+                            End If
+                        End If
+                    ElseIf sHe.Substring(1, 1) = sHe.Substring(0, 1) And sHe.Substring(2, 1) = sHe.Substring(0, 1) Then
+                        sEndStatus = sHe.Substring(0, 1)
+                        For sVia As Byte = 0 To sSP.Length - 1
+                            If sSP(sVia) = sEndStatus Then
+                                nKod = sVia
+                                Exit For
+                            End If
+                        Next
+                        If nKod = i Then
+                            If sMD = "5" Then bNacitani(1) = True
+                        Else
+                            bNacitani(1) = False
+                        End If
+                        Dim oZaznamKULC As Object = reg.GetValue("PL_Kulc", String.Empty)
+                        oZaznamKULC = Relok(CStr(oZaznamKULC), NumberShift.Decode)
+                        If oZaznamKULC <> String.Empty Then
+                            If oZaznamKULC.ToString.Length > 0 Then
+                                Dim sKodik() As String
+                                sKodik = oZaznamKULC.ToString.Split(".")
+                                If sKodik.Length = 4 Then
+                                    Dim oHledany As Object
+                                    oHledany = String.Format("{0}.{1}.{2}.{3}", sKodik(0), sKodik(1), sKodik(2), sKodik(3))
+                                    Dim iL As Byte
+                                    For iL = 0 To arr.Count - 1
+                                        If arr(iL).IndexOf(oHledany) > -1 Then
+                                            bNacitani(2) = True
+                                            Exit For
+                                        End If
+                                    Next
+                                End If
+                            End If
+                        Else
+                            bNacitani(2) = False
+                        End If
+                    Else
+                        bNacitani(1) = False
+                    End If
+                End If
+                ' Written on every successful pass, so the next start reuses the same sSP index i.
+                reg.SetValue("PL_Seriovy", Helpers.bz(CType(0, Helpers.FolderKind)) & "." & i & "." & sMD)
+                Try
+                    Dim sU As String = Environment.UserName
+                    Dim sWorkUser As String = AppFlags.de(sU, CType(0, AppFlags.HashMode))
+                    sWorkUser = AppFlags.de(sWorkUser, CType(0, AppFlags.HashMode))
+                    ' Hashes the user name twice and maps its digits through table i. If hashing
+                    ' throws, the user check passes and sBoki stays empty.
+                    sBoki = Relok(sWorkUser, i, CodeDirection.ToCode)
+                    If reg.GetValue("PL_atd", String.Empty) = String.Empty Then
+                        reg.SetValue("PL_atd", sWorkUser)
+                        bNacitani(3) = True
+                    Else
+                        If reg.GetValue("PL_atd", String.Empty) = sWorkUser Then
+                            bNacitani(3) = True
+                        End If
+                    End If
+                Catch ex As Exception
+                    sBoki = String.Empty
+                    bNacitani(3) = True
+                End Try
+                If Not (bNacitani(0) And bNacitani(1) And bNacitani(2) And bNacitani(3)) Then GoTo Lab
+                sTMP = reg.GetValue("PL_Kulc", String.Empty)
+                If sTMP <> String.Empty Then
+                    ' Decodes PL_Kulc back to "a.b.c.d" and turns each part into one SBStructure
+                    ' character, appended after RegistryValues.cd.
+                    sHostKey = RegistryValues.cd & Relok(CStr(Relok(sTMP, NumberShift.Decode)), SegmentMode.Compose)
+                    sFlag = AppFlags.de(sHostKey, CType(2, AppFlags.HashMode))
+                    sProductCode = AppFlags.de(sHostKey, CType(3, AppFlags.HashMode))
+                    sActCode = AppFlags.aqw(sHostKey)
+                    RegistrationBox.Text = sHostKey
+                    AppFlags.da = CLng(sHostKey)
+                    If System.IO.File.Exists(FileName) Then
+                        rdr = New System.IO.StreamReader(FileName, System.Text.Encoding.UTF8)
+                        sRadka = String.Empty
+                        sRadka = rdr.ReadToEnd
+                        rdr.Close()
+                        If sRadka <> String.Empty Then
+                            ' The stored file must be longer than cr + 100 (248) before the three
+                            ' fields are parsed. Write_History produces about 1551 characters,
+                            ' which clears this.
+                            If sRadka.Length > cr + 100 Then
+                                Dim iCL, iLU, iCD As Short
+                                Dim sADU, sVEC, sST As String
+                                iCL = Short.Parse(sRadka.Substring(cd - 2, 2))
+                                iLU = Short.Parse(sRadka.Substring(cr - 2, 2))
+                                iCD = Short.Parse(sRadka.Substring(ca - 2, 2))
+                                sST = sRadka.Substring(cd, iCL)
+                                sVEC = sRadka.Substring(cr, iLU)
+                                sADU = sRadka.Substring(ca, iCD)
+                                ' This mirrors Write_History. The product field must equal
+                                ' sProductCode, the third field must equal aqw(aqw(sActCode)), and
+                                ' the registry value must equal aqw(sActCode). The user field must
+                                ' match sBoki unless sBoki is empty.
+                                If sST = sProductCode And sVEC = AppFlags.aqw(AppFlags.aqw(sActCode)) AndAlso (sADU = sBoki Or sBoki = String.Empty) AndAlso reg.GetValue(RegistryValues.cj) = AppFlags.aqw(sActCode) Then
+                                    AppFlags.IsDebugMode = True
+                                    btnKonec_Click()
+                                End If
+                            End If
+                        End If
+                    End If
+                End If
+            End If
+            ActivateLink.Text = Helpers.bz(CType(0, Helpers.LinkAction))
+            Exit Sub
+Lab:
+            If System.IO.File.Exists(sAdresa) Then
+                Try
+                    System.IO.File.Delete(sAdresa)
+                    CopyIniFromRes()
+                Catch ex As Exception
+                    Exit Do
+                End Try
+            Else
+                Exit Do
+            End If
+        Loop
+        MessageBox.Show(String.Format(ResourceTable.cy(29), Environment.NewLine), Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Error)
+        Application.ExitThread()
+    End Sub
+
+    Private Function Write_History() As Boolean
+        Dim bTemp As Boolean = False
+        Dim bHistory As Boolean = False
+        Dim bPI As Boolean = False
+        Try
+            sCheck1 = AppFlags.aqw(sActCode)
+            sCheck2 = AppFlags.aqw(AppFlags.aqw(sActCode))
+            Dim sw As New System.IO.StreamWriter(FileName, False, System.Text.Encoding.UTF8)
+            Dim ss As String = String.Empty
+            Dim sS2 As String = String.Empty
+            ' An empty sBoki is stored as "-". Load accepts any stored value when its own sBoki is
+            ' empty, so this placeholder never has to match.
+            If sBoki = String.Empty Then sBoki = "-"
+            Dim ii As Short
+            ' Builds the license file as one string. At offset cd - 2 (21) it writes a two-digit
+            ' length and then sProductCode, at ca - 2 (81) a length and then sBoki, and at cr - 2
+            ' (146) a length and then sCheck2. Every other position gets one filler digit. Load
+            ' reads back at the same offsets, so cd, ca and cr must not change unless both sides
+            ' change together.
+            For ii = 0 To 1550
+                bPI = False
+                If ii = cd - 2 Then
+                    sS2 = sProductCode.Length.ToString
+                    ss += sS2.PadLeft(2, "0") + sProductCode
+                    ' Moves the counter to the last character of the field, so Next lands just
+                    ' past it. For example, a code of length 8 puts "08" at 21..22 and the code at
+                    ' 23..30, and the loop resumes at 31. The code must be 58 characters or fewer,
+                    ' or it runs into the field at 81. Likewise sBoki must end before 146.
+                    ii = cd + sProductCode.Length - 1
+                    bPI = True
+                End If
+                If ii = ca - 2 Then
+                    sS2 = sBoki.Length.ToString
+                    ss += sS2.PadLeft(2, "0") + sBoki
+                    ii = ca + sBoki.Length - 1
+                    bPI = True
+                End If
+                If ii = cr - 2 Then
+                    sS2 = sCheck2.Length.ToString
+                    ss += sS2.PadLeft(2, "0") + sCheck2
+                    ii = cr + sCheck2.Length - 1
+                    bPI = True
+                End If
+                If bPI = False Then
+                    Dim iRnd As Single
+                    Randomize()
+                    iRnd = Math.Round(Rnd() * (cy.Length - 1))
+                    Dim iRnd2 As Short = 0
+                    If iRnd = 0 Then
+                        Randomize()
+                        iRnd2 = Math.Round(Rnd() * (cy.Length - 1 - 1)) + 1
+                    ElseIf iRnd = cy.Length - 1 Then
+                        Randomize()
+                        iRnd2 = Math.Round(Rnd() * (iRnd - 1))
+                    Else
+                        Randomize()
+                        If ((Math.Round(Rnd() * 3) + 1) Mod 2) = 0 Then
+                            Randomize()
+                            iRnd2 = Math.Round(Rnd() * (iRnd - 1))
+                        Else
+                            Randomize()
+                            iRnd2 = Math.Round(Rnd() * (cy.Length - 1 - iRnd)) + iRnd
+                        End If
+                    End If
+                    ' The filler digits come from cy, with two entries swapped after each pick. cy
+                    ' is a field, so its order carries over into later calls. The filler is never
+                    ' read back; only the three length-prefixed fields matter.
+                    ss += cy(iRnd).ToString()
+                    Dim ir As Byte = cy(iRnd)
+                    cy(iRnd) = cy(iRnd2)
+                    cy(iRnd2) = ir
+                End If
+            Next
+            sw.Write(ss)
+            bHistory = True
+            sw.Close()
+            ' The write only counts once the registry value reads back equal. The function returns
+            ' True only if both the file and the registry value were written.
+            reg.SetValue(RegistryValues.cj, sCheck1)
+            If reg.GetValue(RegistryValues.cj) = sCheck1 Then bTemp = True
+        Catch ex As Exception
+            MessageBox.Show(ResourceTable.cy(25), Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Warning)
+        End Try
+        If bHistory And bTemp Then Return True Else Return False
+    End Function
+
+    Private Sub btnKonec_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ExitButton.Click
+        Application.Exit()
+    End Sub
+
+    Private Sub LinkLabel1_LinkClicked(ByVal sender As Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs)
+        Helpers.bz(CType(0, Helpers.LinkAction), String.Empty)
+    End Sub
+
+    Private Sub cmdPlay_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PlayButton.Click
+        btnKonec_Click()
+    End Sub
+
+    ''' <summary>
+    ''' This parameterless overload goes on into the application by showing the main form and
+    ''' closing this one. The overload that handles ExitButton quits the application instead.
+    ''' </summary>
+    Private Sub btnKonec_Click()
+        AppFlags.db = True
+        Global.AppHost.arc().arq().Show()
+        Me.Close()
+    End Sub
+
+    Private Sub LinkLabel2_LinkClicked(ByVal sender As Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles WebsiteLink.LinkClicked
+        Helpers.bz(CType(2, Helpers.LinkAction), String.Empty)
+    End Sub
+
+    ''' <summary>
+    ''' CountdownLabel starts at 5 and drops by one each second. The tick that finds 1 hides the
+    ''' label, enables PlayButton and stops the timer. That is five ticks, about five seconds.
+    ''' Because of the stop at 1, the Byte never wraps below zero.
+    ''' </summary>
+    Private Sub Tmr_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CountdownTimer.Tick
+        If iTrvani = 1 Then
+            CountdownLabel.Visible = False
+            PlayButton.Enabled = True
+            CountdownTimer.Enabled = False
+            Exit Sub
+        End If
+        iTrvani = iTrvani - 1
+        Tmr_Tick()
+    End Sub
+
+    Private Sub Tmr_Tick()
+        CountdownLabel.Text = iTrvani
+    End Sub
+
+    Private Sub btnActivate_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ActivateButton.Click
+        ' This is an exact, case-sensitive comparison with the code derived from the host key.
+        If ActivationBox.Text = sActCode.ToString() Then
+            If Write_History() Then
+                MessageBox.Show(String.Format(ResourceTable.cy(26), vbCrLf), Application.ProductName, _
+                                MessageBoxButtons.OK, MessageBoxIcon.Information)
+                AppFlags.IsDebugMode = True
+                Me.btnKonec_Click()
+            Else
+                MessageBox.Show(ResourceTable.cy(27), Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Warning)
+            End If
+        Else
+            MessageBox.Show(ResourceTable.cy(28), Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Warning)
+        End If
+    End Sub
+
+    Private Sub lblAct_LinkClicked(ByVal sender As Object, ByVal e As LinkLabelLinkClickedEventArgs) Handles ActivateLink.LinkClicked
+        Helpers.bz(CType(0, Helpers.LinkAction), String.Empty)
+    End Sub
+
+    ''' <summary>
+    ''' ActivateButton is enabled only while the box holds text.
+    ''' </summary>
+    Private Sub txtAct_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles ActivationBox.TextChanged
+        If ActivationBox.TextLength > 0 Then
+            ActivateButton.Enabled = True
+        Else
+            ActivateButton.Enabled = False
+        End If
+    End Sub
+
+    ''' <summary>
+    ''' ToCode replaces each digit d with SBStr(iMD)(d) and drops any character that is not a digit.
+    ''' iMD must be 0..4.
+    ''' </summary>
+    Private Function Relok(ByVal sFrom As String, ByVal iMD As Byte, ByVal t As CodeDirection) As Object
+        Dim sR As String = String.Empty
+        Dim iC, iCT As Byte
+        Dim sTMP As String
+        Dim SBStr(4)() As String
+        SBStr(0) = New String() {"D", "B", "5", "Y", "S", "0", "O", "G", "Z", "-1"}
+        SBStr(1) = New String() {"S", "Y", "-1", "O", "D", "G", "B", "0", "5", "Z"}
+        SBStr(2) = New String() {"0", "-1", "G", "B", "5", "S", "D", "Z", "O", "Y"}
+        SBStr(3) = New String() {"-1", "B", "D", "5", "0", "O", "G", "Y", "0", "S"}
+        SBStr(4) = New String() {"G", "0", "D", "Y", "B", "Z", "S", "O", "-1", "5"}
+        If t = CodeDirection.ToCode Then
+            For iC = 0 To sFrom.Length - 1
+                sTMP = sFrom.Substring(iC, 1)
+                If IsNumeric(sTMP) Then sR += SBStr(iMD)(Byte.Parse(sTMP))
+            Next
+        End If
+        If t = CodeDirection.FromCode Then
+            For iC = 0 To sFrom.Length - 1
+                sTMP = sFrom.Substring(iC, 1)
+                For iCT = 0 To SBStr(iMD).Length
+                    If sTMP = SBStr(iMD)(iCT) Then
+                        sR += CStr(iCT)
+                        Exit For
+                    End If
+                Next
+            Next
+        End If
+        Relok = sR
+    End Function
+
+    Private Sub GenerateCode()
+        For i As Byte = 0 To arrNumbers.Length - 1
+            Randomize()
+            arrNumbers(i) = CByte(Math.Round(Rnd() * (SBStructure(i).Length - 1)))
+            sUD += SBStructure(i)(arrNumbers(i))
+            If i > 0 Then sO += "."
+            sO += CStr(arrNumbers(i))
+        Next
+    End Sub
+
+    ''' <summary>
+    ''' Compose turns "a.b.c.d" into four characters, each taken as SBStructure(k)(part k). There
+    ''' must be at most four parts, each within its row's length. Tail returns the last seven
+    ''' characters of a 10-character string. Any other length gives an empty result.
+    ''' </summary>
+    Private Function Relok(ByVal t As String, ByVal i As SegmentMode) As Object
+        Dim sAd As String = String.Empty
+        Dim sbp As String = t
+        If i = SegmentMode.ParseLong AndAlso t.Length = 10 Then sbp = t.Substring(3)
+        If (i = SegmentMode.Parse Or i = SegmentMode.ParseLong) AndAlso sbp.Length = 7 Then
+            Dim sPole() As String = New String(3) {sbp.Substring(0, 2), sbp.Substring(2, 2), sbp.Substring(4, 2), sbp.Substring(6, 1)}
+            If sPole.Length = 4 Then
+                Dim ix, iy As Byte
+                For ix = 0 To sPole.Length - 1
+                    For iy = 0 To SBStructure(ix).Length - 1
+                        If SBStructure(ix)(iy) = sPole(ix) Then
+                            If ix > 0 Then sAd += "."
+                            sAd += CStr(iy)
+                            Exit For
+                        End If
+                    Next
+                Next
+            End If
+        End If
+        If i = SegmentMode.Compose Then
+            If sbp.Length > 0 Then
+                Dim ix As Byte
+                Dim sPole() As String = sbp.Split(".")
+                For ix = 0 To sPole.Length - 1
+                    sAd += SBStructure(ix)(sPole(ix))
+                Next
+            End If
+        End If
+        If i = SegmentMode.Tail Then
+            If t.Length = 10 Then
+                sAd = t.Substring(3)
+            End If
+        End If
+        Relok = sAd
+    End Function
+
+    Private Function Relok() As Object
+        Dim sKey As String = String.Empty
+        Dim sRadka As String = String.Empty
+        Dim reader_input As New System.IO.StreamReader(sAdresa, System.Text.Encoding.UTF8)
+        While Not reader_input.EndOfStream
+            sRadka = reader_input.ReadLine
+            If sRadka.IndexOf("Key") > -1 Then Exit While
+        End While
+        sRadka = sRadka.Substring(sRadka.IndexOf("BFXUL4QPNR") + 1)
+        Dim rPoleKey() As String = New String(6) _
+        {sRadka.Substring(2, 2), ".", sRadka.Substring(8, 2), ".", sRadka.Substring(13, 2), ".", sRadka.Substring(16, 2)}
+        sKey = String.Concat(rPoleKey)
+        reader_input.Close()
+        Return sKey
+    End Function
+
+    ''' <summary>
+    ''' Rewrites every line containing "Code" with the first four dot parts of sSP, so sSP needs at
+    ''' least four. The file is written back with CRLF between lines and no trailing newline.
+    ''' </summary>
+    Private Sub Relok(ByVal sSP As String)
+        Dim sVNov As String = sSP
+        Dim PoleVerJ() As String = sVNov.Split(".")
+        Dim reader_input As New System.IO.StreamReader(sAdresa, System.Text.Encoding.UTF8)
+        Dim sRadek As String = String.Empty
+        Dim sRadekVA As String = String.Empty
+        Dim sRadekTMP As String = String.Empty
+        Dim sRadekNov As String = String.Empty
+        Dim bP0 As Boolean = True
+        While Not reader_input.EndOfStream
+            If bP0 = False Then
+                sRadek += vbCrLf
+            End If
+
+            sRadekVA = reader_input.ReadLine()
+            sRadek += sRadekVA
+            bP0 = False
+
+            If sRadekVA.IndexOf("Code") > -1 Then
+                sRadekTMP = sRadekVA
+
+                sRadekNov = String.Format("{0}.{1}.{2}.{3}", PoleVerJ(0), PoleVerJ(1), PoleVerJ(2), PoleVerJ(3))
+                sRadek = sRadek.Replace(sRadekTMP, sRadekNov)
+            End If
+        End While
+        reader_input.Close()
+
+        Dim writer As New System.IO.StreamWriter(sAdresa)
+        writer.Write(sRadek)
+        writer.Close()
+    End Sub
+
+    Private Function Relok(ByVal StringKeyOrVersion As String, ByVal TP As NumberShift) As Object
+        Dim strWorkingKey As String = String.Empty
+        If StringKeyOrVersion.Length > 0 Then
+            Dim i As Byte
+            Dim sB() As String = StringKeyOrVersion.Split(".")
+            For i = 0 To sB.Length - 1
+                If i > 0 Then strWorkingKey += "."
+                If TP = NumberShift.Encode Then
+                    If IsNumeric(sB(i)) Then
+                        If CDbl(sB(i)) < 0 Then sB(i) = CStr(0)
+                        strWorkingKey += (CInt(sB(i)) + 150).ToString
+                    End If
+                End If
+                If TP = NumberShift.Decode Then
+                    If IsNumeric(sB(i)) Then
+                        If CDbl(sB(i)) < 150 Then sB(i) = CStr(150)
+                        strWorkingKey += (CInt(sB(i)) - 150).ToString
+                    End If
+                End If
+            Next
+        End If
+        Return strWorkingKey
+
+    End Function
+
+    ''' <summary>
+    ''' Restores setting.ini from the embedded resource and deletes PL_Kulc, PL_Seriovy and PL_atd,
+    ''' so the next pass follows the first-run path. It returns False only if an exception occurs.
+    ''' </summary>
+    Private Function CopyIniFromRes() As Object
+        Dim sb As Boolean = True
+        Try
+            Dim sOut As New System.IO.StreamWriter(sAdresa)
+            sOut.Write(Icons.arh())
+            sOut.Close()
+            If reg.GetValue("PL_Kulc") <> String.Empty Then
+                reg.DeleteValue("PL_Kulc")
+            End If
+            If reg.GetValue("PL_Seriovy") <> String.Empty Then
+                reg.DeleteValue("PL_Seriovy")
+            End If
+            If reg.GetValue("PL_atd") <> String.Empty Then
+                reg.DeleteValue("PL_atd")
+            End If
+        Catch ex As Exception
+            sb = False
+        End Try
+        Return sb
+    End Function
+End Class

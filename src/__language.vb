@@ -1,0 +1,131 @@
+Public Class __language
+
+    Private lnk As String = String.Empty
+
+    Public Sub New()
+
+        ' Dieser Aufruf ist erforderlich.
+        InitializeComponent()
+
+    End Sub
+
+    Private Sub __language_KeyUp(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles Me.KeyUp
+        If e.KeyCode = Keys.Escape Then
+            ' KeyPreview is on, so Escape reaches the form even while a child control has focus,
+            ' and it closes the dialog as Cancel.
+            Me.DialogResult = Windows.Forms.DialogResult.Cancel
+        End If
+    End Sub
+
+    Private Sub Language_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+        Me.Text = ConfigValues.GetText(14)
+
+        ' Setting SelectedIndex here raises SelectedIndexChanged, which fills the translator
+        ' texts. If no entry's code matches LanguageCode, nothing is selected.
+        For i As Int16 = 0 To ConfigValues.Languages.Count - 1
+            Me.LanguageCombo.Items.Add(ConfigValues.Languages.Item(i)(1))
+            If ConfigValues.Languages.Item(i)(0) = ConfigValues.LanguageCode Then Me.LanguageCombo.SelectedIndex = i
+        Next
+
+        ' Any failure below is swallowed, so the remaining texts keep what they already had.
+        Try
+            Me.SaveButton.Text = ConfigValues.Languages.Item(Me.LanguageCombo.SelectedIndex)(7)
+            Me.LanguageLabel.Text = ConfigValues.Languages.Item(Me.LanguageCombo.SelectedIndex)(6) & _sep
+            NaplnOdkazy()
+            Me.VersionLabel.Text = ConfigValues.GetText(12) & _vez & ConfigValues.Languages.Item(Me.LanguageCombo.SelectedIndex)(8)
+            Messages.ExpandControl(Me.LanguageCombo, Me.LanguageLabel, 0, True)
+        Catch ex As Exception
+        End Try
+    End Sub
+
+    Private Sub SaveButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles SaveButton.Click
+        ' The language is applied and the main window's texts reloaded only when the choice
+        ' differs. Either way the dialog closes with OK.
+        If (ConfigValues.LanguageCode <> ConfigValues.Languages.Item(Me.LanguageCombo.SelectedIndex)(0)) Then
+            ConfigValues.SetLanguage(Me.LanguageCombo.SelectedIndex, False)
+            ConfigValues.ApplyData()
+            AppHost.Forms.MainForm.NactiTexty()
+        End If
+
+        Me.DialogResult = Windows.Forms.DialogResult.OK
+    End Sub
+
+    Private Sub NaplnOdkazy()
+        If ConfigValues.Languages.Count > 0 Then
+
+            Me.MoreLanguagesLink.Links.Clear()
+            Me.MoreLanguagesLink.Text = ConfigValues.Languages.Item(Me.LanguageCombo.SelectedIndex)(5)
+            ' The whole text is made clickable.
+            Me.MoreLanguagesLink.Links.Add(0, ConfigValues.Languages.Item(Me.LanguageCombo.SelectedIndex)(5).ToString.Length)
+
+            If ConfigValues.Languages.Item(Me.LanguageCombo.SelectedIndex)(2) <> _http Then
+                Me.TranslateLink.Text = String.Empty : Me.TranslateLink.Visible = False
+                ' Without the translate link, the form shrinks so the Save button sits right below
+                ' the version line.
+                Me.Height = Me.TranslateLink.Top + 40 + Me.SaveButton.Height
+            Else
+                Me.TranslateLink.Links.Clear() : Me.TranslateLink.Text = ConfigValues.TranslatePrompt & _oz & ConfigValues.TranslateAction
+                ' The clickable part starts two characters past the end of the prompt and is as
+                ' long as the action text.
+                Me.TranslateLink.Links.Add(ConfigValues.TranslatePrompt.Length + 2, ConfigValues.TranslateAction.Length)
+                Me.TranslateLink.Visible = True
+                Me.Height = Me.TranslateLink.Top + Me.TranslateLink.Height + 50 + Me.SaveButton.Height
+            End If
+        End If
+    End Sub
+
+    Private Sub LanguageCombo_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles LanguageCombo.SelectedIndexChanged
+        Dim __txtl As String = String.Empty
+        Dim __linkl As String = String.Empty
+        Dim po, ko As Int16
+        Dim __link As String
+
+        If ConfigValues.Languages.Count > 0 Then
+            Try
+                __txtl = ConfigValues.Languages.Item(Me.LanguageCombo.SelectedIndex)(3)
+                __linkl = ConfigValues.Languages.Item(Me.LanguageCombo.SelectedIndex)(4)
+                NaplnOdkazy()
+                Me.LanguageLabel.Text = ConfigValues.Languages.Item(Me.LanguageCombo.SelectedIndex)(6) & _sep
+                Me.SaveButton.Text = ConfigValues.Languages.Item(Me.LanguageCombo.SelectedIndex)(7)
+                Me.VersionLabel.Text = ConfigValues.GetText(12) & _vez & ConfigValues.Languages.Item(Me.LanguageCombo.SelectedIndex)(8)
+                __link = ConfigValues.Languages.Item(Me.LanguageCombo.SelectedIndex)(4)
+                po = __link.IndexOf(_zzo)
+                ko = __link.IndexOf(_ozz)
+                ' If both markers are found but the end comes first, the labels and lnk keep their
+                ' earlier values.
+                If po > -1 And ko > -1 Then
+                    If ko > po Then
+                        Me.TranslationLabel.Text = __txtl
+                        Me.TranslationLink.Text = __linkl
+                        Me.TranslationLink.LinkBehavior = Windows.Forms.LinkBehavior.AlwaysUnderline
+                        Me.TranslationLink.Links.Clear()
+                        Me.TranslationLink.Links.Add(po, ko - po)
+                        ' Only the text strictly between the markers is kept. For example, po = 5
+                        ' and ko = 12 give Substring(6, 6).
+                        lnk = __link.Substring(po + 1, ko - po - 1)
+                    End If
+                Else
+                    lnk = String.Empty
+                End If
+
+            Catch ex As Exception
+            End Try
+        Else
+            Me.TranslationLabel.Text = __txtl
+            Me.TranslationLink.Text = __linkl
+        End If
+        Messages.ExpandControl(Me.TranslationLink, Me.TranslationLabel, 0, True)
+    End Sub
+
+    Private Sub TranslationLink_LinkClicked(ByVal sender As Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles TranslationLink.LinkClicked
+        Messages.OpenLink(Messages.LinkAction.Translator, lnk)
+    End Sub
+
+    Private Sub MoreLanguagesLink_LinkClicked(ByVal sender As System.Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles MoreLanguagesLink.LinkClicked
+        Messages.OpenLink(Messages.LinkAction.MoreLanguages, String.Empty)
+    End Sub
+
+    Private Sub TranslateLink_LinkClicked(ByVal sender As System.Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles TranslateLink.LinkClicked
+        Messages.OpenLink(Messages.LinkAction.Web, _rez)
+    End Sub
+End Class

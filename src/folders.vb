@@ -1,0 +1,178 @@
+Imports Microsoft.Win32
+Public Class folders
+    Private rk As RegistryKey
+
+#Region "Inicializace"
+
+    Public Sub New()
+
+        ' Tato metoda je vyžadována Návrháøem formuláøù systému Windows.
+        InitializeComponent()
+
+    End Sub
+
+    ''' <summary>
+    ''' Zda zmìny mají být pøehrány do mìøítka
+    ''' </summary>
+    Dim bZmeny_Pouzit_ihned As Boolean = False
+
+    Private Sub folders_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed
+        ' Every change is already stored, so closing only releases the key and reloads the tree if
+        ' something changed.
+        rk.Close()
+        If bZmeny_Pouzit_ihned Then StromSlozek.NactiOblibeneSlozky()
+    End Sub
+
+    Private Sub folders_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
+        FolderList.Columns.Add(ConfigValues.Entries(9806), 120)
+        FolderList.Columns.Add(ConfigValues.Entries(9805), 250)
+
+        AddButton.Text = ConfigValues.Entries(9801) : RenameButton.Text = ConfigValues.Entries(9802) : LocateButton.Text = ConfigValues.Entries(9803) : DeleteButton.Text = ConfigValues.Entries(9804) : OkButton.Text = ConfigValues.Entries(39)
+
+        Text = ConfigValues.Entries(9807) : Me.Icon = StromSlozek.Icon : Me.MinimumSize = Me.Size
+
+        ' Opened writable because every action writes straight to this key. It stays open until
+        ' the form closes.
+        rk = Registry.CurrentUser.OpenSubKey(RegistrySubKey & Application.ProductName & "\Favorites", True)
+        If rk Is Nothing Then
+            rk = Registry.CurrentUser.CreateSubKey(RegistrySubKey & Application.ProductName & "\Favorites")
+            rk = Registry.CurrentUser.OpenSubKey(RegistrySubKey & Application.ProductName & "\Favorites", True)
+        End If
+
+        Dim values() As String = rk.GetValueNames
+        If values.Length > 0 Then
+            Dim s As String, a() As String, i As ListViewItem
+            For x As Short = 0 To values.Length - 1
+                s = rk.GetValue(values(x))
+                ' Each value holds "caption|path". Values without a separator are skipped but stay
+                ' in the registry.
+                If s = String.Empty OrElse s.IndexOf("|") = -1 Then Continue For
+                a = s.Split("|")
+                i = New ListViewItem
+                ' The tag keeps the registry value name, which rename, relocate and delete use to
+                ' find the entry.
+                i.Text = a(0) : i.ImageIndex = 0 : i.SubItems.Add(StringCatch(a(1))) : i.Tag = values(x)
+                FolderList.Items.Add(i)
+            Next
+            If FolderList.Items.Count > 0 Then FolderList.Focus() : FolderList.Items(0).Selected = True
+            lv_SelectedIndexChanged()
+            lv_ItemSelectionChanged()
+        End If
+
+    End Sub
+
+#End Region
+
+#Region "Barovka"
+
+    Private Sub tLocate_Click(ByVal sender As Object, ByVal e As EventArgs) Handles LocateButton.Click
+        If FolderList.SelectedItems.Count > 0 Then
+            FolderDialog.SelectedPath = FolderList.SelectedItems(0).SubItems.Item(1).Text
+            FolderDialog.Description = ConfigValues.Entries(9805) & ":"
+            FolderDialog.ShowNewFolderButton = True
+            If FolderDialog.ShowDialog = Windows.Forms.DialogResult.OK Then
+                bZmeny_Pouzit_ihned = True  'poté prohledat novou složku
+                rk.SetValue(FolderList.SelectedItems(0).Tag, FolderList.SelectedItems(0).SubItems(0).Text & "|" & FolderDialog.SelectedPath)
+                FolderList.SelectedItems(0).SubItems(1).Text = FolderDialog.SelectedPath
+            End If
+        End If
+    End Sub
+
+    Private Sub tRename_Click(ByVal sender As Object, ByVal e As EventArgs) Handles RenameButton.Click
+        If FolderList.SelectedItems.Count > 0 Then
+            bZmeny_Pouzit_ihned = True
+            FolderList.SelectedItems(0).BeginEdit()
+        End If
+    End Sub
+
+    Private Sub lv_AfterLabelEdit(ByVal sender As Object, ByVal e As LabelEditEventArgs) Handles FolderList.AfterLabelEdit
+        If Not e.CancelEdit Then
+            ' In Visual Basic a Nothing label, as when the text is left unchanged, equals
+            ' String.Empty, so nothing is written then.
+            If Not e.Label = String.Empty Then
+                bZmeny_Pouzit_ihned = True
+                rk.SetValue(FolderList.Items(e.Item).Tag, e.Label & "|" & FolderList.Items(e.Item).SubItems(1).Text)
+            End If
+        End If
+    End Sub
+
+    Private Sub tDelete_Click(ByVal sender As Object, ByVal e As EventArgs) Handles DeleteButton.Click
+        If FolderList.SelectedItems.Count > 0 Then
+            bZmeny_Pouzit_ihned = True
+            rk.DeleteValue(FolderList.SelectedItems(0).Tag)
+            FolderList.SelectedItems(0).Remove()
+
+            ' The removed row was the selection, so the tool buttons are disabled again.
+            lv_SelectedIndexChanged()
+            lv_ItemSelectionChanged()
+        End If
+    End Sub
+
+    ''' <summary>
+    ''' An empty list gets one placeholder row in List view and is disabled, so the placeholder
+    ''' cannot be renamed, relocated or deleted.
+    ''' </summary>
+    Private Sub lv_SelectedIndexChanged()
+        If FolderList.Items.Count = 0 Then
+            FolderList.View = View.List
+            FolderList.Items.Add(ConfigValues.Entries(9800))
+            FolderList.Enabled = False
+        Else
+            FolderList.View = View.Details
+            FolderList.Enabled = True
+        End If
+    End Sub
+
+    Private Sub btnOk_Click(ByVal sender As Object, ByVal e As EventArgs) Handles OkButton.Click
+        If bZmeny_Pouzit_ihned Then StromSlozek.NactiOblibeneSlozky()
+        Me.DialogResult = Windows.Forms.DialogResult.OK
+
+    End Sub
+
+    Private Sub lv_ItemSelectionChanged()
+        If FolderList.SelectedItems.Count = 0 Then
+            LocateButton.Enabled = False : RenameButton.Enabled = False : DeleteButton.Enabled = False
+        Else
+            LocateButton.Enabled = True : RenameButton.Enabled = True : DeleteButton.Enabled = True
+        End If
+    End Sub
+
+    Private Sub tAdd_Click(ByVal sender As Object, ByVal e As EventArgs) Handles AddButton.Click
+        FolderDialog.SelectedPath = Environment.GetFolderPath(Environment.SpecialFolder.MyDocuments)
+        FolderDialog.Description = ConfigValues.Entries(9805) & ":"
+        FolderDialog.ShowNewFolderButton = True
+        If FolderDialog.ShowDialog = Windows.Forms.DialogResult.OK Then
+            bZmeny_Pouzit_ihned = True
+            Dim iMaxvalue As Short = rk.ValueCount
+            ' Value names are numbers. The probe starts at the value count and steps up past names
+            ' in use. With "1", "2" and "4" stored, the count is 3 and "4" is taken, so the new
+            ' value is "5".
+            Do While rk.GetValue(CStr(iMaxvalue + 1)) IsNot Nothing
+                iMaxvalue += 1
+            Loop
+            Dim sName As String = GetVolumeLabel(FolderDialog.SelectedPath)
+            rk.SetValue(iMaxvalue + 1, sName & "|" & FolderDialog.SelectedPath)
+            Dim i As New ListViewItem
+            i.Text = sName : i.ImageIndex = 0 : i.SubItems.Add(StringCatch(FolderDialog.SelectedPath)) : i.Tag = iMaxvalue + 1
+            ' A disabled list holds only the placeholder, which must be cleared before the first
+            ' real entry goes in.
+            If Not FolderList.Enabled Then
+                FolderList.View = Windows.Forms.View.Details : FolderList.Items.Clear() : FolderList.Enabled = True
+            End If
+            FolderList.Items.Add(i)
+            lv_ItemSelectionChanged()
+        End If
+    End Sub
+
+#End Region
+
+    Private Sub lv_ItemSelectionChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles FolderList.SelectedIndexChanged
+        lv_ItemSelectionChanged()
+    End Sub
+
+    Private Sub folders_Resize(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Resize
+        ' Keeps the OK button centred: with width 321 and button 93 the left edge is 114.
+        OkButton.Left = (ClientSize.Width - OkButton.Width) / 2
+    End Sub
+
+End Class

@@ -1,0 +1,214 @@
+Imports System.IO
+Imports System.Drawing.Drawing2D
+Public Class frmPrev
+
+#Region "/*** Prom ===============================================================================================================================***/"
+    ''' <summary>
+    ''' -1 means fit-to-screen mode; otherwise the shown size as a percent of the image width.
+    ''' </summary>
+    Dim _procent As Integer = 0
+    Dim _new_image As Bitmap
+    Dim _kvalita As Byte = 10
+    Dim _img_left As Single = 0.0F
+    Dim _menu_h As Single = 0.0F
+    Dim _pos_x As Single = 0.0F
+    Dim _pos_y As Single = 0.0F
+
+#End Region
+
+#Region "/*** Sub New ===============================================================================================================================***/"
+    Public Sub New()
+        InitializeComponent()
+    End Sub
+
+#End Region
+
+#Region "/*** Over a close ===============================================================================================================================***/"
+
+    Private Sub frmPrev_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Click
+        _close_()
+    End Sub
+
+    Private Sub frmPrev_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
+        _close_()
+    End Sub
+
+    Private Sub frmPrev_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles Me.KeyDown
+
+        If e.KeyCode = Keys.Escape Then
+            Me.DialogResult = Windows.Forms.DialogResult.OK
+        End If
+
+    End Sub
+
+#End Region
+
+#Region "/*** Prev ===============================================================================================================================***/"
+
+    Private Sub frmPrev_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+
+        'Titulek okna
+        Me.Text = ConfigValues.Entries(7)
+
+        'Ikona 
+        Me.Icon = AppHost.Forms.Main.Icon
+        ' The image is drawn below the toolbar at this height.
+        _menu_h = ts.Height
+        '/*** Polozky menu ***/
+        PaintHandlers.Glass_setup(ts)
+
+        PaintHandlers.Set_formDesign(ts)
+
+        '/*** Pokud existuje docasny soubor, tak provedu nahled ***/
+        If File.Exists(Messages.GetFolderPath(Application.UserAppDataPath) & "tmp.bmp") Then
+
+            ' The bitmap keeps tmp.bmp open until it is disposed in _close_.
+            _new_image = New Bitmap(Messages.GetFolderPath(Application.UserAppDataPath) & "tmp.bmp")
+            Dim _new_width As Int32 = Screen.PrimaryScreen.WorkingArea.Width
+            Dim _new_height As Int32 = Screen.PrimaryScreen.WorkingArea.Height
+
+            ' Both values must come back positive, otherwise _prev draws nothing.
+            Dim pom As Integer() = FormatLookup.Proportion(_new_image.Width, _new_image.Height, _new_width, _new_height, _new_image.HorizontalResolution, _new_image.VerticalResolution, False)
+            _pos_x = pom(0)
+            _pos_y = pom(1)
+
+            _prev(-1)
+
+            ' If the image fitted without scaling, _procent stays -1 and the title carries no
+            ' percentage.
+            If _procent <> -1 Then
+                Me.Text = ConfigValues.Entries(7) & ConfigValues.Entries(13) & _procent & ConfigValues.Entries(14)
+            Else
+                Me.Text = ConfigValues.Entries(7) & ConfigValues.Entries(15)
+            End If
+
+            ' The client area gets the toolbar height on top of the image height.
+            Me.SetClientSizeCore(_pos_x, _pos_y + ts.Height)
+
+            With Me
+
+                Messages.SetOwner(Me, AppHost.Forms.Main)
+
+                tSave.Text = ConfigValues.Entries(19) & ConfigValues.Entries(89)
+                tClose.Text = ConfigValues.Entries(47) & ConfigValues.Entries(20)
+
+            End With
+
+        Else
+
+            ' Without the temporary file there is nothing to show, so the dialog ends as Cancel.
+            MsgBox(ConfigValues.Entries(1038), MsgBoxStyle.Exclamation)
+            Me.DialogResult = Windows.Forms.DialogResult.Cancel
+
+        End If
+
+    End Sub
+
+    '/*** Nahled obrazku ****/
+    Private Sub _prev(ByVal _procent As Single)
+
+        Me._procent = _procent
+
+        ' Nothing is drawn until the form exists and a positive size is known.
+        If Me.Created And ((_pos_x > 0) And (_pos_y > 0)) Then
+
+            Dim g As Graphics
+
+            If _procent = -1 Then
+                '/*** Opiravani nahled ***/
+                If _new_image.Width > Screen.PrimaryScreen.WorkingArea.Width Or _new_image.Height + ts.Height > Screen.PrimaryScreen.WorkingArea.Height Then
+                    ' Fit height is the working area minus the window's non-client height and a
+                    ' 100 px margin; the width follows the aspect ratio. Example: area 1040, frame
+                    ' 30, image 4000x3000 gives 910 high, about 1213 wide, 30 percent.
+                    Me._pos_y = Screen.PrimaryScreen.WorkingArea.Height - (Me.Height - Me.ClientSize.Height) - 100
+                    _pos_x = _pos_y / (_new_image.Height / _new_image.Width)
+                    Me._procent = _pos_x * 100 / _new_image.Width
+                End If
+            Else
+                '/*** Nahled dle velikosti ***/
+                If _new_image.Width > _new_image.Height Then
+                    ' Landscape images scale by width; 50 percent of 4000x3000 gives 2000x1500.
+                    _pos_x = (_new_image.Width * _procent) / 100
+                    _pos_y = _pos_x / (_new_image.Width / _new_image.Height)
+                Else
+                    _pos_y = (_new_image.Height * _procent) / 100
+                    _pos_x = _pos_y / (_new_image.Height / _new_image.Width)
+                End If
+
+                ' The percent is recomputed from the width and rounded into the Integer field.
+                Me._procent = _pos_x * 100 / _new_image.Width
+
+            End If
+
+            ' The canvas includes the toolbar strip so the image can sit below it.
+            Dim _pom As New Bitmap(CInt(_pos_x), CInt(_pos_y + ts.Height))
+            g = Graphics.FromImage(_pom)
+
+            ' Tile counts use the client size; the inclusive loops add one extra row and column,
+            ' clipped by the canvas.
+            Dim w As Integer = CInt(Math.Ceiling(Me.ClientSize.Width / ImageResources.TextureLeather.Width))
+            Dim h As Integer = CInt(Math.Ceiling(Me.ClientSize.Height / ImageResources.TextureLeather.Height))
+
+            For i As Int16 = 0 To w
+                For j As Int16 = 0 To h
+                    g.DrawImage(ImageResources.TextureLeather, New Rectangle(ImageResources.TextureLeather.Width * i, ts.Height + ImageResources.TextureLeather.Height * j, ImageResources.TextureLeather.Width, ImageResources.TextureLeather.Height), New Rectangle(0, 0, ImageResources.TextureLeather.Width, ImageResources.TextureLeather.Height), GraphicsUnit.Pixel)
+                Next
+            Next
+
+            '/*** Nahled ***/
+            g.DrawImage(_new_image, New Rectangle(_img_left, _menu_h, _pos_x, _pos_y), New Rectangle(0, 0, _new_image.Width, _new_image.Height), GraphicsUnit.Pixel)
+
+            '/*** Rozliseni ***/
+
+            If AppConfig.DaOrezyFotku = True Then
+
+                Dim message As String = String.Format(CStr(ConfigValues.Entries(20)), Environment.NewLine, _new_image.Width, _new_image.Height, ConfigValues.Entries(4), ConfigValues.Entries(5))
+                Dim messageSize As SizeF = g.MeasureString(message, New Font(AppHost.Forms.Main.active_font, 10))
+                g.FillRectangle(Brushes.Black, _img_left + 10, _menu_h + 10, messageSize.Width + 5, messageSize.Height)
+                g.DrawString(message, New Font(AppHost.Forms.Main.active_font, 10, FontStyle.Bold), Brushes.Yellow, _img_left + 10, _menu_h + 10)
+
+            End If
+
+            Me.BackgroundImage = _pom
+
+            g.Dispose()
+
+        End If
+
+    End Sub
+
+    '/*** Pomocna funkce pro operace nad obrazkem predevsim ulozeni ***/
+    Private Sub tSave_Click(ByVal sender As Object, ByVal e As EventArgs) Handles tSave.Click
+
+        ' Saving is done by the main form.
+        AppHost.Forms.Main._uloz_jednotlive()
+
+    End Sub
+
+    Private Function _text(ByVal e As Integer) As Object
+
+        Return Math.Round(New Decimal(e))
+
+    End Function
+
+#End Region
+
+    Private Sub tClose_Click(ByVal sender As Object, ByVal e As EventArgs) Handles tClose.Click
+
+        _close_()
+
+    End Sub
+
+    '/*** Over zmeny a vypnuti ***/
+    Private Sub _close_()
+
+        ' Disposing releases the lock on the temporary file.
+        If _new_image IsNot Nothing Then
+            _new_image.Dispose()
+        End If
+        ' On a modally shown form this closes it.
+        Me.DialogResult = Windows.Forms.DialogResult.OK
+
+    End Sub
+
+End Class

@@ -1,0 +1,158 @@
+Public Class nastaveni
+    Private Sub iniTXT()
+        ' Removes "&" access-key markers so the menu text can serve as the window title.
+        Me.Text = ResourceTable.Messages.Item(2001).ToString.Replace("&", String.Empty)
+        lblOptions.Text = ResourceTable.Messages.Item(9)
+
+        lblLangTxt.Text = aLANG(actLangLisName)(6) & ":"
+        resizeLabel(lblLang, lblLangTxt, 0, True)
+        lblLang.Text = aLANG(actLangLisName)(1)
+        resizeLabel(btnLang, lblLangTxt, 0, True)
+
+        chkPrevQ.Text = ResourceTable.Messages.Item(1500)
+        lblPrevDim.Text = ResourceTable.Messages.Item(1503)
+        btnSave.Text = ResourceTable.Messages.Item(2)
+        btnCancel.Text = ResourceTable.Messages.Item(40)
+
+        lblDest.Text = ResourceTable.Messages.Item(1502) & ":"
+        txtDest.Text = savePath
+
+        If cbDsgTool.Items.Count > 0 Then cbDsgTool.Items(0) = ResourceTable.Messages.Item(10000)
+        lblStyleAuthor.Text = ResourceTable.Messages.Item(10001) & ":"
+        grbStyle.Text = ResourceTable.Messages.Item(1504)
+
+        resizeLabel(lnkStyleContact, lblStyleAuthor, 0, True)
+        lnkHowCreateStyle.Text = ResourceTable.Messages.Item(10003)
+        lnkStyleHome.Text = ResourceTable.Messages.Item(10004)
+        chkStyleImage.Text = ResourceTable.Messages.Item(1505)
+
+        btnLang.Text = ResourceTable.Messages.Item(2003)
+    End Sub
+
+    Private Sub nastaveni_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+        Me.Icon = MainForm.Icon
+
+        ' The combo is still empty here, so the Count check in iniTXT skips entry 0 on first load;
+        ' after a language switch it relabels it.
+        Call iniTXT()
+
+        cbDsgTool.Items.Clear()
+        cbDsgTool.Items.Add(ResourceTable.Messages.Item(10000))
+        For i As Int16 = 0 To designToolsList.Count - 1
+            cbDsgTool.Items.Add(designToolsList.Item(i)(2))
+        Next
+        ' Either branch raises SelectedIndexChanged, which fills the author link and preview for
+        ' the initial choice.
+        If PaintOption = vbNullString Then
+            cbDsgTool.SelectedIndex = 0
+        Else
+            cbDsgTool.Text = PaintOption
+        End If
+
+        chkPrevQ.Checked = Prev_QUALITY
+        lblPrevDim.Checked = PrevDimension
+        chkStyleImage.Checked = StyleImage
+    End Sub
+
+    Private Sub Save(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnSave.Click
+        'instantne menit
+        If Prev_QUALITY <> chkPrevQ.Checked Then
+            Prev_QUALITY = chkPrevQ.Checked
+            regSet("Kvalita_nahl", Prev_QUALITY)
+            MainForm.SHOWimgPrev()
+        End If
+
+        ' An empty box leaves savePath unchanged.
+        If txtDest.Text <> vbNullString Then
+            ' The old path is kept for _tPath_obnova after savePath changes.
+            Dim testpath As String = savePath
+            If testDirectory(txtDest.Text) Then
+                savePath = txtDest.Text
+                If savePath = vbNullString Then savePath = ResourceTable.Messages.Item(49)
+                regSave(SavePazz, savePath)
+                MainForm.tbSourcePath.Text = MainForm._tPath_obnova(testpath)
+            Else
+                ' Returns without setting DialogResult, so the dialog stays open; preview quality
+                ' is already stored, the remaining settings are not.
+                Exit Sub
+            End If
+        End If
+
+        PrevDimension = lblPrevDim.Checked
+        regSave(PrevDimen, PrevDimension)
+        StyleImage = chkStyleImage.Checked
+        regSave(StyleIma, StyleImage)
+
+        If cbDsgTool.SelectedIndex = 0 Then
+            setActDesignTool(String.Empty, True)
+        Else
+            setActDesignTool(designToolsList(cbDsgTool.SelectedIndex - 1)(1), True)
+        End If
+
+        Me.DialogResult = System.Windows.Forms.DialogResult.OK
+    End Sub
+
+    Private Sub lnkMan_Designer(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cbDsgTool.SelectedIndexChanged
+        Dim nameAuthor, nameHome As String
+        If cbDsgTool.SelectedIndex = 0 Then
+            nameAuthor = " - - - "
+            nameHome = " - - - "
+            picStyle.ImageLocation = Nothing
+        Else
+            ' Combo entry 0 is the "none" item, so list entries sit one index lower than
+            ' SelectedIndex.
+            nameAuthor = designToolsList(cbDsgTool.SelectedIndex - 1)(3)
+            nameHome = designToolsList(cbDsgTool.SelectedIndex - 1)(4)
+
+            ' Preview path is styleDir plus the style's id plus "_prev.jpe", e.g. id "x" gives
+            ' styleDir & "x_prev.jpe". A missing file clears the picture.
+            Dim filePREV As String = styleDir & designToolsList(cbDsgTool.SelectedIndex - 1)(1) & "_prev" & ".jpe"
+            If System.IO.File.Exists(filePREV) Then
+                picStyle.ImageLocation = filePREV
+            Else
+                picStyle.ImageLocation = Nothing
+            End If
+        End If
+
+        Dim li As Byte
+
+        If (nameAuthor.Length + nameHome.Length + 2) > 30 Then
+            lnkStyleContact.Text = nameAuthor & " (" & nameHome & " )"
+            li = 3
+        Else
+            lnkStyleContact.Text = nameAuthor & " - " & nameHome & " )"
+            li = 2
+        End If
+
+        lnkStyleContact.Links.Clear()
+        lnkStyleContact.Tag = nameHome
+        lnkStyleContact.LinkBehavior = LinkBehavior.AlwaysUnderline
+        ' The link region covers only the nameHome characters, starting li characters after the
+        ' author name; clicking it opens the address kept in Tag.
+        lnkStyleContact.Links.Add((nameAuthor.Length + li), nameHome.Length)
+    End Sub
+
+    Private Sub lnkHome_DESIGNER(ByVal sender As System.Object, ByVal e As LinkLabelLinkClickedEventArgs) Handles lnkStyleContact.LinkClicked
+        OpenWith(7, "http://" & lnkStyleContact.Tag)
+    End Sub
+
+    Private Sub lnkStyleHome_Click(ByVal sender As System.Object, ByVal e As LinkLabelLinkClickedEventArgs) Handles lnkHowCreateStyle.LinkClicked
+        OpenWith(6, "http://www.homepage.example")
+    End Sub
+
+    Private Sub lnkNewDesignTool(ByVal sender As System.Object, ByVal e As LinkLabelLinkClickedEventArgs) Handles lnkStyleHome.LinkClicked
+        OpenWith(1, "styles_help.htm")
+    End Sub
+
+    Private Sub cancel(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnCancel.Click
+        Me.DialogResult = System.Windows.Forms.DialogResult.Cancel
+    End Sub
+
+    ''' <summary>
+    ''' Relabels this open dialog in the newly chosen language.
+    ''' </summary>
+    Private Sub save_DEFAULT(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnLang.Click
+        setLanguage(Nothing)
+        iniTXT()
+    End Sub
+End Class
