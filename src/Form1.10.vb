@@ -119,7 +119,7 @@ Partial Public Class Form1
                     sourceRect = New Rectangle(CInt((targetWidth - canvasSize(0)) / 2.0#), CInt((targetHeight - canvasSize(1)) / 2.0#), canvasSize(0), canvasSize(1))
                 End If
 
-                textBitmap = New Bitmap(canvasWidth, canvasHeight)
+                textBitmap = New Bitmap(CInt(canvasWidth), CInt(canvasHeight))
                 textGraphics = Graphics.FromImage(textBitmap)
                 ' The bitmap starts fully transparent so only the glyphs cover the picture when it
                 ' is composited onto g.

@@ -11,7 +11,7 @@ Partial Public Class Form1
     Dim markMargin As Int16
     Dim thumbCounter As Int16
 
-    Private Sub OnModeChanged(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub OnMarkModeChanged(ByVal sender As Object, ByVal e As EventArgs)
         Dim rb As RadioButton = CType(sender, RadioButton)
         ' Tag 1 disables every option. Tag 2 enables the caption and overlay scale controls. Tag 3
         ' enables tools, rotation, contrast and auto-rotation but disables the overlay scale. Any
@@ -403,7 +403,7 @@ Partial Public Class Form1
     End Sub
 #Region "Odebere vybranou polozku pro zpracovani"
 
-    Private Sub OnRemoveClick(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub OnRemoveFilesClick(ByVal sender As Object, ByVal e As EventArgs)
         RemoveSelectedItems()
     End Sub
     Private Sub RemoveSelectedItems()

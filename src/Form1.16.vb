@@ -235,7 +235,7 @@ Partial Public Class Form1
         radio = sender
         ProjectStorage.SetMaskType(CShort(radio.Tag))
     End Sub
-    Private Sub OnScaleChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub OnMaskShapeChanged(ByVal sender As Object, ByVal e As System.EventArgs)
         Dim radio As RadioButton = sender
         ProjectStorage.SetMaskMode(CShort(radio.Tag))
     End Sub

@@ -20,7 +20,6 @@ Partial Public Class Form1
     ''' UI thread; other threads must go through Invoke or BeginInvoke.
     ''' </summary>
     Friend WithEvents _listView As System.Windows.Forms.ListView
-    Friend WithEvents _statusBar As System.Windows.Forms.StatusStrip
     Friend WithEvents _pathStatusLabel As System.Windows.Forms.ToolStripStatusLabel
     ''' <summary>
     ''' Each ImageList dimension is limited to 256 pixels; a larger ImageSize throws
@@ -44,8 +43,6 @@ Partial Public Class Form1
     ''' </summary>
     Friend WithEvents _basicSizeComboBox As System.Windows.Forms.ComboBox
     Friend WithEvents _heightCaptionLabel As System.Windows.Forms.Label
-    Friend WithEvents _heightLabel As System.Windows.Forms.Label
-    Friend WithEvents _widthLabel As System.Windows.Forms.Label
     Friend WithEvents _widthCaptionLabel As System.Windows.Forms.Label
     ''' <summary>
     ''' Setting Value outside Minimum..Maximum throws ArgumentOutOfRangeException. With Minimum and
@@ -75,7 +72,6 @@ Partial Public Class Form1
     ''' SetToolTip on this instance.
     ''' </summary>
     Friend WithEvents _toolTip As System.Windows.Forms.ToolTip
-    Friend WithEvents _mainMenu As System.Windows.Forms.MenuStrip
     Friend WithEvents _helpMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents _helpOnlineMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents _separator7 As System.Windows.Forms.ToolStripSeparator
@@ -117,12 +113,10 @@ Partial Public Class Form1
     Friend WithEvents _textListBox As System.Windows.Forms.ListBox
     Friend WithEvents _textRemoveButton As System.Windows.Forms.Button
     Friend WithEvents _textAddButton As System.Windows.Forms.Button
-    Friend WithEvents _textCharComboBox As System.Windows.Forms.ComboBox
     Friend WithEvents _textPresetLabel As System.Windows.Forms.Label
     Friend WithEvents _addPresetButton As System.Windows.Forms.Button
     Friend WithEvents _textDescLabel As System.Windows.Forms.Label
     Friend WithEvents _selectMenuItem As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents _selectAllMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents _deselectAllMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents _separator3 As System.Windows.Forms.ToolStripSeparator
     Friend WithEvents _selectInvertMenuItem As System.Windows.Forms.ToolStripMenuItem
@@ -200,7 +194,6 @@ Partial Public Class Form1
     Friend WithEvents _textBackgroundProcUpDown As System.Windows.Forms.NumericUpDown
     Friend WithEvents _languageMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents _markTransparencyUpDown As System.Windows.Forms.NumericUpDown
-    Friend WithEvents _saveButton As System.Windows.Forms.Button
     Friend WithEvents _saveFileDialog As System.Windows.Forms.SaveFileDialog
     Friend WithEvents _markCountComboBox As System.Windows.Forms.ComboBox
     Friend WithEvents _markCountLabel As System.Windows.Forms.Label
@@ -278,7 +271,6 @@ Partial Public Class Form1
     Friend WithEvents _descWidthUpDown As System.Windows.Forms.NumericUpDown
     Friend WithEvents _descHeightUpDown As System.Windows.Forms.NumericUpDown
     Friend WithEvents _toolbarSeparator5 As System.Windows.Forms.ToolStripSeparator
-    Friend WithEvents _statusLabel As System.Windows.Forms.ToolStripStatusLabel
     Friend WithEvents _previewMoreLabel As System.Windows.Forms.Label
     Friend WithEvents _runTimer As System.Windows.Forms.Timer
     Friend WithEvents _borderGroupBox As System.Windows.Forms.GroupBox
