@@ -1,6 +1,17 @@
 Public Class __language
 
     Private lnk As String = String.Empty
+    ' Label suffix; the text between "Version" and the translation's version; the value of
+    ' language field (2) that shows the "help translate" link; the joiner between its two parts
+    ' (two characters, the link starts after it); the markers around the translator's address in
+    ' field (4); the page the "help translate" link opens.
+    Private Const _sep As String = ":"
+    Private Const _vez As String = " "
+    Private Const _http As String = "http://"
+    Private Const _oz As String = ", "
+    Private Const _zzo As String = "<"
+    Private Const _ozz As String = ">"
+    Private Const _rez As String = "translate"
 
     Public Sub New()
 
@@ -44,7 +55,7 @@ Public Class __language
         If (ConfigValues.LanguageCode <> ConfigValues.Languages.Item(Me.LanguageCombo.SelectedIndex)(0)) Then
             ConfigValues.SetLanguage(Me.LanguageCombo.SelectedIndex, False)
             ConfigValues.ApplyData()
-            AppHost.Forms.MainForm.NactiTexty()
+            My.Forms.Form1.NactiTexty()
         End If
 
         Me.DialogResult = Windows.Forms.DialogResult.OK

@@ -1,0 +1,71 @@
+Imports PhotoLaboratory
+
+Public Class LanguageTests
+    <Fact>
+    Public Sub ShippedLanguageLoads()
+        Dim english As String() = ResourceTable.Languages.Find(Function(row) row(0) = "en")
+        Assert.Equal(9, english.Length)
+        ResourceTable._prepare_data()
+        Assert.True(ConfigValues.TextyNacteny)
+        Assert.Same(ResourceTable.Messages(8), ConfigValues.Entries(8))
+        Assert.False(String.IsNullOrEmpty(ResourceTable.cy(12)))
+        Assert.Equal(ResourceTable.cy(32), ConfigValues.Lookup(32))
+    End Sub
+
+    <Fact>
+    Public Sub MissingIdGivesNothing()
+        ResourceTable._prepare_data()
+        Assert.Null(ConfigValues.Entries(123456))
+    End Sub
+
+    <Fact>
+    Public Sub WordFormsComeOutOfOneMessage()
+        Assert.Equal("file", ResourceTable.GetWordForm("file|files", 0))
+        Assert.Equal("files", ResourceTable.GetWordForm("file|files", 1))
+        Assert.Equal("Start", ResourceTable.GetWordForm("Start", 1))
+        ResourceTable._prepare_data()
+        Assert.NotEqual(ResourceTable.GetWordForm(ResourceTable.Messages(38), 0), ResourceTable.GetWordForm(ResourceTable.Messages(38), 1))
+    End Sub
+
+    ' The texts the code builds formats, folders, markers and a dialog filter from.
+    <Fact>
+    Public Sub ShippedTextsFitTheirUse()
+        ResourceTable._prepare_data()
+        Dim m As Hashtable = ResourceTable.Messages
+        String.Format(m(504), vbCrLf, 2, "a\b")
+        String.Format(m(20), vbCrLf, 1, 2, m(4), m(5))
+        String.Format(m(507), "x") : String.Format(m(515), "x") : String.Format(m(43), "x")
+        String.Format(ResourceTable.cy(29), vbCrLf) : String.Format(ResourceTable.cy(26), vbCrLf)
+        Assert.NotEqual(m(26), m(27))
+        Assert.Equal(1, m(24).ToString.Length)
+        Assert.Equal(1, m(1065).ToString.Length)
+        Dim filter As New OpenFileDialog
+        filter.Filter = m(2200).ToString.Replace("...", String.Empty) & m(1155)
+    End Sub
+
+    <Fact>
+    Public Sub SwitchingLanguageChangesTheMessages()
+        Dim folder As String = IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "lang")
+        Dim file As String = IO.Path.Combine(folder, "zz.txt")
+        IO.File.WriteAllText(file, "@lang" & vbTab & "zz" & vbTab & "Test" & vbLf & "8" & vbTab & "Go" & vbLf & "t12" & vbTab & "Ver" & vbLf)
+        Dim row As String() = {"zz", "Test", "", "", "", "", "", "", ""}
+        ResourceTable.Languages.Add(row)
+        Try
+            ConfigValues.SetLanguage(ResourceTable.Languages.Count - 1, False)
+            ConfigValues.ApplyData()
+            Assert.Equal("zz", ConfigValues.LanguageCode)
+            Assert.Equal("Go", ConfigValues.Entries(8))
+            Assert.Equal("Ver", ConfigValues.GetText(12))
+            Assert.Null(ConfigValues.Entries(9))
+            Using key As Microsoft.Win32.RegistryKey = Microsoft.Win32.Registry.CurrentUser.OpenSubKey("Software\PhotoLaboratory")
+                Assert.Equal("zz", key.GetValue("Language"))
+            End Using
+        Finally
+            ResourceTable.Languages.Remove(row)
+            IO.File.Delete(file)
+            ResourceTable._create_interface(CShort(ResourceTable.Languages.FindIndex(Function(r) r(0) = "en")), False)
+            ResourceTable._prepare_data()
+        End Try
+        Assert.Equal("Start", ConfigValues.Entries(8))
+    End Sub
+End Class
