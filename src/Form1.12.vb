@@ -33,13 +33,13 @@ Partial Public Class Form1
             HelpLink.Text = ConfigValues.Entries(163)
             LinkLabel01.Text = ConfigValues.Entries(163)
 
-            MainMenu.Items(0).Text = ConfigValues.Entries(50)
-            MainMenu.Items(1).Text = ConfigValues.Entries(51)
-            MainMenu.Items(2).Text = ConfigValues.Entries(54)
-            MainMenu.Items(3).Text = ConfigValues.Entries(53)
-            MainMenu.Items(4).Text = ConfigValues.Entries(57)
-            MainMenu.Items(5).Text = ConfigValues.Entries(55)
-            MainMenu.Items(6).Text = ConfigValues.Entries(56)
+            GetMainMenu.Items(0).Text = ConfigValues.Entries(50)
+            GetMainMenu.Items(1).Text = ConfigValues.Entries(51)
+            GetMainMenu.Items(2).Text = ConfigValues.Entries(54)
+            GetMainMenu.Items(3).Text = ConfigValues.Entries(53)
+            GetMainMenu.Items(4).Text = ConfigValues.Entries(57)
+            GetMainMenu.Items(5).Text = ConfigValues.Entries(55)
+            GetMainMenu.Items(6).Text = ConfigValues.Entries(56)
 
             OpenButton.Text = ConfigValues.Entries(8)
             ResetButton.Text = ConfigValues.Entries(7)
@@ -142,9 +142,9 @@ Partial Public Class Form1
             MenuItem05.Text = ConfigValues.Entries(1908)
             Button1.Text = ConfigValues.Entries(36)
 
-            Label1.Text = ConfigValues.Entries(161) & ""
-            Messages.PopulateFromTo(ComboBox1, Label1, 0, True)
-            Messages.PopulateFromTo(Button1, ComboBox1, 0, True)
+            _textPresetLabel.Text = ConfigValues.Entries(161) & ""
+            Messages.PopulateFromTo(InsertItemBox, _textPresetLabel, 0, True)
+            Messages.PopulateFromTo(Button1, InsertItemBox, 0, True)
 
             PresetComboBox.Items.Clear()
             PresetComboBox.Items.Add(ConfigValues.Entries(32))
@@ -354,7 +354,7 @@ Partial Public Class Form1
             RadioButton9.Text = ConfigValues.Entries(353)
             RadioButton8.Text = ConfigValues.Entries(354)
 
-            GroupBox1.Text = ConfigValues.Entries(351)
+            GetGroupBox1.Text = ConfigValues.Entries(351)
             GroupBox2.Text = ConfigValues.Entries(352)
             Button5.Text = ConfigValues.Entries(21)
             Button6.Text = ConfigValues.Entries(21)
@@ -504,7 +504,7 @@ Partial Public Class Form1
             ToolStripMenuItem03.Text = ConfigValues.Entries(2203)
             ToolStripMenuItem01.Text = ConfigValues.Entries(2202)
             OpenMenuItem.Text = ConfigValues.Entries(2204)
-            SaveMenuItem.Text = ConfigValues.Entries(2205)
+            _projectCloseMenuItem.Text = ConfigValues.Entries(2205)
             FileMenuItem.Text = ConfigValues.Entries(2250)
             ExitMenuItem1.Text = ConfigValues.Entries(1905)
             SaveMenuItem1.Text = ConfigValues.Entries(1904)

@@ -157,6 +157,7 @@ Partial Public Class Form1
             ' Both fields refer to the same Image object. GDI+ keeps the file locked until that
             ' image is disposed.
             BackupImage = LoadedImage
+            markImage = LoadedImage
             SetControlsEnabled2(True)
             _mark_prev()
         End If
@@ -214,6 +215,7 @@ Partial Public Class Form1
         GetOpenImageDialog().FileName = String.Empty
         LoadedImage = Nothing
         BackupImage = Nothing
+        markImage = Nothing
         NumericUpDown6().Value = 100
         SetControlsEnabled2(False)
         _mark_prev()
@@ -387,6 +389,7 @@ Partial Public Class Form1
                             GetOpenImageDialog().FileName = TextBox3().Text
                             LoadedImage = Image.FromFile(TextBox3().Text)
                             BackupImage = LoadedImage
+                            markImage = LoadedImage
                             SetControlsEnabled2(True)
                             _mark_prev()
                         Else

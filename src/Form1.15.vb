@@ -3,12 +3,12 @@ Partial Public Class Form1
     Inherits System.Windows.Forms.Form
 
     Dim fileCount As Integer
-    Public f_dat As System.Collections.ArrayList
-    Dim customFiles As System.Collections.ArrayList
+    Public f_dat As New System.Collections.ArrayList
+    Dim customFiles As New System.Collections.ArrayList
 
     Dim markImage As System.Drawing.Image 'obrazek pro ulozeni (upraveny)
     Dim scaledMarkImage As System.Drawing.Image 'obrazek pro ulozeni (upraveny)
-    Dim markMargin As Int16
+    Dim markMargin As Int16 = 10
     Dim thumbCounter As Int16
 
     Private Sub OnMarkModeChanged(ByVal sender As Object, ByVal e As EventArgs)
@@ -187,6 +187,7 @@ Partial Public Class Form1
             Using g As Graphics = Graphics.FromImage(scaledMarkImage)
                 g.DrawImage(markImage, New Rectangle(0, 0, newWidth, newHeight), New Rectangle(0, 0, markImage.Width, markImage.Height), GraphicsUnit.Pixel)
             End Using
+            BackupImage = scaledMarkImage
 
             _mark_prev()
             SetBusyState(False)
@@ -356,7 +357,7 @@ Partial Public Class Form1
 #End Region
     Private Sub OnRotateOptionsChanged(ByVal sender As Object, ByVal e As EventArgs)
         GetRadioButton04.Enabled = GetCheckBox01.Checked
-        Label15.Enabled = GetCheckBox01.Checked
+        _rotate90RRadioButton.Enabled = GetCheckBox01.Checked
         GetRadioButton03.Enabled = GetCheckBox01.Checked
         GetRadioButton06.Enabled = GetCheckBox01.Checked
         GetRadioButton02.Enabled = GetCheckBox01.Checked

@@ -148,7 +148,7 @@ Partial Public Class Form1
     End Sub
     Private Sub ApplySourceFile(ByVal sender As Object, ByVal e As System.EventArgs)
         ProjectStorage.SaveProject(String.Empty)
-        SaveMenuItem.Enabled = True
+        _projectCloseMenuItem.Enabled = True
         GetToolStripMenuItem2.Enabled = True
         If ProjectStorage.CurrentFilePath <> String.Empty Then ProjectStorage.UpdateWindowTitle()
     End Sub
@@ -214,14 +214,14 @@ Partial Public Class Form1
         pouzity_efekt = radio.Tag
         ProjectStorage.SetEffectButtons(pouzity_efekt)
         If pouzity_efekt = EffectType.RGB Then
-            Me.NumericUpDown2.Enabled = True
+            Me.NumericUpDown4.Enabled = True
             Me.NumericUpDown3.Enabled = True
             Me.NumericUpDown5.Enabled = True
             Me.GetHScrollBar3.Enabled = True
             Me.GetHScrollBar2.Enabled = True
             Me.NumericUpDown9.Enabled = True
         Else
-            Me.NumericUpDown2.Enabled = False
+            Me.NumericUpDown4.Enabled = False
             Me.NumericUpDown3.Enabled = False
             Me.NumericUpDown5.Enabled = False
             Me.GetHScrollBar3.Enabled = False

@@ -305,7 +305,7 @@ Partial Public Class Form1
     Private Sub SyncNumericBoxes(ByVal e As System.Object, ByVal i As System.EventArgs)
 
         ' All three pairs are copied whichever scroll bar fired.
-        NumericUpDown2.Value = GetHScrollBar3.Value
+        NumericUpDown4.Value = GetHScrollBar3.Value
         NumericUpDown3.Value = GetHScrollBar2.Value
         NumericUpDown5.Value = HScrollBar5.Value
 

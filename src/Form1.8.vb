@@ -3,7 +3,7 @@ Imports Microsoft.Win32
 Partial Public Class Form1
     Inherits System.Windows.Forms.Form
 
-    Dim act(,) As String
+    Dim act(,) As String = _formatTypes
     ' panely nastroju
 
     Private Sub LoadFavoriteFolders(ByVal mode As LoadMode, ByVal count As Short)
@@ -121,23 +121,23 @@ Partial Public Class Form1
         FilterBox.Items.Add(StringTable.GetString(464218153))
         FilterBox.Items.Add(StringTable.GetString(464219448))
         FilterBox.SelectedIndex = 0
-        ComboBox4.Items.Clear()
-        ComboBox4.Items.Add(StringTable.GetString(464218153))
-        ComboBox4.Items.Add(StringTable.GetString(464219448))
+        GetComboBox4.Items.Clear()
+        GetComboBox4.Items.Add(StringTable.GetString(464218153))
+        GetComboBox4.Items.Add(StringTable.GetString(464219448))
         ' These three boxes start on the second item, FilterBox on the first.
-        ComboBox4.SelectedIndex = 1
-        ComboBox5.Items.Clear()
-        ComboBox5.Items.Add(StringTable.GetString(464218153))
-        ComboBox5.Items.Add(StringTable.GetString(464219448))
-        ComboBox5.SelectedIndex = 1
+        GetComboBox4.SelectedIndex = 1
+        GetComboBox5.Items.Clear()
+        GetComboBox5.Items.Add(StringTable.GetString(464218153))
+        GetComboBox5.Items.Add(StringTable.GetString(464219448))
+        GetComboBox5.SelectedIndex = 1
         ModeComboBox.Items.Clear()
         ModeComboBox.Items.Add(StringTable.GetString(464218153))
         ModeComboBox.Items.Add(StringTable.GetString(464219448))
         ModeComboBox.SelectedIndex = 1
         ResetColorsToBlack()
 
-        NumericUpDown1.Value = 100
-        NumericUpDown2.Value = 100
+        GetNumericUpDown1.Value = 100
+        GetMarginUpDown.Value = 100
         LoadInstalledFonts(PresetBox) : LoadInstalledFonts(FilterCombo)
         StrengthPicker.Value = 12
         CreateRadioButtons(StringTable.GetString(464193840), AdjustmentsGroup)
@@ -157,7 +157,7 @@ Partial Public Class Form1
             If index = 0 Then menuItems(index).Checked = True
             AddHandler menuItems(index).Click, AddressOf OnModeItemClick
         Next
-        MainMenu.Items.AddRange(menuItems)
+        GetMainMenu.Items.AddRange(menuItems)
         Dim panelLocation As Point = New Point(10, 335)
         For pageIndex As Byte = 0 To MainTabs.TabPages.Count - 1
             For controlIndex As Byte = 0 To MainTabs.TabPages(pageIndex).Controls.Count - 1
@@ -344,10 +344,10 @@ Partial Public Class Form1
         End If
         ' prekomponovat
         Helpers.PlaceBelow(Label1, RadioButton9, 0, True)
-        Helpers.PlaceBelow(NumericUpDown1, Label1, 0, True)
-        Helpers.PlaceBelow(ComboBox4, NumericUpDown1, 10, True)
+        Helpers.PlaceBelow(GetNumericUpDown1, Label1, 0, True)
+        Helpers.PlaceBelow(GetComboBox4, GetNumericUpDown1, 10, True)
         Helpers.PlaceBelow(Label2, RadioButton8, 0, True)
-        Helpers.PlaceBelow(NumericUpDown2, Label2, 0, True)
+        Helpers.PlaceBelow(GetMarginUpDown, Label2, 0, True)
     End Sub
 
     Private Sub CreateRadioButtons(ByVal namePrefix As String, ByVal group As GroupBox)

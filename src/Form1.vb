@@ -459,5 +459,5 @@ Partial Public Class Form1
     ''' opened read-only throws UnauthorizedAccessException.
     ''' </summary>
     Public reg As RegistryKey
-    Public design As DesignOptions
+    Public design As DesignOptions = DefaultDesign()
 End Class
