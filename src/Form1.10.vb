@@ -248,7 +248,7 @@ Partial Public Class Form1
         End Try
     End Sub
 
-    Private Sub OnPreviewClick(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub OnPreviewClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles _previousButton.Click
         If FileListView.Items.Count > 0 Then
             ' The timer state is saved first, so the same state is restored at 243 after the
             ' preview.
@@ -281,7 +281,7 @@ Partial Public Class Form1
             End If
         End If
     End Sub
-    Private Sub OnEnableOptionsChanged(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub OnEnableOptionsChanged(ByVal sender As Object, ByVal e As EventArgs) Handles _borderCheckBox.CheckedChanged
         If Created Then
             ' Every dependent control follows AutoLevelCheck.
             NumericUpDown1.Enabled = AutoLevelCheck.Checked
@@ -295,11 +295,11 @@ Partial Public Class Form1
         End If
     End Sub
 
-    Private Sub OnSetTextClick(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub OnSetTextClick(ByVal sender As Object, ByVal e As EventArgs) Handles _helpUpdateMenuItem.Click
         Helpers.bz(Helpers.LinkAction.Homepage, String.Empty)
     End Sub
 
-    Private Sub OnClearTextClick(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub OnClearTextClick(ByVal sender As Object, ByVal e As EventArgs) Handles _helpOnlineMenuItem.Click
         Helpers.bz(Helpers.TextAction.Help)
     End Sub
     Private Sub SelectPreviousItem()
@@ -324,7 +324,7 @@ Partial Public Class Form1
             End If
         End If
     End Sub
-    Private Sub OnModeChanged(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub OnModeChanged(ByVal sender As Object, ByVal e As EventArgs) Handles _sizeProcComboBox.SelectedIndexChanged
         Dim unit As Helpers.SizeUnit = Config.ec(FilterBox, False, GetNumericUpDown01, GetNumericUpDown02, Nothing)
         If Created Then _isInitialized = True
         ' The px unit shows the second numeric and the DPI label. The procenta unit hides them.
@@ -343,21 +343,21 @@ Partial Public Class Form1
         End If
         FooterLabel.Text = FilterBox.Items.Item(FilterBox.SelectedIndex)
     End Sub
-    Private Sub OnPrimaryActionClick(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub OnPrimaryActionClick(ByVal sender As Object, ByVal e As EventArgs) Handles _textColorButton.Click
         ShowColorMenu(RotateButton)
     End Sub
 
-    Private Sub OnSecondaryActionClick(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub OnSecondaryActionClick(ByVal sender As Object, ByVal e As EventArgs) Handles _textBackgroundColorButton.Click
         ShowColorMenu(BackgroundColorButton)
     End Sub
-    Private Sub OnBackgroundToggled(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub OnBackgroundToggled(ByVal sender As Object, ByVal e As EventArgs) Handles _textBackgroundCheckBox.CheckedChanged
         BackgroundColorButton.Enabled = SharpenCheck.Checked
         ' Texty is offset by one from QueueList. The flag is stored before _texty redraws.
         If QueueList.Items.Count > 0 Then Texty(QueueList.SelectedIndex + 1)._Background = SharpenCheck.Checked
         _texty()
 
     End Sub
-    Private Sub DrawFontItem(ByVal sender As Object, ByVal e As DrawItemEventArgs)
+    Private Sub DrawFontItem(ByVal sender As Object, ByVal e As DrawItemEventArgs) Handles _comboBox.DrawItem, _markTextComboBox.DrawItem
         Dim itemText As String = String.Empty
         Try
             e.DrawBackground()
@@ -387,7 +387,7 @@ Partial Public Class Form1
         End Try
 
     End Sub
-    Private Sub OnFontFamilyChanged(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub OnFontFamilyChanged(ByVal sender As Object, ByVal e As EventArgs) Handles _comboBox.SelectedIndexChanged, _markTextComboBox.SelectedIndexChanged
         Try
             Dim fontCombo As ComboBox = sender
             Dim family As FontFamily = New FontFamily(fontCombo.Text)
@@ -448,18 +448,18 @@ Partial Public Class Form1
 
         End Try
     End Sub
-    Private Sub OnBoldChanged(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub OnBoldChanged(ByVal sender As Object, ByVal e As EventArgs) Handles _stringBoldCheckBox.CheckedChanged
         HighlightCheckedBoxes()
         _texty()
         If QueueList.Items.Count > 0 Then Texty(QueueList.SelectedIndex + 1)._Bold = GrayscaleCheck.Checked
     End Sub
 
-    Private Sub OnUnderlineChanged(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub OnUnderlineChanged(ByVal sender As Object, ByVal e As EventArgs) Handles _stringUnderlineCheckBox.CheckedChanged
         HighlightCheckedBoxes()
         _texty()
         If QueueList.Items.Count > 0 Then Texty(QueueList.SelectedIndex + 1)._Underline = SepiaCheck.Checked
     End Sub
-    Private Sub OnThumbnailTimerTick(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub OnThumbnailTimerTick(ByVal sender As Object, ByVal e As EventArgs) Handles _thumbTimer.Tick
         If GetSplitButton01.DropDownButtonPressed = False Then
             CreateThumbnail(PageIndex)
             ' One thumbnail is built per tick. After the last item the index wraps to 0 and the
@@ -513,7 +513,7 @@ Partial Public Class Form1
         End If
 
     End Sub
-    Private Sub ClearItemHover(ByVal sender As Object, ByVal e As MouseEventArgs)
+    Private Sub ClearItemHover(ByVal sender As Object, ByVal e As MouseEventArgs) Handles _imageListView.MouseMove
         Try
             If FileListView.GetItemAt(e.X, e.Y) Is Nothing Then
                 _previewEnabled = False
@@ -522,7 +522,7 @@ Partial Public Class Form1
         End Try
     End Sub
     'Fired after end of RAISED MOUSE EVENT (MOUSE DOWN) in listview
-    Private Sub OnListMouseDown(ByVal sender As Object, ByVal e As MouseEventArgs)
+    Private Sub OnListMouseDown(ByVal sender As Object, ByVal e As MouseEventArgs) Handles _imageListView.MouseDown
         If e.Button = Windows.Forms.MouseButtons.Right Then
             If FileListView.GetItemAt(e.Location.X, e.Location.Y) IsNot Nothing Then
                 ' The context menu opens only when the right click lands on an item. The preview
@@ -532,7 +532,7 @@ Partial Public Class Form1
         End If
         _previewEnabled = True
     End Sub
-    Private Sub OnSelectionTimerTick(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub OnSelectionTimerTick(ByVal sender As Object, ByVal e As EventArgs) Handles _runTimer.Tick
         If Created AndAlso _autoRefresh = True Then
             RefreshStatus(LoadMode2.start_upd)
             If FileListView.Items.Count > 0 Then

@@ -17,7 +17,7 @@ Partial Public Class Form1
         End If
     End Sub
 
-    Private Sub OnSelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub OnSelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles _textBox.TextChanged
         _texty()
 
         If QueueList.Items.Count > 0 Then
@@ -128,7 +128,7 @@ Partial Public Class Form1
         End If
     End Sub
 
-    Private Sub OnFontSizeChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub OnFontSizeChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles _stringSizeUpDown.ValueChanged
         ' Skips changes raised before the window handle exists.
         If Me.IsHandleCreated Then
             _texty()
@@ -144,7 +144,7 @@ Partial Public Class Form1
     End Sub
 
 
-    Private Sub OnItalicChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub OnItalicChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles _stringItalicCheckBox.CheckedChanged
         HighlightCheckedBoxes()
 
         _texty()
@@ -155,7 +155,7 @@ Partial Public Class Form1
 
     End Sub
 
-    Private Sub OnStartClick2(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub OnStartClick2(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles _stopToolStripButton.Click
         SetRunState(True)
     End Sub
 

@@ -63,7 +63,7 @@ Partial Public Class Form1
     End Sub
 
 #Region "Text"
-    Private Sub ShowSelectedFormat(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub ShowSelectedFormat(ByVal sender As Object, ByVal e As System.EventArgs) Handles _textListBox.SelectedIndexChanged
 
         If QueueList.Items.Count > 0 AndAlso QueueList.SelectedIndex >= 0 Then
 
@@ -186,7 +186,7 @@ Partial Public Class Form1
         End If
     End Sub
 
-    Private Sub OnAddClick(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub OnAddClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles _textAddButton.Click
         AddTextFormat()
     End Sub
 
@@ -281,7 +281,7 @@ Partial Public Class Form1
 
     End Sub
 
-    Private Sub OnRemoveClick(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub OnRemoveClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles _textRemoveButton.Click
         If QueueList.Items.Count > 0 Then
             ' Shifts the entries above the selected one down by one. Example: 3 formats in
             ' Texty(1..3) with row 0 selected copies 2→1 and 3→2, then the ReDim cuts the upper
@@ -302,7 +302,7 @@ Partial Public Class Form1
     End Sub
 
 
-    Private Sub OnInsertSnippetClick(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub OnInsertSnippetClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles _addPresetButton.Click
         ' Column 0 of act holds the text inserted for the chosen InsertItemBox row.
         TextBox_Insert(CaptionBox, act(InsertItemBox.SelectedIndex, 0))
         _texty_prev(0, 0, Nothing, 0)
@@ -310,16 +310,16 @@ Partial Public Class Form1
 
 #End Region
 
-    Private Sub OnInfoClick(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub OnInfoClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles _helpAboutMenuItem.Click
         Helpers.ShowInformation()
     End Sub
 
-    Private Sub OnNewListClick(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub OnNewListClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles _refreshToolStripButton.Click
         SetRunState(True)
         Nacti(String.Empty, LoadMode3.Default)
     End Sub
 
-    Private Sub OnSelectAllClick(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub OnSelectAllClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles _selectAllFilesMenuItem.Click
         If FileList.Items.Count > 0 Then
             ' Suspended so the preview is not recomputed per item; RefreshStatus runs once
             ' afterwards, and the flag is restored after the loop.
@@ -334,7 +334,7 @@ Partial Public Class Form1
         End If
     End Sub
 
-    Private Sub OnDeselectAllClick(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub OnDeselectAllClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles _deselectAllMenuItem.Click
         If FileList.Items.Count > 0 Then
             _autoRefresh = False
             SetBusyState(True)
@@ -347,7 +347,7 @@ Partial Public Class Form1
         End If
     End Sub
 
-    Private Sub OnInvertSelectionClick(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub OnInvertSelectionClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles _selectInvertMenuItem.Click
         If FileList.Items.Count > 0 Then
             _autoRefresh = False
             SetBusyState(True)
@@ -360,7 +360,7 @@ Partial Public Class Form1
         End If
     End Sub
 
-    Private Sub OnSettingsClick(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub OnSettingsClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles _programOptionsMenuItem.Click
         Dim f As New nastaveni()
         f.ShowDialog()
 
@@ -369,7 +369,7 @@ Partial Public Class Form1
         End If
     End Sub
 
-    Private Sub OnModeChanged2(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub OnModeChanged2(ByVal sender As Object, ByVal e As System.EventArgs) Handles _resultNameComboBox.SelectedIndexChanged
         Dim i As Int32 = ComboBox2.SelectedIndex
         ' Only mode 1 uses TextBox1; every other mode disables it together with GetButton2.
         If i = 1 Then
@@ -382,7 +382,7 @@ Partial Public Class Form1
         RefreshFileSelection()
     End Sub
 
-    Private Sub ValidateSelectedFiles(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub ValidateSelectedFiles(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles _fileNamePatternTextBox.Leave
 
         ' Runs only in mode 1. Each name must contain "." plus an extension from column 2 of
         ' ImageFormats. The name is lowercased, so only lowercase entries can match, and the
@@ -432,7 +432,7 @@ Partial Public Class Form1
 
     End Sub
 
-    Private Sub OnRetryClick(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub OnRetryClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles _fileNamePatternTextBox.TextChanged
         _isBusy = True
         RefreshFileSelection()
     End Sub
@@ -509,22 +509,22 @@ Partial Public Class Form1
         End If
     End Sub
 
-    Private Sub OnFavoriteIndexChanged(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub OnFavoriteIndexChanged(ByVal sender As Object, ByVal e As EventArgs) Handles _exportExtensionComboBox.SelectedIndexChanged
         If ComboBox3.Items.Count > 0 Then
             CheckFavoriteItem(ComboBox3.SelectedIndex)
         End If
         RefreshFileSelection()
     End Sub
 
-    Private Sub OnRefreshClick(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub OnRefreshClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles _fileOpenMenuItem.Click
         OpenFocusedFile()
     End Sub
 
-    Private Sub OnOrderAscClick(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub OnOrderAscClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles _rotLeftToolStripButton.Click, _fileRotateCcwMenuItem.Click
         RotateImage(RotateDirection.Left)
     End Sub
 
-    Private Sub OnOrderDescClick(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub OnOrderDescClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles _rotRightToolStripButton.Click, _fileRotateCwMenuItem.Click
         RotateImage(RotateDirection.Right)
     End Sub
 
@@ -585,15 +585,15 @@ Partial Public Class Form1
 
     End Sub
 
-    Private Sub OnDeleteClick(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub OnDeleteClick(ByVal sender As Object, ByVal e As EventArgs) Handles _fileDeleteMenuItem.Click
         DeleteSelectedFiles()
     End Sub
 
-    Private Sub OnRenameClick(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub OnRenameClick(ByVal sender As Object, ByVal e As EventArgs) Handles _fileRenameMenuItem.Click
         BeginRenameSelected()
     End Sub
 
-    Private Sub OnApplyClick(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub OnApplyClick(ByVal sender As Object, ByVal e As EventArgs) Handles _borderColorComboBox.SelectedIndexChanged
         UpdateRelatedControls(ComboBox4, ApplyButton2, Button2, ComboBox5, GetSharpenCheckBox)
         RefreshPreview()
     End Sub
@@ -601,7 +601,7 @@ Partial Public Class Form1
     ''' <summary>
     ''' Ignored while ComboBox4 is disabled.
     ''' </summary>
-    Private Sub OnApplyIfEnabledClick(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub OnApplyIfEnabledClick(ByVal sender As Object, ByVal e As EventArgs) Handles _borderColorComboBox.EnabledChanged
         If ComboBox4.Enabled Then
             UpdateRelatedControls(ComboBox4, ApplyButton2, Button2, ComboBox5, GetSharpenCheckBox)
             RefreshPreview()
@@ -648,7 +648,7 @@ Partial Public Class Form1
         End Select
     End Sub
 
-    Private Sub OnSelectionRefresh(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub OnSelectionRefresh(ByVal sender As Object, ByVal e As EventArgs) Handles _borderTransTypeComboBox.SelectedIndexChanged
         RefreshPreview()
     End Sub
 End Class

@@ -88,15 +88,15 @@ Partial Public Class Form1
         If tiled = False Then g.DrawImage(source, New Drawing.Rectangle(CInt(destX), CInt(destY), CInt(destWidth), CInt(destHeight)), 0, 0, source.Width, source.Height, Drawing.GraphicsUnit.Pixel, attributes)
     End Sub
 
-    Private Sub OnEffectChanged(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub OnEffectChanged(ByVal sender As Object, ByVal e As EventArgs) Handles _borderToothUpDown.ValueChanged
         RefreshPreview()
     End Sub
 
-    Private Sub OnOptionChanged(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub OnOptionChanged(ByVal sender As Object, ByVal e As EventArgs) Handles _borderStretchCheckBox.CheckedChanged
         RefreshPreview()
     End Sub
 
-    Private Sub OnSizeChanged(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub OnSizeChanged(ByVal sender As Object, ByVal e As EventArgs) Handles _borderWidthUpDown.ValueChanged
         RefreshPreview()
     End Sub
 
@@ -114,7 +114,7 @@ Partial Public Class Form1
         End If
     End Sub
 
-    Private Sub SaveSettings(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub SaveSettings(ByVal sender As Object, ByVal e As EventArgs) Handles _effectsRUpDown.ValueChanged, _effectsGUpDown.ValueChanged, _effectsBUpDown.ValueChanged
         ' A scroll bar throws when given a value outside Minimum to Maximum, so its range must
         ' cover the range of the matching up-down control.
         GetHScrollBar3().Value = GetRedUpDown().Value
@@ -123,14 +123,14 @@ Partial Public Class Form1
         RenderPreview()
     End Sub
 
-    Private Sub ShowFilterDialog(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub ShowFilterDialog(ByVal sender As Object, ByVal e As EventArgs) Handles _viewCustomMenuItem.Click
         Dim dialog As FilterDialog = New FilterDialog()
         If dialog.ShowDialog = System.Windows.Forms.DialogResult.OK Then
             dialog.Close()
         End If
     End Sub
 
-    Private Sub ApplyFilter(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub ApplyFilter(ByVal sender As Object, ByVal e As EventArgs) Handles _viewAllMenuItem.Click
         _filtr(filtr_vse)
     End Sub
 
@@ -149,7 +149,7 @@ Partial Public Class Form1
         End If
     End Sub
 
-    Private Sub BrowseImage(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub BrowseImage(ByVal sender As Object, ByVal e As EventArgs) Handles _markLoadButton.Click
         GetOpenImageDialog().Filter = _FILTR_OBRAZKY()
         If GetOpenImageDialog().ShowDialog() = System.Windows.Forms.DialogResult.OK Then
             TextBox3().Text = GetOpenImageDialog().FileName
@@ -210,7 +210,7 @@ Partial Public Class Form1
         End If
     End Sub
 
-    Private Sub ClearImage(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub ClearImage(ByVal sender As Object, ByVal e As EventArgs) Handles _markDeleteButton.Click
         TextBox3().Text = String.Empty
         GetOpenImageDialog().FileName = String.Empty
         LoadedImage = Nothing
@@ -229,11 +229,11 @@ Partial Public Class Form1
         GetPresetCombo().Enabled = enable
     End Sub
 
-    Private Sub OnPreviewRequested(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub OnPreviewRequested(ByVal sender As Object, ByVal e As EventArgs) Handles _markTextValueBox.TextChanged
         _mark_prev()
     End Sub
 
-    Private Sub OnBackgroundTransparencyChanged(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub OnBackgroundTransparencyChanged(ByVal sender As Object, ByVal e As EventArgs) Handles _textBackgroundProcUpDown.ValueChanged
         ' Converts a percentage to a 0–255 alpha. For example, 20 gives 51.
         GetBrightnessScroll().Value = GetSaturationUpDown().Value * 255 / 100
         ' Texty entries are offset by one from the QueueList rows.
@@ -241,22 +241,22 @@ Partial Public Class Form1
         _texty()
     End Sub
 
-    Private Sub OnTextTransparencyChanged(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub OnTextTransparencyChanged(ByVal sender As Object, ByVal e As EventArgs) Handles _textTransUpDown.ValueChanged
         PositionScroll().Value = GetContrastUpDown().Value * 255 / 100
         If QueueList().Items.Count > 0 Then Texty(QueueList().SelectedIndex + 1)._Transparency = PositionScroll().Value
         _texty()
     End Sub
 
-    Private Sub OnHelpClicked(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub OnHelpClicked(ByVal sender As Object, ByVal e As EventArgs) Handles Me.HelpRequested
         Messages.bz(Messages.HelpTopic.Manual)
     End Sub
 
-    Private Sub SyncPreviewValue(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub SyncPreviewValue(ByVal sender As Object, ByVal e As EventArgs) Handles _markTransparencyUpDown.ValueChanged
         HScrollBar1().Value = GetSharpnessUpDown().Value
         _mark_prev()
     End Sub
 
-    Private Sub SaveAllImages(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub SaveAllImages(ByVal sender As Object, ByVal e As EventArgs) Handles _saveImageButton.Click
         Dim running As Boolean = AutoSaveTimer().Enabled
         ' The run state is switched only if AutoSaveTimer was enabled on entry, and it is switched
         ' back afterwards.
@@ -321,7 +321,7 @@ Partial Public Class Form1
         End If
     End Sub
 
-    Private Sub UpdateModeControls(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub UpdateModeControls(ByVal sender As Object, ByVal e As EventArgs) Handles _markCountComboBox.SelectedIndexChanged
         If Me.Created Then
             If GetPresetCombo().SelectedIndex = 0 Then
                 GroupBox1().Enabled = True
@@ -340,15 +340,15 @@ Partial Public Class Form1
         End If
     End Sub
 
-    Private Sub OnFileDragEnter(ByVal sender As Object, ByVal e As DragEventArgs)
+    Private Sub OnFileDragEnter(ByVal sender As Object, ByVal e As DragEventArgs) Handles _markPictureBox.DragDrop
         HandleDrag(sender, e, DragStage.poradiTextu)
     End Sub
 
-    Private Sub OnFileDrop(ByVal sender As Object, ByVal e As DragEventArgs)
+    Private Sub OnFileDrop(ByVal sender As Object, ByVal e As DragEventArgs) Handles _markTextBox.DragDrop
         HandleDrag(sender, e, DragStage.poradiTextu)
     End Sub
 
-    Private Sub OnFileDragOver(ByVal sender As Object, ByVal e As DragEventArgs)
+    Private Sub OnFileDragOver(ByVal sender As Object, ByVal e As DragEventArgs) Handles _markTextBox.DragOver
         HandleDrag(sender, e, DragStage.tbTexty)
     End Sub
 
@@ -437,45 +437,45 @@ Partial Public Class Form1
         End If
     End Sub
 
-    Private Sub OnTextDragOver(ByVal sender As Object, ByVal e As DragEventArgs)
+    Private Sub OnTextDragOver(ByVal sender As Object, ByVal e As DragEventArgs) Handles _markPictureBox.DragOver
         HandleDrag(sender, e, DragStage.tbTexty)
     End Sub
 
-    Private Sub OnDragLeave(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub OnDragLeave(ByVal sender As Object, ByVal e As EventArgs) Handles _markTextBox.DragLeave
         ' The leave stage never reads e, so a Nothing from TryCast does no harm.
         HandleDrag(sender, TryCast(e, DragEventArgs), DragStage.is_leave)
     End Sub
 
-    Private Sub OnDragLeaveText(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub OnDragLeaveText(ByVal sender As Object, ByVal e As EventArgs) Handles _markPictureBox.DragLeave
         HandleDrag(sender, TryCast(e, DragEventArgs), DragStage.is_leave)
     End Sub
 
-    Private Sub OnButtonClick(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub OnButtonClick(ByVal sender As Object, ByVal e As EventArgs) Handles _borderStrokeColorButton.Click
         ShowColorMenu(CType(sender, Button))
     End Sub
 
-    Private Sub OnButtonClickAlt(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub OnButtonClickAlt(ByVal sender As Object, ByVal e As EventArgs) Handles _borderBorderColorButton.Click
         ShowColorMenu(CType(sender, Button))
     End Sub
 
-    Private Sub OnFirstCheckChanged(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub OnFirstCheckChanged(ByVal sender As Object, ByVal e As EventArgs) Handles _borderStrokeCheckBox.CheckedChanged
         ' Both dependent controls follow the checkbox state.
         GetGammaUpDown().Enabled = GetAutoCorrectCheck().Checked
         GetOpenButton2().Enabled = GetAutoCorrectCheck().Checked
         RefreshPreview()
     End Sub
 
-    Private Sub OnSecondCheckChanged(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub OnSecondCheckChanged(ByVal sender As Object, ByVal e As EventArgs) Handles _borderBorderCheckBox.CheckedChanged
         GetTintUpDown().Enabled = GetTintCheck().Checked
         GetSharpenButton().Enabled = GetTintCheck().Checked
         RefreshPreview()
     End Sub
 
-    Private Sub OnSettingsChanged(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub OnSettingsChanged(ByVal sender As Object, ByVal e As EventArgs) Handles _borderStrokeUpDown.ValueChanged
         RefreshPreview()
     End Sub
 
-    Private Sub OnSettingsChangedAlt(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub OnSettingsChangedAlt(ByVal sender As Object, ByVal e As EventArgs) Handles _borderBorderUpDown.ValueChanged
         RefreshPreview()
     End Sub
 

@@ -11,7 +11,7 @@ Partial Public Class Form1
     Dim markMargin As Int16 = 10
     Dim thumbCounter As Int16
 
-    Private Sub OnMarkModeChanged(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub OnMarkModeChanged(ByVal sender As Object, ByVal e As EventArgs) Handles _mark1RadioButton.CheckedChanged, _mark2RadioButton.CheckedChanged, _mark3RadioButton.CheckedChanged
         Dim rb As RadioButton = CType(sender, RadioButton)
         ' Tag 1 disables every option. Tag 2 enables the caption and overlay scale controls. Tag 3
         ' enables tools, rotation, contrast and auto-rotation but disables the overlay scale. Any
@@ -93,27 +93,27 @@ Partial Public Class Form1
         End Try
     End Sub
 
-    Private Sub OnMarkOptionChanged(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub OnMarkOptionChanged(ByVal sender As Object, ByVal e As EventArgs) Handles _markAdjustCheckBox.CheckedChanged
         _mark_prev()
     End Sub
 
-    Private Sub OnMarkSettingChanged(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub OnMarkSettingChanged(ByVal sender As Object, ByVal e As EventArgs) Handles _markTextBoldCheckBox.CheckedChanged, _markTextItalicCheckBox.CheckedChanged, _markTextUnderlineCheckBox.CheckedChanged, _markTextStrokeCheckBox.CheckedChanged
         _mark_prev()
     End Sub
 
-    Private Sub OnColorButtonClick(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub OnColorButtonClick(ByVal sender As Object, ByVal e As EventArgs) Handles _markTextColorButton.Click
         ShowColorMenu(CType(sender, Button))
     End Sub
 
-    Private Sub OnMarkValueChanged(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub OnMarkValueChanged(ByVal sender As Object, ByVal e As EventArgs) Handles _markMarginUpDown.ValueChanged
         _mark_prev()
     End Sub
 
-    Private Sub OnHelpLinkClicked(ByVal sender As Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs)
+    Private Sub OnHelpLinkClicked(ByVal sender As Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles _textSpecLinkLabel.LinkClicked
         Helpers.OpenLink(LinkAction.Open, StringTable.GetText(464194168))
     End Sub
 #Region "Nacte obrazky"
-    Private Sub OnSpecialFolderClick(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub OnSpecialFolderClick(ByVal sender As Object, ByVal e As EventArgs) Handles _folderDocumentsMenuItem.Click, _folderImagesMenuItem.Click
         Dim item As ToolStripItem = CType(sender, ToolStripItem)
         Select Case item.Tag
             Case StringTable.GetText(464199368)
@@ -132,7 +132,7 @@ Partial Public Class Form1
         Nacti(folder, LoadMode3._k_analyze)
     End Sub
 
-    Private Sub OnExportButtonClick(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub OnExportButtonClick(ByVal sender As Object, ByVal e As EventArgs) Handles _folderToolStripSplitButton.ButtonClick
         ' An unset Tag compares equal to String.Empty, so nothing loads until a folder has been
         ' chosen.
         If Not (GetExportSplitButton.Tag = String.Empty) Then
@@ -172,7 +172,7 @@ Partial Public Class Form1
 
 
 #Region "Zmeni velikost obrazku - zmena velikosti nahledu"
-    Private Sub OnScaleChanged(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub OnScaleChanged(ByVal sender As Object, ByVal e As EventArgs) Handles _markSizeUpDown.ValueChanged
         If Not (markImage Is Nothing) Then
             SetBusyState(True)
 
@@ -196,7 +196,7 @@ Partial Public Class Form1
 #End Region
 
 
-    Private Sub OnSourceButtonClick(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub OnSourceButtonClick(ByVal sender As Object, ByVal e As EventArgs) Handles _localFolderToolStripButton.Click, _folderSelectionToolStripButton.Click
         Dim button As ToolStripButton = CType(sender, ToolStripButton)
         ' Resets to 0 so that the next added file re-initialises the custom list in
         ' _pridej_soubor.
@@ -349,13 +349,13 @@ Partial Public Class Form1
 
 
 #Region "Nastavi otaceni vyvolacky"
-    Private Sub OnRotationChanged(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub OnRotationChanged(ByVal sender As Object, ByVal e As EventArgs) Handles _rotate90LRadioButton.Click, _rotate180LRadioButton.Click, _rotate270LRadioButton.Click, _rotate90RRadioButton.Click, _rotate180RRadioButton.Click, _rotate270RRadioButton.Click
         Dim rb As RadioButton = CType(sender, RadioButton)
         ProjectStorage.SetRotation(CType(rb.Tag, otoceni))
         RenderOutputImage()
     End Sub
 #End Region
-    Private Sub OnRotateOptionsChanged(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub OnRotateOptionsChanged(ByVal sender As Object, ByVal e As EventArgs) Handles _rotateCheckBox.CheckedChanged
         GetRadioButton04.Enabled = GetCheckBox01.Checked
         _rotate90RRadioButton.Enabled = GetCheckBox01.Checked
         GetRadioButton03.Enabled = GetCheckBox01.Checked
@@ -375,7 +375,7 @@ Partial Public Class Form1
     End Sub
 
 
-    Private Sub OnMirrorOptionsChanged(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub OnMirrorOptionsChanged(ByVal sender As Object, ByVal e As EventArgs) Handles _flipCheckBox.CheckedChanged
         GetCheckBox04.Enabled = GetCheckBox02.Checked
         GetCheckBox03.Enabled = GetCheckBox02.Checked
         ' Unchecking mirroring also clears both sub-options and their highlight.
@@ -393,7 +393,7 @@ Partial Public Class Form1
     End Sub
 
 
-    Private Sub OnEffectCheckChanged(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub OnEffectCheckChanged(ByVal sender As Object, ByVal e As EventArgs) Handles _flipHCheckBox.CheckedChanged, _flipVCheckBox.CheckedChanged
         Dim box As CheckBox = CType(sender, CheckBox)
         If box.Checked Then
             box.BackColor = design.colorActivated
@@ -404,7 +404,7 @@ Partial Public Class Form1
     End Sub
 #Region "Odebere vybranou polozku pro zpracovani"
 
-    Private Sub OnRemoveFilesClick(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub OnRemoveFilesClick(ByVal sender As Object, ByVal e As EventArgs) Handles _fileDeleteSelectionMenuItem.Click
         RemoveSelectedItems()
     End Sub
     Private Sub RemoveSelectedItems()
@@ -451,16 +451,16 @@ Partial Public Class Form1
 
 
 #End Region
-    Private Sub OnPreviousClick(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub OnPreviousClick(ByVal sender As Object, ByVal e As EventArgs) Handles _leftToolStripButton.Click
         SelectPreviousItem()
     End Sub
 
-    Private Sub OnNextClick(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub OnNextClick(ByVal sender As Object, ByVal e As EventArgs) Handles _rightToolStripButton.Click
         SelectNextItem()
     End Sub
 
 
-    Private Sub OnFirstOptionClick(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub OnFirstOptionClick(ByVal sender As Object, ByVal e As EventArgs) Handles _rotNotToolStripMenuItem.Click
         ' These three menu items behave as one choice. Each handler checks its own item and clears
         ' the other two.
         ToolStripMenuItem30.Checked = True
@@ -469,14 +469,14 @@ Partial Public Class Form1
     End Sub
 
 
-    Private Sub OnSecondOptionClick(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub OnSecondOptionClick(ByVal sender As Object, ByVal e As EventArgs) Handles _rotPrevMenuItem.Click
         ToolStripMenuItem30.Checked = False
         GetMenuItem04.Checked = True
         GetMenuItem05.Checked = False
     End Sub
 
 
-    Private Sub OnThirdOptionClick(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub OnThirdOptionClick(ByVal sender As Object, ByVal e As EventArgs) Handles _rotNextMenuItem.Click
         ToolStripMenuItem30.Checked = False
         GetMenuItem04.Checked = False
         GetMenuItem05.Checked = True
@@ -503,7 +503,7 @@ Partial Public Class Form1
         End Try
         Return hs
     End Function
-    Private Sub OnPathClick(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub OnPathClick(ByVal sender As Object, ByVal e As EventArgs) Handles _pathAddToolStripButton.Click
         GetTextBox01.Text = CStr(Helpers.NormalizePath(StatusMessage.Text))
 
     End Sub

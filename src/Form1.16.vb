@@ -71,7 +71,7 @@ Partial Public Class Form1
         Application.DoEvents()
         Nacti(item.Tag, LoadMode3.None)
     End Sub
-    Private Sub ReloadCurrentDrive(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub ReloadCurrentDrive(ByVal sender As Object, ByVal e As System.EventArgs) Handles _hddToolStripSplitButton.ButtonClick
         If GetSplitButton01.Tag <> String.Empty Then
             ' SetRunState is called around the load only when the timer was running at entry.
             Dim wasRunning As Boolean = AutoSaveTimer.Enabled
@@ -88,14 +88,14 @@ Partial Public Class Form1
     Private Sub ShowLocalFolderPanel(ByVal sender As Object, ByVal e As System.EventArgs)
         _slozka_mistni_vlastni(True)
     End Sub
-    Private Sub ShowContextMenuBelowButton(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub ShowContextMenuBelowButton(ByVal sender As Object, ByVal e As System.EventArgs) Handles _addCharButton.Click
         Me.GetContextMenu02.Show(Me.GetButton01, New Point(0, Me.GetButton01.Height))
     End Sub
-    Private Sub InsertToolItemText(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub InsertToolItemText(ByVal sender As Object, ByVal e As System.EventArgs) Handles _specItem1MenuItem.Click, _specItem2MenuItem.Click, _specItem3MenuItem.Click, _specItem4MenuItem.Click
         Dim item As ToolStripItem = sender
         TextBox_Insert(Me.GetNameTextBox, item.Text)
     End Sub
-    Private Sub OpenInsertDialog(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub OpenInsertDialog(ByVal sender As Object, ByVal e As System.EventArgs) Handles _textInsertButton.Click, _addSpecButton.Click, _exportInsertButton.Click
         Dim dialog As New ExportOptionsForm
         dialog.ShowDialog()
         Dim clicked As Button
@@ -136,26 +136,26 @@ Partial Public Class Form1
             dialog.Dispose()
         End If
     End Sub
-    Private Sub RefreshDriveLabelsIfNeeded(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub RefreshDriveLabelsIfNeeded(ByVal sender As Object, ByVal e As System.EventArgs) Handles _hddToolStripSplitButton.DropDownOpening
         If _drivesLoaded = False Then RefreshDriveMenu(False)
     End Sub
-    Private Sub BrowseImageFile(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub BrowseImageFile(ByVal sender As Object, ByVal e As System.EventArgs) Handles _projectLoadMenuItem.Click
         GetOpenImageDialog.Filter = ResourceTable.Messages(2200).ToString.Replace("...", String.Empty) & ResourceTable.Messages(1155)
         If GetOpenImageDialog.ShowDialog = DialogResult.OK Then
             ProjectStorage.CurrentFilePath = GetOpenImageDialog.FileName
             ProjectStorage.LoadProject(String.Empty)
         End If
     End Sub
-    Private Sub ApplySourceFile(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub ApplySourceFile(ByVal sender As Object, ByVal e As System.EventArgs) Handles _projectSaveAsMenuItem.Click
         ProjectStorage.SaveProject(String.Empty)
         _projectCloseMenuItem.Enabled = True
         GetToolStripMenuItem2.Enabled = True
         If ProjectStorage.CurrentFilePath <> String.Empty Then ProjectStorage.UpdateWindowTitle()
     End Sub
-    Private Sub ReloadSourceFile(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub ReloadSourceFile(ByVal sender As Object, ByVal e As System.EventArgs) Handles _projectSaveMenuItem.Click
         ProjectStorage.SaveProject(ProjectStorage.CurrentFilePath)
     End Sub
-    Private Sub BrowseFolder(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub BrowseFolder(ByVal sender As Object, ByVal e As System.EventArgs) Handles _locateToolStripButton.Click
         Me.GetFolderBrowserDialog1.ShowNewFolderButton = True
         Me.GetFolderBrowserDialog1.Description = ResourceTable.Messages(513)
         If Me.GetTextBox01.Text <> String.Empty Then
@@ -192,7 +192,7 @@ Partial Public Class Form1
         ' An unknown language name falls back to the default after loading.
         If Config.LanguageExists(AppConfig.LanguageName) = False Then AppConfig.LanguageName = ResourceTable.Messages(49)
     End Sub
-    Private Sub OnModeSelectionChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub OnModeSelectionChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles _borderInOutComboBox.SelectedIndexChanged
         ' CheckBox2 is only available in the first mode.
         If Me.GetComboBox1.SelectedIndex = 0 Then
             Me.GetCheckBox2.Enabled = True
@@ -207,7 +207,7 @@ Partial Public Class Form1
     Private Sub HandleExtraButtonClick(ByVal sender As Object, ByVal e As System.EventArgs)
         Helpers.ShowInfo()
     End Sub
-    Private Sub OnEffectChanged2(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub OnEffectChanged2(ByVal sender As Object, ByVal e As System.EventArgs) Handles _effects1RadioButton.CheckedChanged, _effects2RadioButton.CheckedChanged, _effects3RadioButton.CheckedChanged, _effects4RadioButton.CheckedChanged
         Dim radio As RadioButton
         radio = sender
         ' The radio's Tag holds the EffectType; only RGB enables the channel controls.
@@ -230,12 +230,12 @@ Partial Public Class Form1
         End If
         RenderPreview()
     End Sub
-    Private Sub OnQualityChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub OnQualityChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles _mask0RadioButton.CheckedChanged, _mask1RadioButton.CheckedChanged, _mask2RadioButton.CheckedChanged
         Dim radio As RadioButton
         radio = sender
         ProjectStorage.SetMaskType(CShort(radio.Tag))
     End Sub
-    Private Sub OnMaskShapeChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub OnMaskShapeChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles _maskCircleRadioButton.CheckedChanged, _maskOvalRadioButton.CheckedChanged
         Dim radio As RadioButton = sender
         ProjectStorage.SetMaskMode(CShort(radio.Tag))
     End Sub
@@ -480,22 +480,22 @@ Partial Public Class Form1
             offsetY = (canvasSize(1) - maskHeight) / 2
         End If
     End Sub
-    Private Sub OnFirstShapeButtonClick(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub OnFirstShapeButtonClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles _maskColor1Button.Click
         ShowColorMenu(sender)
     End Sub
-    Private Sub OnPreviewUpdate(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub OnPreviewUpdate(ByVal sender As Object, ByVal e As System.EventArgs) Handles _maskInvertCheckBox.CheckedChanged
         _mask_prev()
     End Sub
-    Private Sub ApplyMaskSettings(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub ApplyMaskSettings(ByVal sender As Object, ByVal e As System.EventArgs) Handles _maskColorComboBox.SelectedIndexChanged
         UpdateRelatedControls(Me.GetComboBox3, Me.GetButton5, Me.GetButton6, Me.GetComboBox2, Me.GetCheckBox4)
 
 
         _mask_prev()
     End Sub
-    Private Sub OnMaskControlChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub OnMaskControlChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles _maskRoundRadiusUpDown.ValueChanged, _maskRoundAUpDown.ValueChanged, _maskRoundBUpDown.ValueChanged
         _mask_prev()
     End Sub
-    Private Sub UpdateScaleFactor(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub UpdateScaleFactor(ByVal sender As Object, ByVal e As System.EventArgs) Handles _descWidthUpDown.ValueChanged, _descHeightUpDown.ValueChanged
         ' Marks initialisation only once the form exists.
         If Me.Created Then _isInitialized = True
         If Me.PaperSizeBox.SelectedIndex = 0 Then
@@ -524,45 +524,45 @@ Partial Public Class Form1
         End If
 
     End Sub
-    Private Sub ResetOvalMask(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub ResetOvalMask(ByVal sender As Object, ByVal e As System.EventArgs) Handles _maskProcComboBox.SelectedIndexChanged
         Config.ResetUnitValues(Me.GetComboBox4, False, Me.GetNumericUpDown1, Me.NumericUpDown11, Nothing)
         _mask_prev()
     End Sub
-    Private Sub OnMaskSizeChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub OnMaskSizeChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles _maskRadius1UpDown.ValueChanged, _maskRadius2UpDown.ValueChanged
         _mask_prev()
     End Sub
-    Private Sub OnOutlineToggled(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub OnOutlineToggled(ByVal sender As Object, ByVal e As System.EventArgs) Handles _maskReverseColorCheckBox.CheckedChanged
         SetCheckBoxHighlight(Me.GetCheckBox4)
         _mask_prev()
     End Sub
 
-    Private Sub OnShadowChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub OnShadowChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles _maskGradComboBox.SelectedIndexChanged
         _mask_prev()
     End Sub
-    Private Sub OnOpacityPercentChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub OnOpacityPercentChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles _maskTransUpDown.ValueChanged
         ' Turns a 0 to 100 percentage into the 0 to 255 scroll range. For example, 40 gives 102,
         ' so the fill alpha becomes 153.
         Me.GetHScrollBar4.Value = (Me.GetNumericUpDown4.Value * 255) / 100
         _mask_prev()
     End Sub
-    Private Sub ResetRoundMask(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub ResetRoundMask(ByVal sender As Object, ByVal e As System.EventArgs) Handles _maskRoundProcComboBox.SelectedIndexChanged
         Config.ResetUnitValues(Me.GetComboBox5, False, Me.GetNumericUpDown6, Me.GetNumericUpDown5, Nothing)
         _mask_prev()
     End Sub
-    Private Sub ResetGradientSize(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub ResetGradientSize(ByVal sender As Object, ByVal e As System.EventArgs) Handles _maskPosProcComboBox.SelectedIndexChanged
         Config.ResetUnitValues(Me.GetModeComboBox, True, Me.GetHeightNumeric, Me.GetWidthNumeric, Nothing)
         _mask_prev()
     End Sub
-    Private Sub OnGradientEnabledChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub OnGradientEnabledChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles _maskPosCheckBox.CheckedChanged
         Me.GetModeComboBox.Enabled = Me.GetCheckBox5.Checked
         Me.GetHeightNumeric.Enabled = Me.GetCheckBox5.Checked
         Me.GetWidthNumeric.Enabled = Me.GetCheckBox5.Checked
         _mask_prev()
     End Sub
-    Private Sub OnGradientStopChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub OnGradientStopChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles _maskPosXUpDown.ValueChanged, _maskPosYUpDown.ValueChanged
         _mask_prev()
     End Sub
-    Private Sub OnFrameToggled(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub OnFrameToggled(ByVal sender As Object, ByVal e As System.EventArgs) Handles _borderTransRevCheckBox.CheckedChanged
         SetCheckBoxHighlight(Me.GetSharpenCheckBox)
         RefreshPreview()
     End Sub
@@ -578,7 +578,7 @@ Partial Public Class Form1
         EditToolbar.RenderMode = ToolStripRenderMode.Professional
         GetToolStrip01.RenderMode = ToolStripRenderMode.Professional
     End Sub
-    Private Sub OnSecondShapeButtonClick(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub OnSecondShapeButtonClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles _maskColor2Button.Click
         ShowColorMenu(sender)
     End Sub
 End Class

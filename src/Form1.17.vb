@@ -73,37 +73,37 @@ Partial Public Class Form1
         _activeTab = e
         RefreshActiveTab()
     End Sub
-    Private Sub EnableFirstOption(ByVal e As System.Object, ByVal i As System.EventArgs)
+    Private Sub EnableFirstOption(ByVal e As System.Object, ByVal i As System.EventArgs) Handles _borderWidthUpDown.Enter, _borderInOutComboBox.Enter, _borderColorComboBox.Enter, _borderTransTypeComboBox.Enter
         ' Changing a dependent control switches its option on. Setting Checked only when it is off
         ' avoids raising CheckedChanged again.
         If AutoLevelCheck.Checked = False Then _
             AutoLevelCheck.Checked = True
     End Sub
-    Private Sub EnableSecondOption(ByVal e As System.Object, ByVal i As System.EventArgs)
+    Private Sub EnableSecondOption(ByVal e As System.Object, ByVal i As System.EventArgs) Handles _borderStrokeUpDown.Enter, _borderStrokeColorButton.Click
         If GetAutoCorrectCheck.Checked = False Then _
             GetAutoCorrectCheck.Checked = True
     End Sub
-    Private Sub EnableThirdOption(ByVal e As System.Object, ByVal i As System.EventArgs)
+    Private Sub EnableThirdOption(ByVal e As System.Object, ByVal i As System.EventArgs) Handles _borderBorderUpDown.Enter, _borderBorderColorButton.Click
         If OptionCheck3.Checked = False Then _
             OptionCheck3.Checked = True
     End Sub
-    Private Sub EnableFourthOption(ByVal e As System.Object, ByVal i As System.EventArgs)
+    Private Sub EnableFourthOption(ByVal e As System.Object, ByVal i As System.EventArgs) Handles _rotate90LRadioButton.Click, _rotate180LRadioButton.Click, _rotate270LRadioButton.Click, _rotate90RRadioButton.Click, _rotate180RRadioButton.Click, _rotate270RRadioButton.Click
         If GetCheckBox01.Checked = False Then _
             GetCheckBox01.Checked = True
     End Sub
-    Private Sub EnableFifthOption(ByVal e As System.Object, ByVal i As System.EventArgs)
+    Private Sub EnableFifthOption(ByVal e As System.Object, ByVal i As System.EventArgs) Handles _flipHCheckBox.Click, _flipVCheckBox.Click
         If GetCheckBox02.Checked = False Then _
             GetCheckBox02.Checked = True
     End Sub
-    Private Sub EnableSixthOption(ByVal e As System.Object, ByVal i As System.EventArgs)
+    Private Sub EnableSixthOption(ByVal e As System.Object, ByVal i As System.EventArgs) Handles _maskPosXUpDown.Enter, _maskPosYUpDown.Enter, _maskPosProcComboBox.Enter
         If GetCheckBox5.Checked = False Then _
             GetCheckBox5.Checked = True
     End Sub
 
-    Private Sub OnPrevClick(ByVal e As System.Object, ByVal i As System.EventArgs)
+    Private Sub OnPrevClick(ByVal e As System.Object, ByVal i As System.EventArgs) Handles _markBackground1RadioButton.CheckedChanged, _markBackground2RadioButton.CheckedChanged, _markBackground3RadioButton.CheckedChanged
         _mark_prev()
     End Sub
-    Private Sub SaveRecord(ByVal e As System.Object, ByVal i As System.EventArgs)
+    Private Sub SaveRecord(ByVal e As System.Object, ByVal i As System.EventArgs) Handles _resizeSaveToolStripButton.Click
         If _focusedIndex = -1 OrElse GetSearchTextBox.Text = String.Empty Then Exit Sub
 
         Dim key As Microsoft.Win32.RegistryKey
@@ -130,7 +130,7 @@ Partial Public Class Form1
         End Try
         key.Close()
     End Sub
-    Private Sub AddRecord(ByVal e As System.Object, ByVal i As System.EventArgs)
+    Private Sub AddRecord(ByVal e As System.Object, ByVal i As System.EventArgs) Handles _resizeCopyToolStripButton.Click
         Dim aShellName As String = Config.AskText(ResourceTable.Messages(105), GetSearchTextBox.Text)
         If aShellName = String.Empty Then GoTo c
         Dim index As Short = 1
@@ -176,7 +176,7 @@ Partial Public Class Form1
         Exit Sub
 c:      MsgBox(ResourceTable.Messages(1034), MsgBoxStyle.Exclamation)
     End Sub
-    Private Sub DeleteRecord(ByVal e As System.Object, ByVal i As System.EventArgs)
+    Private Sub DeleteRecord(ByVal e As System.Object, ByVal i As System.EventArgs) Handles _resizeDeleteToolStripButton.Click
         ' -1 means no preset is selected. The check is repeated after the confirmation dialog.
         If _focusedIndex = -1 Then Exit Sub
         Dim i1 As Exception
@@ -201,22 +201,22 @@ c:      MsgBox(ResourceTable.Messages(1034), MsgBoxStyle.Exclamation)
         End If
     End Sub
 
-    Private Sub ApplySetting(ByVal e As System.Object, ByVal i As System.EventArgs)
+    Private Sub ApplySetting(ByVal e As System.Object, ByVal i As System.EventArgs) Handles _styleRefreshButton.Click
         AppConfig.SaveOption(AppConfig.PaintOption, True)
     End Sub
-    Private Sub OnRadioChanged(ByVal e As System.Object, ByVal i As System.EventArgs)
+    Private Sub OnRadioChanged(ByVal e As System.Object, ByVal i As System.EventArgs) Handles _rotateR1RadioButton.CheckedChanged, _rotateR2RadioButton.CheckedChanged, _rotateR3RadioButton.CheckedChanged
         Dim b As RadioButton = e
         ' Each radio button's Tag must hold a number convertible to Short.
         ProjectStorage.SetViewMode(CShort(b.Tag))
     End Sub
 
-    Private Sub SyncFirstPercent(ByVal e As System.Object, ByVal i As System.EventArgs)
+    Private Sub SyncFirstPercent(ByVal e As System.Object, ByVal i As System.EventArgs) Handles _textTransHScrollBar.Scroll
         ' The scroll range 0–255 is shown as a percentage. For example, 128 gives 12800 / 255 =
         ' 50.2, which rounds to 50.
         GetContrastUpDown.Value = Round((PositionScroll.Value * 100) / 255)
         _texty()
     End Sub
-    Private Sub SyncSecondPercent(ByVal e As System.Object, ByVal i As System.EventArgs)
+    Private Sub SyncSecondPercent(ByVal e As System.Object, ByVal i As System.EventArgs) Handles _textBackTransHScrollBar.Scroll
         GetSaturationUpDown.Value = Round((GetBrightnessScroll.Value * 100) / 255)
         _texty()
     End Sub
@@ -266,57 +266,57 @@ c:      MsgBox(ResourceTable.Messages(1034), MsgBoxStyle.Exclamation)
         End If
 
     End Sub
-    Private Sub OnLoadSettings(ByVal e As System.Object, ByVal i As System.EventArgs)
+    Private Sub OnLoadSettings(ByVal e As System.Object, ByVal i As System.EventArgs) Handles _commandRefreshMenuItem.Click
         SetRunState(True)
         Nacti(String.Empty, LoadMode3.None)
     End Sub
-    Private Sub OnDisableOptions(ByVal e As System.Object, ByVal i As System.EventArgs)
+    Private Sub OnDisableOptions(ByVal e As System.Object, ByVal i As System.EventArgs) Handles _commandStartMenuItem.Click
         SetRunState(False)
     End Sub
-    Private Sub OnEnableOptions(ByVal e As System.Object, ByVal i As System.EventArgs)
+    Private Sub OnEnableOptions(ByVal e As System.Object, ByVal i As System.EventArgs) Handles _commandStopMenuItem.Click
         SetRunState(True)
     End Sub
-    Private Sub EnableAutoOption(ByVal e As System.Object, ByVal i As System.EventArgs)
+    Private Sub EnableAutoOption(ByVal e As System.Object, ByVal i As System.EventArgs) Handles _borderColorButton1.Click, _borderColorButton2.Click, _borderTransRevCheckBox.Click
         If AutoLevelCheck.Checked = False Then _
             AutoLevelCheck.Checked = True
     End Sub
-    Private Sub EnableOtherOption(ByVal e As System.Object, ByVal i As System.EventArgs)
+    Private Sub EnableOtherOption(ByVal e As System.Object, ByVal i As System.EventArgs) Handles _markTextValueBox.Enter, _markTextComboBox.Enter, _markTextUpDown.Enter
         If GetScaleRadioA.Checked = False Then
             GetScaleRadioA.Checked = True
         End If
     End Sub
-    Private Sub RefreshIfEmpty(ByVal e As System.Object, ByVal i As System.EventArgs)
+    Private Sub RefreshIfEmpty(ByVal e As System.Object, ByVal i As System.EventArgs) Handles _textBox.Enter
         ' When the queue is empty, a text format is added first.
         If QueueList.Items.Count = 0 Then
             AddTextFormat()
         End If
     End Sub
-    Private Sub OnDisableClick(ByVal e As System.Object, ByVal i As System.EventArgs)
+    Private Sub OnDisableClick(ByVal e As System.Object, ByVal i As System.EventArgs) Handles _startToolStripButton.Click
         SetRunState(False)
     End Sub
-    Private Sub OnEnableToggled(ByVal e As System.Object, ByVal i As System.EventArgs)
+    Private Sub OnEnableToggled(ByVal e As System.Object, ByVal i As System.EventArgs) Handles _borderLineCheckBox.CheckedChanged
         ' The gamma value can be edited only while the mirror option is checked.
         GetGammaNumeric.Enabled = GetMirrorCheckBox.Checked
         RefreshPreview()
     End Sub
-    Private Sub OnValueChanged(ByVal e As System.Object, ByVal i As System.EventArgs)
+    Private Sub OnValueChanged(ByVal e As System.Object, ByVal i As System.EventArgs) Handles _borderLineUpDown.ValueChanged
         RefreshPreview()
     End Sub
-    Private Sub OnCheckedEnableOther(ByVal e As System.Object, ByVal i As System.EventArgs)
+    Private Sub OnCheckedEnableOther(ByVal e As System.Object, ByVal i As System.EventArgs) Handles _borderToothUpDown.Enter
         If GetFlipCheckBox.Checked = False Then _
             GetFlipCheckBox.Checked = True
         RefreshPreview()
     End Sub
-    Private Sub OnSecondaryToggle(ByVal e As System.Object, ByVal i As System.EventArgs)
+    Private Sub OnSecondaryToggle(ByVal e As System.Object, ByVal i As System.EventArgs) Handles _borderToothCheckBox.CheckedChanged
         ' NumericUpDown2 can be edited only while the flip option is checked.
         NumericUpDown2.Enabled = GetFlipCheckBox.Checked
         RefreshPreview()
     End Sub
-    Private Sub OnResetClick(ByVal e As System.Object, ByVal i As System.EventArgs)
+    Private Sub OnResetClick(ByVal e As System.Object, ByVal i As System.EventArgs) Handles _projectNewMenuItem.Click
         ProjectStorage.NewProject()
         ResetAllControls()
     End Sub
-    Private Sub OnResetAllClick(ByVal e As System.Object, ByVal i As System.EventArgs)
+    Private Sub OnResetAllClick(ByVal e As System.Object, ByVal i As System.EventArgs) Handles _projectCloseMenuItem.Click
         ProjectStorage.NewProject()
         ResetAllControls()
     End Sub
@@ -437,36 +437,36 @@ c:      MsgBox(ResourceTable.Messages(1034), MsgBoxStyle.Exclamation)
             MsgBox(ResourceTable.Messages(1037), MsgBoxStyle.Exclamation)
         End If
     End Sub
-    Private Sub OnRecentItemClick(ByVal e As System.Object, ByVal i As System.EventArgs)
+    Private Sub OnRecentItemClick(ByVal e As System.Object, ByVal i As System.EventArgs) Handles _view1MenuItem.Click, _view2MenuItem.Click, _view3MenuItem.Click, _view4MenuItem.Click, _view5MenuItem.Click
         Dim item As ToolStripMenuItem = e
         ' Tag must hold a number convertible to Short. It is stored as text and then passed on as
         ' a number.
         Config.SaveSetting(StringTable.GetString(464194216), CStr(item.Tag))
         Config.FormatText(CShort(item.Tag))
     End Sub
-    Private Sub OnShowFoldersClick(ByVal e As System.Object, ByVal i As System.EventArgs)
+    Private Sub OnShowFoldersClick(ByVal e As System.Object, ByVal i As System.EventArgs) Handles _commandFoldersMenuItem.Click
         Dim dialog As New folders
         ' A form shown with ShowDialog is not disposed on close, so it is disposed here.
         dialog.ShowDialog()
         dialog.Dispose()
     End Sub
-    Private Sub OnLinkClicked2(ByVal e As System.Object, ByVal i As LinkLabelLinkClickedEventArgs)
+    Private Sub OnLinkClicked2(ByVal e As System.Object, ByVal i As LinkLabelLinkClickedEventArgs) Handles _exportSpecLinkLabel.LinkClicked
         Helpers.Resolve(LinkAction.Open, StringTable.GetString(464194939))
     End Sub
-    Private Sub OnMarkPreviousClick(ByVal e As System.Object, ByVal i As System.EventArgs)
+    Private Sub OnMarkPreviousClick(ByVal e As System.Object, ByVal i As System.EventArgs) Handles _markTextUpDown.ValueChanged
         _mark_prev()
     End Sub
-    Private Sub OnPreviewClick3(ByVal e As System.Object, ByVal i As System.EventArgs)
+    Private Sub OnPreviewClick3(ByVal e As System.Object, ByVal i As System.EventArgs) Handles _textStrokeColorButton.Click
         ShowColorMenu(ApplyButton)
     End Sub
 
-    Private Sub OnStrokeWidthChanged(ByVal e As System.Object, ByVal i As System.EventArgs)
+    Private Sub OnStrokeWidthChanged(ByVal e As System.Object, ByVal i As System.EventArgs) Handles _textStrokeUpDown.ValueChanged
         ' Texty is indexed one above the list position. With items but no selection, SelectedIndex
         ' is -1, so the write goes to slot 0.
         If QueueList.Items.Count > 0 Then Texty(QueueList.SelectedIndex + 1)._StrokeWidth = Convert.ToInt16(QualityUpDown.Value)
         _texty()
     End Sub
-    Private Sub OnStrokeOnlyChanged(ByVal e As System.Object, ByVal i As System.EventArgs)
+    Private Sub OnStrokeOnlyChanged(ByVal e As System.Object, ByVal i As System.EventArgs) Handles _textStrokeCheckBox.CheckedChanged
         _texty()
         If QueueList.Items.Count > 0 Then Texty(QueueList.SelectedIndex + 1)._StrokeOnly = _
             ShowPreviewCheckBox.Checked

@@ -164,7 +164,7 @@ Partial Public Class Form1
         Public _Offset As Int16
     End Structure
 
-    Private Sub OnTypeIndexChanged(ByVal e As System.Object, ByVal i As System.EventArgs)
+    Private Sub OnTypeIndexChanged(ByVal e As System.Object, ByVal i As System.EventArgs) Handles _textTypeComboBox.SelectedIndexChanged
         _texty()
         ' The count check only guards an empty list; with items but no selection the write goes to
         ' slot SelectedIndex + 1.
@@ -179,13 +179,13 @@ Partial Public Class Form1
 
     End Sub
 
-    Private Sub OnMarkPreviousClick2(ByVal e As System.Object, ByVal i As System.EventArgs)
+    Private Sub OnMarkPreviousClick2(ByVal e As System.Object, ByVal i As System.EventArgs) Handles _markAngleUpDown.ValueChanged
 
         _mark_prev()
 
     End Sub
 
-    Private Sub OnOffsetValueChanged(ByVal e As System.Object, ByVal i As System.EventArgs)
+    Private Sub OnOffsetValueChanged(ByVal e As System.Object, ByVal i As System.EventArgs) Handles _textMarginUpDown.ValueChanged
         _texty()
         If (QueueList.Items.Count > 0) Then
             ' CShort rounds a fractional value half to even, so 2.5 gives 2, and HeightUpDown must
@@ -196,7 +196,7 @@ Partial Public Class Form1
 
 #Region "/*** Color dialog ***/"
 
-    Private Sub OnTransparentColorClick(ByVal e As System.Object, ByVal i As System.EventArgs)
+    Private Sub OnTransparentColorClick(ByVal e As System.Object, ByVal i As System.EventArgs) Handles _colorTransparentMenuItem.Click
 
         ' Passes Color.Transparent through the same path as a picked colour, so the button and the
         ' matching setting both become transparent.
@@ -205,7 +205,7 @@ Partial Public Class Form1
     End Sub
 
     'Show color dialog
-    Private Sub OnPickColorClick(ByVal e As System.Object, ByVal i As System.EventArgs)
+    Private Sub OnPickColorClick(ByVal e As System.Object, ByVal i As System.EventArgs) Handles _colorColorMenuItem.Click
 
         ' Seeds the dialog with the button's current colour; cancelling leaves everything
         ' unchanged.
@@ -293,7 +293,7 @@ Partial Public Class Form1
 
     End Sub
 
-    Private Sub OnOpacitySpinSync(ByVal e As System.Object, ByVal i As System.EventArgs)
+    Private Sub OnOpacitySpinSync(ByVal e As System.Object, ByVal i As System.EventArgs) Handles _markHScrollBar.Scroll
 
         ' The scroll bar's range must fit inside the up-down's Minimum and Maximum, or setting
         ' Value throws.
@@ -302,7 +302,7 @@ Partial Public Class Form1
 
     End Sub
 
-    Private Sub SyncNumericBoxes(ByVal e As System.Object, ByVal i As System.EventArgs)
+    Private Sub SyncNumericBoxes(ByVal e As System.Object, ByVal i As System.EventArgs) Handles _effectsRHScrollBar.Scroll, _effectsGHScrollBar.Scroll, _effectsBHScrollBar.Scroll
 
         ' All three pairs are copied whichever scroll bar fired.
         NumericUpDown4.Value = GetHScrollBar3.Value
@@ -311,7 +311,7 @@ Partial Public Class Form1
 
     End Sub
 
-    Private Sub OnAlphaPercentChanged(ByVal e As System.Object, ByVal i As System.EventArgs)
+    Private Sub OnAlphaPercentChanged(ByVal e As System.Object, ByVal i As System.EventArgs) Handles _maskTransHScrollBar.Scroll
 
         ' Maps alpha 0-255 to percent: 255 gives 100, 128 gives about 50.2.
         GetNumericUpDown4.Value = GetHScrollBar4.Value / 255 * 100

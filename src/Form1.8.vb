@@ -376,7 +376,7 @@ Partial Public Class Form1
         Next
     End Sub
 
-    Private Sub OnItemActivated(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub OnItemActivated(ByVal sender As Object, ByVal e As EventArgs) Handles _listView.ItemActivate
         Nacti(ResultsList.FocusedItem.Text, LoadMode3.None)
     End Sub
 

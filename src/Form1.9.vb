@@ -4,7 +4,7 @@ Imports Microsoft.VisualBasic.CompilerServices
 Partial Public Class Form1
     Inherits Form
 
-    Private Sub OnSelectedItemChanged(ByVal e As Object, ByVal i As System.EventArgs)
+    Private Sub OnSelectedItemChanged(ByVal e As Object, ByVal i As System.EventArgs) Handles _basicSizeComboBox.SelectedIndexChanged
         ' Each _itemList entry is read by position: field 0 picks the branch below, fields 2 and 3
         ' hold the size and field 4 its unit. Field 5 goes to _focusedIndex and field 6 to the
         ' search box.
@@ -152,7 +152,7 @@ Partial Public Class Form1
             PaddingY = 0
         End If
     End Sub
-    Private Sub OnStartClick(ByVal e As Object, ByVal i As System.EventArgs)
+    Private Sub OnStartClick(ByVal e As Object, ByVal i As System.EventArgs) Handles _playButton.Click
         ' If no output folder is given, OK falls back to StatusMessage.Text with a trailing
         ' backslash. Cancel ends the start here.
         If GetTextBox01.Text = String.Empty Then
@@ -358,7 +358,7 @@ Partial Public Class Form1
             _previewPanels(mIndexStat).Enabled = e
         Next
     End Sub
-    Private Sub OnSizePresetChanged(ByVal e As Object, ByVal i As System.EventArgs)
+    Private Sub OnSizePresetChanged(ByVal e As Object, ByVal i As System.EventArgs) Handles _qualityComboBox.SelectedIndexChanged
         ' Index 0 leaves the value editable. Indexes 1 to 3 set 50, 75 or 100 and lock the value.
         Select Case GetPresetComboBox.SelectedIndex
             Case Is = 0
@@ -374,7 +374,7 @@ Partial Public Class Form1
             GetBrightnessNumeric.Enabled = False
         End If
     End Sub
-    Private Sub OnPresetButtonClick(ByVal e As Object, ByVal i As System.EventArgs)
+    Private Sub OnPresetButtonClick(ByVal e As Object, ByVal i As System.EventArgs) Handles _borderColorButton1.Click, _borderColorButton2.Click, _exportColorButton.Click
         ShowColorMenu(CType(e, Button))
     End Sub
     Private Sub RenderOutputImage()
