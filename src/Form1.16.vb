@@ -148,7 +148,7 @@ Partial Public Class Form1
     End Sub
     Private Sub ApplySourceFile(ByVal sender As Object, ByVal e As System.EventArgs)
         ProjectStorage.SaveProject(String.Empty)
-        _projectCloseMenuItem.Enabled = True
+        SaveMenuItem.Enabled = True
         GetToolStripMenuItem2.Enabled = True
         If ProjectStorage.CurrentFilePath <> String.Empty Then ProjectStorage.UpdateWindowTitle()
     End Sub

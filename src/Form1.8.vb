@@ -157,7 +157,7 @@ Partial Public Class Form1
             If index = 0 Then menuItems(index).Checked = True
             AddHandler menuItems(index).Click, AddressOf OnModeItemClick
         Next
-        GetMainMenu.Items.AddRange(menuItems)
+        MainMenu.Items.AddRange(menuItems)
         Dim panelLocation As Point = New Point(10, 335)
         For pageIndex As Byte = 0 To MainTabs.TabPages.Count - 1
             For controlIndex As Byte = 0 To MainTabs.TabPages(pageIndex).Controls.Count - 1

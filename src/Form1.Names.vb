@@ -1027,7 +1027,7 @@ Partial Public Class Form1
     End Property
     Friend ReadOnly Property GetContextMenu02 As ContextMenuStrip
         Get
-            Return _charContextMenu
+            Return _specContextMenu
         End Get
     End Property
     Friend ReadOnly Property Button02 As Button
@@ -1540,15 +1540,14 @@ Partial Public Class Form1
             Return _tabControl
         End Get
     End Property
-    ' GetSizeLabel/GetStatusLabel01: the status item left without a field (_statusLabel); guess.
-    Friend ReadOnly Property GetSizeLabel As ToolStripLabel
+    Friend ReadOnly Property GetSizeLabel As ToolStripStatusLabel
         Get
-            Return _imageDimToolStripLabel
+            Return _statusTextLabel
         End Get
     End Property
-    Friend ReadOnly Property GetStatusLabel01 As ToolStripLabel
+    Friend ReadOnly Property GetStatusLabel01 As ToolStripStatusLabel
         Get
-            Return _imageDimToolStripLabel
+            Return _statusTextLabel
         End Get
     End Property
     Friend ReadOnly Property GetImagePicture As PictureBox
@@ -1783,18 +1782,12 @@ Partial Public Class Form1
     End Property
     Friend ReadOnly Property GetMainToolStrip As MenuStrip
         Get
-            Return MainMenu
-        End Get
-    End Property
-    ' InputPanel: guess; the main menu is the one input area SetControlsEnabled would otherwise leave on while running.
-    Friend ReadOnly Property InputPanel As MenuStrip
-        Get
-            Return MainMenu
+            Return _mainMenuBar
         End Get
     End Property
     Friend ReadOnly Property ToolStrip_Top As MenuStrip
         Get
-            Return MainMenu
+            Return _mainMenuBar
         End Get
     End Property
     Friend ReadOnly Property InsertItemBox As ComboBox
@@ -1811,6 +1804,21 @@ Partial Public Class Form1
     ''' <summary>
     ''' SetMaskMode passes the first radius box through BindControl and stores it back here.
     ''' </summary>
+    Friend ReadOnly Property GetResetButton As Button
+        Get
+            Return _saveImageButton
+        End Get
+    End Property
+    Friend ReadOnly Property ResetButton1 As Button
+        Get
+            Return _saveImageButton
+        End Get
+    End Property
+    Friend ReadOnly Property ToolStripMenuItem2 As ToolStripMenuItem
+        Get
+            Return _selectAllFilesMenuItem
+        End Get
+    End Property
     Friend Sub SetNumericUpDown1(ByVal value As NumericUpDown)
         _maskRadius1UpDown = value
     End Sub

@@ -161,7 +161,7 @@ Module ProjectStorage
         CurrentFilePath = String.Empty
         SettingsDataSet.Tables(StringTable.GetString(464192384)).Clear()
         Helpers.RefreshForm(My.Forms.Form1)
-        My.Forms.Form1._projectCloseMenuItem.Enabled = False
+        My.Forms.Form1.SaveMenuItem().Enabled = False
         My.Forms.Form1.GetToolStripMenuItem2().Enabled = False
     End Sub
 
@@ -326,7 +326,7 @@ Module ProjectStorage
                 Exit Sub
             End If
 
-            My.Forms.Form1._projectCloseMenuItem.Enabled = True
+            My.Forms.Form1.SaveMenuItem().Enabled = True
             My.Forms.Form1.GetToolStripMenuItem2().Enabled = True
 
             UpdateWindowTitle()
