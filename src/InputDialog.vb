@@ -5,7 +5,7 @@ Public Class InputDialog
 
     Private Sub InputDialog_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Me.Text = Application.ProductName
-        Me.Icon = My.Forms.MainForm.Icon
+        Me.Icon = My.Forms.Form1.Icon
 
         ' Caption must be set before the dialog loads.
         Me.TitleLabel.Text = Me.Caption & ":"

@@ -18,7 +18,7 @@ Partial Public Class __about
         End If
         NameLabel.Text = Application.ProductName
         VersionLabel.Text = CStr(ResourceTable.GetText(12) & StringTable.GetString(464214107) & Helpers.Query(Helpers.FolderKind.Program))
-        CopyrightLabel.Text = AppHost.GetApplication().Info.Copyright
+        CopyrightLabel.Text = My.Application.Info.Copyright
         LogoPicture.Image = Icons.GetLogo()
         ' Keeps the logo 10 pixels from the right edge whatever its width; with the designer's
         ' 371-wide client area and 64-wide logo, Left becomes 297.

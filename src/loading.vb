@@ -20,6 +20,17 @@ Public Class loading
         AddHandler Load, AddressOf loading_Load
     End Sub
 
+    ''' <summary>
+    ''' Sizes frame, the background (a blank placeholder picture) and buffer to the window, then
+    ''' draws the splash once.
+    ''' </summary>
+    Private Sub loading_Load(ByVal sender As Object, ByVal e As System.EventArgs)
+        Me.frame = New Rectangle(0, 0, Me.ClientSize.Width, Me.ClientSize.Height)
+        Me.backgroundBitmap = New Bitmap(Me.frame.Width, Me.frame.Height)
+        Me.buffer = New Bitmap(Me.frame.Width, Me.frame.Height)
+        grafika()
+    End Sub
+
     Private Sub loading_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed
         Messages.Main()
     End Sub
@@ -30,7 +41,7 @@ Public Class loading
             Me.LicenseLabel.Font = New Font("Tahoma", 13, FontStyle.Bold)
             Me.LicenseLabel.ForeColor = Color.Red
         Else
-            If (My.Forms.MainForm.reg IsNot Nothing) Then
+            If (My.Forms.Form1.reg IsNot Nothing) Then
                 Dim firstname As String = CStr(FormatLookup.Read(s.v(46), ConfigValues.Lookup(32)))
                 Dim lastname As String = CStr(FormatLookup.Read(s.v(159), String.Empty))
                 Dim name As String
@@ -69,7 +80,7 @@ Public Class loading
 
     Private Sub RefreshTimer_Tick(ByVal sender As Object, ByVal e As System.EventArgs) Handles RefreshTimer.Tick
         ' RefreshTimer checks this every 1000 ms.
-        If (Not (My.Forms.MainForm.Created)) Then
+        If (Not (My.Forms.Form1.Created)) Then
             Me.Close()
         End If
     End Sub
