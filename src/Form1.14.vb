@@ -325,7 +325,7 @@ Partial Public Class Form1
         If Me.Created Then
             If GetPresetCombo().SelectedIndex = 0 Then
                 GroupBox1().Enabled = True
-                Dim orientation As Byte = CByte(Platform.GetOrientationCode())
+                Dim orientation As Byte = CByte(ProjectStorage.GetOrientationCode())
                 ' Width can be edited only with preset 0 and orientation code 1 or 2.
                 If orientation = 1 Or orientation = 2 Then
                     WidthUpDown().Enabled = True
