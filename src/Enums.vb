@@ -67,4 +67,5 @@ End Enum
 Public Enum ProcessResult
     proved_befng = 0
     pouzity_stejny_format = 1
+    chyba = 2
 End Enum

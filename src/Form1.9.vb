@@ -165,7 +165,7 @@ Partial Public Class Form1
         End If
         ' The paths are compared without regard to case, and the job is refused when both folders
         ' match.
-        If SourceFolder.ToLower = StatusMessage.Text.ToLower Then
+        If CStr(Helpers.AddBackslash(GetTextBox01.Text) & AppConfig.SubfolderName).TrimEnd("/"c, "\"c).ToLower = StatusMessage.Text.TrimEnd("/"c, "\"c).ToLower Then
             MessageBox.Show(CStr(ResourceTable.Messages(1012)), Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Warning)
             _isDirty = False
             Exit Sub
@@ -197,7 +197,7 @@ Partial Public Class Form1
                 MessageBox.Show(CStr(ResourceTable.Messages.Item(1013)), Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Warning)
                 Exit Sub
             End Try
-            If OpenButton.Text <> ResourceTable.Messages.Item(29) Then
+            If Not (_isDirty Or _isLocked) Then
                 If FilesList.SelectedItems.Count > 0 Then
                     If Not _isDirty Then
 

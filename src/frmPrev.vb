@@ -51,7 +51,7 @@ Public Class frmPrev
         Me.Text = ConfigValues.Entries(7)
 
         'Ikona 
-        Me.Icon = AppHost.Forms.Main.Icon
+        Me.Icon = My.Forms.Form1.Icon
         ' The image is drawn below the toolbar at this height.
         _menu_h = ts.Height
         '/*** Polozky menu ***/
@@ -87,7 +87,7 @@ Public Class frmPrev
 
             With Me
 
-                Messages.SetOwner(Me, AppHost.Forms.Main)
+                Messages.SetOwner(Me, My.Forms.Form1)
 
                 tSave.Text = ConfigValues.Entries(19) & ConfigValues.Entries(89)
                 tClose.Text = ConfigValues.Entries(47) & ConfigValues.Entries(20)
@@ -163,9 +163,9 @@ Public Class frmPrev
             If AppConfig.DaOrezyFotku = True Then
 
                 Dim message As String = String.Format(CStr(ConfigValues.Entries(20)), Environment.NewLine, _new_image.Width, _new_image.Height, ConfigValues.Entries(4), ConfigValues.Entries(5))
-                Dim messageSize As SizeF = g.MeasureString(message, New Font(AppHost.Forms.Main.active_font, 10))
+                Dim messageSize As SizeF = g.MeasureString(message, New Font(My.Forms.Form1.active_font, 10))
                 g.FillRectangle(Brushes.Black, _img_left + 10, _menu_h + 10, messageSize.Width + 5, messageSize.Height)
-                g.DrawString(message, New Font(AppHost.Forms.Main.active_font, 10, FontStyle.Bold), Brushes.Yellow, _img_left + 10, _menu_h + 10)
+                g.DrawString(message, New Font(My.Forms.Form1.active_font, 10, FontStyle.Bold), Brushes.Yellow, _img_left + 10, _menu_h + 10)
 
             End If
 
@@ -181,7 +181,7 @@ Public Class frmPrev
     Private Sub tSave_Click(ByVal sender As Object, ByVal e As EventArgs) Handles tSave.Click
 
         ' Saving is done by the main form.
-        AppHost.Forms.Main._uloz_jednotlive()
+        My.Forms.Form1._uloz_jednotlive()
 
     End Sub
 
