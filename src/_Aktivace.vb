@@ -180,7 +180,7 @@ Public Class _Aktivace
                             If reg.GetValue("PL_Kulc", String.Empty) = String.Empty Then
                                 rdr = New System.IO.StreamReader(sAdresa, System.Text.Encoding.UTF8)
                                 sRadka = rdr.ReadToEnd
-                                sRadka = sRadka.Replace(sEnd, sKey)
+                                sRadka = sRadka.Replace(sEnd, sKey.Substring(0, 1))
                                 rdr.Close()
                                 Dim writer As New System.IO.StreamWriter(sAdresa)
                                 writer.Write(sRadka)
@@ -198,7 +198,7 @@ Public Class _Aktivace
                     ElseIf sHe.Substring(1, 1) = sHe.Substring(0, 1) And sHe.Substring(2, 1) = sHe.Substring(0, 1) Then
                         sEndStatus = sHe.Substring(0, 1)
                         For sVia As Byte = 0 To sSP.Length - 1
-                            If sSP(sVia) = sEndStatus Then
+                            If sSP(sVia).Substring(0, 1) = sEndStatus Then
                                 nKod = sVia
                                 Exit For
                             End If
@@ -264,7 +264,7 @@ Public Class _Aktivace
                     sProductCode = AppFlags.de(sHostKey, CType(3, AppFlags.HashMode))
                     sActCode = AppFlags.aqw(sHostKey)
                     RegistrationBox.Text = sHostKey
-                    AppFlags.da = CLng(sHostKey)
+                    AppFlags.da = CLng(sFlag)
                     If System.IO.File.Exists(FileName) Then
                         rdr = New System.IO.StreamReader(FileName, System.Text.Encoding.UTF8)
                         sRadka = String.Empty
@@ -418,7 +418,7 @@ Lab:
     ''' </summary>
     Private Sub btnKonec_Click()
         AppFlags.db = True
-        Global.AppHost.arc().arq().Show()
+        My.Forms.Form1.Show()
         Me.Close()
     End Sub
 
