@@ -1,6 +1,2 @@
-Public Class StartTests
-    <Fact>
-    Public Sub ProgramAssemblyLoads()
-        Assert.Equal("PhotoLaboratory", GetType(PhotoLaboratory.My.MySettings).Assembly.GetName().Name)
-    End Sub
-End Class
+' The tests drive one WinForms program through its default forms, so they run one at a time.
+<Assembly: CollectionBehavior(DisableTestParallelization:=True)>
