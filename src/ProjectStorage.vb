@@ -160,6 +160,7 @@ Module ProjectStorage
         My.Forms.Form1.GetSaveImageDialog().FileName = Nothing
         CurrentFilePath = String.Empty
         SettingsDataSet.Tables(StringTable.GetString(464192384)).Clear()
+        ReDim My.Forms.Form1.Texty(0) ' the captions go with the other settings
         Helpers.RefreshForm(My.Forms.Form1)
         My.Forms.Form1.SaveMenuItem().Enabled = False
         My.Forms.Form1.GetToolStripMenuItem2().Enabled = False
@@ -250,6 +251,7 @@ Module ProjectStorage
         Else
             Dim radek As String
             Dim vnorene_hodnoty() As String = vnorenyKlic.GetValueNames
+            Array.Sort(vnorene_hodnoty) ' Mono returns the names in any order; the code below expects 1 to 6.
 
             If vnorene_hodnoty.Length > 0 Then
                 ' Only the value under the first returned name is compared. A path equal to it

@@ -1,4 +1,62 @@
 Public Class nastaveni
+    ' The names this dialog was written against, pointed at the helper, config and language
+    ' services (AppConfig, PaintHandlers, Helpers, Config, ConfigValues).
+    Private MainForm As Form1 = My.Forms.Form1
+    Private designToolsList As List(Of String()) = PaintHandlers.StyleList()
+    Private styleDir As String = PaintHandlers.StyleFolder
+    Private SavePazz As String = AppConfig.SubfolderValueName
+    Private PrevDimen As String = ResourceTable.Messages(1154)
+    Private StyleIma As String = ResourceTable.Messages(1099)
+    Private aLANG As Func(Of Integer, Object) = Function(i) ConfigValues.Languages.Item(i)
+    Private resizeLabel As Action(Of Control, Control, Integer, Boolean) = Sub(c, reference, gap, right) Helpers.bz(c, reference, gap, right)
+    Private regSave As Action(Of String, Object) = Sub(name, value) Config._Alter(name, value)
+    Private regSet As Action(Of String, Object) = regSave
+    Private setActDesignTool As Action(Of String, Boolean) = AddressOf AppConfig.SaveOption
+    Private OpenWith As Action(Of Integer, String) = Sub(kind, target) Helpers.Resolve(LinkAction.Open, target)
+    Private setLanguage As Action(Of Object) = Sub(owner) My.Forms.__language.ShowDialog()
+    Private testDirectory As Func(Of String, Boolean) = Function(name) name.IndexOfAny(MainForm.nepovolene_znaky) < 0
+    Private Property savePath() As String
+        Get
+            Return AppConfig.SubfolderName
+        End Get
+        Set(ByVal value As String)
+            AppConfig.SubfolderName = value
+        End Set
+    End Property
+    Private Property Prev_QUALITY() As Boolean
+        Get
+            Return AppConfig.OptionA
+        End Get
+        Set(ByVal value As Boolean)
+            AppConfig.OptionA = value
+        End Set
+    End Property
+    Private Property PrevDimension() As Boolean
+        Get
+            Return AppConfig.OptionB
+        End Get
+        Set(ByVal value As Boolean)
+            AppConfig.OptionB = value
+        End Set
+    End Property
+    Private Property StyleImage() As Boolean
+        Get
+            Return AppConfig.OptionC
+        End Get
+        Set(ByVal value As Boolean)
+            AppConfig.OptionC = value
+        End Set
+    End Property
+    ''' <summary>
+    ''' Index of the current language in ConfigValues.Languages.
+    ''' </summary>
+    Private Function actLangLisName() As Integer
+        For i As Integer = 0 To ConfigValues.Languages.Count - 1
+            If ConfigValues.Languages.Item(i)(0) = ConfigValues.LanguageCode Then Return i
+        Next
+        Return 0
+    End Function
+
     Private Sub iniTXT()
         ' Removes "&" access-key markers so the menu text can serve as the window title.
         Me.Text = ResourceTable.Messages.Item(2001).ToString.Replace("&", String.Empty)
@@ -70,7 +128,7 @@ Public Class nastaveni
                 savePath = txtDest.Text
                 If savePath = vbNullString Then savePath = ResourceTable.Messages.Item(49)
                 regSave(SavePazz, savePath)
-                MainForm.tbSourcePath.Text = MainForm._tPath_obnova(testpath)
+                MainForm.GetTextBox01.Text = MainForm._tPath_obnova(testpath)
             Else
                 ' Returns without setting DialogResult, so the dialog stays open; preview quality
                 ' is already stored, the remaining settings are not.
