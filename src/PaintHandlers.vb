@@ -62,7 +62,7 @@ Module PaintHandlers
             .tabComboBoxTextColor = SystemColors.WindowText
             .colorActivated = SystemColors.GradientActiveCaption
         End With
-        Dim boxed As Object = design
+        Dim boxed As ValueType = design ' ValueType, not Object: VB would copy an Object before each SetValue
         Dim file As String = StyleFolder & id & ".style"
         If id <> String.Empty AndAlso IO.File.Exists(file) Then
             For Each kv As KeyValuePair(Of String, String) In ReadStyle(file)
@@ -101,8 +101,37 @@ Module PaintHandlers
         End If
     End Sub
 
+    ''' <summary>
+    ''' Items a paint handler draws. The renderer leaves their background, check, image and text
+    ''' to it: .NET raises an item's Paint after drawing the item, Mono before.
+    ''' </summary>
+    Private ReadOnly Painted As New Runtime.CompilerServices.ConditionalWeakTable(Of ToolStripItem, Object)
+
+    Private Function Own(ByVal item As ToolStripItem, ByVal mark As Boolean) As Boolean
+        Dim unused As Object = Nothing
+        If Painted.TryGetValue(item, unused) Then Return True
+        If mark Then Painted.Add(item, Nothing)
+        Return mark
+    End Function
+
     Private Class StyleRenderer
         Inherits ToolStripProfessionalRenderer
+
+        Protected Overrides Sub OnRenderMenuItemBackground(ByVal e As ToolStripItemRenderEventArgs)
+            If Not Own(e.Item, False) Then MyBase.OnRenderMenuItemBackground(e)
+        End Sub
+
+        Protected Overrides Sub OnRenderItemCheck(ByVal e As ToolStripItemImageRenderEventArgs)
+            If Not Own(e.Item, False) Then MyBase.OnRenderItemCheck(e)
+        End Sub
+
+        Protected Overrides Sub OnRenderItemImage(ByVal e As ToolStripItemImageRenderEventArgs)
+            If Not Own(e.Item, False) Then MyBase.OnRenderItemImage(e)
+        End Sub
+
+        Protected Overrides Sub OnRenderItemText(ByVal e As ToolStripItemTextRenderEventArgs)
+            If Not Own(e.Item, False) Then MyBase.OnRenderItemText(e)
+        End Sub
 
         Protected Overrides Sub OnRenderToolStripBackground(ByVal e As ToolStripRenderEventArgs)
             Dim r As New Rectangle(Point.Empty, e.ToolStrip.Size)
@@ -131,8 +160,9 @@ Module PaintHandlers
     End Class
 
     ''' <summary>
-    ''' Tool strip or context menu: the style's renderer (dropped again without a style). With a
-    ''' style, form: back and text colour; panel: text colour, combo boxes and links inside it.
+    ''' Tool strip or context menu: the style's renderer, for its drop-downs too (dropped again
+    ''' without a style). With a style, form: back and text colour; panel: text colour, combo
+    ''' boxes and links inside it.
     ''' </summary>
     Public Sub ApplyTheme(ByVal c As Control)
         If TypeOf c Is ToolStrip Then
@@ -142,6 +172,9 @@ Module PaintHandlers
             ElseIf TypeOf ts.Renderer Is StyleRenderer Then
                 ts.RenderMode = ToolStripRenderMode.ManagerRenderMode
             End If
+            For Each item As ToolStripItem In ts.Items
+                ApplyTheme(item)
+            Next
         ElseIf Styled() AndAlso TypeOf c Is Form Then
             c.BackColor = D.bgColor1
             c.ForeColor = D.bgTextColor
@@ -152,7 +185,7 @@ Module PaintHandlers
     End Sub
 
     ''' <summary>
-    ''' A drop-down button (split button): its drop-down.
+    ''' A drop-down item (menu item, split button): its drop-down.
     ''' </summary>
     Public Sub ApplyTheme(ByVal item As ToolStripItem)
         If TypeOf item Is ToolStripDropDownItem Then ApplyTheme(DirectCast(item, ToolStripDropDownItem).DropDown)
@@ -187,6 +220,7 @@ Module PaintHandlers
     ''' </summary>
     Public Sub ApplyStyle(ByVal sender As Object, ByVal e As PaintEventArgs)
         Dim item As ToolStripItem = DirectCast(sender, ToolStripItem)
+        If Not Styled() OrElse Not Own(item, True) Then Exit Sub
         Dim menuItem As ToolStripMenuItem = TryCast(sender, ToolStripMenuItem)
         Dim r As New Rectangle(Point.Empty, item.Size)
         If menuItem IsNot Nothing AndAlso menuItem.Checked Then
@@ -205,6 +239,7 @@ Module PaintHandlers
     ''' </summary>
     Public Sub PaintTab(ByVal sender As Object, ByVal e As PaintEventArgs)
         Dim panel As Control = DirectCast(sender, Control)
+        If Not Styled() Then Exit Sub
         Dim picture As String = StyleFolder & D.imgName
         If AppConfig.OptionC AndAlso D.imgName <> String.Empty AndAlso IO.File.Exists(picture) Then
             Using img As Image = Image.FromFile(picture)
@@ -222,6 +257,7 @@ Module PaintHandlers
     ''' </summary>
     Public Sub PaintItem(ByVal sender As Object, ByVal e As PaintEventArgs)
         Dim item As ToolStripItem = DirectCast(sender, ToolStripItem)
+        If Not Styled() OrElse Not Own(item, True) Then Exit Sub
         Dim r As New Rectangle(Point.Empty, item.Size)
         Dim square As Integer = If(item.IsOnDropDown, 24, 0)
         Dim textColor As Color = D.menuItemTextColor
