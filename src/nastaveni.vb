@@ -116,7 +116,7 @@ Public Class nastaveni
         'instantne menit
         If Prev_QUALITY <> chkPrevQ.Checked Then
             Prev_QUALITY = chkPrevQ.Checked
-            regSet("Kvalita_nahl", Prev_QUALITY)
+            regSet(ResourceTable.Messages(1146), Prev_QUALITY)
             MainForm.SHOWimgPrev()
         End If
 
