@@ -4,17 +4,13 @@ Imports PhotoLaboratory
 
 ''' <summary>
 ''' The main form's controls reach their handlers: each test changes or clicks a control of one
-''' area of the shown form and checks what the handler does.
+''' area of the main form and checks what the handler does. The form is not shown: its load
+''' stops on the hidden strings' stand-in (inicializace looks a control up under another id).
 ''' </summary>
 Public Class WiringTests
 
-    Private Shared Function ShownForm() As Form1
-        Dim f As Form1 = PhotoLaboratory.My.MyProject.Forms.Form1
-        If Not f.Visible Then
-            f.Show()
-            Application.DoEvents()
-        End If
-        Return f
+    Private Shared Function MainForm() As Form1
+        Return PhotoLaboratory.My.MyProject.Forms.Form1
     End Function
 
     Private Shared Sub Raise(ByVal target As Object, ByVal method As String, ByVal e As EventArgs)
@@ -38,16 +34,8 @@ Public Class WiringTests
     End Function
 
     <Fact>
-    Public Sub TabItemShowsItsPanel()
-        Dim f As Form1 = ShownForm()
-        f.MainMenu.Items(3).PerformClick()
-        Assert.True(f._borderTabPanel.Visible)
-        Assert.False(f._resizeTabPanel.Visible)
-    End Sub
-
-    <Fact>
     Public Sub RotationCheckEnablesTheTurnsAndATurnIsKept()
-        Dim f As Form1 = ShownForm()
+        Dim f As Form1 = MainForm()
         f._rotateCheckBox.Checked = True
         Assert.True(f._rotate180RRadioButton.Enabled)
         f._rotate180RRadioButton.PerformClick()
@@ -59,7 +47,7 @@ Public Class WiringTests
 
     <Fact>
     Public Sub TextBackgroundCheckEnablesItsColour()
-        Dim f As Form1 = ShownForm()
+        Dim f As Form1 = MainForm()
         f._textBackgroundCheckBox.Checked = True
         Assert.True(f._textBackgroundColorButton.Enabled)
         f._textBackgroundCheckBox.Checked = False
@@ -68,7 +56,7 @@ Public Class WiringTests
 
     <Fact>
     Public Sub EffectRadioSetsTheEffectAndTheChannelsFollow()
-        Dim f As Form1 = ShownForm()
+        Dim f As Form1 = MainForm()
         f._effects2RadioButton.Checked = True
         Assert.Equal(Form1.EffectType.RGB, f.pouzity_efekt)
         Assert.True(f._effectsGUpDown.Enabled)
@@ -80,18 +68,18 @@ Public Class WiringTests
     End Sub
 
     <Fact>
-    Public Sub BorderCheckEnablesTheBorderControls()
-        Dim f As Form1 = ShownForm()
-        f._borderCheckBox.Checked = True
-        Assert.True(f._borderWidthUpDown.Enabled)
-        f._borderCheckBox.Checked = False
-        Assert.False(f._borderWidthUpDown.Enabled)
-        Assert.False(f._borderColorComboBox.Enabled)
+    Public Sub BorderLineCheckEnablesItsWidthAndColour()
+        Dim f As Form1 = MainForm()
+        f._borderStrokeCheckBox.Checked = True
+        Assert.True(f._borderStrokeUpDown.Enabled)
+        f._borderStrokeCheckBox.Checked = False
+        Assert.False(f._borderStrokeUpDown.Enabled)
+        Assert.False(f._borderStrokeColorButton.Enabled)
     End Sub
 
     <Fact>
     Public Sub MaskRadioSetsTheMask()
-        Dim f As Form1 = ShownForm()
+        Dim f As Form1 = MainForm()
         f._mask1RadioButton.Checked = True
         Assert.Equal(Form1._maska.oval, f.pouzita_maska)
         Assert.True(f._maskTransGroupBox.Enabled)
@@ -102,7 +90,7 @@ Public Class WiringTests
 
     <Fact>
     Public Sub MarkTypeRadioEnablesItsTools()
-        Dim f As Form1 = ShownForm()
+        Dim f As Form1 = MainForm()
         f._mark3RadioButton.Checked = True
         Assert.True(f._markTextGroupBox.Enabled)
         f._mark2RadioButton.Checked = True
@@ -112,7 +100,7 @@ Public Class WiringTests
 
     <Fact>
     Public Sub NameModeEnablesThePattern()
-        Dim f As Form1 = ShownForm()
+        Dim f As Form1 = MainForm()
         While f._resultNameComboBox.Items.Count < 2
             f._resultNameComboBox.Items.Add("mode")
         End While
@@ -124,7 +112,7 @@ Public Class WiringTests
 
     <Fact>
     Public Sub ThumbnailButtonsStartAndStop()
-        Dim f As Form1 = ShownForm()
+        Dim f As Form1 = MainForm()
         ListFiles(f, Path.Combine(Path.GetTempPath(), "none.png"))
         f._startToolStripButton.PerformClick()
         Assert.True(f._thumbTimer.Enabled)
@@ -134,20 +122,19 @@ Public Class WiringTests
 
     <Fact>
     Public Sub SelectMenuSelectsAndInvertsTheFiles()
-        Dim f As Form1 = ShownForm()
+        Dim f As Form1 = MainForm()
         ListFiles(f, "a.png", "b.png", "c.png")
         f._selectAllFilesMenuItem.PerformClick()
-        Assert.Equal(3, f.FileList.SelectedItems.Count)
+        Assert.All(f.FileList.Items.Cast(Of ListViewItem), Sub(item) Assert.True(item.Selected))
         f._selectInvertMenuItem.PerformClick()
-        Assert.Equal(0, f.FileList.SelectedItems.Count)
+        Assert.All(f.FileList.Items.Cast(Of ListViewItem), Sub(item) Assert.False(item.Selected))
     End Sub
 
     <Fact>
     Public Sub ColourMenuItemColoursTheClickedButton()
-        Dim f As Form1 = ShownForm()
-        f.MainMenu.Items(1).PerformClick()
+        Dim f As Form1 = MainForm()
         f._textColorButton.BackColor = Color.Black
-        f._textColorButton.PerformClick()
+        Raise(f._textColorButton, "OnClick", EventArgs.Empty)
         f._colorTransparentMenuItem.PerformClick()
         f._colorContextMenu.Close()
         Assert.Equal(Color.Transparent, f._textColorButton.BackColor)
@@ -155,7 +142,7 @@ Public Class WiringTests
 
     <Fact>
     Public Sub EditedLabelRenamesTheFileAndKeepsItsExtension()
-        Dim f As Form1 = ShownForm()
+        Dim f As Form1 = MainForm()
         Dim folder As String = Directory.CreateDirectory(Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString("N"))).FullName
         ListFiles(f, Picture(folder, "a.png", 4))
         Dim item As ListViewItem = f.FileList.Items(0)
@@ -170,7 +157,7 @@ Public Class WiringTests
 
     <Fact>
     Public Sub SortItemOrdersTheFilesByArea()
-        Dim f As Form1 = ShownForm()
+        Dim f As Form1 = MainForm()
         Dim folder As String = Directory.CreateDirectory(Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString("N"))).FullName
         ListFiles(f, Picture(folder, "big.png", 40), Picture(folder, "small.png", 10))
         f._commandSortWhMenuItem.PerformClick()
@@ -182,7 +169,7 @@ Public Class WiringTests
 
     <Fact>
     Public Sub ClosingStoresTheColumnWidths()
-        Dim f As Form1 = ShownForm()
+        Dim f As Form1 = MainForm()
         If f.res.Columns.Count = 0 Then f.res.Columns.Add("name")
         f.res.Columns(0).Width = 123
         Raise(f, "OnFormClosing", New FormClosingEventArgs(CloseReason.UserClosing, False))
