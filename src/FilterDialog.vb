@@ -12,13 +12,13 @@ Public Class FilterDialog
 		Dim i As Integer = 0
 		Dim filt As CheckBox
 		Dim lastTop As Short
-		For i = 0 To fp.ImageFormats.GetUpperBound(0)
+		For i = 0 To My.Forms.Form1.ImageFormats.GetUpperBound(0)
 			filt = New CheckBox
-			filt.Text = fp.ImageFormats(i, 2)
+			filt.Text = My.Forms.Form1.ImageFormats(i, 2)
 			' Rows stack by checkbox height; the 20 px offset clears the group box caption.
 			filt.Top = i * filt.Height + 20
 			filt.Left = 10
-			If fp.filtr.IndexOf("файлы" + fp.ImageFormats(i, 2)) <> -1 Then
+			If My.Forms.Form1.filtr.IndexOf("файлы" + My.Forms.Form1.ImageFormats(i, 2)) <> -1 Then
 				filt.Checked = True
 			End If
 			' Attached after Checked is set, so loading the initial state does not run it.
@@ -50,9 +50,9 @@ Public Class FilterDialog
 		Next
 		' All formats checked uses fp.filtr_vse instead of the list.
 		If n = Me.grbFilter.Controls.Count Then
-			str = fp.filtr_vse
+			str = My.Forms.Form1.filtr_vse
 		End If
-		fp._filtr(str)
+		My.Forms.Form1._filtr(str)
 		Me.DialogResult = Windows.Forms.DialogResult.OK
 	End Sub
 	Private Sub CountOfnSelected(ByVal sender As System.Object, ByVal e As System.EventArgs)

@@ -109,7 +109,7 @@ Partial Public Class Form1
     Private Sub OnFavoriteMenuClick(ByVal sender As Object, ByVal e As EventArgs)
         Dim menuItem As ToolStripItem
         menuItem = DirectCast(sender, ToolStripItem)
-        ShowFolderEntry(menuItem.Text, menuItem.Image, Helpers.ConvertPath(menuItem.Tag))
+        LoadFolder(menuItem.Text, menuItem.Image, Helpers.ConvertPath(menuItem.Tag))
     End Sub
 
     Public Sub inicializace()
@@ -138,7 +138,7 @@ Partial Public Class Form1
 
         GetNumericUpDown1.Value = 100
         GetMarginUpDown.Value = 100
-        LoadInstalledFonts(PresetBox) : LoadInstalledFonts(FilterCombo)
+        LoadFontList(PresetBox) : LoadFontList(FilterCombo)
         StrengthPicker.Value = 12
         CreateRadioButtons(StringTable.GetString(464193840), AdjustmentsGroup)
         CreateRadioButtons(StringTable.GetString(464193985), GroupBox1)

@@ -20,7 +20,7 @@ Public Class folders
         ' Every change is already stored, so closing only releases the key and reloads the tree if
         ' something changed.
         rk.Close()
-        If bZmeny_Pouzit_ihned Then StromSlozek.NactiOblibeneSlozky()
+        If bZmeny_Pouzit_ihned Then My.Forms.Form1.NactiOblibeneSlozky()
     End Sub
 
     Private Sub folders_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
@@ -29,7 +29,7 @@ Public Class folders
 
         AddButton.Text = ConfigValues.Entries(9801) : RenameButton.Text = ConfigValues.Entries(9802) : LocateButton.Text = ConfigValues.Entries(9803) : DeleteButton.Text = ConfigValues.Entries(9804) : OkButton.Text = ConfigValues.Entries(39)
 
-        Text = ConfigValues.Entries(9807) : Me.Icon = StromSlozek.Icon : Me.MinimumSize = Me.Size
+        Text = ConfigValues.Entries(9807) : Me.Icon = My.Forms.Form1.Icon : Me.MinimumSize = Me.Size
 
         ' Opened writable because every action writes straight to this key. It stays open until
         ' the form closes.
@@ -124,7 +124,7 @@ Public Class folders
     End Sub
 
     Private Sub btnOk_Click(ByVal sender As Object, ByVal e As EventArgs) Handles OkButton.Click
-        If bZmeny_Pouzit_ihned Then StromSlozek.NactiOblibeneSlozky()
+        If bZmeny_Pouzit_ihned Then My.Forms.Form1.NactiOblibeneSlozky()
         Me.DialogResult = Windows.Forms.DialogResult.OK
 
     End Sub
@@ -174,5 +174,37 @@ Public Class folders
         ' Keeps the OK button centred: with width 321 and button 93 the left edge is 114.
         OkButton.Left = (ClientSize.Width - OkButton.Width) / 2
     End Sub
+
+#Region "Cesty"
+
+    ''' <summary>The program's registry prefix, the one the main form's keys start with.</summary>
+    Private ReadOnly Property RegistrySubKey As String
+        Get
+            Return StringTable.GetString(464212014)
+        End Get
+    End Property
+
+    ''' <summary>A stored path as the list shows it; the text is written back as the path.</summary>
+    Private Function StringCatch(ByVal path As String) As String
+        If path Is Nothing Then Return String.Empty
+        Return path
+    End Function
+
+    ''' <summary>
+    ''' The caption a new favourite gets: the folder's own name, or for a drive root its volume
+    ''' label (the root itself when it has none).
+    ''' </summary>
+    Private Function GetVolumeLabel(ByVal path As String) As String
+        Dim folder As New IO.DirectoryInfo(path)
+        If folder.Parent IsNot Nothing Then Return folder.Name
+        Try
+            Dim drive As New IO.DriveInfo(folder.Root.FullName)
+            If drive.IsReady AndAlso drive.VolumeLabel <> String.Empty Then Return drive.VolumeLabel
+        Catch ex As Exception
+        End Try
+        Return folder.Root.FullName
+    End Function
+
+#End Region
 
 End Class
