@@ -1,0 +1,33 @@
+''' <summary>
+''' Every test starts behind the licence check, as a user does: the activation dialog first, and
+''' Play once the dialog's own countdown has enabled it; the program stays unlicensed. The main
+''' form Play opens stops loading in inicializace (Form1.8: a control looked up under another
+''' hidden string's id than it was named with) and Mono disposes it, so the tests go on with the
+''' main form the program creates next. My.Forms keeps one default form per thread, so this runs
+''' once on each test thread.
+''' </summary>
+Friend Module TestProgram
+    <ThreadStatic> Private _started As Boolean
+
+    Friend Function MainForm() As Form1
+        If Not _started Then
+            _started = True
+            Using dialog As New _Aktivace()
+                dialog.Show()
+                Pump(Function() dialog.PlayButton.Enabled, 10)
+                dialog.PlayButton.PerformClick()
+            End Using
+            If PhotoLaboratory.My.MyProject.Forms.Form1.IsDisposed Then PhotoLaboratory.My.MyProject.Forms.Form1 = Nothing
+        End If
+        Return PhotoLaboratory.My.MyProject.Forms.Form1
+    End Function
+
+    ''' <summary>Runs the message loop until done() holds or the seconds have passed.</summary>
+    Friend Sub Pump(ByVal done As Func(Of Boolean), ByVal seconds As Integer)
+        Dim limit As Date = Date.Now.AddSeconds(seconds)
+        Do While Not done() AndAlso Date.Now < limit
+            Application.DoEvents()
+            Threading.Thread.Sleep(20)
+        Loop
+    End Sub
+End Module
