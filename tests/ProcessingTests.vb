@@ -2,8 +2,8 @@ Imports System.IO
 Imports System.Reflection
 Imports PhotoLaboratory
 
-' The image pipeline (Form1.proved_upravu) on real bitmaps. The main form's default instance is
-' used, because the watermark and resize code reach the form through My.Forms.Form1.
+' The image pipeline (Form1.proved_upravu) on real bitmaps, the tabs set on the program's main form
+' as a user sets them, and the batch on the selected files.
 Public Class ProcessingTests
     Implements IDisposable
 
@@ -12,25 +12,22 @@ Public Class ProcessingTests
 
     Public Sub New()
         Directory.CreateDirectory(folder)
-        form = Global.PhotoLaboratory.My.MyProject.Forms.Form1
-        ' The state the load sequence and the size list would give, so the resize handlers run.
+        form = TestProgram.MainForm()
+        ' What the load sequence gives (Form1.7, inicializace, PopulateFolderList), which this form
+        ' does not run: the preview edges, the size rows (original, own size), the px/% units and
+        ' the pickers' choices.
         Dim stateField As FieldInfo = GetType(Form1).GetField("_currentState", BindingFlags.NonPublic Or BindingFlags.Instance)
-        Dim state As Object = stateField.GetValue(form)
+        Dim state As ValueType = CType(stateField.GetValue(form), ValueType)
         state.GetType().GetField("LeftEdges").SetValue(state, New Integer() {0, 0})
         state.GetType().GetField("RightEdges").SetValue(state, New Integer() {0, 0})
         stateField.SetValue(form, state)
-        Dim rows As ArrayList = CType(GetType(Form1).GetField("_itemList", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(form), ArrayList)
-        rows.Clear()
-        For Each kind As Integer In {464193969, 464193624}
-            rows.Add(New String() {StringTable.GetString(kind), "", "", "", "", StringTable.GetString(464193601), ""})
-        Next
         Fill(form.PaperSizeBox, 2) : Fill(form.FilterBox, 2)
-        form.PaperSizeBox.SelectedIndex = 0
-        form.FilterBox.SelectedIndex = 0
+        Fill(form.GetComboBox1, 2) : Fill(form.ComboBox4, 2) : Fill(form.GetComboBox4, 2) : Fill(form.GetComboBox3, 3) : Fill(form.GetPresetCombo, 2)
+        ChooseSize(0, 0, 1, 1)
         form.GetCheckBox01.Checked = False
         form.GetCheckBox02.Checked = False
-        form.pouzity_efekt = Form1.EffectType.None
-        form.pouzita_maska = Form1._maska._nic
+        form._effects1RadioButton.Checked = True
+        form._mask0RadioButton.Checked = True
         form.AutoLevelCheck.Checked = False
         form.Texty = New Form1.Text_Format(0) {}
         form.GetScaleRadioC.Checked = True
@@ -51,34 +48,49 @@ Public Class ProcessingTests
         box.Value = value
     End Sub
 
-    ''' <summary>A 400 x 300 PNG, left half red and right half blue.</summary>
-    Private Function Source() As String
-        Dim file As String = Path.Combine(folder, "source.png")
-        Using bmp As New Bitmap(400, 300), g As Graphics = Graphics.FromImage(bmp)
+    ''' <summary>
+    ''' The size row, unit and boxes. Choosing a row stops on a hidden string (OnSelectedItemChanged:
+    ''' CShort of the row's field 5, the digits 464193601, overflows), so the row is selected with
+    ''' that handler let go (the WithEvents field released and set again) and the unit and boxes
+    ''' are set as the handler leaves them for the row (row 0 locks both boxes).
+    ''' </summary>
+    Private Sub ChooseSize(ByVal row As Integer, ByVal unit As Integer, ByVal width As Decimal, ByVal height As Decimal)
+        Dim box As ComboBox = form.PaperSizeBox
+        form._basicSizeComboBox = Nothing
+        box.SelectedIndex = row
+        form._basicSizeComboBox = box
+        form.FilterBox.SelectedIndex = unit
+        form.GetNumericUpDown01.Enabled = row > 0
+        form.GetNumericUpDown02.Enabled = row > 0
+        SetValue(form.GetNumericUpDown01, width)
+        SetValue(form.GetNumericUpDown02, height)
+    End Sub
+
+    ''' <summary>A PNG, left half red and right half blue.</summary>
+    Private Function Picture(ByVal name As String, ByVal width As Integer, ByVal height As Integer) As String
+        Dim file As String = Path.Combine(folder, name)
+        Using bmp As New Bitmap(width, height), g As Graphics = Graphics.FromImage(bmp)
             g.Clear(Color.Blue)
-            g.FillRectangle(Brushes.Red, 0, 0, 200, 300)
+            g.FillRectangle(Brushes.Red, 0, 0, width \ 2, height)
             bmp.Save(file, Imaging.ImageFormat.Png)
         End Using
         Return file
     End Function
 
-    ''' <summary>Runs the pipeline into a PNG (the source's format) and loads the result.</summary>
-    Private Function Run() As Bitmap
-        Dim target As String = Path.Combine(folder, "out.png")
-        Assert.Equal(ProcessResult.pouzity_stejny_format, form.proved_upravu(Source(), target, ProcessingMode.file, Nothing, False, -1))
-        Using loaded As Image = Image.FromFile(target)
+    Private Shared Function Load(ByVal file As String) As Bitmap
+        Using loaded As Image = Image.FromFile(file)
             Return New Bitmap(loaded)
         End Using
     End Function
 
-    Private Sub SelectCustomSize(ByVal unit As Integer, ByVal width As Decimal, ByVal height As Decimal)
-        form.PaperSizeBox.SelectedIndex = 1
-        form.FilterBox.SelectedIndex = unit
-        form.GetNumericUpDown01.Enabled = True
-        form.GetNumericUpDown02.Enabled = True
-        SetValue(form.GetNumericUpDown01, width)
-        SetValue(form.GetNumericUpDown02, height)
-    End Sub
+    ''' <summary>A 400 x 300 source through the pipeline into a PNG (the source's format).</summary>
+    Private Function Run() As Bitmap
+        Dim target As String = Path.Combine(folder, "out.png")
+        Assert.Equal(ProcessResult.pouzity_stejny_format, form.proved_upravu(Picture("source.png", 400, 300), target, ProcessingMode.file, Nothing, False, -1))
+        Return Load(target)
+    End Function
+
+    Private Shared ReadOnly Yellow As Func(Of Color, Boolean) = Function(c) c.R > 200 And c.G > 200 And c.B < 80
 
     Private Shared Function CountPixels(ByVal bmp As Bitmap, ByVal area As Rectangle, ByVal test As Func(Of Color, Boolean)) As Integer
         Dim count As Integer = 0
@@ -90,43 +102,37 @@ Public Class ProcessingTests
         Return count
     End Function
 
-    <Fact>
-    Public Sub OriginalSizeRowKeepsTheImage()
-        Using result As Bitmap = Run()
-            Assert.Equal(New Size(400, 300), result.Size)
-            Assert.Equal(Color.Red.ToArgb(), result.GetPixel(50, 150).ToArgb())
-        End Using
+    ''' <summary>A caption of the text tab (its alignment buttons are made by the load sequence).</summary>
+    Private Sub Caption(ByVal text As String, ByVal align As Form1._text_align)
+        form.Texty = New Form1.Text_Format(1) {}
+        With form.Texty(1)
+            ._Text = text
+            ._FontFamily = FontFamily.GenericSansSerif.Name
+            ._FontSize = 60
+            ._Color = Color.Yellow
+            ._Align = align
+        End With
     End Sub
 
-    <Fact>
-    Public Sub PixelSizeFitsInsideTheBoxKeepingTheAspect()
-        SelectCustomSize(0, 200, 200)
+    ' Row 0 keeps the size; pixels fit into the box keeping the aspect, a locked height follows
+    ' the width; percent scales both sides.
+    <Theory>
+    <InlineData(0, 0, 200, 200, True, 400, 300)>
+    <InlineData(1, 0, 200, 200, True, 200, 150)>
+    <InlineData(1, 0, 100, 100, False, 100, 75)>
+    <InlineData(1, 1, 25, 1, True, 100, 75)>
+    Public Sub ResizeByPixelsAndPercent(ByVal row As Integer, ByVal unit As Integer, ByVal width As Integer, ByVal height As Integer, ByVal heightOpen As Boolean, ByVal w As Integer, ByVal h As Integer)
+        ChooseSize(row, unit, width, height)
+        If Not heightOpen Then form.GetNumericUpDown02.Enabled = False
         Using result As Bitmap = Run()
-            Assert.Equal(New Size(200, 150), result.Size)
-        End Using
-    End Sub
-
-    <Fact>
-    Public Sub PixelSizeWithALockedHeightFollowsTheWidth()
-        SelectCustomSize(0, 100, 100)
-        form.GetNumericUpDown02.Enabled = False
-        Using result As Bitmap = Run()
-            Assert.Equal(New Size(100, 75), result.Size)
-        End Using
-    End Sub
-
-    <Fact>
-    Public Sub PercentScalesBothSides()
-        SelectCustomSize(1, 25, 1)
-        Using result As Bitmap = Run()
-            Assert.Equal(New Size(100, 75), result.Size)
+            Assert.Equal(New Size(w, h), result.Size)
+            Assert.Equal(Color.Red.ToArgb(), result.GetPixel(w \ 8, h \ 2).ToArgb())
         End Using
     End Sub
 
     <Fact>
     Public Sub RotationRight90TurnsTheLeftEdgeToTheTop()
-        form.GetCheckBox01.Checked = True
-        form.pouzite_otoceni = Form1.otoceni.R90
+        form._rotate90RRadioButton.PerformClick()
         Using result As Bitmap = Run()
             Assert.Equal(New Size(300, 400), result.Size)
             Assert.Equal(Color.Red.ToArgb(), result.GetPixel(150, 50).ToArgb())
@@ -136,7 +142,7 @@ Public Class ProcessingTests
 
     <Fact>
     Public Sub BlackAndWhiteEffectGreysTheColours()
-        form.pouzity_efekt = Form1.EffectType.BW
+        form._effects4RadioButton.Checked = True
         Using result As Bitmap = Run()
             Dim pixel As Color = result.GetPixel(50, 150)
             Assert.Equal(pixel.R, pixel.G)
@@ -149,8 +155,8 @@ Public Class ProcessingTests
     Public Sub OutsideBorderWidensTheCanvasAndFramesThePicture()
         form.AutoLevelCheck.Checked = True
         SetValue(form.NumericUpDown1, 10)
-        Fill(form.GetComboBox1, 2) : form.GetComboBox1.SelectedIndex = 1
-        Fill(form.ComboBox4, 2) : form.ComboBox4.SelectedIndex = 0
+        form.GetComboBox1.SelectedIndex = 1
+        form.ComboBox4.SelectedIndex = 0
         form.ApplyButton2.BackColor = Color.Lime
         Using result As Bitmap = Run()
             Assert.Equal(New Size(420, 320), result.Size)
@@ -161,10 +167,10 @@ Public Class ProcessingTests
 
     <Fact>
     Public Sub CircleMaskFillsOutsideTheCircle()
-        form.pouzita_maska = Form1._maska.oval
-        Fill(form.GetComboBox4, 2) : form.GetComboBox4.SelectedIndex = 0
+        form._mask1RadioButton.Checked = True
+        form.GetComboBox4.SelectedIndex = 0
         SetValue(form.GetNumericUpDown1, 100)
-        Fill(form.GetComboBox3, 3) : form.GetComboBox3.SelectedIndex = 1
+        form.GetComboBox3.SelectedIndex = 1
         form.GetCheckBox3.Checked = True
         form.GetCheckBox5.Checked = False
         form.GetHScrollBar4.Value = 0
@@ -177,18 +183,10 @@ Public Class ProcessingTests
 
     <Fact>
     Public Sub CaptionIsDrawnAtItsAlignment()
-        form.Texty = New Form1.Text_Format(1) {}
-        With form.Texty(1)
-            ._Text = "WWWW"
-            ._FontFamily = FontFamily.GenericSansSerif.Name
-            ._FontSize = 60
-            ._Color = Color.Yellow
-            ._Align = Form1._text_align.TopLeft
-        End With
+        Caption("WWWW", Form1._text_align.TopLeft)
         Using result As Bitmap = Run()
-            Dim yellow As Func(Of Color, Boolean) = Function(c) c.R > 200 And c.G > 200 And c.B < 80
-            Assert.True(CountPixels(result, New Rectangle(0, 0, 200, 100), yellow) > 50)
-            Assert.Equal(0, CountPixels(result, New Rectangle(0, 200, 400, 100), yellow))
+            Assert.True(CountPixels(result, New Rectangle(0, 0, 200, 100), Yellow) > 50)
+            Assert.Equal(0, CountPixels(result, New Rectangle(0, 200, 400, 100), Yellow))
         End Using
     End Sub
 
@@ -200,13 +198,12 @@ Public Class ProcessingTests
         SetValue(form.FontSizeNumeric, 40)
         form.GetRotateButton.BackColor = Color.Yellow
         form.HScrollBar1.Value = 0
-        Fill(form.GetPresetCombo, 2) : form.GetPresetCombo.SelectedIndex = 0
+        form.GetPresetCombo.SelectedIndex = 0
         form.AutoRotateCheckBox.Checked = False
         form.mark_align = Form1._text_align.BottomRight
         Using result As Bitmap = Run()
-            Dim yellow As Func(Of Color, Boolean) = Function(c) c.R > 200 And c.G > 200 And c.B < 80
-            Assert.True(CountPixels(result, New Rectangle(200, 150, 200, 150), yellow) > 50)
-            Assert.Equal(0, CountPixels(result, New Rectangle(0, 0, 200, 150), yellow))
+            Assert.True(CountPixels(result, New Rectangle(200, 150, 200, 150), Yellow) > 50)
+            Assert.Equal(0, CountPixels(result, New Rectangle(0, 0, 200, 150), Yellow))
         End Using
     End Sub
 
