@@ -119,10 +119,11 @@ Partial Public Class Form1
 
     ''' <summary>
     ''' The output size the resize tab asks for: size row 0 keeps the size; percent scales both
-    ''' sides; pixels fit into width x height, and a locked (0) side follows the other.
+    ''' sides; pixels fit into width x height, and a locked (0) side follows the other. A running
+    ''' batch has disabled the boxes' panel, so it keeps the sizes read before it started.
     ''' </summary>
     Private Function OutputSize(ByVal width As Integer, ByVal height As Integer) As Integer()
-        UpdateCropSizes()
+        If Not (_isDirty Or _isLocked) Then UpdateCropSizes()
         If PaperSizeBox.SelectedIndex <= 0 Then Return New Integer() {width, height}
         If FilterBox.SelectedIndex = 1 Then
             Dim percent As Double = GetNumericUpDown01.Value
@@ -182,11 +183,12 @@ Partial Public Class Form1
     End Function
 
     ''' <summary>
-    ''' The target name of a file: with an output format chosen in ComboBox3 (row n = ImageFormats
-    ''' row n - 1) its extension replaces the name's; row 0 keeps the source's.
+    ''' The target name of a file (a name without extension): with an output format chosen in
+    ''' ComboBox3 (row n = ImageFormats row n - 1) its extension is added; row 0 (the source's own
+    ''' format) leaves the name, and the batch adds the source's extension.
     ''' </summary>
     Private Function dodej_priponu(ByVal name As String) As String
-        If ComboBox3.SelectedIndex > 0 Then Return IO.Path.ChangeExtension(name, ImageFormats(ComboBox3.SelectedIndex - 1, 2))
+        If ComboBox3.SelectedIndex > 0 Then Return name & "." & ImageFormats(ComboBox3.SelectedIndex - 1, 2)
         Return name
     End Function
 
@@ -366,8 +368,10 @@ Partial Public Class Form1
             If _isDirty Then
                 item = FilesList.SelectedItems(FileIndex)
                 Dim name As String
-                If FileIndex < _effectList.Count Then name = CStr(_effectList(FileIndex)) Else name = dodej_priponu(IO.Path.GetFileName(item.Name))
+                If FileIndex < _effectList.Count Then name = CStr(_effectList(FileIndex)) Else name = dodej_priponu(Config.ReadEntry(item.Name))
                 If _overwriteAll OrElse Not _existingFiles.Contains(name) Then
+                    ' The names come without extension; the source's own format keeps its extension.
+                    If ComboBox3.SelectedIndex <= 0 Then name &= IO.Path.GetExtension(item.Name)
                     ok = proved_upravu(item.Name, SourceFolder & name, ProcessingMode.file, FileIndex, False, CShort(ComboBox3.SelectedIndex - 1)) <> ProcessResult.chyba
                 End If
             Else
@@ -375,8 +379,9 @@ Partial Public Class Form1
                 If _overwriteAll OrElse Not _existingFiles.Contains(item.Text) Then
                     IO.Directory.CreateDirectory(OriginalsFolder)
                     IO.Directory.CreateDirectory(PreviewFolder)
-                    ok = proved_upravu(item.Name, OriginalsFolder & item.Text, ProcessingMode.file, FileIndex, True, -1) <> ProcessResult.chyba
-                    ok = ok And proved_upravu(item.Name, PreviewFolder & item.Text, ProcessingMode.file, FileIndex, False, -1) <> ProcessResult.chyba
+                    Dim name As String = item.Text & IO.Path.GetExtension(item.Name)
+                    ok = proved_upravu(item.Name, OriginalsFolder & name, ProcessingMode.file, FileIndex, True, -1) <> ProcessResult.chyba
+                    ok = ok And proved_upravu(item.Name, PreviewFolder & name, ProcessingMode.file, FileIndex, False, -1) <> ProcessResult.chyba
                 End If
             End If
             If Not ok Then

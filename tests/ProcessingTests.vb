@@ -66,6 +66,11 @@ Public Class ProcessingTests
         SetValue(form.GetNumericUpDown02, height)
     End Sub
 
+    ''' <summary>A click on a control of the unshown form (PerformClick needs a shown one).</summary>
+    Private Shared Sub Press(ByVal control As Control)
+        GetType(Control).GetMethod("OnClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(control, New Object() {EventArgs.Empty})
+    End Sub
+
     ''' <summary>A PNG, left half red and right half blue.</summary>
     Private Function Picture(ByVal name As String, ByVal width As Integer, ByVal height As Integer) As String
         Dim file As String = Path.Combine(folder, name)
@@ -205,6 +210,54 @@ Public Class ProcessingTests
             Assert.True(CountPixels(result, New Rectangle(200, 150, 200, 150), Yellow) > 50)
             Assert.Equal(0, CountPixels(result, New Rectangle(0, 0, 200, 150), Yellow))
         End Using
+    End Sub
+
+    ''' <summary>
+    ''' Pictures in the folder under the first format's extension (w, h pairs), listed as the
+    ''' program lists a folder, with the texts and filter the load sequence gives.
+    ''' </summary>
+    Private Function List(ByVal ParamArray edges() As Integer) As String()
+        ResourceTable._prepare_data()
+        Dim handle As IntPtr = form.Handle : handle = form.FileList.Handle
+        If form.filtr_vse Is Nothing Then
+            Dim prefix As String = CStr(GetType(Form1).GetMethod("_misc", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(form, New Object() {11}))
+            form.filtr_vse = String.Join(";", Enumerable.Range(0, form.ImageFormats.GetLength(0)).Select(Function(i) prefix & form.ImageFormats(i, 2)))
+        End If
+        form.filtr = form.filtr_vse
+        ' The tab panels inicializace collects after its stop (SetControlsEnabled disables them).
+        Dim panels As Panel() = form.MainTabs.TabPages.Cast(Of TabPage).Select(Function(p) p.Controls.OfType(Of Panel).First()).ToArray()
+        GetType(Form1).GetField("_previewPanels", BindingFlags.NonPublic Or BindingFlags.Instance).SetValue(form, panels)
+        Dim names(edges.Length \ 2 - 1) As String
+        For i As Integer = 0 To names.Length - 1
+            names(i) = "p" & i & "." & form.ImageFormats(0, 2)
+            Picture(names(i), edges(2 * i), edges(2 * i + 1))
+        Next
+        form.Nacti(folder, LoadMode3.None)
+        Return names
+    End Function
+
+    ' Start on the selected files: each one resized and captioned into the output folder's
+    ' sub-folder, one per timer tick, then idle again.
+    <Fact>
+    Public Sub BatchWritesTheSelectedFilesResizedAndCaptioned()
+        Dim names() As String = List(400, 300, 300, 400)
+        For Each item As ListViewItem In form.FileList.Items
+            item.Selected = True
+        Next
+        ChooseSize(1, 0, 200, 200)
+        Caption("WWWW", Form1._text_align.TopLeft)
+        form.GetTextBox01.Text = Path.Combine(folder, "out")
+        Press(form.OpenButton)
+        Assert.True(form.RefreshTimer.Enabled)
+        TestProgram.Pump(Function() Not form.RefreshTimer.Enabled, 20)
+
+        Dim written As String = Path.Combine(folder, "out", AppConfig.SubfolderName)
+        Using landscape As Bitmap = Load(Path.Combine(written, names(0))), portrait As Bitmap = Load(Path.Combine(written, names(1)))
+            Assert.Equal(New Size(200, 150), landscape.Size)
+            Assert.Equal(New Size(150, 200), portrait.Size)
+            Assert.True(CountPixels(portrait, New Rectangle(0, 0, 150, 60), Yellow) > 50)
+        End Using
+        Assert.Equal(CStr(ResourceTable.Messages(8)), form.OpenButton.Text)
     End Sub
 
     <Fact>
