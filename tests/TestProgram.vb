@@ -16,6 +16,9 @@ Friend Module TestProgram
                 dialog.Show()
                 Pump(Function() dialog.PlayButton.Enabled, 10)
                 dialog.PlayButton.PerformClick()
+                ' The load's stop makes Mono end the program (Application.Exit); the end request it
+                ' leaves on the thread would close the next modal dialog at once.
+                Application.DoEvents()
             End Using
             If PhotoLaboratory.My.MyProject.Forms.Form1.IsDisposed Then PhotoLaboratory.My.MyProject.Forms.Form1 = Nothing
         End If
