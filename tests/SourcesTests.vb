@@ -1,37 +1,27 @@
 Imports System.IO
-Imports System.Reflection
 Imports Microsoft.Win32
 
 ''' <summary>
-''' Sources and the file list, through the program's main form: a temporary folder holds
-''' a 40 x 30 picture under the first format's extension, a 30 x 40 one under the second's, a
-''' text file and a sub-folder.
+''' Sources and the file list (jobs 8-23), through the main form's wired controls. A temporary
+''' folder holds a 40 x 30 picture under the first format's extension, a 30 x 40 one under the
+''' second's, a text file and a sub-folder; every test starts with that folder listed.
 ''' </summary>
 Public Class SourcesTests
     Implements IDisposable
 
     Private ReadOnly folder As String = Path.Combine(Path.GetTempPath(), "pl-sources-" & Guid.NewGuid().ToString("N"))
-    Private form As Form1
-    Private first, second As String
+    Private ReadOnly form As Form1 = TestProgram.MainForm()
+    Private ReadOnly first, second, text As String
 
-    ' Run first by every test, on the test's own thread: My.Forms keeps one default form per thread.
-    ' The form is not shown: its load stops in inicializace (a control name from hidden strings),
-    ' and under Mono an exception in Load ends the application's forms.
-    Private Sub Prepare()
-        form = PhotoLaboratory.My.MyProject.Forms.Form1
-        ' What the load gives the lists: the message texts and window handles (selection needs them).
-        ResourceTable._prepare_data()
-        Dim handle As IntPtr = form.Handle : handle = form.FileList.Handle : handle = form.ResultsList.Handle
+    Public Sub New()
+        ' Selection works on created lists; the form itself is not shown (see TestProgram).
+        Dim handle As IntPtr = form.FileList.Handle : handle = form.ResultsList.Handle
         Directory.CreateDirectory(Path.Combine(folder, "sub"))
         first = Picture("a", 0, 40, 30)
         second = Picture("b", 1, 30, 40)
-        File.WriteAllText(Path.Combine(folder, "c.txt"), "text")
-        If form.filtr_vse Is Nothing Then
-            ' The filter the load sequence builds (Form1.7), which does not run here.
-            Dim prefix As String = CStr(GetType(Form1).GetMethod("_misc", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(form, New Object() {11}))
-            form.filtr_vse = String.Join(";", Enumerable.Range(0, form.ImageFormats.GetLength(0)).Select(Function(i) prefix & form.ImageFormats(i, 2)))
-        End If
-        form.filtr = form.filtr_vse
+        text = Path.Combine(folder, "c.txt")
+        File.WriteAllText(text, "text")
+        form.Nacti(folder, LoadMode3.None)
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose
@@ -46,195 +36,90 @@ Public Class SourcesTests
         Return file
     End Function
 
-    Private Sub Run(ByVal method As String, ParamArray args() As Object)
-        GetType(Form1).GetMethod(method, BindingFlags.NonPublic Or BindingFlags.Public Or BindingFlags.Instance).Invoke(form, args)
-    End Sub
-
-    Private Sub Click(ByVal handler As String, Optional ByVal sender As Object = Nothing)
-        Run(handler, sender, EventArgs.Empty)
-    End Sub
-
-    ''' <summary>Hands the next modal window the program opens (a dialog or message box) to act.</summary>
-    Private Shared Function WhenModal(ByVal act As Action(Of Form)) As Timer
+    ''' <summary>Hands the first modal window the program opens to act; later ones are closed.</summary>
+    Private Shared Function Modal(ByVal act As Action(Of Form)) As Timer
         Dim t As New Timer With {.Interval = 100}
+        Dim done As Boolean = False
         AddHandler t.Tick, Sub()
-                               Dim box As Form = Nothing
-                               For Each f As Form In Application.OpenForms
-                                   If f.Modal AndAlso f.Visible AndAlso Not TypeOf f Is Form1 Then box = f
+                               For Each box As Form In Application.OpenForms.Cast(Of Form).ToArray()
+                                   If Not box.Modal OrElse Not box.Visible OrElse TypeOf box Is Form1 Then Continue For
+                                   If done Then box.Close() Else done = True : act(box)
+                                   Exit For
                                Next
-                               If box Is Nothing Then Return
-                               t.Stop()
-                               act(box)
                            End Sub
         t.Start()
         Return t
     End Function
 
+    Private Function Listed() As List(Of String)
+        Return form.FileList.Items.Cast(Of ListViewItem).Select(Function(i) i.Name).ToList()
+    End Function
+
+    Private Function Folders() As List(Of String)
+        Return form.ResultsList.Items.Cast(Of ListViewItem).Select(Function(i) i.Text).ToList()
+    End Function
+
+    Private Sub Focus(ByVal file As String)
+        form.FileList.SelectedItems.Clear()
+        Dim item As ListViewItem = form.FileList.Items(file)
+        item.Focused = True
+        item.Selected = True
+    End Sub
+
     ' Application.ProductName as the program's own code sees it (under the test host it names the
     ' calling assembly).
     Private Shared Function Product() As String
-        Dim attributes() As Object = GetType(Form1).Assembly.GetCustomAttributes(GetType(AssemblyProductAttribute), False)
-        If attributes.Length > 0 Then Return CType(attributes(0), AssemblyProductAttribute).Product
+        Dim attributes() As Object = GetType(Form1).Assembly.GetCustomAttributes(GetType(Reflection.AssemblyProductAttribute), False)
+        If attributes.Length > 0 Then Return CType(attributes(0), Reflection.AssemblyProductAttribute).Product
         Return GetType(Form1).Assembly.GetName().Name
     End Function
 
-    Private Function Listed() As List(Of String)
-        Dim names As New List(Of String)
-        For Each item As ListViewItem In form.FileList.Items
-            names.Add(item.Name)
-        Next
-        Return names
-    End Function
+#Region "Choosing the source (jobs 8-14)"
 
-    Private Function Edges(ByVal name As String) As Integer()
-        Dim state As Object = GetType(Form1).GetField("_currentState", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(form)
-        Return CType(state.GetType().GetField(name).GetValue(state), Integer())
-    End Function
-
-    Private Sub Focus(ByVal index As Integer)
-        form.FileList.SelectedItems.Clear()
-        form.FileList.Items(index).Focused = True
-        form.FileList.Items(index).Selected = True
-    End Sub
-
+    ' Adding the picture itself stops on the hidden strings (Form1.15 _pridej_soubor compares the
+    ' extension with id 464212278 & ImageFormats(n, 2)), so no file gets onto the list this way.
     <Fact>
-    Public Sub ChosenDriveListsItsSubFoldersAndImageFiles()
-        Prepare()
-        Dim drive As New ToolStripMenuItem With {.Tag = folder}
-        Click("OnDriveItemClick", drive)
-
-        Assert.Equal(New String() {"..", "sub"}, form.ResultsList.Items.Cast(Of ListViewItem).Select(Function(i) i.Text).ToArray())
-        Assert.Equal(New String() {first, second}, Listed().ToArray())
-        Dim item As ListViewItem = form.FileList.Items(0)
-        Assert.Equal("a", item.Text)
-        Assert.Equal(form.ImageFormats(0, 2).ToUpper, item.SubItems(1).Text)
-        Assert.Equal(first, item.SubItems(3).Text)
-        Assert.Equal(folder & Path.DirectorySeparatorChar, form.StatusMessage.Text)
-        Assert.EndsWith("2", form.TimeStatus.Text)
-    End Sub
-
-    <Fact>
-    Public Sub SubFolderOpensAndRefreshShowsNewFiles()
-        Prepare()
-        Dim inner As String = Picture("d", 0, 10, 10, Path.Combine(folder, "sub"))
-        form.Nacti(folder, LoadMode3.None)
-        form.ResultsList.Items(1).Focused = True
-        Click("OnItemActivated")
-        Assert.Equal(New String() {inner}, Listed().ToArray())
-
-        form.Nacti("..", LoadMode3.None)
-        Assert.Equal(2, form.FileList.Items.Count)
-        Dim added As String = Picture("e", 1, 10, 10)
-        Click("OnNewListClick")
-        Assert.Contains(added, Listed())
-    End Sub
-
-    <Fact>
-    Public Sub FilterDialogLimitsTheListToTheCheckedFormats()
-        Prepare()
-        form.Nacti(folder, LoadMode3.None)
-        Using t As Timer = WhenModal(Sub(box)
-                                         Dim dialog As FilterDialog = DirectCast(box, FilterDialog)
-                                         For Each check As CheckBox In dialog.grbFilter.Controls
-                                             check.Checked = (check.Text = form.ImageFormats(0, 2))
-                                         Next
-                                         dialog.btnOk.PerformClick()
-                                     End Sub)
-            Click("ShowFilterDialog")
-        End Using
-        Assert.Equal(New String() {first}, Listed().ToArray())
-
-        Click("ApplyFilter")
-        Assert.Equal(2, form.FileList.Items.Count)
-    End Sub
-
-    <Fact>
-    Public Sub ThumbnailsBuildOnePerTickAndStop()
-        Prepare()
-        form.Nacti(folder, LoadMode3.None)
-        Assert.True(form.AutoSaveTimer.Enabled)
-        Click("OnThumbnailTimerTick")
-        Assert.True(form.ThumbnailImages.Images.ContainsKey(form.FileList.Items(0).ImageKey))
-        Assert.NotEqual(form.FileList.Items(0).ImageKey, form.FileList.Items(1).ImageKey)
-
-        Click("OnEnableOptions")
-        Assert.False(form.AutoSaveTimer.Enabled)
-    End Sub
-
-    <Fact>
-    Public Sub SelectAllAndInvertChangeTheSelectionAndItsStatus()
-        Prepare()
-        form.Nacti(folder, LoadMode3.None)
-        Dim none As String = form.GetLabel02.Text
-        Click("OnSelectAllClick")
-        Assert.Equal(2, form.FileList.SelectedItems.Count)
-        Assert.NotEqual(none, form.GetLabel02.Text)
-        Click("OnInvertSelectionClick")
-        Assert.Equal(0, form.FileList.SelectedItems.Count)
-        Assert.Equal(none, form.GetLabel02.Text)
-    End Sub
-
-    <Fact>
-    Public Sub PreviewShowsTheFocusedFileAndStepsToTheNext()
-        Prepare()
-        form.Nacti(folder, LoadMode3.None)
-        Focus(0)
-        form.SHOWimgPrev()
-        Assert.NotNull(form.PreviewPicture.Image)
-        Assert.Equal(New Integer() {40, 30}, Edges("RightEdges"))
-
-        Click("OnNextClick")
-        Assert.Equal(1, form.FileList.FocusedItem.Index)
-        Assert.Equal(New Integer() {30, 40}, Edges("RightEdges"))
-        Assert.Equal(New Integer() {form.PreviewPicture.Image.Width, form.PreviewPicture.Image.Height}, Edges("LeftEdges"))
-    End Sub
-
-    <Fact>
-    Public Sub DeleteRemovesTheSelectedFileFromDiskAndList()
-        Prepare()
-        form.Nacti(folder, LoadMode3.None)
-        Focus(0)
-        Using t As Timer = WhenModal(Sub(box) box.DialogResult = DialogResult.Yes)
-            Click("OnDeleteClick")
-        End Using
-        Assert.False(File.Exists(first))
-        Assert.Equal(New String() {second}, Listed().ToArray())
-    End Sub
-
-    <Fact>
-    Public Sub CustomSelectionShowsItsFilesRemovesSomeAndGivesBackTheFolder()
-        Prepare()
-        form.Nacti(folder, LoadMode3.None)
-        ' The entries _pridej_soubor keeps: {full path, name, time stamp, extension}.
-        Dim custom As ArrayList = CType(GetType(Form1).GetField("customFiles", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(form), ArrayList)
-        custom.Clear()
-        custom.Add(New String() {first, Path.GetFileName(first), "20240102030405", form.ImageFormats(0, 2).ToUpper})
-        custom.Add(New String() {second, Path.GetFileName(second), "20240102030405", form.ImageFormats(1, 2).ToUpper})
-        Click("OnSourceButtonClick", form.GetToolButton02)
+    Public Sub FileArgumentSwitchesToTheCustomSelection()
+        form._pridej_soubor(first)
+        form._pridej_soubor(text)
+        Assert.True(form.GetToolButton02.Checked)
         Assert.False(form.ResultsList.Enabled)
-        Assert.Equal(New String() {first, second}, Listed().ToArray())
-
-        Focus(0)
-        Using t As Timer = WhenModal(Sub(box) box.DialogResult = DialogResult.Yes)
-            Click("OnRemoveFilesClick")
-        End Using
-        Assert.Equal(New String() {second}, Listed().ToArray())
-        Assert.True(File.Exists(first))
-
-        Click("OnSourceButtonClick", form.GetToolButton01)
-        Assert.True(form.ResultsList.Enabled)
-        Assert.Equal(New String() {first, second}, Listed().ToArray())
-        custom.Clear()
+        Assert.Equal(New String() {CStr(ResourceTable.Messages(1903))}, Folders().ToArray())
+        Assert.DoesNotContain(text, Listed())
+        form._localFolderToolStripButton.PerformClick()
     End Sub
 
     <Fact>
-    Public Sub CurrentFolderIsStoredAsAFavourite()
-        Prepare()
-        Dim key As String = StringTable.GetString(464212014) & Product() & StringTable.GetString(464221222)
+    Public Sub ChosenDriveListsItsFolders()
+        ' The drive menu is built by the load sequence, which stops before it on this form.
+        GetType(Form1).GetMethod("RefreshDriveMenu", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(form, New Object() {True})
+        Dim root As String = Path.GetPathRoot(folder)
+        form.GetSplitButton01.DropDownItems.Cast(Of ToolStripItem).First(Function(i) CStr(i.Tag) = root).PerformClick()
+        Assert.Equal(root, form.StatusMessage.Text)
+        Assert.Contains(folder.Substring(root.Length).Split(Path.DirectorySeparatorChar)(0), Folders())
+        Assert.Empty(Listed().Where(Function(n) n.StartsWith(folder)))
+    End Sub
+
+    <Fact>
+    Public Sub DocumentsListsTheHomeFolderAndTheFolderButtonReloadsIt()
+        Dim home As String = Environment.GetFolderPath(Environment.SpecialFolder.MyDocuments).TrimEnd(Path.DirectorySeparatorChar) & Path.DirectorySeparatorChar
+        form._folderDocumentsMenuItem.PerformClick()
+        Assert.Equal(home, form.StatusMessage.Text)
+        Assert.Equal(form._folderDocumentsMenuItem.Text, form.GetExportSplitButton.Text)
+
         form.Nacti(folder, LoadMode3.None)
-        ' Where the separator's text keeps the menu from reading the entry back, its message is closed.
-        Using t As Timer = WhenModal(Sub(box) box.Close())
-            Click("OnSaveFavoriteClicked")
+        form._folderToolStripSplitButton.PerformButtonClick()
+        Assert.Equal(home, form.StatusMessage.Text)
+    End Sub
+
+    ' Opening a stored favourite stops on the hidden strings: the menu takes an entry only when it
+    ' holds the separator's text (id 464221236) and then splits it at "|".
+    <Fact>
+    Public Sub AddItemStoresTheCurrentFolderAsAFavourite()
+        Dim key As String = StringTable.GetString(464212014) & Product() & StringTable.GetString(464221222)
+        Using t As Timer = Modal(Sub(box) box.Close())
+            form.NactiOblibeneSlozky()
+            form.GetExportSplitButton.DropDownItems(form.GetExportSplitButton.DropDownItems.Count - 1).PerformClick()
         End Using
         Dim expected As String = StringTable.GetString(464221236) & folder & Path.DirectorySeparatorChar
         Dim stored As String
@@ -246,28 +131,212 @@ Public Class SourcesTests
     End Sub
 
     <Fact>
-    Public Sub FavouritesDialogDeletesAStoredFolder()
-        Prepare()
+    Public Sub FavouritesDialogListsAndDeletesAStoredFolder()
         Dim key As String = StringTable.GetString(464212014) & Product() & "\Favorites"
         Dim name As String = Guid.NewGuid().ToString("N")
         Using rk As RegistryKey = Registry.CurrentUser.CreateSubKey(key)
             rk.SetValue(name, "Photos|" & folder)
         End Using
         Dim shown As New List(Of String)
-        Using t As Timer = WhenModal(Sub(box)
-                                         Dim dialog As folders = DirectCast(box, folders)
-                                         For Each item As ListViewItem In dialog.FolderList.Items
-                                             shown.Add(item.Text & "|" & item.SubItems(1).Text)
-                                             item.Selected = CStr(item.Tag) = name
-                                         Next
-                                         dialog.DeleteButton.PerformClick()
-                                         dialog.OkButton.PerformClick()
-                                     End Sub)
-            Click("OnShowFoldersClick")
+        Using t As Timer = Modal(Sub(box)
+                                     Dim dialog As folders = DirectCast(box, folders)
+                                     For Each item As ListViewItem In dialog.FolderList.Items
+                                         shown.Add(item.Text & "|" & item.SubItems(1).Text)
+                                         item.Selected = CStr(item.Tag) = name
+                                     Next
+                                     dialog.DeleteButton.PerformClick()
+                                     dialog.OkButton.PerformClick()
+                                 End Sub)
+            form._commandFoldersMenuItem.PerformClick()
         End Using
         Assert.Contains("Photos|" & folder, shown)
         Using rk As RegistryKey = Registry.CurrentUser.OpenSubKey(key)
             Assert.Null(rk.GetValue(name))
         End Using
     End Sub
+
+    <Fact>
+    Public Sub SubFolderOpensTheWayUpReturnsAndRefreshShowsNewFiles()
+        Dim inner As String = Picture("d", 0, 10, 10, Path.Combine(folder, "sub"))
+        form.ResultsList.Items(Folders().IndexOf("sub")).Focused = True
+        TestProgram.Raise(form.ResultsList, "OnItemActivate", EventArgs.Empty)
+        Assert.Equal(New String() {inner}, Listed().ToArray())
+
+        form.ResultsList.Items(0).Focused = True
+        TestProgram.Raise(form.ResultsList, "OnItemActivate", EventArgs.Empty)
+        Dim added As String = Picture("e", 1, 10, 10)
+        form._refreshToolStripButton.PerformClick()
+        Assert.Equal(New String() {first, second, added}, Listed().ToArray())
+    End Sub
+
+    <Fact>
+    Public Sub SourceButtonsSwitchBetweenFolderAndSelectionAndRemoveOnlyUnlists()
+        ' The selection as _pridej_soubor keeps it, {full path, name, time stamp, extension}; it
+        ' cannot fill it itself here (see above).
+        Dim custom As ArrayList = CType(GetType(Form1).GetField("customFiles", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(form), ArrayList)
+        custom.Clear()
+        For Each file As String In {first, second}
+            custom.Add(New String() {file, Path.GetFileName(file), "20240102030405", Path.GetExtension(file).Substring(1).ToUpper})
+        Next
+        form._folderSelectionToolStripButton.PerformClick()
+        Assert.False(form.ResultsList.Enabled)
+        Assert.Equal(New String() {first, second}, Listed().ToArray())
+        ' Thumbnails stop first: CreateThumbnail (Form1.10) disposes the picture both image lists
+        ' still hold, so removing after they were built fails under Mono.
+        form._stopToolStripButton.PerformClick()
+        Focus(first)
+        Using t As Timer = Modal(Sub(box) box.DialogResult = DialogResult.Yes)
+            form._fileDeleteSelectionMenuItem.PerformClick()
+        End Using
+        Assert.Equal(New String() {second}, Listed().ToArray())
+
+        form._localFolderToolStripButton.PerformClick()
+        Assert.True(form.ResultsList.Enabled)
+        Assert.Equal(New String() {first, second}, Listed().ToArray())
+        custom.Clear()
+    End Sub
+
+#End Region
+
+#Region "The file list (jobs 15-20)"
+
+    <Fact>
+    Public Sub FilterDialogLimitsTheListAndViewAllRestoresIt()
+        ' The filter the load would set; an empty one passes every format.
+        form.filtr = String.Empty
+        Using t As Timer = Modal(Sub(box)
+                                     Dim dialog As FilterDialog = DirectCast(box, FilterDialog)
+                                     For Each check As CheckBox In dialog.grbFilter.Controls
+                                         check.Checked = (check.Text = form.ImageFormats(0, 2))
+                                     Next
+                                     dialog.btnOk.PerformClick()
+                                 End Sub)
+            form._viewCustomMenuItem.PerformClick()
+        End Using
+        Assert.Equal(New String() {first}, Listed().ToArray())
+        Assert.True(form._viewCustomMenuItem.Checked)
+
+        form._viewAllMenuItem.PerformClick()
+        Assert.Equal(New String() {first, second}, Listed().ToArray())
+        Assert.True(form._viewAllMenuItem.Checked)
+    End Sub
+
+    <Fact>
+    Public Sub ThumbnailsBuildInTheBackgroundAndTheButtonsStartAndStopThem()
+        TestProgram.Pump(Function() Not form._thumbTimer.Enabled, 10)
+        Dim keys As String() = form.FileList.Items.Cast(Of ListViewItem).Select(Function(i) i.ImageKey).ToArray()
+        Assert.All(keys, Sub(k) Assert.True(form.ThumbnailImages.Images.ContainsKey(k)))
+        Assert.NotEqual(keys(0), keys(1))
+
+        form._startToolStripButton.PerformClick()
+        Assert.True(form._thumbTimer.Enabled)
+        form._stopToolStripButton.PerformClick()
+        Assert.False(form._thumbTimer.Enabled)
+    End Sub
+
+    <Fact>
+    Public Sub ViewItemSwitchesTheListAndIsStored()
+        form._view2MenuItem.PerformClick()
+        Assert.Equal(View.Details, form.FileList.View)
+        Assert.Equal("2", CStr(Config.ReadSetting(StringTable.GetString(464194216), String.Empty)))
+    End Sub
+
+    <Fact>
+    Public Sub SelectionItemsInvertSelectAndClearWithTheirStatus()
+        Dim none As String = form.GetLabel02.Text
+        Focus(first)
+        form._selectInvertMenuItem.PerformClick()
+        Assert.Equal(New String() {second}, form.FileList.SelectedItems.Cast(Of ListViewItem).Select(Function(i) i.Name).ToArray())
+        form._selectAllFilesMenuItem.PerformClick()
+        Assert.Equal(2, form.FileList.SelectedItems.Count)
+        Assert.NotEqual(none, form.GetLabel02.Text)
+        form._deselectAllMenuItem.PerformClick()
+        Assert.Equal(0, form.FileList.SelectedItems.Count)
+        Assert.Equal(none, form.GetLabel02.Text)
+    End Sub
+
+    <Fact>
+    Public Sub PreviewShowsTheFocusedFileAndStepsWithoutWrapping()
+        Focus(first)
+        form.SHOWimgPrev()
+        Assert.Equal(New Size(40, 30), form.PreviewPicture.Image.Size)
+
+        form._rightToolStripButton.PerformClick()
+        form._rightToolStripButton.PerformClick()
+        Assert.Equal(second, form.FileList.FocusedItem.Name)
+        Assert.Equal(New Size(30, 40), form.PreviewPicture.Image.Size)
+        form._leftToolStripButton.PerformClick()
+        Assert.Equal(first, form.FileList.FocusedItem.Name)
+    End Sub
+
+    <Fact>
+    Public Sub OpenHandsTheFocusedFileToTheDesktopViewer()
+        ' A stand-in for the desktop's opener, first on the search path, records what it is given.
+        Dim bin As String = Directory.CreateDirectory(Path.Combine(folder, "bin")).FullName
+        Dim record As String = Path.Combine(folder, "opened")
+        File.WriteAllText(Path.Combine(bin, "xdg-open"), "#!/bin/sh" & vbLf & "echo ""$1"" > '" & record & "'" & vbLf)
+        Process.Start("chmod", "+x " & Path.Combine(bin, "xdg-open")).WaitForExit()
+        Dim searchPath As String = Environment.GetEnvironmentVariable("PATH")
+        Environment.SetEnvironmentVariable("PATH", bin & Path.PathSeparator & searchPath)
+        Try
+            Focus(second)
+            Using t As Timer = Modal(Sub(box) box.Close())
+                form._fileOpenMenuItem.PerformClick()
+            End Using
+            TestProgram.Pump(Function() File.Exists(record), 10)
+        Finally
+            Environment.SetEnvironmentVariable("PATH", searchPath)
+        End Try
+        Assert.Equal(second, File.ReadAllText(record).Trim())
+    End Sub
+
+#End Region
+
+#Region "Files on disk (jobs 21-23)"
+
+    <Fact>
+    Public Sub RenameKeepsTheExtensionAndRefusesForbiddenNames()
+        Focus(first)
+        form._fileRenameMenuItem.PerformClick()
+        Dim item As ListViewItem = form.FileList.FocusedItem
+        TestProgram.Raise(form.FileList, "OnAfterLabelEdit", New LabelEditEventArgs(item.Index, "renamed"))
+        Dim renamed As String = Path.Combine(folder, "renamed." & form.ImageFormats(0, 2))
+        Assert.Equal(renamed, item.Name)
+        Assert.Equal("renamed", item.Text)
+        Assert.True(File.Exists(renamed))
+        TestProgram.Raise(form.FileList, "OnAfterLabelEdit", New LabelEditEventArgs(item.Index, "c?d"))
+        Assert.Equal(renamed, item.Name)
+        Assert.True(File.Exists(renamed))
+    End Sub
+
+    <Fact>
+    Public Sub DeleteRemovesTheSelectedFileFromDiskAndList()
+        Focus(first)
+        Using t As Timer = Modal(Sub(box) box.DialogResult = DialogResult.Yes)
+            form._fileDeleteMenuItem.PerformClick()
+        End Using
+        Assert.False(File.Exists(first))
+        Assert.Equal(New String() {second}, Listed().ToArray())
+    End Sub
+
+    ' The turn itself stops on the hidden strings (Form1.10 RotateImage: no encoder for the JPEG
+    ' MIME id 464222079); whether it turns or stops, the file stays whole and no copy is left.
+    <Fact>
+    Public Sub RotateKeepsTheFileWholeAndTheAfterRotateChoiceIsOne()
+        form._rotNextMenuItem.PerformClick()
+        Assert.True(form.GetMenuItem05.Checked)
+        Assert.False(form.GetMenuItem04.Checked Or form.ToolStripMenuItem30.Checked)
+
+        Focus(first)
+        Using t As Timer = Modal(Sub(box) box.Close())
+            form._rotRightToolStripButton.PerformClick()
+        End Using
+        Using picture As Image = Image.FromFile(first)
+            Assert.Equal(40 * 30, picture.Width * picture.Height)
+        End Using
+        Assert.Equal(New String() {first, second, text}, Directory.GetFiles(folder).OrderBy(Function(f) f).ToArray())
+        form._rotNotToolStripMenuItem.PerformClick()
+    End Sub
+
+#End Region
 End Class

@@ -18,6 +18,13 @@ Friend Module TestProgram
                 dialog.PlayButton.PerformClick()
             End Using
             If PhotoLaboratory.My.MyProject.Forms.Form1.IsDisposed Then PhotoLaboratory.My.MyProject.Forms.Form1 = Nothing
+            ' Mono leaves a quit behind the failed main form, which would end the next modal loop
+            ' (a dialog or message box of a test) at once; an empty dialog takes it.
+            Using absorb As New Form, closer As New Timer With {.Interval = 50}
+                AddHandler closer.Tick, Sub() absorb.Close()
+                closer.Start()
+                absorb.ShowDialog()
+            End Using
         End If
         Return PhotoLaboratory.My.MyProject.Forms.Form1
     End Function
@@ -29,5 +36,10 @@ Friend Module TestProgram
             Application.DoEvents()
             Threading.Thread.Sleep(20)
         Loop
+    End Sub
+
+    ''' <summary>Raises a control's event as the control does, through its protected On... method.</summary>
+    Friend Sub Raise(ByVal target As Object, ByVal method As String, ByVal e As EventArgs)
+        target.GetType().GetMethod(method, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance, Nothing, New Type() {e.GetType()}, Nothing).Invoke(target, New Object() {e})
     End Sub
 End Module

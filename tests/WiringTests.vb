@@ -1,41 +1,16 @@
 Imports System.IO
-Imports System.Reflection
 Imports PhotoLaboratory
 
 ''' <summary>
 ''' The main form's controls reach their handlers: each test changes or clicks a control of one
-''' area of the main form and checks what the handler does. The form is not shown: its load
-''' stops on the hidden strings' stand-in (inicializace looks a control up under another id).
+''' area of the main form and checks what the handler does.
 ''' </summary>
 Public Class WiringTests
 
-    Private Shared Function MainForm() As Form1
-        Return PhotoLaboratory.My.MyProject.Forms.Form1
-    End Function
-
-    Private Shared Sub Raise(ByVal target As Object, ByVal method As String, ByVal e As EventArgs)
-        target.GetType().GetMethod(method, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(target, New Object() {e})
-    End Sub
-
-    Private Shared Function Picture(ByVal folder As String, ByVal name As String, ByVal side As Integer) As String
-        Dim file As String = Path.Combine(folder, name)
-        Using bmp As New Bitmap(side, side)
-            bmp.Save(file, Imaging.ImageFormat.Png)
-        End Using
-        Return file
-    End Function
-
-    Private Shared Function ListFiles(ByVal f As Form1, ByVal ParamArray files() As String) As String()
-        f.FileList.Items.Clear()
-        For Each file As String In files
-            f.FileList.Items.Add(file, Path.GetFileNameWithoutExtension(file), 0)
-        Next
-        Return files
-    End Function
+    Private ReadOnly f As Form1 = TestProgram.MainForm()
 
     <Fact>
     Public Sub RotationCheckEnablesTheTurnsAndATurnIsKept()
-        Dim f As Form1 = MainForm()
         f._rotateCheckBox.Checked = True
         Assert.True(f._rotate180RRadioButton.Enabled)
         f._rotate180RRadioButton.PerformClick()
@@ -47,7 +22,6 @@ Public Class WiringTests
 
     <Fact>
     Public Sub TextBackgroundCheckEnablesItsColour()
-        Dim f As Form1 = MainForm()
         f._textBackgroundCheckBox.Checked = True
         Assert.True(f._textBackgroundColorButton.Enabled)
         f._textBackgroundCheckBox.Checked = False
@@ -56,7 +30,6 @@ Public Class WiringTests
 
     <Fact>
     Public Sub EffectRadioSetsTheEffectAndTheChannelsFollow()
-        Dim f As Form1 = MainForm()
         f._effects2RadioButton.Checked = True
         Assert.Equal(Form1.EffectType.RGB, f.pouzity_efekt)
         Assert.True(f._effectsGUpDown.Enabled)
@@ -69,7 +42,6 @@ Public Class WiringTests
 
     <Fact>
     Public Sub BorderLineCheckEnablesItsWidthAndColour()
-        Dim f As Form1 = MainForm()
         f._borderStrokeCheckBox.Checked = True
         Assert.True(f._borderStrokeUpDown.Enabled)
         f._borderStrokeCheckBox.Checked = False
@@ -79,7 +51,6 @@ Public Class WiringTests
 
     <Fact>
     Public Sub MaskRadioSetsTheMask()
-        Dim f As Form1 = MainForm()
         f._mask1RadioButton.Checked = True
         Assert.Equal(Form1._maska.oval, f.pouzita_maska)
         Assert.True(f._maskTransGroupBox.Enabled)
@@ -90,7 +61,6 @@ Public Class WiringTests
 
     <Fact>
     Public Sub MarkTypeRadioEnablesItsTools()
-        Dim f As Form1 = MainForm()
         f._mark3RadioButton.Checked = True
         Assert.True(f._markTextGroupBox.Enabled)
         f._mark2RadioButton.Checked = True
@@ -100,7 +70,6 @@ Public Class WiringTests
 
     <Fact>
     Public Sub NameModeEnablesThePattern()
-        Dim f As Form1 = MainForm()
         While f._resultNameComboBox.Items.Count < 2
             f._resultNameComboBox.Items.Add("mode")
         End While
@@ -111,68 +80,33 @@ Public Class WiringTests
     End Sub
 
     <Fact>
-    Public Sub ThumbnailButtonsStartAndStop()
-        Dim f As Form1 = MainForm()
-        ListFiles(f, Path.Combine(Path.GetTempPath(), "none.png"))
-        f._startToolStripButton.PerformClick()
-        Assert.True(f._thumbTimer.Enabled)
-        f._stopToolStripButton.PerformClick()
-        Assert.False(f._thumbTimer.Enabled)
-    End Sub
-
-    <Fact>
-    Public Sub SelectMenuSelectsAndInvertsTheFiles()
-        Dim f As Form1 = MainForm()
-        ListFiles(f, "a.png", "b.png", "c.png")
-        f._selectAllFilesMenuItem.PerformClick()
-        Assert.All(f.FileList.Items.Cast(Of ListViewItem), Sub(item) Assert.True(item.Selected))
-        f._selectInvertMenuItem.PerformClick()
-        Assert.All(f.FileList.Items.Cast(Of ListViewItem), Sub(item) Assert.False(item.Selected))
-    End Sub
-
-    <Fact>
     Public Sub ColourMenuItemColoursTheClickedButton()
-        Dim f As Form1 = MainForm()
         f._textColorButton.BackColor = Color.Black
-        Raise(f._textColorButton, "OnClick", EventArgs.Empty)
+        TestProgram.Raise(f._textColorButton, "OnClick", EventArgs.Empty)
         f._colorTransparentMenuItem.PerformClick()
         f._colorContextMenu.Close()
         Assert.Equal(Color.Transparent, f._textColorButton.BackColor)
     End Sub
 
     <Fact>
-    Public Sub EditedLabelRenamesTheFileAndKeepsItsExtension()
-        Dim f As Form1 = MainForm()
-        Dim folder As String = Directory.CreateDirectory(Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString("N"))).FullName
-        ListFiles(f, Picture(folder, "a.png", 4))
-        Dim item As ListViewItem = f.FileList.Items(0)
-        Raise(f.FileList, "OnAfterLabelEdit", New LabelEditEventArgs(0, "b"))
-        Assert.Equal(Path.Combine(folder, "b.png"), item.Name)
-        Assert.Equal("b", item.Text)
-        Assert.True(File.Exists(item.Name))
-        Raise(f.FileList, "OnAfterLabelEdit", New LabelEditEventArgs(0, "c?d"))
-        Assert.Equal(Path.Combine(folder, "b.png"), item.Name)
-        Directory.Delete(folder, True)
-    End Sub
-
-    <Fact>
     Public Sub SortItemOrdersTheFilesByArea()
-        Dim f As Form1 = MainForm()
         Dim folder As String = Directory.CreateDirectory(Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString("N"))).FullName
-        ListFiles(f, Picture(folder, "big.png", 40), Picture(folder, "small.png", 10))
+        For Each picture As KeyValuePair(Of String, Integer) In {New KeyValuePair(Of String, Integer)("a", 40), New KeyValuePair(Of String, Integer)("b", 10)}
+            Using bmp As New Bitmap(picture.Value, picture.Value)
+                bmp.Save(Path.Combine(folder, picture.Key & "." & f.ImageFormats(0, 2)), Imaging.ImageFormat.Png)
+            End Using
+        Next
+        f.Nacti(folder, LoadMode3.None)
         f._commandSortWhMenuItem.PerformClick()
-        Assert.Equal("small", f.FileList.Items(0).Text)
-        Assert.Equal("big", f.FileList.Items(1).Text)
-        f.FileList.Items.Clear()
+        Assert.Equal(New String() {"b", "a"}, f.FileList.Items.Cast(Of ListViewItem).Select(Function(i) i.Text).ToArray())
         Directory.Delete(folder, True)
     End Sub
 
     <Fact>
     Public Sub ClosingStoresTheColumnWidths()
-        Dim f As Form1 = MainForm()
         If f.res.Columns.Count = 0 Then f.res.Columns.Add("name")
         f.res.Columns(0).Width = 123
-        Raise(f, "OnFormClosing", New FormClosingEventArgs(CloseReason.UserClosing, False))
+        TestProgram.Raise(f, "OnFormClosing", New FormClosingEventArgs(CloseReason.UserClosing, False))
         Assert.Equal(123, CInt(Config._Global(StringTable.GetString(3), 0)))
     End Sub
 
