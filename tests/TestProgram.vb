@@ -21,13 +21,6 @@ Friend Module TestProgram
                 Application.DoEvents()
             End Using
             If PhotoLaboratory.My.MyProject.Forms.Form1.IsDisposed Then PhotoLaboratory.My.MyProject.Forms.Form1 = Nothing
-            ' Mono leaves a quit behind the failed main form, which would end the next modal loop
-            ' (a dialog or message box of a test) at once; an empty dialog takes it.
-            Using absorb As New Form, closer As New Timer With {.Interval = 50}
-                AddHandler closer.Tick, Sub() absorb.Close()
-                closer.Start()
-                absorb.ShowDialog()
-            End Using
         End If
         Return PhotoLaboratory.My.MyProject.Forms.Form1
     End Function
