@@ -1,3 +1,6 @@
+' The tests drive one WinForms program through its default forms, so they run one at a time.
+<Assembly: CollectionBehavior(DisableTestParallelization:=True)>
+
 ''' <summary>
 ''' Every test starts behind the licence check, as a user does: the activation dialog first, and
 ''' Play once the dialog's own countdown has enabled it; the program stays unlicensed. The main
@@ -16,11 +19,16 @@ Friend Module TestProgram
                 dialog.Show()
                 Pump(Function() dialog.PlayButton.Enabled, 10)
                 dialog.PlayButton.PerformClick()
-                ' The load's stop makes Mono end the program (Application.Exit); the end request it
-                ' leaves on the thread would close the next modal dialog at once.
-                Application.DoEvents()
             End Using
             If PhotoLaboratory.My.MyProject.Forms.Form1.IsDisposed Then PhotoLaboratory.My.MyProject.Forms.Form1 = Nothing
+            ' The load's stop makes Mono end the program (Application.Exit); the end request it
+            ' leaves on the thread would end the next modal loop (a test's dialog or message box)
+            ' at once, so an empty dialog takes it.
+            Using absorb As New Form, closer As New Timer With {.Interval = 50}
+                AddHandler closer.Tick, Sub() absorb.Close()
+                closer.Start()
+                absorb.ShowDialog()
+            End Using
         End If
         Return PhotoLaboratory.My.MyProject.Forms.Form1
     End Function
