@@ -241,9 +241,10 @@ Public Class ProcessingTests
     <Fact>
     Public Sub BatchWritesTheSelectedFilesResizedAndCaptioned()
         Dim names() As String = List(400, 300, 300, 400)
-        For Each item As ListViewItem In form.FileList.Items
-            item.Selected = True
-        Next
+        ' Names kept, source format kept; select all makes the output names of the selection.
+        Fill(form.ComboBox2, 1) : form.ComboBox2.SelectedIndex = 0
+        Fill(form.ComboBox3, 1) : form.ComboBox3.SelectedIndex = 0
+        form._selectAllFilesMenuItem.PerformClick()
         ChooseSize(1, 0, 200, 200)
         Caption("WWWW", Form1._text_align.TopLeft)
         form.GetTextBox01.Text = Path.Combine(folder, "out")
