@@ -166,17 +166,13 @@ Partial Public Class Form1
 #End Region
 
     ''' <summary>
-    ''' Opens the focused file with the program the system has for it; on Unix the desktop's
-    ''' opener (xdg-open) is asked, since Mono would try to run the file itself.
+    ''' Opens the focused file with the program the system has for it, as a link is opened (on
+    ''' Unix the desktop's opener, since Mono would try to run the file itself).
     ''' </summary>
     Private Sub OpenFocusedFile()
         If FileListView.FocusedItem Is Nothing Then Exit Sub
         Try
-            If Environment.OSVersion.Platform = PlatformID.Unix Then
-                Process.Start("xdg-open", """" & FileListView.FocusedItem.Name & """")
-            Else
-                Process.Start(FileListView.FocusedItem.Name)
-            End If
+            Helpers.OpenLink(Helpers.LinkAction.Open, FileListView.FocusedItem.Name)
         Catch ex As Exception
             MessageBox.Show(ex.Message, Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
         End Try

@@ -202,13 +202,18 @@ Public Module Helpers
 
     ''' <summary>
     ''' Without target returns the link's address (its caption). With a target (even empty) opens
-    ''' it: the target itself, or the link's address when empty. Failures reach the caller.
+    ''' it: the target itself, or the link's address when empty; on Unix through the desktop's
+    ''' opener (xdg-open), which Mono's Process.Start does not reach. Failures reach the caller.
     ''' </summary>
     Public Function bz(ByVal action As LinkAction, Optional ByVal target As String = Nothing) As String
         Dim address As String = HomePage
         If target Is Nothing Then Return address
         If target <> String.Empty Then address = target
-        Process.Start(address)
+        If Environment.OSVersion.Platform = PlatformID.Unix Then
+            Process.Start("xdg-open", """" & address & """")
+        Else
+            Process.Start(address)
+        End If
         Return address
     End Function
 

@@ -51,6 +51,15 @@ Public Class LicenceTests
     End Sub
 
     <Fact>
+    Public Sub ActivateLinkHandsItsAddressToTheDesktopOpener()
+        Using dlg As New _Aktivace()
+            dlg.Show()
+            Assert.Equal(dlg.ActivateLink.Text, TestProgram.Opened(dlg.ActivateLink))
+            Assert.True(dlg.Visible)
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub BrokenSettingIniIsRestored()
         Using dlg As New _Aktivace()
             ' The dialog's own data folder: Application.UserAppDataPath as the program sees it.

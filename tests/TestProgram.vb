@@ -42,6 +42,27 @@ Friend Module TestProgram
         Loop
     End Sub
 
+    ''' <summary>
+    ''' Clicks the link as a user does, with a stand-in for the desktop's opener (xdg-open) first on
+    ''' the search path, and returns the address the opener was handed.
+    ''' </summary>
+    Friend Function Opened(ByVal link As LinkLabel) As String
+        Dim bin As String = IO.Directory.CreateDirectory(IO.Path.Combine(IO.Path.GetTempPath(), Guid.NewGuid().ToString("N"))).FullName
+        Dim opener As String = IO.Path.Combine(bin, "xdg-open"), record As String = IO.Path.Combine(bin, "opened")
+        IO.File.WriteAllText(opener, "#!/bin/sh" & vbLf & "echo ""$1"" > '" & record & ".part' && mv '" & record & ".part' '" & record & "'" & vbLf)
+        Process.Start("chmod", "+x " & opener).WaitForExit()
+        Dim searchPath As String = Environment.GetEnvironmentVariable("PATH")
+        Environment.SetEnvironmentVariable("PATH", bin & IO.Path.PathSeparator & searchPath)
+        Try
+            Raise(link, "OnLinkClicked", New LinkLabelLinkClickedEventArgs(link.Links(0)))
+            Pump(Function() IO.File.Exists(record), 10)
+            Return IO.File.ReadAllText(record).Trim()
+        Finally
+            Environment.SetEnvironmentVariable("PATH", searchPath)
+            IO.Directory.Delete(bin, True)
+        End Try
+    End Function
+
     ''' <summary>Raises a control's event as the control does, through its protected On... method.</summary>
     Friend Sub Raise(ByVal target As Object, ByVal method As String, ByVal e As EventArgs)
         target.GetType().GetMethod(method, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance, Nothing, New Type() {e.GetType()}, Nothing).Invoke(target, New Object() {e})
