@@ -194,11 +194,11 @@ Public Class nastaveni
         OpenWith(7, "http://" & lnkStyleContact.Tag)
     End Sub
 
-    Private Sub lnkStyleHome_Click(ByVal sender As System.Object, ByVal e As LinkLabelLinkClickedEventArgs) Handles lnkHowCreateStyle.LinkClicked
+    Private Sub lnkStyleHome_Click(ByVal sender As System.Object, ByVal e As LinkLabelLinkClickedEventArgs) Handles lnkStyleHome.LinkClicked
         OpenWith(6, "http://www.homepage.example")
     End Sub
 
-    Private Sub lnkNewDesignTool(ByVal sender As System.Object, ByVal e As LinkLabelLinkClickedEventArgs) Handles lnkStyleHome.LinkClicked
+    Private Sub lnkNewDesignTool(ByVal sender As System.Object, ByVal e As LinkLabelLinkClickedEventArgs) Handles lnkHowCreateStyle.LinkClicked
         OpenWith(1, "styles_help.htm")
     End Sub
 

@@ -103,6 +103,15 @@ Public Class WiringTests
     End Sub
 
     <Fact>
+    Public Sub OptionsStyleLinksOpenTheirOwnPages()
+        Using dlg As New nastaveni()
+            dlg.Show()
+            Assert.Equal("styles_help.htm", TestProgram.Opened(dlg.lnkHowCreateStyle))
+            Assert.Equal("http://www.homepage.example", TestProgram.Opened(dlg.lnkStyleHome))
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub ClosingStoresTheColumnWidths()
         If f.res.Columns.Count = 0 Then f.res.Columns.Add("name")
         f.res.Columns(0).Width = 123
