@@ -11,7 +11,7 @@ Public Class __language
     Private Const _oz As String = ", "
     Private Const _zzo As String = "<"
     Private Const _ozz As String = ">"
-    Private Const _rez As String = "translate"
+    Private Const _rez As String = _http & "www.homepage.example/translate"
 
     Public Sub New()
 

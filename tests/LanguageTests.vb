@@ -42,6 +42,15 @@ Public Class LanguageTests
     End Sub
 
     <Fact>
+    Public Sub HelpTranslateLinkOpensAWebAddress()
+        Using dlg As New __language()
+            dlg.Show()
+            Assert.True(dlg.TranslateLink.Visible)
+            Assert.StartsWith("http://", TestProgram.Opened(dlg.TranslateLink))
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub SwitchingLanguageChangesTheMessages()
         Dim folder As String = IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "lang")
         Dim file As String = IO.Path.Combine(folder, "zz.txt")
