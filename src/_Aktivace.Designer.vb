@@ -96,7 +96,7 @@ Me.RegistrationBox.TabIndex = 8
 'KeyLabel
 '
 Me.KeyLabel.AutoSize = True
-Me.KeyLabel.Location = New System.Drawing.Point(16, 213)
+Me.KeyLabel.Location = New System.Drawing.Point(16, 187)
 Me.KeyLabel.Name = "KeyLabel"
 Me.KeyLabel.Size = New System.Drawing.Size(39, 13)
 Me.KeyLabel.TabIndex = 11
@@ -114,7 +114,7 @@ Me.ActivationBox.TabIndex = 10
 'ActivationLabel
 '
 Me.ActivationLabel.AutoSize = True
-Me.ActivationLabel.Location = New System.Drawing.Point(16, 187)
+Me.ActivationLabel.Location = New System.Drawing.Point(16, 213)
 Me.ActivationLabel.Name = "ActivationLabel"
 Me.ActivationLabel.Size = New System.Drawing.Size(39, 13)
 Me.ActivationLabel.TabIndex = 9

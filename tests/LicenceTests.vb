@@ -51,6 +51,15 @@ Public Class LicenceTests
     End Sub
 
     <Fact>
+    Public Sub EachLabelStandsBesideItsBox()
+        Using dlg As New _Aktivace()
+            dlg.Show()
+            Assert.InRange(dlg.ActivationLabel.Top, dlg.ActivationBox.Top, dlg.ActivationBox.Bottom)
+            Assert.InRange(dlg.KeyLabel.Top, dlg.RegistrationBox.Top, dlg.RegistrationBox.Bottom)
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub ActivateLinkHandsItsAddressToTheDesktopOpener()
         Using dlg As New _Aktivace()
             dlg.Show()
