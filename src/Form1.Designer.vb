@@ -892,6 +892,7 @@ Partial Public Class Form1
         Me._maskRoundRadiusLabel.Location = New Point(8, 22)
         Me._maskRoundRadiusUpDown.SetBounds(90, 19, 55, 20)
         Me._maskRoundRadiusUpDown.Maximum = 32767
+        Me._maskRoundRadiusUpDown.Minimum = 1 ' AddPie takes no empty corner
         Me._maskRoundRadiusPxLabel.AutoSize = True
         Me._maskRoundRadiusPxLabel.Location = New Point(150, 22)
         Me._maskRoundALabel.AutoSize = True

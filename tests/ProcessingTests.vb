@@ -267,4 +267,15 @@ Public Class ProcessingTests
         Assert.Equal(ProcessResult.chyba, form.proved_upravu(missing, Path.Combine(folder, "x.png"), ProcessingMode.file, Nothing, False, -1))
     End Sub
 
+#Region "Mask, watermark picture, tab previews, batch names"
+
+    <Fact>
+    Public Sub RoundCornersMaskTakesTheLowestRadiusItsBoxAllows()
+        form._mask2RadioButton.Checked = True
+        form.NumericUpDown8.Value = form.NumericUpDown8.Minimum
+        Run().Dispose()
+    End Sub
+
+#End Region
+
 End Class
