@@ -117,8 +117,17 @@ Public Module Helpers
         End If
     End Sub
 
+    ''' <summary>
+    ''' Puts ctrl in the anchor's column: after = True below the anchor, False above it, gap pixels
+    ''' apart.
+    ''' </summary>
     Public Sub PlaceBelow(ByVal ctrl As Control, ByVal anchor As Control, ByVal gap As Integer, ByVal after As Boolean)
-        PlaceBeside(ctrl, anchor, gap, after)
+        ctrl.Left = anchor.Left
+        If after Then
+            ctrl.Top = anchor.Top + anchor.Height + gap
+        Else
+            ctrl.Top = anchor.Top - ctrl.Height - gap
+        End If
     End Sub
 
     Public Sub BindControl(ByRef ctrl As Control, ByVal anchor As Control, ByVal gap As Integer, ByVal after As Boolean)

@@ -85,4 +85,21 @@ Public Class HelpersTests
         End Using
     End Sub
 
+    <Fact>
+    Public Sub MaskRadiusBoxesArePlacedBelowTheirLabelsInsideTheirGroup()
+        Dim f As Form1 = TestProgram.MainForm()
+        Dim circle As Boolean = f._maskCircleRadioButton.Checked, oval As Boolean = f._maskOvalRadioButton.Checked
+        Try
+            f._maskCircleRadioButton.Checked = True
+            f._maskOvalRadioButton.Checked = True
+            For Each box As Control In New Control() {f._maskRadius1UpDown, f._maskProcComboBox, f._maskRadius2UpDown}
+                Assert.True(f._ellipseGroupBox.ClientRectangle.Contains(box.Bounds), box.Bounds.ToString())
+            Next
+            Assert.Equal(f._maskRadius1UpDown.Bottom + 10, f._maskProcComboBox.Top)
+        Finally
+            f._maskCircleRadioButton.Checked = circle
+            f._maskOvalRadioButton.Checked = oval
+        End Try
+    End Sub
+
 End Class
