@@ -79,7 +79,7 @@ Partial Public Class Form1
                 ' each destWidth by destHeight, starting at the origin.
                 For row = 0 To rows
                     For column = 0 To columns
-                        g.DrawImage(source, New Drawing.Rectangle(CInt(row * destWidth), CInt(column * destHeight), CInt(destWidth), CInt(destHeight)), 0, 0, source.Width, source.Height, Drawing.GraphicsUnit.Pixel, attributes)
+                        g.DrawImage(source, New Drawing.Rectangle(CInt(column * destWidth), CInt(row * destHeight), CInt(destWidth), CInt(destHeight)), 0, 0, source.Width, source.Height, Drawing.GraphicsUnit.Pixel, attributes)
                     Next
                 Next
             End If

@@ -269,11 +269,46 @@ Public Class ProcessingTests
 
 #Region "Mask, watermark picture, tab previews, batch names"
 
+    ''' <summary>
+    ''' The pipeline with a plain lime picture in the watermark tab, held as a loaded one is (the
+    ''' three fields the drop and Browse set; Browse stops on a hidden string in its filter, the drop
+    ''' needs a shown form), shown count times (0 once, 1 tiled) at scale percent; the picture is
+    ''' removed again after.
+    ''' </summary>
+    Private Function RunWithMark(ByVal width As Integer, ByVal height As Integer, ByVal count As Integer, ByVal scale As Decimal) As Bitmap
+        Press(form._markDeleteButton)
+        Dim bmp As New Bitmap(width, height)
+        Using g As Graphics = Graphics.FromImage(bmp)
+            g.Clear(Color.Lime)
+        End Using
+        For Each name As String In New String() {"LoadedImage", "BackupImage", "markImage"}
+            GetType(Form1).GetField(name, BindingFlags.NonPublic Or BindingFlags.Instance).SetValue(form, bmp)
+        Next
+        form.GetScaleRadioB.Checked = True
+        form.HScrollBar1.Value = 0
+        form.GetPresetCombo.SelectedIndex = count
+        Try
+            form.NumericUpDown6.Value = scale
+            Return Run()
+        Finally
+            Press(form._markDeleteButton)
+        End Try
+    End Function
+
+    Private Shared ReadOnly Lime As Func(Of Color, Boolean) = Function(c) c.G > 200 And c.R < 80 And c.B < 80
+
     <Fact>
     Public Sub RoundCornersMaskTakesTheLowestRadiusItsBoxAllows()
         form._mask2RadioButton.Checked = True
         form.NumericUpDown8.Value = form.NumericUpDown8.Minimum
         Run().Dispose()
+    End Sub
+
+    <Fact>
+    Public Sub TiledWatermarkPictureCoversTheWholeImage()
+        Using result As Bitmap = RunWithMark(100, 50, 1, 100)
+            Assert.True(Lime(result.GetPixel(200, 290)))
+        End Using
     End Sub
 
 #End Region
