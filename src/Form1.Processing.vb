@@ -43,9 +43,8 @@ Partial Public Class Form1
             g.SmoothingMode = SmoothingMode.AntiAlias
             g.TextRenderingHint = Drawing.Text.TextRenderingHint.AntiAliasGridFit
             DrawCaptions(g, total(0), total(1), CShort(If(IsNumeric(index), index, 0)))
-            Dim markSize() As Integer = {0, 0}
-            If LoadedImage IsNot Nothing Then markSize = New Integer() {CInt(BackupImage.Width * NumericUpDown6.Value / 100), CInt(BackupImage.Height * NumericUpDown6.Value / 100)}
-            RenderPreview(g, total, True, markSize)
+            ' The picture at its own size: OnScaleChanged has scaled it already.
+            RenderPreview(g, total, False, Nothing)
             g.Dispose() : g = Nothing
 
             If mode = ProcessingMode.Preview Then

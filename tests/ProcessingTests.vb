@@ -311,6 +311,13 @@ Public Class ProcessingTests
         End Using
     End Sub
 
+    <Fact>
+    Public Sub WatermarkPictureIsScaledOnce()
+        Using result As Bitmap = RunWithMark(100, 100, 0, 50)
+            Assert.InRange(CountPixels(result, New Rectangle(0, 0, 400, 300), Lime), 2000, 2600)
+        End Using
+    End Sub
+
 #End Region
 
 End Class
