@@ -790,6 +790,7 @@ Partial Public Class Form1
         Me._effectsBUpDown.Enabled = False
         Me._effectsPictureBox.SetBounds(150, 105, 400, 190)
         Me._effectsPictureBox.BorderStyle = BorderStyle.FixedSingle
+        Me._effectsPictureBox.BackgroundImageLayout = ImageLayout.Zoom
         Me._borderGroupBox.SetBounds(5, 5, 270, 75)
         Me._borderCheckBox.AutoSize = True
         Me._borderCheckBox.Location = New Point(8, 18)
@@ -859,6 +860,7 @@ Partial Public Class Form1
         Me._borderBorderColorButton.Name = "_LabelFrameColor"
         Me._borderPreviewPictureBox.SetBounds(280, 130, 275, 165)
         Me._borderPreviewPictureBox.BorderStyle = BorderStyle.FixedSingle
+        Me._borderPreviewPictureBox.BackgroundImageLayout = ImageLayout.Zoom
         Me._mask0RadioButton.SetBounds(6, 5, 190, 22)
         Me._mask0RadioButton.Name = StringTable.GetString(464206651) & "0"
         Me._mask0RadioButton.Tag = 0
@@ -946,6 +948,7 @@ Partial Public Class Form1
         Me._maskPosProcComboBox.DropDownStyle = ComboBoxStyle.DropDownList
         Me._maskPictureBox.SetBounds(420, 5, 135, 290)
         Me._maskPictureBox.BorderStyle = BorderStyle.FixedSingle
+        Me._maskPictureBox.BackgroundImageLayout = ImageLayout.Zoom
         Me._mark1RadioButton.SetBounds(5, 5, 90, 20)
         Me._mark1RadioButton.Tag = 1
         Me._mark2RadioButton.SetBounds(100, 5, 90, 20)

@@ -318,6 +318,18 @@ Public Class ProcessingTests
         End Using
     End Sub
 
+    <Fact>
+    Public Sub TabPreviewsShowTheWholePicture()
+        For Each box As PictureBox In New PictureBox() {form.PictureBox2, form.PictureBox1, form.GetPictureBox1}
+            Using wide As Bitmap = Load(Picture("wide.png", 4 * box.Width, box.Height)), shot As New Bitmap(box.Width, box.Height)
+                box.BackgroundImage = wide
+                box.DrawToBitmap(shot, New Rectangle(0, 0, box.Width, box.Height))
+                box.BackgroundImage = Nothing
+                Assert.Equal(Color.Blue.ToArgb(), shot.GetPixel(box.Width - 5, box.Height \ 2).ToArgb())
+            End Using
+        Next
+    End Sub
+
 #End Region
 
 End Class
