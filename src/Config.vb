@@ -197,9 +197,9 @@ Public Module Config
         Return timestamp
     End Function
 
-    ''' <summary>The output base name of a file: its name without folder and extension.</summary>
+    ''' <summary>The output name of a file: its name without folder.</summary>
     Public Function ReadEntry(ByVal path As String) As String
-        Return IO.Path.GetFileNameWithoutExtension(path)
+        Return IO.Path.GetFileName(path)
     End Function
 
     Public Function ReadEntry(ByVal prompt As String, ByVal defaultText As String) As String

@@ -182,12 +182,12 @@ Partial Public Class Form1
     End Function
 
     ''' <summary>
-    ''' The target name of a file (a name without extension): with an output format chosen in
-    ''' ComboBox3 (row n = ImageFormats row n - 1) its extension is added; row 0 (the source's own
-    ''' format) leaves the name, and the batch adds the source's extension.
+    ''' The target name the batch writes for a file name (Config.ReadEntry): with an output format
+    ''' chosen in ComboBox3 (row n = ImageFormats row n - 1) its extension replaces the source's;
+    ''' row 0 (the source's own format) keeps the name.
     ''' </summary>
     Private Function dodej_priponu(ByVal name As String) As String
-        If ComboBox3.SelectedIndex > 0 Then Return name & "." & ImageFormats(ComboBox3.SelectedIndex - 1, 2)
+        If ComboBox3.SelectedIndex > 0 Then Return IO.Path.ChangeExtension(name, ImageFormats(ComboBox3.SelectedIndex - 1, 2))
         Return name
     End Function
 
@@ -369,8 +369,6 @@ Partial Public Class Form1
                 Dim name As String
                 If FileIndex < _effectList.Count Then name = CStr(_effectList(FileIndex)) Else name = dodej_priponu(Config.ReadEntry(item.Name))
                 If _overwriteAll OrElse Not _existingFiles.Contains(name) Then
-                    ' The names come without extension; the source's own format keeps its extension.
-                    If ComboBox3.SelectedIndex <= 0 Then name &= IO.Path.GetExtension(item.Name)
                     ok = proved_upravu(item.Name, SourceFolder & name, ProcessingMode.file, FileIndex, False, CShort(ComboBox3.SelectedIndex - 1)) <> ProcessResult.chyba
                 End If
             Else

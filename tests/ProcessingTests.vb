@@ -330,6 +330,21 @@ Public Class ProcessingTests
         Next
     End Sub
 
+    ' With the source's format the listed target name is the source's file name, as the batch
+    ' writes it, so the start's check for earlier output finds it.
+    <Fact>
+    Public Sub BatchListsTheNamesItWrites()
+        Dim names() As String = List(40, 30)
+        Fill(form.ComboBox2, 1) : form.ComboBox2.SelectedIndex = 0
+        Fill(form.ComboBox3, 1) : form.ComboBox3.SelectedIndex = 0
+        form._selectAllFilesMenuItem.PerformClick()
+        Try
+            Assert.Equal(names(0), form.SavedNamesLabel.Text)
+        Finally
+            form.FileList.SelectedItems.Clear()
+        End Try
+    End Sub
+
 #End Region
 
 End Class
