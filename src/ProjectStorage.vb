@@ -409,6 +409,7 @@ Module ProjectStorage
                     .GetComboBox4().SelectedIndex = CInt(SettingsDataSet.Tables(StringTable.GetString(464192384)).Rows(0).Item(StringTable.GetString(464205980)))
                     .pouzity_efekt = CType(CInt(SettingsDataSet.Tables(StringTable.GetString(464192384)).Rows(0).Item(StringTable.GetString(464193443))), Form1.EffectType)
                     SetEffectButtons(.pouzity_efekt)
+                    CType(.GetFilterPanel().Controls(StringTable.GetString(464206634) & (.pouzity_efekt + 1)), RadioButton).Checked = True ' the effect's button shows it, and New's None then changes it
                     .GetNumericUpDown2().Value = CInt(SettingsDataSet.Tables(StringTable.GetString(464192384)).Rows(0).Item(StringTable.GetString(464193103)))
                     .NumericUpDown3().Value = CInt(SettingsDataSet.Tables(StringTable.GetString(464192384)).Rows(0).Item(StringTable.GetString(464193116)))
                     .NumericUpDown5().Value = CInt(SettingsDataSet.Tables(StringTable.GetString(464192384)).Rows(0).Item(StringTable.GetString(464193133)))

@@ -48,4 +48,32 @@ Public Class ProjectTests
         Dim listed As IEnumerable(Of String) = f.PrintMenuItem.DropDownItems.Cast(Of ToolStripItem)().Select(Function(item) CStr(item.Tag))
         Assert.Equal(Enumerable.Reverse(files.Skip(1)), listed)
     End Sub
+
+    ''' <summary>
+    ''' The lists the load fills after its stop: the size rows and their table (PopulateFolderList,
+    ''' with the row handler let go as ProcessingTests does) and the pickers New selects in.
+    ''' </summary>
+    Private Shared Sub FillLists(ByVal f As Form1)
+        Dim box As ComboBox = f.PaperSizeBox
+        f._basicSizeComboBox = Nothing
+        GetType(Form1).GetMethod("PopulateFolderList", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(f, New Object() {String.Empty})
+        f._basicSizeComboBox = box
+        For Each combo As ComboBox In New ComboBox() {f.FilterBox, f.FormatComboBox, f.GetComboBox3, f.ComboBox4, f.GetPresetCombo, f.ComboBox2, f.ComboBox3}
+            If combo.Items.Count = 0 Then combo.Items.Add("item")
+        Next
+    End Sub
+
+    ' A project saved with Sepia opens with Sepia's button checked, so New's None clears the effect.
+    <Fact>
+    Public Sub OpeningShowsTheEffectAndNewClearsIt()
+        Dim f As Form1 = MainForm()
+        FillLists(f)
+        f._effects3RadioButton.Checked = True
+        SaveAs()
+        f._effects1RadioButton.Checked = True
+        CType(f.PrintMenuItem.DropDownItems(0), ToolStripMenuItem).PerformClick()
+        Assert.True(f._effects3RadioButton.Checked)
+        f._projectNewMenuItem.PerformClick()
+        Assert.Equal(Form1.EffectType.None, f.pouzity_efekt)
+    End Sub
 End Class
