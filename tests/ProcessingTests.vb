@@ -267,4 +267,84 @@ Public Class ProcessingTests
         Assert.Equal(ProcessResult.chyba, form.proved_upravu(missing, Path.Combine(folder, "x.png"), ProcessingMode.file, Nothing, False, -1))
     End Sub
 
+#Region "Mask, watermark picture, tab previews, batch names"
+
+    ''' <summary>
+    ''' The pipeline with a plain lime picture in the watermark tab, held as a loaded one is (the
+    ''' three fields the drop and Browse set; Browse stops on a hidden string in its filter, the drop
+    ''' needs a shown form), shown count times (0 once, 1 tiled) at scale percent; the picture is
+    ''' removed again after.
+    ''' </summary>
+    Private Function RunWithMark(ByVal width As Integer, ByVal height As Integer, ByVal count As Integer, ByVal scale As Decimal) As Bitmap
+        Press(form._markDeleteButton)
+        Dim bmp As New Bitmap(width, height)
+        Using g As Graphics = Graphics.FromImage(bmp)
+            g.Clear(Color.Lime)
+        End Using
+        For Each name As String In New String() {"LoadedImage", "BackupImage", "markImage"}
+            GetType(Form1).GetField(name, BindingFlags.NonPublic Or BindingFlags.Instance).SetValue(form, bmp)
+        Next
+        form.GetScaleRadioB.Checked = True
+        form.HScrollBar1.Value = 0
+        form.GetPresetCombo.SelectedIndex = count
+        Try
+            form.NumericUpDown6.Value = scale
+            Return Run()
+        Finally
+            Press(form._markDeleteButton)
+        End Try
+    End Function
+
+    Private Shared ReadOnly Lime As Func(Of Color, Boolean) = Function(c) c.G > 200 And c.R < 80 And c.B < 80
+
+    <Fact>
+    Public Sub RoundCornersMaskTakesTheLowestRadiusItsBoxAllows()
+        form._mask2RadioButton.Checked = True
+        form.NumericUpDown8.Value = form.NumericUpDown8.Minimum
+        Run().Dispose()
+    End Sub
+
+    <Fact>
+    Public Sub TiledWatermarkPictureCoversTheWholeImage()
+        Using result As Bitmap = RunWithMark(100, 50, 1, 100)
+            Assert.True(Lime(result.GetPixel(200, 290)))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub WatermarkPictureIsScaledOnce()
+        Using result As Bitmap = RunWithMark(100, 100, 0, 50)
+            Assert.InRange(CountPixels(result, New Rectangle(0, 0, 400, 300), Lime), 2000, 2600)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub TabPreviewsShowTheWholePicture()
+        For Each box As PictureBox In New PictureBox() {form.PictureBox2, form.PictureBox1, form.GetPictureBox1}
+            Using wide As Bitmap = Load(Picture("wide.png", 4 * box.Width, box.Height)), shot As New Bitmap(box.Width, box.Height)
+                box.BackgroundImage = wide
+                box.DrawToBitmap(shot, New Rectangle(0, 0, box.Width, box.Height))
+                box.BackgroundImage = Nothing
+                Assert.Equal(Color.Blue.ToArgb(), shot.GetPixel(box.Width - 5, box.Height \ 2).ToArgb())
+            End Using
+        Next
+    End Sub
+
+    ' With the source's format the listed target name is the source's file name, as the batch
+    ' writes it, so the start's check for earlier output finds it.
+    <Fact>
+    Public Sub BatchListsTheNamesItWrites()
+        Dim names() As String = List(40, 30)
+        Fill(form.ComboBox2, 1) : form.ComboBox2.SelectedIndex = 0
+        Fill(form.ComboBox3, 1) : form.ComboBox3.SelectedIndex = 0
+        form._selectAllFilesMenuItem.PerformClick()
+        Try
+            Assert.Equal(names(0), form.SavedNamesLabel.Text)
+        Finally
+            form.FileList.SelectedItems.Clear()
+        End Try
+    End Sub
+
+#End Region
+
 End Class
