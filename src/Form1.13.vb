@@ -464,7 +464,7 @@ Partial Public Class Form1
                         SavedNamesLabel.Text &= ", " & vbNewLine
                     End If
 
-                    temp = Config.Compose(TextBox1.Text, i, Nothing, True)
+                    temp = dodej_priponu(Config.Compose(TextBox1.Text, i, Nothing, True) & IO.Path.GetExtension(FileList.SelectedItems(i).Name))
 
                     SavedNamesLabel.Text &= temp
                     ' Empty names are shown but skipped in the duplicate check.

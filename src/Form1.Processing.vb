@@ -373,10 +373,10 @@ Partial Public Class Form1
                 End If
             Else
                 item = FileListView.Items(FileIndex)
-                If _overwriteAll OrElse Not _existingFiles.Contains(item.Text) Then
+                Dim name As String = Config.ReadEntry(item.Name)
+                If _overwriteAll OrElse Not _existingFiles.Contains(name) Then
                     IO.Directory.CreateDirectory(OriginalsFolder)
                     IO.Directory.CreateDirectory(PreviewFolder)
-                    Dim name As String = item.Text & IO.Path.GetExtension(item.Name)
                     ok = proved_upravu(item.Name, OriginalsFolder & name, ProcessingMode.file, FileIndex, True, -1) <> ProcessResult.chyba
                     ok = ok And proved_upravu(item.Name, PreviewFolder & name, ProcessingMode.file, FileIndex, False, -1) <> ProcessResult.chyba
                 End If

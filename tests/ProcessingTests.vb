@@ -331,16 +331,22 @@ Public Class ProcessingTests
     End Sub
 
     ' With the source's format the listed target name is the source's file name, as the batch
-    ' writes it, so the start's check for earlier output finds it.
+    ' writes it, so the start's check for earlier output finds it; a name pattern keeps the
+    ' source's extension the same way.
     <Fact>
     Public Sub BatchListsTheNamesItWrites()
         Dim names() As String = List(40, 30)
-        Fill(form.ComboBox2, 1) : form.ComboBox2.SelectedIndex = 0
+        Fill(form.ComboBox2, 2) : form.ComboBox2.SelectedIndex = 0
         Fill(form.ComboBox3, 1) : form.ComboBox3.SelectedIndex = 0
         form._selectAllFilesMenuItem.PerformClick()
         Try
             Assert.Equal(names(0), form.SavedNamesLabel.Text)
+            form.ComboBox2.SelectedIndex = 1
+            form.TextBox1.Text = "out"
+            Assert.Equal("out." & form.ImageFormats(0, 2), form.SavedNamesLabel.Text)
         Finally
+            form.TextBox1.Text = String.Empty
+            form.ComboBox2.SelectedIndex = 0
             form.FileList.SelectedItems.Clear()
         End Try
     End Sub
