@@ -267,4 +267,43 @@ Public Class ProcessingTests
         Assert.Equal(ProcessResult.chyba, form.proved_upravu(missing, Path.Combine(folder, "x.png"), ProcessingMode.file, Nothing, False, -1))
     End Sub
 
+#Region "Tab captions, prompts, captions' limit and alignment, effects, flips"
+
+    ''' <summary>
+    ''' Runs the job while a timer answers what it asks: the text prompt takes the answer and OK,
+    ''' a message box is closed.
+    ''' </summary>
+    Private Shared Sub Answering(ByVal answer As String, ByVal job As Action)
+        Using closer As New Timer With {.Interval = 100}
+            AddHandler closer.Tick, Sub()
+                                        For Each box As Form In Application.OpenForms.Cast(Of Form)().Where(Function(f) f.Modal).ToArray()
+                                            Dim prompt As InputDialog = TryCast(box, InputDialog)
+                                            If prompt Is Nothing Then box.Close() Else prompt.InputTextBox.Text = answer : prompt.OkButton.PerformClick()
+                                        Next
+                                    End Sub
+            closer.Start()
+            job()
+        End Using
+    End Sub
+
+    ''' <summary>The captions go again, and their list with them.</summary>
+    Private Sub ClearCaptions()
+        form.Texty = New Form1.Text_Format(0) {}
+        form.nacti_lvTexty()
+    End Sub
+
+    <Fact>
+    Public Sub AddAsksTheCaptionsNameAndListsIt()
+        ' The caption kinds LoadDefaults lists past the hidden string it stops on (Form1.8).
+        Fill(form.FormatComboBox, 2) : form.FormatComboBox.SelectedIndex = 0
+        Try
+            Answering("Title", Sub() Press(form._textAddButton))
+            Assert.Equal(New Object() {"Title"}, form.QueueList.Items.Cast(Of Object)().ToArray())
+        Finally
+            ClearCaptions()
+        End Try
+    End Sub
+
+#End Region
+
 End Class
