@@ -245,10 +245,10 @@ Partial Public Class Form1
             If Texty.GetUpperBound(0) > 0 Then
                 Dim n As Int16 = Texty.GetUpperBound(0)
                 ' Outside debug mode at most two formats are listed. ReDim Preserve keeps upper
-                ' bound 3 and drops every entry above it.
+                ' bound 2, the two listed, and drops every entry above it.
                 If Not AppFlags.IsDebugMode AndAlso Texty.GetUpperBound(0) > 2 Then
                     n = 2
-                    ReDim Preserve Texty(3)
+                    ReDim Preserve Texty(2)
 
                     MessageBox.Show(CStr(ResourceTable.Messages(1019)), Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
                 End If

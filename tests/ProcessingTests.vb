@@ -304,6 +304,21 @@ Public Class ProcessingTests
         End Try
     End Sub
 
+    ' Unlicensed, a third caption is refused: two are listed and two are drawn.
+    <Fact>
+    Public Sub ThirdCaptionIsRefusedUnlicensed()
+        Caption("WWWW", Form1._text_align.TopLeft)
+        ReDim Preserve form.Texty(2)
+        form.Texty(2) = form.Texty(1)
+        Try
+            Answering("Third", Sub() Press(form._textAddButton))
+            Assert.Equal(2, form.QueueList.Items.Count)
+            Assert.Equal(2, form.Texty.GetUpperBound(0))
+        Finally
+            ClearCaptions()
+        End Try
+    End Sub
+
 #End Region
 
 End Class
