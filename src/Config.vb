@@ -234,10 +234,19 @@ Public Module Config
         Return Not String.IsNullOrEmpty(name) AndAlso name.IndexOfAny(IO.Path.GetInvalidFileNameChars()) = -1
     End Function
 
-    ''' <summary>Click of a generated align button: selects it within its group.</summary>
+    ''' <summary>
+    ''' Click of a generated align button: selects it within its group; in the text tab's group it
+    ''' also aligns the selected caption and redraws, as the other caption settings do.
+    ''' </summary>
     Public Sub AlignButtonClick(ByVal sender As Object, ByVal e As EventArgs)
         Dim button As Control = CType(sender, Control)
         ProjectStorage.SelectRadioByTag(button.Parent, CStr(button.Tag))
+        With My.Forms.Form1
+            If button.Parent Is .AdjustmentsGroup Then
+                ._texty()
+                If .QueueList.Items.Count > 0 Then .Texty(.QueueList.SelectedIndex + 1)._Align = CType(CInt(button.Tag), Form1._text_align)
+            End If
+        End With
     End Sub
 
 #End Region

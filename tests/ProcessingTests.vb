@@ -319,6 +319,24 @@ Public Class ProcessingTests
         End Try
     End Sub
 
+    <Fact>
+    Public Sub AlignmentButtonAlignsTheSelectedCaption()
+        ' The load's first step makes the alignment buttons (Form1.8:143), then stops on the
+        ' hidden string (Form1.8:148).
+        Assert.Throws(Of NullReferenceException)(Sub() form.inicializace())
+        Caption("WWWW", Form1._text_align.MiddleCenter)
+        Try
+            Answering(Nothing, AddressOf form.nacti_lvTexty)
+            Press(form.AdjustmentsGroup.Controls.OfType(Of RadioButton)().Single(Function(r) r.Text = "I"))
+            Using result As Bitmap = Run()
+                Assert.True(CountPixels(result, New Rectangle(200, 150, 200, 150), Yellow) > 50)
+                Assert.Equal(0, CountPixels(result, New Rectangle(0, 0, 200, 150), Yellow))
+            End Using
+        Finally
+            ClearCaptions()
+        End Try
+    End Sub
+
 #End Region
 
 End Class
