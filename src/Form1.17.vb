@@ -117,12 +117,12 @@ Partial Public Class Form1
         End If
 
         Try
-            ' A preset is one string of four lines joined by CrLf: search text, the two numeric
+            ' A preset is one string of four fields joined by "~": search text, the two numeric
             ' values, then the filter index. Whatever reads it back must split it in this order.
             ' The focused index is the value name, so saving replaces the selected preset in
             ' place.
-            key.SetValue(_focusedIndex, GetSearchTextBox.Text & vbCrLf & _
-                         GetNumericUpDown01.Value & vbCrLf & GetNumericUpDown02.Value & vbCrLf & FilterBox.SelectedIndex)
+            key.SetValue(_focusedIndex, GetSearchTextBox.Text & "~" & _
+                         GetNumericUpDown01.Value & "~" & GetNumericUpDown02.Value & "~" & FilterBox.SelectedIndex)
             MsgBox(ResourceTable.Messages(514), MsgBoxStyle.Information)
             PopulateFolderList(GetSearchTextBox.Text)
         Catch ex As Exception
@@ -164,8 +164,8 @@ Partial Public Class Form1
             End If
         Next
         Try
-            key.SetValue(index, aShellName & vbCrLf & GetNumericUpDown01.Value & vbCrLf & GetNumericUpDown02.Value & _
-                         vbCrLf & FilterBox.SelectedIndex)
+            key.SetValue(index, aShellName & "~" & GetNumericUpDown01.Value & "~" & GetNumericUpDown02.Value & _
+                         "~" & FilterBox.SelectedIndex)
             MsgBox(ResourceTable.Messages(514), MsgBoxStyle.Information)
             PopulateFolderList(aShellName)
         Catch i1

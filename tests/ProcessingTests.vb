@@ -337,6 +337,23 @@ Public Class ProcessingTests
         End Try
     End Sub
 
+    ' Add size stores the preset as the size list reads it back (Form1.8, PopulateFolderList): four
+    ' fields split on "~". The stand-in names the key that list reads otherwise than the one
+    ' written here, so the stored value itself is read.
+    <Fact>
+    Public Sub AddedSizePresetIsStoredInTheFieldsTheListReads()
+        ChooseSize(1, 0, 200, 150)
+        Answering("Mine", Sub() TestProgram.Raise(form._resizeCopyToolStripButton, "OnClick", EventArgs.Empty))
+        Using key As Microsoft.Win32.RegistryKey = Microsoft.Win32.Registry.CurrentUser.OpenSubKey("Software\PhotoLaboratory" & StringTable.GetString(464193635), True)
+            Dim name As String = key.GetValueNames().Single(Function(n) CStr(key.GetValue(n)).StartsWith("Mine"))
+            Try
+                Assert.Equal(New String() {"Mine", "200", "150", "0"}, CStr(key.GetValue(name)).Split("~"c))
+            Finally
+                key.DeleteValue(name)
+            End Try
+        End Using
+    End Sub
+
 #End Region
 
 End Class
