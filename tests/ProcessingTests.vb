@@ -286,6 +286,27 @@ Public Class ProcessingTests
         End Using
     End Sub
 
+    ''' <summary>
+    ''' The texts applied as the load's end applies them (NactiTexty), on the seven tab items that
+    ''' DesignStart adds after the load's stop (Form1.8), each tagged with the tab it shows. The
+    ''' message box LoadDefaults shows on a hidden string is closed.
+    ''' </summary>
+    Private Sub ApplyTexts()
+        form.MainMenu.Items.Clear()
+        For index As Integer = 0 To 6
+            form.MainMenu.Items.Add(New ToolStripMenuItem With {.Tag = index})
+        Next
+        Answering(Nothing, AddressOf form.NactiTexty)
+    End Sub
+
+    <Fact>
+    Public Sub TabItemsAreCaptionedAsThePanelTheyShow()
+        ApplyTexts()
+        Dim shows As Func(Of String, Form1.MainTab) = Function(caption) CType(form.MainMenu.Items.Cast(Of ToolStripItem)().Single(Function(i) i.Text = caption).Tag, Form1.MainTab)
+        Assert.Equal(Form1.MainTab.tabEfekty, shows("Effects"))
+        Assert.Equal(Form1.MainTab.tabOkraj, shows("Border"))
+    End Sub
+
     ''' <summary>The captions go again, and their list with them.</summary>
     Private Sub ClearCaptions()
         form.Texty = New Form1.Text_Format(0) {}
