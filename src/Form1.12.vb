@@ -157,7 +157,7 @@ Partial Public Class Form1
             PresetComboBox.SelectedIndex = 3
             Messages.PopulateFromTo(PresetComboBox, BrightnessLabel2, 0, True)
 
-            Messages.PopulateFromTo(BrightnessNumeric, BrightnessLabel2, 0, True)
+            Messages.PopulateFromTo(BrightnessNumeric, PresetComboBox, 0, True)
 
             Messages.PopulateFromTo(ContrastLabel, BrightnessNumeric, 0, True)
 

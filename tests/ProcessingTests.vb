@@ -307,6 +307,15 @@ Public Class ProcessingTests
         Assert.Equal(Form1.MainTab.tabOkraj, shows("Border"))
     End Sub
 
+    <Fact>
+    Public Sub CustomQualityBoxLiesBesideTheQualityCombo()
+        ApplyTexts()
+        form.GetPresetComboBox.SelectedIndex = 0
+        Assert.True(form.GetBrightnessNumeric.Enabled)
+        Assert.False(form.GetBrightnessNumeric.Bounds.IntersectsWith(form.GetPresetComboBox.Bounds))
+        form.GetPresetComboBox.SelectedIndex = 3
+    End Sub
+
     ''' <summary>The captions go again, and their list with them.</summary>
     Private Sub ClearCaptions()
         form.Texty = New Form1.Text_Format(0) {}
