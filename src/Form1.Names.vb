@@ -1162,17 +1162,17 @@ Partial Public Class Form1
     End Property
     Friend ReadOnly Property RadioButton3 As RadioButton
         Get
-            Return _effects2RadioButton
+            Return _effects3RadioButton
         End Get
     End Property
     Friend ReadOnly Property RadioButton1 As RadioButton
         Get
-            Return _effects4RadioButton
+            Return _effects2RadioButton
         End Get
     End Property
     Friend ReadOnly Property RadioButton2 As RadioButton
         Get
-            Return _effects3RadioButton
+            Return _effects4RadioButton
         End Get
     End Property
     Friend ReadOnly Property GetRadioButton4 As RadioButton

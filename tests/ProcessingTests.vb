@@ -316,6 +316,19 @@ Public Class ProcessingTests
         form.GetPresetComboBox.SelectedIndex = 3
     End Sub
 
+    <Fact>
+    Public Sub EffectButtonsApplyTheEffectTheyName()
+        ApplyTexts()
+        Try
+            For Each effect As KeyValuePair(Of String, Form1.EffectType) In New Dictionary(Of String, Form1.EffectType) From {{"Sepia", Form1.EffectType.Sepia}, {"Black and white", Form1.EffectType.BW}, {"Colours (RGB)", Form1.EffectType.RGB}}
+                form.GetFilterPanel.Controls.OfType(Of RadioButton)().Single(Function(r) r.Text = effect.Key).Checked = True
+                Assert.Equal(effect.Value, form.pouzity_efekt)
+            Next
+        Finally
+            form._effects1RadioButton.Checked = True
+        End Try
+    End Sub
+
     ''' <summary>The captions go again, and their list with them.</summary>
     Private Sub ClearCaptions()
         form.Texty = New Form1.Text_Format(0) {}
