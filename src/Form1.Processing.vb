@@ -112,8 +112,9 @@ Partial Public Class Form1
             End Select
         End If
         If GetCheckBox02.Checked Then
-            If GetCheckBox04.Checked Then image.RotateFlip(RotateFlipType.RotateNoneFlipX)
-            If GetCheckBox03.Checked Then image.RotateFlip(RotateFlipType.RotateNoneFlipY)
+            ' libgdiplus ignores RotateNoneFlipX/Y on this copy: a flip between two turns mirrors.
+            If GetCheckBox04.Checked Then image.RotateFlip(RotateFlipType.Rotate90FlipY) : image.RotateFlip(RotateFlipType.Rotate270FlipNone)
+            If GetCheckBox03.Checked Then image.RotateFlip(RotateFlipType.Rotate90FlipX) : image.RotateFlip(RotateFlipType.Rotate270FlipNone)
         End If
     End Sub
 

@@ -397,6 +397,20 @@ Public Class ProcessingTests
         End Using
     End Sub
 
+    <Fact>
+    Public Sub HorizontalFlipMirrorsTheOutput()
+        form.GetCheckBox02.Checked = True
+        form.GetCheckBox04.Checked = True
+        Try
+            Using result As Bitmap = Run()
+                Assert.Equal(Color.Blue.ToArgb(), result.GetPixel(50, 150).ToArgb())
+                Assert.Equal(Color.Red.ToArgb(), result.GetPixel(350, 150).ToArgb())
+            End Using
+        Finally
+            form.GetCheckBox02.Checked = False
+        End Try
+    End Sub
+
 #End Region
 
 End Class
