@@ -353,4 +353,150 @@ Public Class ProcessingTests
 
 #End Region
 
+#Region "Tab captions, prompts, captions' limit and alignment, effects, flips"
+
+    ''' <summary>
+    ''' Runs the job while a timer answers what it asks: the text prompt takes the answer and OK,
+    ''' a message box is closed.
+    ''' </summary>
+    Private Shared Sub Answering(ByVal answer As String, ByVal job As Action)
+        Using closer As New Timer With {.Interval = 100}
+            AddHandler closer.Tick, Sub()
+                                        For Each box As Form In Application.OpenForms.Cast(Of Form)().Where(Function(f) f.Modal).ToArray()
+                                            Dim prompt As InputDialog = TryCast(box, InputDialog)
+                                            If prompt Is Nothing Then box.Close() Else prompt.InputTextBox.Text = answer : prompt.OkButton.PerformClick()
+                                        Next
+                                    End Sub
+            closer.Start()
+            job()
+        End Using
+    End Sub
+
+    ''' <summary>
+    ''' The texts applied as the load's end applies them (NactiTexty), on the seven tab items that
+    ''' DesignStart adds after the load's stop (Form1.8), each tagged with the tab it shows. The
+    ''' message box LoadDefaults shows on a hidden string is closed.
+    ''' </summary>
+    Private Sub ApplyTexts()
+        form.MainMenu.Items.Clear()
+        For index As Integer = 0 To 6
+            form.MainMenu.Items.Add(New ToolStripMenuItem With {.Tag = index})
+        Next
+        Answering(Nothing, AddressOf form.NactiTexty)
+    End Sub
+
+    <Fact>
+    Public Sub TabItemsAreCaptionedAsThePanelTheyShow()
+        ApplyTexts()
+        Dim shows As Func(Of String, Form1.MainTab) = Function(caption) CType(form.MainMenu.Items.Cast(Of ToolStripItem)().Single(Function(i) i.Text = caption).Tag, Form1.MainTab)
+        Assert.Equal(Form1.MainTab.tabEfekty, shows("Effects"))
+        Assert.Equal(Form1.MainTab.tabOkraj, shows("Border"))
+    End Sub
+
+    <Fact>
+    Public Sub CustomQualityBoxLiesBesideTheQualityCombo()
+        ApplyTexts()
+        form.GetPresetComboBox.SelectedIndex = 0
+        Assert.True(form.GetBrightnessNumeric.Enabled)
+        Assert.False(form.GetBrightnessNumeric.Bounds.IntersectsWith(form.GetPresetComboBox.Bounds))
+        form.GetPresetComboBox.SelectedIndex = 3
+    End Sub
+
+    <Fact>
+    Public Sub EffectButtonsApplyTheEffectTheyName()
+        ApplyTexts()
+        Try
+            For Each effect As KeyValuePair(Of String, Form1.EffectType) In New Dictionary(Of String, Form1.EffectType) From {{"Sepia", Form1.EffectType.Sepia}, {"Black and white", Form1.EffectType.BW}, {"Colours (RGB)", Form1.EffectType.RGB}}
+                form.GetFilterPanel.Controls.OfType(Of RadioButton)().Single(Function(r) r.Text = effect.Key).Checked = True
+                Assert.Equal(effect.Value, form.pouzity_efekt)
+            Next
+        Finally
+            form._effects1RadioButton.Checked = True
+        End Try
+    End Sub
+
+    ''' <summary>The captions go again, and their list with them.</summary>
+    Private Sub ClearCaptions()
+        form.Texty = New Form1.Text_Format(0) {}
+        form.nacti_lvTexty()
+    End Sub
+
+    <Fact>
+    Public Sub AddAsksTheCaptionsNameAndListsIt()
+        ' The caption kinds LoadDefaults lists past the hidden string it stops on (Form1.8).
+        Fill(form.FormatComboBox, 2) : form.FormatComboBox.SelectedIndex = 0
+        Try
+            Answering("Title", Sub() Press(form._textAddButton))
+            Assert.Equal(New Object() {"Title"}, form.QueueList.Items.Cast(Of Object)().ToArray())
+        Finally
+            ClearCaptions()
+        End Try
+    End Sub
+
+    ' Unlicensed, a third caption is refused: two are listed and two are drawn.
+    <Fact>
+    Public Sub ThirdCaptionIsRefusedUnlicensed()
+        Caption("WWWW", Form1._text_align.TopLeft)
+        ReDim Preserve form.Texty(2)
+        form.Texty(2) = form.Texty(1)
+        Try
+            Answering("Third", Sub() Press(form._textAddButton))
+            Assert.Equal(2, form.QueueList.Items.Count)
+            Assert.Equal(2, form.Texty.GetUpperBound(0))
+        Finally
+            ClearCaptions()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub AlignmentButtonAlignsTheSelectedCaption()
+        ' The load's first step makes the alignment buttons (Form1.8:143), then stops on the
+        ' hidden string (Form1.8:148).
+        Assert.Throws(Of NullReferenceException)(Sub() form.inicializace())
+        Caption("WWWW", Form1._text_align.MiddleCenter)
+        Try
+            Answering(Nothing, AddressOf form.nacti_lvTexty)
+            Press(form.AdjustmentsGroup.Controls.OfType(Of RadioButton)().Single(Function(r) r.Text = "I"))
+            Using result As Bitmap = Run()
+                Assert.True(CountPixels(result, New Rectangle(200, 150, 200, 150), Yellow) > 50)
+                Assert.Equal(0, CountPixels(result, New Rectangle(0, 0, 200, 150), Yellow))
+            End Using
+        Finally
+            ClearCaptions()
+        End Try
+    End Sub
+
+    ' Add size stores the preset as the size list reads it back (Form1.8, PopulateFolderList): four
+    ' fields split on "~". The stand-in names the key that list reads otherwise than the one
+    ' written here, so the stored value itself is read.
+    <Fact>
+    Public Sub AddedSizePresetIsStoredInTheFieldsTheListReads()
+        ChooseSize(1, 0, 200, 150)
+        Answering("Mine", Sub() TestProgram.Raise(form._resizeCopyToolStripButton, "OnClick", EventArgs.Empty))
+        Using key As Microsoft.Win32.RegistryKey = Microsoft.Win32.Registry.CurrentUser.OpenSubKey("Software\PhotoLaboratory" & StringTable.GetString(464193635), True)
+            Dim name As String = key.GetValueNames().Single(Function(n) CStr(key.GetValue(n)).StartsWith("Mine"))
+            Try
+                Assert.Equal(New String() {"Mine", "200", "150", "0"}, CStr(key.GetValue(name)).Split("~"c))
+            Finally
+                key.DeleteValue(name)
+            End Try
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub HorizontalFlipMirrorsTheOutput()
+        form.GetCheckBox02.Checked = True
+        form.GetCheckBox04.Checked = True
+        Try
+            Using result As Bitmap = Run()
+                Assert.Equal(Color.Blue.ToArgb(), result.GetPixel(50, 150).ToArgb())
+                Assert.Equal(Color.Red.ToArgb(), result.GetPixel(350, 150).ToArgb())
+            End Using
+        Finally
+            form.GetCheckBox02.Checked = False
+        End Try
+    End Sub
+
+#End Region
+
 End Class
