@@ -40,8 +40,9 @@ Partial Public Class Form1
             End If
 
             SetBusyState(True)
-            If folder <> String.Empty Then CurrentFolder = Helpers.AddBackslash(IO.Path.GetFullPath(folder))
-            Dim dir As New IO.DirectoryInfo(CurrentFolder)
+            ' The folder becomes the current one only once it has been read.
+            If folder = String.Empty Then folder = CurrentFolder Else folder = Helpers.AddBackslash(IO.Path.GetFullPath(folder))
+            Dim dir As New IO.DirectoryInfo(folder)
 
             If mode <> LoadMode3.Texty Then
                 Dim folders() As IO.DirectoryInfo = dir.GetDirectories()
@@ -65,6 +66,7 @@ Partial Public Class Form1
             Next
 
             Dim files() As IO.FileInfo = dir.GetFiles()
+            CurrentFolder = folder
             Array.Sort(files, Function(a As IO.FileInfo, b As IO.FileInfo) String.Compare(a.Name, b.Name, StringComparison.CurrentCultureIgnoreCase))
             AutoSaveTimer.Enabled = False
             FileList.BeginUpdate()
@@ -92,6 +94,9 @@ Partial Public Class Form1
             SetBusyState(False)
             MessageBox.Show(CStr(ResourceTable.Messages(1027)), Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
         End Try
+        ' The selection timer runs again after a reload, as the load leaves it (the local folder
+        ' button stops it first).
+        GetTimer01.Enabled = True
     End Sub
 
     ' The folder count (the ".." row is not counted), the file count in the status bar and the

@@ -170,6 +170,30 @@ Public Class SourcesTests
     End Sub
 
     <Fact>
+    Public Sub AFolderThatCannotBeReadLeavesTheListedOne()
+        form.ResultsList.Items(Folders().IndexOf("sub")).Focused = True
+        Directory.Delete(Path.Combine(folder, "sub"))
+        Dim added As String = Picture("e", 1, 10, 10)
+        Using t As Timer = Modal(Sub(box) box.Close())
+            TestProgram.Raise(form.ResultsList, "OnItemActivate", EventArgs.Empty)
+            form._refreshToolStripButton.PerformClick()
+        End Using
+        Assert.Equal(New String() {first, second, added}, Listed().ToArray())
+    End Sub
+
+    <Fact>
+    Public Sub LocalFolderLeavesTheSelectionTimerRunning()
+        ' Running, as the load leaves it.
+        form._runTimer.Enabled = True
+        Try
+            form._localFolderToolStripButton.PerformClick()
+            Assert.True(form._runTimer.Enabled)
+        Finally
+            form._runTimer.Enabled = False
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub SourceButtonsSwitchBetweenFolderAndSelectionAndRemoveOnlyUnlists()
         ' The selection as _pridej_soubor keeps it, {full path, name, time stamp, extension}; it
         ' cannot fill it itself here (see above).
