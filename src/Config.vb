@@ -220,9 +220,12 @@ Public Module Config
 
 #Region "Main form settings"
 
-    ''' <summary>View level 1..5 of the file list: the ListView views in their order.</summary>
+    ''' <summary>
+    ''' View level 1..5 of the file list, in the View menu's order: large icons, small icons,
+    ''' list, details, thumbnails.
+    ''' </summary>
     Public Sub ApplyLevel(ByVal level As Short)
-        My.Forms.Form1.FileList.View = CType(level - 1, View)
+        My.Forms.Form1.FileList.View = {View.LargeIcon, View.SmallIcon, View.List, View.Details, View.Tile}(level - 1)
     End Sub
 
     Public Sub FormatText(ByVal level As Short)

@@ -261,7 +261,7 @@ Public Class SourcesTests
     <Fact>
     Public Sub ViewItemSwitchesTheListAndIsStored()
         form._view2MenuItem.PerformClick()
-        Assert.Equal(View.Details, form.FileList.View)
+        Assert.Equal(View.SmallIcon, form.FileList.View)
         Assert.Equal("2", CStr(Config.ReadSetting(StringTable.GetString(464194216), String.Empty)))
     End Sub
 
