@@ -293,6 +293,25 @@ Public Class SourcesTests
         Assert.Equal(first, form.FileList.FocusedItem.Name)
     End Sub
 
+    ' The texts as the load gives them. The tab items inicializace adds and the list's columns are
+    ' made after the load's stop (Form1.8, Form1.7), so they are made here first.
+    <Fact>
+    Public Sub TextsNameTheListColumnsAndTheSortItem()
+        Dim tabs As Integer = form.MainMenu.Items.Count, columns As Integer = form.FileList.Columns.Count
+        While form.MainMenu.Items.Count < 7 : form.MainMenu.Items.Add(New ToolStripMenuItem) : End While
+        While form.FileList.Columns.Count < 4 : form.FileList.Columns.Add(String.Empty) : End While
+        Try
+            Using t As Timer = Modal(Sub(box) box.Close())
+                form.NactiTexty()
+            End Using
+            Assert.Equal({"Name", "Type", "Date", "File"}, form.FileList.Columns.Cast(Of ColumnHeader).Select(Function(c) c.Text).Take(4).ToArray())
+            Assert.Equal(ConfigValues.Entries(2104), form._commandSortWhMenuItem.Text)
+        Finally
+            While form.MainMenu.Items.Count > tabs : form.MainMenu.Items.RemoveAt(tabs) : End While
+            While form.FileList.Columns.Count > columns : form.FileList.Columns.RemoveAt(columns) : End While
+        End Try
+    End Sub
+
     <Fact>
     Public Sub OpenHandsTheFocusedFileToTheDesktopViewer()
         ' A stand-in for the desktop's opener, first on the search path, records what it is given.
