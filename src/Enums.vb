@@ -8,8 +8,8 @@ End Enum
 Public Enum LoadMode2
     Normal = 0
     [Default] = 0
-    start_upd = 1
-    _aktual = 2
+    start_upd = 0
+    _aktual = 0
 End Enum
 
 Public Enum LoadMode3

@@ -532,9 +532,15 @@ Partial Public Class Form1
         End If
         _previewEnabled = True
     End Sub
+    ' The selection (names of the selected files and the list's count) the last tick saw.
+    Private _tickSelection As String
+
     Private Sub OnSelectionTimerTick(ByVal sender As Object, ByVal e As EventArgs) Handles _runTimer.Tick
         If Created AndAlso _autoRefresh = True Then
-            RefreshStatus(LoadMode2.start_upd)
+            ' The status and the target names are rebuilt only for a changed selection: with many
+            ' files selected that takes longer than a tick.
+            Dim selection As String = String.Join("|", FileListView.SelectedItems.Cast(Of ListViewItem).Select(Function(i) i.Name)) & "|" & FileListView.Items.Count
+            If selection <> _tickSelection Then _tickSelection = selection : RefreshStatus(LoadMode2.start_upd)
             If FileListView.Items.Count > 0 Then
                 If FileListView.SelectedItems.Count > 0 Then
                     ' The timer is paused while the preview loads, so thumbnail ticks do not

@@ -280,6 +280,17 @@ Public Class SourcesTests
     End Sub
 
     <Fact>
+    Public Sub RemovingFromTheListCountsItAgain()
+        ' Thumbnails stop first (see the selection test above).
+        form._stopToolStripButton.PerformClick()
+        Focus(first)
+        Using t As Timer = Modal(Sub(box) box.DialogResult = DialogResult.Yes)
+            form._fileDeleteSelectionMenuItem.PerformClick()
+        End Using
+        Assert.StartsWith("1 ", form.GetLabel02.Text)
+    End Sub
+
+    <Fact>
     Public Sub PreviewShowsTheFocusedFileAndStepsWithoutWrapping()
         Focus(first)
         form.SHOWimgPrev()
