@@ -424,6 +424,10 @@ Partial Public Class Form1
                     ' are dropped together.
                     ToolIcons.Images.RemoveByKey(CheckedListBox2.SelectedItems.Item(yi).ImageKey)
                     ThumbnailImages.Images.RemoveByKey(CheckedListBox2.SelectedItems.Item(yi).ImageKey)
+                    ' The custom selection is rebuilt from customFiles, so the file leaves it too.
+                    For Each entry As Object In customFiles.ToArray()
+                        If GetToolButton02.Checked AndAlso entry(0) = CheckedListBox2.SelectedItems.Item(yi).Name Then customFiles.Remove(entry)
+                    Next
                     CheckedListBox2.Items.RemoveAt(CheckedListBox2.SelectedItems.Item(yi).Index)
                 Next
             End If

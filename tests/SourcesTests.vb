@@ -217,7 +217,10 @@ Public Class SourcesTests
         form._localFolderToolStripButton.PerformClick()
         Assert.True(form.ResultsList.Enabled)
         Assert.Equal(New String() {first, second}, Listed().ToArray())
+        form._folderSelectionToolStripButton.PerformClick()
+        Assert.Equal(New String() {second}, Listed().ToArray())
         custom.Clear()
+        form._localFolderToolStripButton.PerformClick()
     End Sub
 
 #End Region
