@@ -136,6 +136,9 @@ Partial Public Class Form1
         Return False
     End Function
 
+    ' The file, time stamp and box size of the picture SHOWimgPrev shows now.
+    Private _previewShown As String
+
     ''' <summary>
     ''' Shows the focused file in PreviewPicture, fitted to the box, keeps its size in RightEdges
     ''' and the preview's in LeftEdges, and redraws the preview of the active tab.
@@ -144,6 +147,11 @@ Partial Public Class Form1
         Dim itm As ListViewItem = FileListView.FocusedItem
         If itm Is Nothing AndAlso FileListView.SelectedItems.Count > 0 Then itm = FileListView.SelectedItems(0)
         If itm Is Nothing Then Exit Sub
+        ' Drawn again only for another picture, a changed file or a resized box (the selection
+        ' timer asks on every tick).
+        Dim shown As String = itm.Name & "|" & IO.File.GetLastWriteTimeUtc(itm.Name).Ticks & "|" & PreviewPicture.Size.ToString()
+        If shown = _previewShown Then Exit Sub
+        _previewShown = shown
         Try
             ' Read through a stream, so the file stays free for rotating, renaming and deleting.
             Using stream As New IO.FileStream(itm.Name, IO.FileMode.Open, IO.FileAccess.Read, IO.FileShare.ReadWrite), source As Image = Image.FromStream(stream)

@@ -307,6 +307,21 @@ Public Class SourcesTests
         Assert.Equal(first, form.FileList.FocusedItem.Name)
     End Sub
 
+    ' The selection timer asks for the preview on every tick; it ticks only on a created form, so
+    ' the test asks as the tick does.
+    <Fact>
+    Public Sub PreviewIsDrawnAgainOnlyForAChangedFile()
+        Focus(first)
+        form.SHOWimgPrev()
+        Dim shown As Image = form.PreviewPicture.Image
+        form.SHOWimgPrev()
+        Assert.Same(shown, form.PreviewPicture.Image)
+        Picture("a", 0, 20, 30)
+        File.SetLastWriteTimeUtc(first, Date.UtcNow.AddMinutes(1))
+        form.SHOWimgPrev()
+        Assert.Equal(New Size(20, 30), form.PreviewPicture.Image.Size)
+    End Sub
+
     ' The texts as the load gives them. The tab items inicializace adds and the list's columns are
     ' made after the load's stop (Form1.8, Form1.7), so they are made here first.
     <Fact>
