@@ -40,8 +40,9 @@ Partial Public Class Form1
             End If
 
             SetBusyState(True)
-            If folder <> String.Empty Then CurrentFolder = Helpers.AddBackslash(IO.Path.GetFullPath(folder))
-            Dim dir As New IO.DirectoryInfo(CurrentFolder)
+            ' The folder becomes the current one only once it has been read.
+            If folder = String.Empty Then folder = CurrentFolder Else folder = Helpers.AddBackslash(IO.Path.GetFullPath(folder))
+            Dim dir As New IO.DirectoryInfo(folder)
 
             If mode <> LoadMode3.Texty Then
                 Dim folders() As IO.DirectoryInfo = dir.GetDirectories()
@@ -65,6 +66,7 @@ Partial Public Class Form1
             Next
 
             Dim files() As IO.FileInfo = dir.GetFiles()
+            CurrentFolder = folder
             Array.Sort(files, Function(a As IO.FileInfo, b As IO.FileInfo) String.Compare(a.Name, b.Name, StringComparison.CurrentCultureIgnoreCase))
             AutoSaveTimer.Enabled = False
             FileList.BeginUpdate()
@@ -92,6 +94,9 @@ Partial Public Class Form1
             SetBusyState(False)
             MessageBox.Show(CStr(ResourceTable.Messages(1027)), Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
         End Try
+        ' The selection timer runs again after a reload, as the load leaves it (the local folder
+        ' button stops it first).
+        GetTimer01.Enabled = True
     End Sub
 
     ' The folder count (the ".." row is not counted), the file count in the status bar and the
@@ -131,6 +136,9 @@ Partial Public Class Form1
         Return False
     End Function
 
+    ' The file, time stamp and box size of the picture SHOWimgPrev shows now.
+    Private _previewShown As String
+
     ''' <summary>
     ''' Shows the focused file in PreviewPicture, fitted to the box, keeps its size in RightEdges
     ''' and the preview's in LeftEdges, and redraws the preview of the active tab.
@@ -139,6 +147,11 @@ Partial Public Class Form1
         Dim itm As ListViewItem = FileListView.FocusedItem
         If itm Is Nothing AndAlso FileListView.SelectedItems.Count > 0 Then itm = FileListView.SelectedItems(0)
         If itm Is Nothing Then Exit Sub
+        ' Drawn again only for another picture, a changed file or a resized box (the selection
+        ' timer asks on every tick).
+        Dim shown As String = itm.Name & "|" & IO.File.GetLastWriteTimeUtc(itm.Name).Ticks & "|" & PreviewPicture.Size.ToString()
+        If shown = _previewShown Then Exit Sub
+        _previewShown = shown
         Try
             ' Read through a stream, so the file stays free for rotating, renaming and deleting.
             Using stream As New IO.FileStream(itm.Name, IO.FileMode.Open, IO.FileAccess.Read, IO.FileShare.ReadWrite), source As Image = Image.FromStream(stream)

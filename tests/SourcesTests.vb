@@ -170,6 +170,30 @@ Public Class SourcesTests
     End Sub
 
     <Fact>
+    Public Sub AFolderThatCannotBeReadLeavesTheListedOne()
+        form.ResultsList.Items(Folders().IndexOf("sub")).Focused = True
+        Directory.Delete(Path.Combine(folder, "sub"))
+        Dim added As String = Picture("e", 1, 10, 10)
+        Using t As Timer = Modal(Sub(box) box.Close())
+            TestProgram.Raise(form.ResultsList, "OnItemActivate", EventArgs.Empty)
+            form._refreshToolStripButton.PerformClick()
+        End Using
+        Assert.Equal(New String() {first, second, added}, Listed().ToArray())
+    End Sub
+
+    <Fact>
+    Public Sub LocalFolderLeavesTheSelectionTimerRunning()
+        ' Running, as the load leaves it.
+        form._runTimer.Enabled = True
+        Try
+            form._localFolderToolStripButton.PerformClick()
+            Assert.True(form._runTimer.Enabled)
+        Finally
+            form._runTimer.Enabled = False
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub SourceButtonsSwitchBetweenFolderAndSelectionAndRemoveOnlyUnlists()
         ' The selection as _pridej_soubor keeps it, {full path, name, time stamp, extension}; it
         ' cannot fill it itself here (see above).
@@ -193,7 +217,10 @@ Public Class SourcesTests
         form._localFolderToolStripButton.PerformClick()
         Assert.True(form.ResultsList.Enabled)
         Assert.Equal(New String() {first, second}, Listed().ToArray())
+        form._folderSelectionToolStripButton.PerformClick()
+        Assert.Equal(New String() {second}, Listed().ToArray())
         custom.Clear()
+        form._localFolderToolStripButton.PerformClick()
     End Sub
 
 #End Region
@@ -237,7 +264,7 @@ Public Class SourcesTests
     <Fact>
     Public Sub ViewItemSwitchesTheListAndIsStored()
         form._view2MenuItem.PerformClick()
-        Assert.Equal(View.Details, form.FileList.View)
+        Assert.Equal(View.SmallIcon, form.FileList.View)
         Assert.Equal("2", CStr(Config.ReadSetting(StringTable.GetString(464194216), String.Empty)))
     End Sub
 
@@ -256,6 +283,17 @@ Public Class SourcesTests
     End Sub
 
     <Fact>
+    Public Sub RemovingFromTheListCountsItAgain()
+        ' Thumbnails stop first (see the selection test above).
+        form._stopToolStripButton.PerformClick()
+        Focus(first)
+        Using t As Timer = Modal(Sub(box) box.DialogResult = DialogResult.Yes)
+            form._fileDeleteSelectionMenuItem.PerformClick()
+        End Using
+        Assert.StartsWith("1 ", form.GetLabel02.Text)
+    End Sub
+
+    <Fact>
     Public Sub PreviewShowsTheFocusedFileAndStepsWithoutWrapping()
         Focus(first)
         form.SHOWimgPrev()
@@ -267,6 +305,40 @@ Public Class SourcesTests
         Assert.Equal(New Size(30, 40), form.PreviewPicture.Image.Size)
         form._leftToolStripButton.PerformClick()
         Assert.Equal(first, form.FileList.FocusedItem.Name)
+    End Sub
+
+    ' The selection timer asks for the preview on every tick; it ticks only on a created form, so
+    ' the test asks as the tick does.
+    <Fact>
+    Public Sub PreviewIsDrawnAgainOnlyForAChangedFile()
+        Focus(first)
+        form.SHOWimgPrev()
+        Dim shown As Image = form.PreviewPicture.Image
+        form.SHOWimgPrev()
+        Assert.Same(shown, form.PreviewPicture.Image)
+        Picture("a", 0, 20, 30)
+        File.SetLastWriteTimeUtc(first, Date.UtcNow.AddMinutes(1))
+        form.SHOWimgPrev()
+        Assert.Equal(New Size(20, 30), form.PreviewPicture.Image.Size)
+    End Sub
+
+    ' The texts as the load gives them. The tab items inicializace adds and the list's columns are
+    ' made after the load's stop (Form1.8, Form1.7), so they are made here first.
+    <Fact>
+    Public Sub TextsNameTheListColumnsAndTheSortItem()
+        Dim tabs As Integer = form.MainMenu.Items.Count, columns As Integer = form.FileList.Columns.Count
+        While form.MainMenu.Items.Count < 7 : form.MainMenu.Items.Add(New ToolStripMenuItem) : End While
+        While form.FileList.Columns.Count < 4 : form.FileList.Columns.Add(String.Empty) : End While
+        Try
+            Using t As Timer = Modal(Sub(box) box.Close())
+                form.NactiTexty()
+            End Using
+            Assert.Equal({"Name", "Type", "Date", "File"}, form.FileList.Columns.Cast(Of ColumnHeader).Select(Function(c) c.Text).Take(4).ToArray())
+            Assert.Equal(ConfigValues.Entries(2104), form._commandSortWhMenuItem.Text)
+        Finally
+            While form.MainMenu.Items.Count > tabs : form.MainMenu.Items.RemoveAt(tabs) : End While
+            While form.FileList.Columns.Count > columns : form.FileList.Columns.RemoveAt(columns) : End While
+        End Try
     End Sub
 
     <Fact>
