@@ -246,8 +246,8 @@ Public Module Config
         ProjectStorage.SelectRadioByTag(button.Parent, CStr(button.Tag))
         With My.Forms.Form1
             If button.Parent Is .AdjustmentsGroup Then
-                ._texty()
                 If .QueueList.Items.Count > 0 Then .Texty(.QueueList.SelectedIndex + 1)._Align = CType(CInt(button.Tag), Form1._text_align)
+                ._texty()
             End If
         End With
     End Sub

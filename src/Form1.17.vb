@@ -242,8 +242,9 @@ c:      MsgBox(ResourceTable.Messages(1034), MsgBoxStyle.Exclamation)
                 ' A file counts as existing if it is already in either the originals or the
                 ' preview folder.
                 For Each j In FileListView.Items
-                    If IO.File.Exists(OriginalsFolder & Config.ReadEntry(j.Name)) Or IO.File.Exists(PreviewFolder & Config.ReadEntry(j.Name)) Then _
-                        _existingFiles.Add(Config.ReadEntry(j.Name))
+                    Dim name As String = Config.ReadEntry(j.Name)
+                    If IO.File.Exists(OriginalsFolder & name) Or IO.File.Exists(PreviewFolder & name) Then _
+                        _existingFiles.Add(name)
                 Next
                 If _existingFiles.Count > 0 Then
                     Dim l As DialogResult = _
