@@ -861,7 +861,7 @@ Partial Public Class Form1
     End Property
     Friend ReadOnly Property MenuItem02 As ToolStripMenuItem
         Get
-            Return _commandSortWhMenuItem
+            Return _fileDeleteSelectionMenuItem
         End Get
     End Property
     Friend ReadOnly Property ThumbnailContextMenu As ContextMenuStrip

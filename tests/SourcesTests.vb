@@ -325,7 +325,7 @@ Public Class SourcesTests
     ' The texts as the load gives them. The tab items inicializace adds and the list's columns are
     ' made after the load's stop (Form1.8, Form1.7), so they are made here first.
     <Fact>
-    Public Sub TextsNameTheListColumnsAndTheSortItem()
+    Public Sub TextsNameTheListColumnsAndTheMenuItems()
         Dim tabs As Integer = form.MainMenu.Items.Count, columns As Integer = form.FileList.Columns.Count
         While form.MainMenu.Items.Count < 7 : form.MainMenu.Items.Add(New ToolStripMenuItem) : End While
         While form.FileList.Columns.Count < 4 : form.FileList.Columns.Add(String.Empty) : End While
@@ -334,7 +334,8 @@ Public Class SourcesTests
                 form.NactiTexty()
             End Using
             Assert.Equal({"Name", "Type", "Date", "File"}, form.FileList.Columns.Cast(Of ColumnHeader).Select(Function(c) c.Text).Take(4).ToArray())
-            Assert.Equal(ConfigValues.Entries(2104), form._commandSortWhMenuItem.Text)
+            Assert.Equal(ConfigValues.Entries(1900), form._commandSortWhMenuItem.Text)
+            Assert.Equal(ConfigValues.Entries(2104), form._fileDeleteSelectionMenuItem.Text)
         Finally
             While form.MainMenu.Items.Count > tabs : form.MainMenu.Items.RemoveAt(tabs) : End While
             While form.FileList.Columns.Count > columns : form.FileList.Columns.RemoveAt(columns) : End While
