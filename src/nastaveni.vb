@@ -12,7 +12,7 @@ Public Class nastaveni
     Private regSave As Action(Of String, Object) = Sub(name, value) Config._Alter(name, value)
     Private regSet As Action(Of String, Object) = regSave
     Private setActDesignTool As Action(Of String, Boolean) = AddressOf AppConfig.SaveOption
-    Private OpenWith As Action(Of Integer, String) = Sub(kind, target) Helpers.Resolve(LinkAction.Open, target)
+    Private OpenWith As Action(Of Integer, String) = Sub(kind, target) Helpers.Resolve(LinkAction.Open, If(target.Contains("://"), target, IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, target)))
     Private setLanguage As Action(Of Object) = Sub(owner) My.Forms.__language.ShowDialog()
     Private testDirectory As Func(Of String, Boolean) = Function(name) name.IndexOfAny(MainForm.nepovolene_znaky) < 0
     Private Property savePath() As String
