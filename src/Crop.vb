@@ -80,7 +80,10 @@ Public Class Crop
 		If MouseX >= MovableRectX + w - MRectSize And MouseX <= MovableRectX + w And MouseY >= MovableRectY + h - MRectSize And MouseY < MovableRectY + h Then
 			g1.DrawImage(ImageResources.RotationsGet, New Rectangle(MovableRectX + w - MRectSize, MovableRectY + h - MRectSize, 15, 15), New Rectangle(0, 0, 15, 15), GraphicsUnit.Pixel)
 		End If
+		g1.Dispose()
+		Dim shown As Image = Me.BackgroundImage
 		Me.BackgroundImage = bm1
+		If shown IsNot Nothing Then shown.Dispose()
 	End Sub
 
 End Class

@@ -26,6 +26,8 @@ Public Class FilterDialog
 			lastTop = filt.Top
 			Me.grbFilter.Controls.Add(filt)
 		Next
+		' A single checked format is locked from the start, as a click would lock it.
+		CountOfnSelected(Nothing, Nothing)
 
 		Me.grbFilter.Height = lastTop + 30
 		Me.Height = lastTop + Me.grbFilter.Height + 15

@@ -149,11 +149,13 @@ Partial Public Class Form1
                         ' column, so partial tiles at the right and bottom edges are filled.
                         columns = Math.Ceiling(CSng(targetWidth / CSng(textSize.Width)))
                         rows = Math.Ceiling(CSng(targetHeight / CSng(textSize.Height)))
+                        Dim tileBrush As New SolidBrush(Color.FromArgb(alpha, GetRotateButton.BackColor))
                         For row As Int16 = 0 To rows
                             For col As Int16 = 0 To columns
-                                textGraphics.DrawString(textValue, textFont, New SolidBrush(Color.FromArgb(alpha, GetRotateButton.BackColor)), (CSng(col) * textSize.Width) + textShift, CSng(row) * textSize.Height)
+                                textGraphics.DrawString(textValue, textFont, tileBrush, (CSng(col) * textSize.Width) + textShift, CSng(row) * textSize.Height)
                             Next
                         Next
+                        tileBrush.Dispose()
                     End If
                     g.DrawImage(textBitmap, New Rectangle(0, 0, canvasSize(0), canvasSize(1)), sourceRect, GraphicsUnit.Pixel)
                 End If
@@ -194,8 +196,10 @@ Partial Public Class Form1
                     RenderPreview(previewGraphics, game_dimension_canvas, True, aux_img_new_size)
                     previewGraphics.Dispose()
                     ' The preview is drawn off-screen and assigned in one step, so the box never
-                    ' shows a half-drawn frame.
+                    ' shows a half-drawn frame; the frame it replaces is released.
+                    Dim shown As Image = GetImageDropBox.BackgroundImage
                     GetImageDropBox.BackgroundImage = previewBitmap
+                    If shown IsNot Nothing Then shown.Dispose()
                 End If
             Else
                 GetImageDropBox.BackgroundImage = Nothing
@@ -203,12 +207,13 @@ Partial Public Class Form1
         End If
     End Sub
     Private Sub RotateImage(ByVal direction As RotateDirection)
+        Dim rotated As Bitmap = Nothing
         Try
             If FileListView.Items.Count > 0 Then
                 SetBusyState(True)
                 ' The Bitmap keeps the source file open until Dispose, so it is disposed before
                 ' the original is deleted.
-                Dim rotated As Bitmap = New Bitmap(FileListView.FocusedItem.Name)
+                rotated = New Bitmap(FileListView.FocusedItem.Name)
                 Dim parameters As Imaging.EncoderParameters
                 Dim codec As Imaging.ImageCodecInfo
                 ' rrot turns 270° clockwise, which is a quarter turn counterclockwise. The other
@@ -242,6 +247,8 @@ Partial Public Class Form1
                 SetBusyState(False)
             End If
         Catch ex As Exception
+            ' A picture that could not be saved is released, so the source file is not kept open.
+            If rotated IsNot Nothing Then rotated.Dispose()
             MessageBox.Show(ResourceTable.Messages(1003), Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
             ' This resets the busy state taken at 188 when any step throws.
             SetBusyState(False)
@@ -266,9 +273,7 @@ Partial Public Class Form1
                         Dim previewForm As New frmPrev
                         previewForm.ShowDialog()
                         SetBusyState(False)
-                        If previewForm.DialogResult = Windows.Forms.DialogResult.OK Then
-                            previewForm.Dispose()
-                        End If
+                        previewForm.Dispose()
                     Else
                         MessageBox.Show(ResourceTable.Messages(1032), Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Information)
                         SetBusyState(False)
@@ -374,8 +379,11 @@ Partial Public Class Form1
             Else
                 style = FontStyle.Italic
             End If
+            family.Dispose()
             Dim itemFont As Font = New Font(itemText, 10, style)
-            e.Graphics.DrawString(itemText, itemFont, New SolidBrush(design.tabComboBoxTextColor), e.Bounds.X, e.Bounds.Y)
+            Dim itemBrush As New SolidBrush(design.tabComboBoxTextColor)
+            e.Graphics.DrawString(itemText, itemFont, itemBrush, e.Bounds.X, e.Bounds.Y)
+            itemFont.Dispose() : itemBrush.Dispose()
         Catch ex As Exception
             ' If drawing the item fails, the item is redrawn with a fixed bold font. If that also
             ' fails, a black brush is used.
@@ -396,8 +404,8 @@ Partial Public Class Form1
                 TextItalicCheck.Enabled = True
                 GrayscaleCheck.Enabled = True
             Else
-                TextItalicCheck.Enabled = True
-                GrayscaleCheck.Enabled = True
+                GetRedEyeCheck.Enabled = True
+                GetNoiseCheck.Enabled = True
             End If
             ' When a family has no regular style, the only available style is forced on and its
             ' check box is locked, so the preview never requests a missing style.

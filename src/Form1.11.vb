@@ -71,8 +71,10 @@ Partial Public Class Form1
                 ' The background is a grey that mirrors the brightest channel of RotateButton's
                 ' colour. For example, (200, 100, 50) gives 255 - 200 = 55, so the fill is (55,
                 ' 55, 55).
-                gr2.FillRectangle(New SolidBrush(Color.FromArgb(255 - _max, 255 - _max, 255 - _max)),
+                Dim background As New SolidBrush(Color.FromArgb(255 - _max, 255 - _max, 255 - _max))
+                gr2.FillRectangle(background,
                                   0, 0, Me.ThumbnailPicture.Width, Me.ThumbnailPicture.Height)
+                background.Dispose()
 
             Else
                 ' A caller that supplies its own Graphics gets the caption drawn into it, and the
@@ -121,10 +123,20 @@ Partial Public Class Form1
 
             If Not bmp_txt Is Nothing Then
                 gr2.DrawImage(bmp_txt, New PointF(0, 0))
+                bmp_txt.Dispose()
             End If
+            tmf.Dispose()
+            ' Only the Graphics made here is released; a supplied one stays with its caller.
+            If ToDisplay = True Then gr2.Dispose()
         End If
+        ' The picture the preview replaces is released, and so is the unused bitmap when the
+        ' caption went into a supplied Graphics.
         If ToDisplay = True Then
+            Dim shown As Image = Me.ThumbnailPicture.BackgroundImage
             Me.ThumbnailPicture.BackgroundImage = bmp
+            If shown IsNot Nothing Then shown.Dispose()
+        Else
+            bmp.Dispose()
         End If
     End Sub
 

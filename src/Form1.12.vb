@@ -236,10 +236,10 @@ Partial Public Class Form1
             ' the same left edge.
             Dim LabelVybratEllipsa As Label
 
-            ' Label7 is chosen when its text is at least as long as Label9's. Otherwise the
-            ' longer of Label9 and Label8 is chosen. Example: lengths 5, 8 and 3 choose
-            ' Label9.
-            If Label7.Text.Length >= Label9.Text.Length Then
+            ' Label7 is chosen when its text is at least as long as Label9's and Label8's.
+            ' Otherwise the longer of Label9 and Label8 is chosen. Example: lengths 5, 8 and 3
+            ' choose Label9.
+            If Label7.Text.Length >= Label9.Text.Length AndAlso Label7.Text.Length >= Label8.Text.Length Then
 
                 LabelVybratEllipsa = Label7
 

@@ -367,6 +367,7 @@ Partial Public Class Form1
         If f.DialogResult = System.Windows.Forms.DialogResult.OK Then
             f.Close()
         End If
+        f.Dispose()
     End Sub
 
     Private Sub OnModeChanged2(ByVal sender As Object, ByVal e As System.EventArgs) Handles _resultNameComboBox.SelectedIndexChanged

@@ -107,9 +107,11 @@ Partial Public Class Form1
             ' The background colour shows wherever the effect leaves transparency.
             g.Clear(BackgroundColor)
             DrawEffectImage(g, PreviewPicture().Image, Nothing, 0, 0, PreviewPicture().Image.Width, PreviewPicture().Image.Height, DrawMode2.kontrola)
+            Dim shown As Image = PictureBox2().BackgroundImage
             PictureBox2().BackgroundImage = preview
-            ' Only the Graphics object is released. The bitmap stays in use as the background of
-            ' PictureBox2.
+            If shown IsNot Nothing Then shown.Dispose()
+            ' The Graphics object is released, and the picture the preview replaced. The bitmap
+            ' stays in use as the background of PictureBox2.
             g.Dispose()
         End If
     End Sub
@@ -153,11 +155,13 @@ Partial Public Class Form1
         GetOpenImageDialog().Filter = _FILTR_OBRAZKY()
         If GetOpenImageDialog().ShowDialog() = System.Windows.Forms.DialogResult.OK Then
             TextBox3().Text = GetOpenImageDialog().FileName
+            Dim previous As Image = LoadedImage
             LoadedImage = Image.FromFile(GetOpenImageDialog().FileName)
             ' Both fields refer to the same Image object. GDI+ keeps the file locked until that
-            ' image is disposed.
+            ' image is disposed, so the image it replaces is disposed.
             BackupImage = LoadedImage
             markImage = LoadedImage
+            If previous IsNot Nothing Then previous.Dispose()
             SetControlsEnabled2(True)
             _mark_prev()
         End If
@@ -213,6 +217,7 @@ Partial Public Class Form1
     Private Sub ClearImage(ByVal sender As Object, ByVal e As EventArgs) Handles _markDeleteButton.Click
         TextBox3().Text = String.Empty
         GetOpenImageDialog().FileName = String.Empty
+        If LoadedImage IsNot Nothing Then LoadedImage.Dispose()
         LoadedImage = Nothing
         BackupImage = Nothing
         markImage = Nothing
@@ -309,6 +314,7 @@ Partial Public Class Form1
                     If proved_upravu(GetFileList().FocusedItem.Name, GetSaveImageDialog().FileName, ProcessingMode.file, Nothing, False, selectedFormat) = ProcessResult.pouzity_stejny_format Then
                         MessageBox.Show(ConfigValues.Entries(510), Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Information)
                     Else
+                        SetBusyState(False)
                         MessageBox.Show(ConfigValues.Entries(511), Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Error)
                         Exit Sub
                     End If
@@ -316,6 +322,7 @@ Partial Public Class Form1
 
                 SetBusyState(False)
             Catch ex As Exception
+                SetBusyState(False)
                 MessageBox.Show(ConfigValues.Entries(1018), Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Warning)
             End Try
         End If
@@ -387,9 +394,11 @@ Partial Public Class Form1
                         If supported Then
                             TextBox3().Text = fileName
                             GetOpenImageDialog().FileName = TextBox3().Text
+                            Dim previous As Image = LoadedImage
                             LoadedImage = Image.FromFile(TextBox3().Text)
                             BackupImage = LoadedImage
                             markImage = LoadedImage
+                            If previous IsNot Nothing Then previous.Dispose()
                             SetControlsEnabled2(True)
                             _mark_prev()
                         Else

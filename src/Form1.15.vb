@@ -183,6 +183,7 @@ Partial Public Class Form1
             newWidth = Convert.ToInt32((markImage.Width * NumericUpDown6.Value / 100))
             newHeight = Convert.ToInt32((markImage.Height * NumericUpDown6.Value / 100))
 
+            If scaledMarkImage IsNot Nothing Then scaledMarkImage.Dispose()
             scaledMarkImage = New System.Drawing.Bitmap(newWidth, newHeight)
             Using g As Graphics = Graphics.FromImage(scaledMarkImage)
                 g.DrawImage(markImage, New Rectangle(0, 0, newWidth, newHeight), New Rectangle(0, 0, markImage.Width, markImage.Height), GraphicsUnit.Pixel)
@@ -240,6 +241,7 @@ Partial Public Class Form1
             ResultsList.Enabled = False
             ToolStripButton1.Enabled = False
             CheckedListBox2.Items.Clear()
+            f_dat.Clear()
             ' The guard is needed because obf is sized Count - 1, which would be -1 on an empty
             ' list.
             If customFiles.Count > 0 Then
@@ -428,6 +430,7 @@ Partial Public Class Form1
                     For Each entry As Object In customFiles.ToArray()
                         If GetToolButton02.Checked AndAlso entry(0) = CheckedListBox2.SelectedItems.Item(yi).Name Then customFiles.Remove(entry)
                     Next
+                    f_dat.RemoveAt(CheckedListBox2.SelectedItems.Item(yi).Index)
                     CheckedListBox2.Items.RemoveAt(CheckedListBox2.SelectedItems.Item(yi).Index)
                 Next
             End If

@@ -245,6 +245,7 @@ Partial Public Class Form1
             If Me.PreviewPicture.Image Is Nothing = False Then
                 preview = New Bitmap(Me.PreviewPicture.Image.Width, Me.PreviewPicture.Image.Height)
                 Dim gfx As Graphics = Graphics.FromImage(preview)
+                Dim shown As Image = Me.GetPictureBox1.BackgroundImage
                 gfx.Clear(BackgroundColor)
                 ' Index 0 has no fill, so its options are disabled and the opacity goes back to 0.
                 If Me.GetComboBox3.SelectedIndex = 0 Then
@@ -268,6 +269,10 @@ Partial Public Class Form1
                     End If
                 End If
                 gfx.Dispose()
+                ' The preview is released when it is not shown, and the picture it replaced when
+                ' it is.
+                If Me.GetPictureBox1.BackgroundImage IsNot preview Then preview.Dispose()
+                If shown IsNot Nothing AndAlso shown IsNot Me.GetPictureBox1.BackgroundImage Then shown.Dispose()
             End If
 
         End If
@@ -376,6 +381,7 @@ Partial Public Class Form1
             ' With no mask, the image is drawn and the method returns before any clip or fill is
             ' applied.
             Case _maska._nic
+                layerGraphics.Dispose() : gpat.Dispose() : layer.Dispose()
                 If resized = False Then
                     DrawSourceImage(Nothing, drawSize, target, source, False, False)
                     Exit Sub
@@ -389,9 +395,9 @@ Partial Public Class Form1
             Case 0
                 If Me.GetCheckBox3.Checked = True Then 'oriznuty je vnitek
 
-                    target.SetClip(New System.Drawing.Region(gpat), Drawing2D.CombineMode.Exclude)
+                    target.SetClip(gpat, Drawing2D.CombineMode.Exclude)
                 Else ' oriznuty je okoli
-                    target.SetClip(New System.Drawing.Region(gpat), Drawing2D.CombineMode.Intersect)
+                    target.SetClip(gpat, Drawing2D.CombineMode.Intersect)
                 End If
                 If resized = False Then
                     DrawSourceImage(Nothing, drawSize, target, source, False, False)
@@ -407,13 +413,15 @@ Partial Public Class Form1
                 End If
 
                 If Me.GetCheckBox3.Checked = True Then
-                    layerGraphics.SetClip(New System.Drawing.Region(gpat), Drawing2D.CombineMode.Exclude)
+                    layerGraphics.SetClip(gpat, Drawing2D.CombineMode.Exclude)
                 Else
-                    layerGraphics.SetClip(New System.Drawing.Region(gpat), Drawing2D.CombineMode.Intersect)
+                    layerGraphics.SetClip(gpat, Drawing2D.CombineMode.Intersect)
                 End If
                 ' Alpha is 255 minus the scroll value, so 0 is fully opaque. Color.FromArgb throws
                 ' if the result leaves 0 to 255.
-                layerGraphics.FillRectangle(New SolidBrush(Color.FromArgb(255 - Me.GetHScrollBar4.Value, Me.GetButton5.BackColor)), fillArea)
+                Dim fillBrush As New SolidBrush(Color.FromArgb(255 - Me.GetHScrollBar4.Value, Me.GetButton5.BackColor))
+                layerGraphics.FillRectangle(fillBrush, fillArea)
+                fillBrush.Dispose()
                 ' The layer is stretched from canvasSize to drawSize; in the preview both are the
                 ' same.
                 target.DrawImage(layer, 0, 0, drawSize(0), drawSize(1))
@@ -451,14 +459,16 @@ Partial Public Class Form1
                 brgr = New Drawing2D.LinearGradientBrush(fillArea, Color.FromArgb(255 - Me.GetHScrollBar4.Value, kes), Color.FromArgb(255 - Me.GetHScrollBar4.Value, kes2), rezim)
 
                 If Me.GetCheckBox3.Checked = True Then
-                    layerGraphics.SetClip(New System.Drawing.Region(gpat), Drawing2D.CombineMode.Exclude)
+                    layerGraphics.SetClip(gpat, Drawing2D.CombineMode.Exclude)
                 Else
-                    layerGraphics.SetClip(New System.Drawing.Region(gpat), Drawing2D.CombineMode.Intersect)
+                    layerGraphics.SetClip(gpat, Drawing2D.CombineMode.Intersect)
                 End If
                 layerGraphics.FillRectangle(brgr, fillArea)
+                brgr.Dispose()
                 target.DrawImage(layer, 0, 0, drawSize(0), drawSize(1))
 
         End Select
+        layerGraphics.Dispose() : gpat.Dispose()
         layer.Dispose()
     End Sub
     ''' <summary>

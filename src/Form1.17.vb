@@ -112,7 +112,7 @@ Partial Public Class Form1
         key = Microsoft.Win32.Registry.CurrentUser.OpenSubKey("Software\" & Application.ProductName & StringTable.GetString(464193635), True)
 
         If key Is Nothing Then
-            key = Microsoft.Win32.Registry.CurrentUser.CreateSubKey("Software\" & Application.ProductName & StringTable.GetString(464193635))
+            Microsoft.Win32.Registry.CurrentUser.CreateSubKey("Software\" & Application.ProductName & StringTable.GetString(464193635)).Close()
             key = Microsoft.Win32.Registry.CurrentUser.OpenSubKey("Software\" & Application.ProductName & StringTable.GetString(464193635), True)
         End If
 
@@ -138,7 +138,7 @@ Partial Public Class Form1
         key = Microsoft.Win32.Registry.CurrentUser.OpenSubKey("Software\" & Application.ProductName & StringTable.GetString(464193635), True)
 
         If key Is Nothing Then
-            key = Microsoft.Win32.Registry.CurrentUser.CreateSubKey("Software\" & Application.ProductName & StringTable.GetString(464193635))
+            Microsoft.Win32.Registry.CurrentUser.CreateSubKey("Software\" & Application.ProductName & StringTable.GetString(464193635)).Close()
             key = Microsoft.Win32.Registry.CurrentUser.OpenSubKey("Software\" & Application.ProductName & StringTable.GetString(464193635), True)
         End If
 
@@ -169,6 +169,7 @@ Partial Public Class Form1
             MsgBox(ResourceTable.Messages(514), MsgBoxStyle.Information)
             PopulateFolderList(aShellName)
         Catch i1
+            key.Close()
             GoTo c
         End Try
 
@@ -186,7 +187,7 @@ c:      MsgBox(ResourceTable.Messages(1034), MsgBoxStyle.Exclamation)
             key = Microsoft.Win32.Registry.CurrentUser.OpenSubKey("Software\" & Application.ProductName & StringTable.GetString(464193635), True)
 
             If key Is Nothing Then
-                key = Microsoft.Win32.Registry.CurrentUser.CreateSubKey("Software\" & Application.ProductName & StringTable.GetString(464193635))
+                Microsoft.Win32.Registry.CurrentUser.CreateSubKey("Software\" & Application.ProductName & StringTable.GetString(464193635)).Close()
                 key = Microsoft.Win32.Registry.CurrentUser.OpenSubKey("Software\" & Application.ProductName & StringTable.GetString(464193635), True)
             End If
             Try

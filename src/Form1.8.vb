@@ -18,7 +18,7 @@ Partial Public Class Form1
             ' again read-only.
             key = Registry.CurrentUser.OpenSubKey(StringTable.GetString(464212014) & Application.ProductName & StringTable.GetString(464221222))
             If key Is Nothing Then
-                key = Registry.CurrentUser.CreateSubKey(StringTable.GetString(464212014) & Application.ProductName & StringTable.GetString(464221222))
+                Registry.CurrentUser.CreateSubKey(StringTable.GetString(464212014) & Application.ProductName & StringTable.GetString(464221222)).Close()
                 key = Registry.CurrentUser.OpenSubKey(StringTable.GetString(464212014) & Application.ProductName & StringTable.GetString(464221222))
             End If
             If mode = LoadMode.oblibene Then
@@ -65,7 +65,7 @@ Partial Public Class Form1
             ' Opened writable because SetValue follows.
             key = Registry.CurrentUser.OpenSubKey(StringTable.GetString(464212014) & Application.ProductName & StringTable.GetString(464221222), True)
             If key Is Nothing Then
-                key = Registry.CurrentUser.CreateSubKey(StringTable.GetString(464212014) & Application.ProductName & StringTable.GetString(464221222))
+                Registry.CurrentUser.CreateSubKey(StringTable.GetString(464212014) & Application.ProductName & StringTable.GetString(464221222)).Close()
                 key = Registry.CurrentUser.OpenSubKey(StringTable.GetString(464212014) & Application.ProductName & StringTable.GetString(464221222), True)
             End If
             folder = StatusMessage.Text

@@ -172,8 +172,8 @@ Partial Public Class Form1
         Else
             FailedConversions.Clear()
             Config.WriteValue(StringTable.GetString(464194530), GetTextBox01.Text)
-            ' This is read once, so the SetRunState(False) near the end pairs with the
-            ' SetRunState(True) here.
+            ' This is read once, so the SetRunState(False) near the end, and the one before each
+            ' early exit, pairs with the SetRunState(True) here.
             Dim mOptionChecked As Boolean = AutoSaveTimer.Enabled
             If mOptionChecked Then
                 SetRunState(True)
@@ -190,11 +190,13 @@ Partial Public Class Form1
                         System.IO.Directory.CreateDirectory(SourceFolder)
                     Catch ex As Exception
                         MessageBox.Show(CStr(ResourceTable.Messages.Item(1014)), Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Warning)
+                        If mOptionChecked Then SetRunState(False)
                         Exit Sub
                     End Try
                 End If
             Catch y As Exception
                 MessageBox.Show(CStr(ResourceTable.Messages.Item(1013)), Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Warning)
+                If mOptionChecked Then SetRunState(False)
                 Exit Sub
             End Try
             If Not (_isDirty Or _isLocked) Then
@@ -221,6 +223,7 @@ Partial Public Class Form1
                                 ' previous value.
                                 If mResult = Windows.Forms.DialogResult.Cancel Then
                                     _existingFiles.Clear()
+                                    If mOptionChecked Then SetRunState(False)
                                     Exit Sub
                                 End If
                                 If mResult = Windows.Forms.DialogResult.No Then
@@ -424,7 +427,9 @@ Partial Public Class Form1
                 Dim ybitmap11 As Single = CSng(((GetImagePicture.Height - mHH(1)) / 2))
                 mGr.Clear(BackgroundColor)
                 DrawEffectImage(mGr, mSource, mHH, xbitmap11, ybitmap11, mHH(0), mHH(1), DrawMode2.draw2)
+                Dim shown As Image = GetImagePicture.Image
                 GetImagePicture.Image = CType(mTemp, Image)
+                If shown IsNot Nothing Then shown.Dispose()
                 mSource.Dispose()
                 mGr.Dispose()
             End If
@@ -463,6 +468,7 @@ Partial Public Class Form1
                 ' size from RightEdges.
                 Dim mTemp As New Drawing.Bitmap(_currentState.LeftEdges(0), _currentState.LeftEdges(1))
                 Dim mGr As Drawing.Graphics = Drawing.Graphics.FromImage(mTemp)
+                Dim shown As Image = PictureBox1.BackgroundImage
                 mGr.Clear(BackgroundColor)
                 If FilesList.SelectedItems.Count > 0 Then
                     ' The detail view is drawn only when both edges are positive. Otherwise the
@@ -475,6 +481,10 @@ Partial Public Class Form1
                     End If
                 End If
                 mGr.Dispose()
+                ' The canvas is released when it is not shown, and the picture it replaced when
+                ' it is.
+                If PictureBox1.BackgroundImage IsNot mTemp Then mTemp.Dispose()
+                If shown IsNot Nothing AndAlso shown IsNot PictureBox1.BackgroundImage Then shown.Dispose()
             End If
         End If
     End Sub

@@ -25,7 +25,7 @@ Partial Public Class Form1
             If GetToolButton02.Checked Then
                 If folder = String.Empty Then
                     For i As Integer = FileList.Items.Count - 1 To 0 Step -1
-                        If Not IO.File.Exists(FileList.Items(i).Name) Then FileList.Items.RemoveAt(i)
+                        If Not IO.File.Exists(FileList.Items(i).Name) Then FileList.Items.RemoveAt(i) : f_dat.RemoveAt(i)
                     Next
                     For i As Integer = customFiles.Count - 1 To 0 Step -1
                         If Not IO.File.Exists(CStr(customFiles(i)(0))) Then customFiles.RemoveAt(i)

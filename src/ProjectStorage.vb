@@ -159,7 +159,13 @@ Module ProjectStorage
     Public Sub NewProject()
         My.Forms.Form1.GetSaveImageDialog().FileName = Nothing
         CurrentFilePath = String.Empty
-        SettingsDataSet.Tables(StringTable.GetString(464192384)).Clear()
+        ' A load that failed before its file was read leaves no table, so the schema is built
+        ' again.
+        If SettingsDataSet.Tables.Contains(StringTable.GetString(464192384)) Then
+            SettingsDataSet.Tables(StringTable.GetString(464192384)).Clear()
+        Else
+            EnsureSchema()
+        End If
         ReDim My.Forms.Form1.Texty(0) ' the captions go with the other settings
         Helpers.RefreshForm(My.Forms.Form1)
         My.Forms.Form1.SaveMenuItem().Enabled = False
@@ -174,7 +180,7 @@ Module ProjectStorage
         My.Forms.Form1.PrintMenuItem().DropDownItems.Clear()
         If vnorenyKlic Is Nothing Then
             'Vytvorime klic do reestru, pokud neexistuje
-            vnorenyKlic = Microsoft.Win32.Registry.CurrentUser.CreateSubKey(StringTable.GetString(464212014) & Application.ProductName & StringTable.GetString(464206602), Microsoft.Win32.RegistryKeyPermissionCheck.ReadWriteSubTree)
+            Microsoft.Win32.Registry.CurrentUser.CreateSubKey(StringTable.GetString(464212014) & Application.ProductName & StringTable.GetString(464206602), Microsoft.Win32.RegistryKeyPermissionCheck.ReadWriteSubTree).Close()
             'otevreme klic reestru jako zapisovatelny
             vnorenyKlic = Microsoft.Win32.Registry.CurrentUser.OpenSubKey(StringTable.GetString(464212014) & Application.ProductName & StringTable.GetString(464206602), Microsoft.Win32.RegistryKeyPermissionCheck.ReadWriteSubTree, System.Security.AccessControl.RegistryRights.FullControl)
         Else
@@ -245,18 +251,21 @@ Module ProjectStorage
 
         If vnorenyKlic Is Nothing Then
             'Vytvorime klic do reestru, pokud neexistuje
-            vnorenyKlic = Microsoft.Win32.Registry.CurrentUser.CreateSubKey(StringTable.GetString(464212014) & Application.ProductName & StringTable.GetString(464206602), Microsoft.Win32.RegistryKeyPermissionCheck.ReadWriteSubTree)
+            Microsoft.Win32.Registry.CurrentUser.CreateSubKey(StringTable.GetString(464212014) & Application.ProductName & StringTable.GetString(464206602), Microsoft.Win32.RegistryKeyPermissionCheck.ReadWriteSubTree).Close()
             'otevreme klic reestru jako zapisovatelny
             vnorenyKlic = Microsoft.Win32.Registry.CurrentUser.OpenSubKey(StringTable.GetString(464212014) & Application.ProductName & StringTable.GetString(464206602), Microsoft.Win32.RegistryKeyPermissionCheck.ReadWriteSubTree, System.Security.AccessControl.RegistryRights.FullControl)
+            ' The new key's list starts at name 1, as an empty list does below.
+            vnorenyKlic.SetValue(1, path)
+            RebuildRecentMenu()
         Else
             Dim radek As String
             Dim vnorene_hodnoty() As String = vnorenyKlic.GetValueNames
             Array.Sort(vnorene_hodnoty) ' Mono returns the names in any order; the code below expects 1 to 6.
 
             If vnorene_hodnoty.Length > 0 Then
-                ' Only the value under the first returned name is compared. A path equal to it
-                ' leaves the list unchanged and skips the menu rebuild.
-                Dim posledniZaznam As String = vnorenyKlic.GetValue(vnorene_hodnoty(0), String.Empty)
+                ' Only the value under the last name, the newest path, is compared. A path equal
+                ' to it leaves the list unchanged and skips the menu rebuild.
+                Dim posledniZaznam As String = vnorenyKlic.GetValue(vnorene_hodnoty(vnorene_hodnoty.GetUpperBound(0)), String.Empty)
 
                 If posledniZaznam <> String.Empty Then
                     If posledniZaznam = path Then
@@ -523,7 +532,9 @@ Module ProjectStorage
 
             End Try
 
-            pridejSchranku(CurrentFilePath)
+            ' NewProject clears the path when the settings could not be applied; then nothing is
+            ' added to the recent list.
+            If CurrentFilePath <> String.Empty Then pridejSchranku(CurrentFilePath)
         Catch ex As Exception
             MessageBox.Show(CStr(ResourceTable.Messages(1024)), Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
 
@@ -705,15 +716,15 @@ Module ProjectStorage
                 polozka(101) = .GetNumericUpDown5().Value
                 polozka(102) = .GetComboBox5().SelectedIndex
 
-                ' The old file is removed before the new one is written. If Rows.Add or WriteXml
-                ' then fails, nothing is left at that path.
-                If IO.File.Exists(cesta) = True Then
-                    IO.File.Delete(cesta)
-                End If
                 ' Rows.Add maps the array onto columns by position and throws if the array is
                 ' longer than the table's column count, as it is after loading a file that had
                 ' fewer columns.
                 SettingsDataSet.Tables(StringTable.GetString(464192384)).Rows.Add(polozka)
+                ' The old file is removed only once the row is made, so a row that cannot be
+                ' made leaves it as it was. If WriteXml then fails, nothing is left at that path.
+                If IO.File.Exists(cesta) = True Then
+                    IO.File.Delete(cesta)
+                End If
                 SettingsDataSet.WriteXml(cesta)
             End With
 

@@ -50,9 +50,9 @@ Public Class __language
     End Sub
 
     Private Sub SaveButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles SaveButton.Click
-        ' The language is applied and the main window's texts reloaded only when the choice
-        ' differs. Either way the dialog closes with OK.
-        If (ConfigValues.LanguageCode <> ConfigValues.Languages.Item(Me.LanguageCombo.SelectedIndex)(0)) Then
+        ' The language is applied and the main window's texts reloaded only when a language is
+        ' chosen and differs. Either way the dialog closes with OK.
+        If Me.LanguageCombo.SelectedIndex > -1 AndAlso (ConfigValues.LanguageCode <> ConfigValues.Languages.Item(Me.LanguageCombo.SelectedIndex)(0)) Then
             ConfigValues.SetLanguage(Me.LanguageCombo.SelectedIndex, False)
             ConfigValues.ApplyData()
             My.Forms.Form1.NactiTexty()

@@ -35,7 +35,7 @@ Public Class folders
         ' the form closes.
         rk = Registry.CurrentUser.OpenSubKey(RegistrySubKey & Application.ProductName & "\Favorites", True)
         If rk Is Nothing Then
-            rk = Registry.CurrentUser.CreateSubKey(RegistrySubKey & Application.ProductName & "\Favorites")
+            Registry.CurrentUser.CreateSubKey(RegistrySubKey & Application.ProductName & "\Favorites").Close()
             rk = Registry.CurrentUser.OpenSubKey(RegistrySubKey & Application.ProductName & "\Favorites", True)
         End If
 

@@ -30,7 +30,8 @@ Public Class frmPrev
     End Sub
 
     Private Sub frmPrev_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
-        _close_()
+        ' Without a loaded preview the load's Cancel stands.
+        If _new_image IsNot Nothing Then _close_()
     End Sub
 
     Private Sub frmPrev_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles Me.KeyDown
@@ -163,9 +164,11 @@ Public Class frmPrev
             If AppConfig.DaOrezyFotku = True Then
 
                 Dim message As String = String.Format(CStr(ConfigValues.Entries(20)), Environment.NewLine, _new_image.Width, _new_image.Height, ConfigValues.Entries(4), ConfigValues.Entries(5))
-                Dim messageSize As SizeF = g.MeasureString(message, New Font(My.Forms.Form1.active_font, 10))
+                Dim messageFont As New Font(My.Forms.Form1.active_font, 10), boldFont As New Font(My.Forms.Form1.active_font, 10, FontStyle.Bold)
+                Dim messageSize As SizeF = g.MeasureString(message, messageFont)
                 g.FillRectangle(Brushes.Black, _img_left + 10, _menu_h + 10, messageSize.Width + 5, messageSize.Height)
-                g.DrawString(message, New Font(My.Forms.Form1.active_font, 10, FontStyle.Bold), Brushes.Yellow, _img_left + 10, _menu_h + 10)
+                g.DrawString(message, boldFont, Brushes.Yellow, _img_left + 10, _menu_h + 10)
+                messageFont.Dispose() : boldFont.Dispose()
 
             End If
 

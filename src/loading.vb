@@ -71,6 +71,7 @@ Public Class loading
         Dim versionText As Single = 27
         Dim fontText As New Font(s.v(71), 10, FontStyle.Bold)
         gdi.DrawString(Application.ProductName & s.v(139) & Messages.GetVersion(Messages.Mode.Version), fontText, Brushes.White, appText, versionText)
+        fontText.Dispose()
         gdi.Dispose()
 
         ' buffer becomes the form background, so it is not disposed here.

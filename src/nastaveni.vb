@@ -176,10 +176,10 @@ Public Class nastaveni
 
         If (nameAuthor.Length + nameHome.Length + 2) > 30 Then
             lnkStyleContact.Text = nameAuthor & " (" & nameHome & " )"
-            li = 3
+            li = 2
         Else
             lnkStyleContact.Text = nameAuthor & " - " & nameHome & " )"
-            li = 2
+            li = 3
         End If
 
         lnkStyleContact.Links.Clear()

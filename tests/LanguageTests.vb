@@ -50,6 +50,24 @@ Public Class LanguageTests
         End Using
     End Sub
 
+    ' A stored language the list lacks leaves nothing chosen; Save then closes and keeps it.
+    <Fact>
+    Public Sub SaveWithNoLanguageChosenKeepsTheLanguage()
+        Dim code As String = ResourceTable.LanguageCode
+        ResourceTable.LanguageCode = "xx"
+        Try
+            Using dlg As New __language()
+                dlg.Show()
+                Assert.Equal(-1, dlg.LanguageCombo.SelectedIndex)
+                dlg.SaveButton.PerformClick()
+                Assert.Equal(DialogResult.OK, dlg.DialogResult)
+            End Using
+            Assert.Equal("xx", ResourceTable.LanguageCode)
+        Finally
+            ResourceTable.LanguageCode = code
+        End Try
+    End Sub
+
     <Fact>
     Public Sub SwitchingLanguageChangesTheMessages()
         Dim folder As String = IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "lang")

@@ -261,6 +261,45 @@ Public Class ProcessingTests
         Assert.Equal(CStr(ResourceTable.Messages(8)), form.OpenButton.Text)
     End Sub
 
+    ' Start refuses the listed folder as the output folder, and a folder it cannot make; the
+    ' thumbnails it paused run again.
+    <Fact>
+    Public Sub StartRefusesAnOutputFolderItCannotUse()
+        List(40, 30)
+        Fill(form.ComboBox2, 1) : form.ComboBox2.SelectedIndex = 0
+        Fill(form.ComboBox3, 1) : form.ComboBox3.SelectedIndex = 0
+        form._selectAllFilesMenuItem.PerformClick()
+        Dim subfolder As String = AppConfig.SubfolderName
+        Try
+            AppConfig.SubfolderName = String.Empty
+            form.GetTextBox01.Text = folder
+            Answering(Nothing, Sub() Press(form.OpenButton))
+            Assert.False(form.RefreshTimer.Enabled)
+
+            AppConfig.SubfolderName = subfolder
+            form.GetTextBox01.Text = Picture("taken.png", 4, 4)
+            form.AutoSaveTimer.Enabled = True
+            Answering(Nothing, Sub() Press(form.OpenButton))
+            Assert.False(form.RefreshTimer.Enabled)
+            Assert.True(form.AutoSaveTimer.Enabled)
+        Finally
+            AppConfig.SubfolderName = subfolder
+            form.AutoSaveTimer.Enabled = False
+            form.FileList.SelectedItems.Clear()
+        End Try
+    End Sub
+
+    ' Save as on the focused file stops on a hidden string (its filter, Form1.14:295) and reports
+    ' the failure; the form is not left busy.
+    <Fact>
+    Public Sub FailedSaveLeavesTheFormIdle()
+        List(40, 30)
+        form.AutoSaveTimer.Enabled = False
+        form.FileList.Items(0).Focused = True
+        Answering(Nothing, Sub() Press(form._saveImageButton))
+        Assert.Equal(Cursors.Default, form.Cursor)
+    End Sub
+
     <Fact>
     Public Sub UnreadableSourceIsReportedAsFailure()
         Dim missing As String = Path.Combine(folder, "missing.png")
@@ -330,6 +369,45 @@ Public Class ProcessingTests
         Next
     End Sub
 
+    ' The mask tab's preview, on the main window as it is once shown (this form never is, see
+    ' TestProgram), and the crop window each release the picture they replace.
+    <Fact>
+    Public Sub PreviewsReleaseThePicturesTheyReplace()
+        List(40, 30)
+        form.FileList.Items(0).Focused = True
+        form.FileList.Items(0).Selected = True
+        form.SHOWimgPrev()
+        Dim created As FieldInfo = GetType(Control).GetField("is_created", BindingFlags.NonPublic Or BindingFlags.Instance)
+        created.SetValue(form, True)
+        Try
+            form._mask_prev()
+            Dim replaced As Image = form.GetPictureBox1.BackgroundImage
+            form._mask_prev()
+            Assert.Throws(Of ArgumentException)(Function() replaced.Width)
+        Finally
+            created.SetValue(form, False)
+            form.FileList.SelectedItems.Clear()
+        End Try
+
+        ' The crop window draws over vspl.bmp in the working folder.
+        Dim source As String = Path.Combine(Environment.CurrentDirectory, "vspl.bmp")
+        Using bmp As New Bitmap(60, 40)
+            bmp.Save(source, Imaging.ImageFormat.Bmp)
+        End Using
+        Try
+            Using crop As New Crop()
+                crop.Show()
+                Dim move As New MouseEventArgs(MouseButtons.None, 0, 5, 5, 0)
+                TestProgram.Raise(crop, "OnMouseMove", move)
+                Dim frame As Image = crop.BackgroundImage
+                TestProgram.Raise(crop, "OnMouseMove", move)
+                Assert.Throws(Of ArgumentException)(Function() frame.Width)
+            End Using
+        Finally
+            File.Delete(source)
+        End Try
+    End Sub
+
     ' With the source's format the listed target name is the source's file name, as the batch
     ' writes it, so the start's check for earlier output finds it; a name pattern keeps the
     ' source's extension the same way.
@@ -354,23 +432,6 @@ Public Class ProcessingTests
 #End Region
 
 #Region "Tab captions, prompts, captions' limit and alignment, effects, flips"
-
-    ''' <summary>
-    ''' Runs the job while a timer answers what it asks: the text prompt takes the answer and OK,
-    ''' a message box is closed.
-    ''' </summary>
-    Private Shared Sub Answering(ByVal answer As String, ByVal job As Action)
-        Using closer As New Timer With {.Interval = 100}
-            AddHandler closer.Tick, Sub()
-                                        For Each box As Form In Application.OpenForms.Cast(Of Form)().Where(Function(f) f.Modal).ToArray()
-                                            Dim prompt As InputDialog = TryCast(box, InputDialog)
-                                            If prompt Is Nothing Then box.Close() Else prompt.InputTextBox.Text = answer : prompt.OkButton.PerformClick()
-                                        Next
-                                    End Sub
-            closer.Start()
-            job()
-        End Using
-    End Sub
 
     ''' <summary>
     ''' The texts applied as the load's end applies them (NactiTexty), on the seven tab items that

@@ -63,6 +63,37 @@ Public Class ProjectTests
         Next
     End Sub
 
+    ' A project that cannot be read is reported and leaves a new project, which saves.
+    <Fact>
+    Public Sub AProjectThatCannotBeReadLeavesANewOne()
+        MainForm()
+        Answering(Nothing, Sub() ProjectStorage.LoadProject(IO.Path.Combine(IO.Path.GetTempPath(), Guid.NewGuid().ToString("N") & ".xml")))
+        Assert.Equal(String.Empty, ProjectStorage.CurrentFilePath)
+        Assert.True(IO.File.Exists(SaveAs()))
+    End Sub
+
+    ' A project file that lacks a column opens with the message; saving over it then fails, and
+    ' leaves the file as it was.
+    <Fact>
+    Public Sub SavingOverAProjectWithFewerColumnsKeepsItsFile()
+        MainForm()
+        Dim file As String = SaveAs()
+        Using older As New System.Data.DataSet()
+            older.ReadXml(file)
+            older.Tables(0).Columns.Remove(StringTable.GetString(464192438))
+            older.WriteXml(file)
+        End Using
+        Dim saved As String = IO.File.ReadAllText(file)
+        Try
+            Answering(Nothing, Sub() ProjectStorage.LoadProject(file))
+            Record.Exception(Sub() ProjectStorage.SaveProject(file))
+            Assert.Equal(saved, IO.File.ReadAllText(file))
+        Finally
+            ' The next test's MainForm builds the table again.
+            ProjectStorage.SettingsDataSet.Tables.Clear()
+        End Try
+    End Sub
+
     ' A project saved with Sepia opens with Sepia's button checked, so New's None clears the effect.
     <Fact>
     Public Sub OpeningShowsTheEffectAndNewClearsIt()

@@ -205,6 +205,8 @@ Public Class SourcesTests
         form._folderSelectionToolStripButton.PerformClick()
         Assert.False(form.ResultsList.Enabled)
         Assert.Equal(New String() {first, second}, Listed().ToArray())
+        ' Each listed file keeps its time stamp beside it.
+        Assert.Equal(Listed().Count, form.f_dat.Count)
         ' Thumbnails stop first: CreateThumbnail (Form1.10) disposes the picture both image lists
         ' still hold, so removing after they were built fails under Mono.
         form._stopToolStripButton.PerformClick()
@@ -213,12 +215,14 @@ Public Class SourcesTests
             form._fileDeleteSelectionMenuItem.PerformClick()
         End Using
         Assert.Equal(New String() {second}, Listed().ToArray())
+        Assert.Equal(Listed().Count, form.f_dat.Count)
 
         form._localFolderToolStripButton.PerformClick()
         Assert.True(form.ResultsList.Enabled)
         Assert.Equal(New String() {first, second}, Listed().ToArray())
         form._folderSelectionToolStripButton.PerformClick()
         Assert.Equal(New String() {second}, Listed().ToArray())
+        Assert.Equal(Listed().Count, form.f_dat.Count)
         custom.Clear()
         form._localFolderToolStripButton.PerformClick()
     End Sub

@@ -33,6 +33,23 @@ Friend Module TestProgram
         Return PhotoLaboratory.My.MyProject.Forms.Form1
     End Function
 
+    ''' <summary>
+    ''' Runs the job while a timer answers what it asks: the text prompt takes the answer and OK,
+    ''' a message box is closed.
+    ''' </summary>
+    Friend Sub Answering(ByVal answer As String, ByVal job As Action)
+        Using closer As New Timer With {.Interval = 100}
+            AddHandler closer.Tick, Sub()
+                                        For Each box As Form In Application.OpenForms.Cast(Of Form)().Where(Function(f) f.Modal).ToArray()
+                                            Dim prompt As InputDialog = TryCast(box, InputDialog)
+                                            If prompt Is Nothing Then box.Close() Else prompt.InputTextBox.Text = answer : prompt.OkButton.PerformClick()
+                                        Next
+                                    End Sub
+            closer.Start()
+            job()
+        End Using
+    End Sub
+
     ''' <summary>Runs the message loop until done() holds or the seconds have passed.</summary>
     Friend Sub Pump(ByVal done As Func(Of Boolean), ByVal seconds As Integer)
         Dim limit As Date = Date.Now.AddSeconds(seconds)
