@@ -289,7 +289,7 @@ Public Class ProcessingTests
         End Try
     End Sub
 
-    ' Save as on the focused file stops on a hidden string (its filter, Form1.14:295) and reports
+    ' Save as on the focused file stops on a hidden string (its filter, Form1.14:300) and reports
     ' the failure; the form is not left busy.
     <Fact>
     Public Sub FailedSaveLeavesTheFormIdle()
