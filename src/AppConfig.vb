@@ -1,6 +1,6 @@
 ''' <summary>
 ''' The program's options while it runs: the active style, the output subfolder name, the
-''' language name and the three option switches read by LoadSettings (Form1.16) and set by the
+''' language name and the three option switches read by LoadSettings (Form1.Mask) and set by the
 ''' options dialog (nastaveni).
 ''' </summary>
 Module AppConfig

@@ -1,5 +1,5 @@
 ' The other names the code uses for Form1's controls. The controls themselves are the fields of
-' Form1.vb, Form1.3.vb and Form1.7.vb; each name here returns the one control it means. A
+' Form1.vb, Form1.Controls.vb and Form1.Load.vb; each name here returns the one control it means. A
 ' property without parameters works both as X and as X(), the form ProjectStorage uses.
 Partial Public Class Form1
     Friend ReadOnly Property DpiLabel As Label

@@ -280,7 +280,7 @@ Public Module Helpers
 End Module
 
 ''' <summary>
-''' The set-A names of the Helpers routines (loading, frmPrev, __language, Form1.12/14). A class of
+''' The set-A names of the Helpers routines (loading, frmPrev, __language, Form1.Texts, Form1.Effects). A class of
 ''' Shared members, not a Module: a Module's LinkAction would make the bare LinkAction of the
 ''' set-B files ambiguous with Helpers.LinkAction.
 ''' </summary>

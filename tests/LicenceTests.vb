@@ -9,7 +9,7 @@ Public Class LicenceTests
     Public Sub PlayAfterCountdownStartsTheMainFormUnlicensed()
         Dim dlg As New _Aktivace()
         Dim notice As Label = Nothing
-        ' The main form's load shows the splash and stops in inicializace (Form1.8:148, a control
+        ' The main form's load shows the splash and stops in inicializace (Form1.Initialization:148, a control
         ' looked up under another hidden string's id); Mono then ends the program and closes the
         ' main form before the splash, so the splash is read as the main form's window goes.
         AddHandler PhotoLaboratory.My.MyProject.Forms.Form1.HandleDestroyed, Sub() notice = Application.OpenForms.OfType(Of loading)().First().LicenseLabel

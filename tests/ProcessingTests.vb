@@ -13,7 +13,7 @@ Public Class ProcessingTests
     Public Sub New()
         Directory.CreateDirectory(folder)
         form = TestProgram.MainForm()
-        ' What the load sequence gives (Form1.7, inicializace, PopulateFolderList), which this form
+        ' What the load sequence gives (Form1.Load, inicializace, PopulateFolderList), which this form
         ' does not run: the preview edges, the size rows (original, own size), the px/% units and
         ' the pickers' choices.
         Dim stateField As FieldInfo = GetType(Form1).GetField("_currentState", BindingFlags.NonPublic Or BindingFlags.Instance)
@@ -289,7 +289,7 @@ Public Class ProcessingTests
         End Try
     End Sub
 
-    ' Save as on the focused file stops on a hidden string (its filter, Form1.14:300) and reports
+    ' Save as on the focused file stops on a hidden string (its filter, Form1.Effects:300) and reports
     ' the failure; the form is not left busy.
     <Fact>
     Public Sub FailedSaveLeavesTheFormIdle()
@@ -435,7 +435,7 @@ Public Class ProcessingTests
 
     ''' <summary>
     ''' The texts applied as the load's end applies them (NactiTexty), on the seven tab items that
-    ''' DesignStart adds after the load's stop (Form1.8), each tagged with the tab it shows. The
+    ''' DesignStart adds after the load's stop (Form1.Initialization), each tagged with the tab it shows. The
     ''' message box LoadDefaults shows on a hidden string is closed.
     ''' </summary>
     Private Sub ApplyTexts()
@@ -484,7 +484,7 @@ Public Class ProcessingTests
 
     <Fact>
     Public Sub AddAsksTheCaptionsNameAndListsIt()
-        ' The caption kinds LoadDefaults lists past the hidden string it stops on (Form1.8).
+        ' The caption kinds LoadDefaults lists past the hidden string it stops on (Form1.Initialization).
         Fill(form.FormatComboBox, 2) : form.FormatComboBox.SelectedIndex = 0
         Try
             Answering("Title", Sub() Press(form._textAddButton))
@@ -511,8 +511,8 @@ Public Class ProcessingTests
 
     <Fact>
     Public Sub AlignmentButtonAlignsTheSelectedCaption()
-        ' The load's first step makes the alignment buttons (Form1.8:143), then stops on the
-        ' hidden string (Form1.8:148).
+        ' The load's first step makes the alignment buttons (Form1.Initialization:143), then stops on the
+        ' hidden string (Form1.Initialization:148).
         Assert.Throws(Of NullReferenceException)(Sub() form.inicializace())
         Caption("WWWW", Form1._text_align.MiddleCenter)
         Try
@@ -527,7 +527,7 @@ Public Class ProcessingTests
         End Try
     End Sub
 
-    ' Add size stores the preset as the size list reads it back (Form1.8, PopulateFolderList): four
+    ' Add size stores the preset as the size list reads it back (Form1.Initialization, PopulateFolderList): four
     ' fields split on "~". The stand-in names the key that list reads otherwise than the one
     ' written here, so the stored value itself is read.
     <Fact>

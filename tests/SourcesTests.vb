@@ -76,7 +76,7 @@ Public Class SourcesTests
 
 #Region "Choosing the source (jobs 8-14)"
 
-    ' Adding the picture itself stops on the hidden strings (Form1.15 _pridej_soubor compares the
+    ' Adding the picture itself stops on the hidden strings (Form1.SourcesAndWatermark _pridej_soubor compares the
     ' extension with id 464212278 & ImageFormats(n, 2)), so no file gets onto the list this way.
     <Fact>
     Public Sub FileArgumentSwitchesToTheCustomSelection()
@@ -207,7 +207,7 @@ Public Class SourcesTests
         Assert.Equal(New String() {first, second}, Listed().ToArray())
         ' Each listed file keeps its time stamp beside it.
         Assert.Equal(Listed().Count, form.f_dat.Count)
-        ' Thumbnails stop first: CreateThumbnail (Form1.10) disposes the picture both image lists
+        ' Thumbnails stop first: CreateThumbnail (Form1.Preview) disposes the picture both image lists
         ' still hold, so removing after they were built fails under Mono.
         form._stopToolStripButton.PerformClick()
         Focus(first)
@@ -327,7 +327,7 @@ Public Class SourcesTests
     End Sub
 
     ' The texts as the load gives them. The tab items inicializace adds and the list's columns are
-    ' made after the load's stop (Form1.8, Form1.7), so they are made here first.
+    ' made after the load's stop (Form1.Initialization, Form1.Load), so they are made here first.
     <Fact>
     Public Sub TextsNameTheListColumnsAndTheMenuItems()
         Dim tabs As Integer = form.MainMenu.Items.Count, columns As Integer = form.FileList.Columns.Count
@@ -396,7 +396,7 @@ Public Class SourcesTests
         Assert.Equal(New String() {second}, Listed().ToArray())
     End Sub
 
-    ' The turn itself stops on the hidden strings (Form1.10 RotateImage: no encoder for the JPEG
+    ' The turn itself stops on the hidden strings (Form1.Preview RotateImage: no encoder for the JPEG
     ' MIME id 464222079); whether it turns or stops, the file stays whole and no copy is left.
     <Fact>
     Public Sub RotateKeepsTheFileWholeAndTheAfterRotateChoiceIsOne()

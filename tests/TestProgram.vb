@@ -4,7 +4,7 @@
 ''' <summary>
 ''' Every test starts behind the licence check, as a user does: the activation dialog first, and
 ''' Play once the dialog's own countdown has enabled it; the program stays unlicensed. The main
-''' form Play opens stops loading in inicializace (Form1.8: a control looked up under another
+''' form Play opens stops loading in inicializace (Form1.Initialization: a control looked up under another
 ''' hidden string's id than it was named with) and Mono disposes it, so the tests go on with the
 ''' main form the program creates next. My.Forms keeps one default form per thread, so this runs
 ''' once on each test thread.
