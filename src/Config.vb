@@ -142,7 +142,7 @@ Public Module Config
     Private Function SelectedFile(ByVal index As Integer) As String
         For Each f As Form In Application.OpenForms
             Dim main As Form1 = TryCast(f, Form1)
-            If main IsNot Nothing AndAlso index >= 0 AndAlso index < main.FileList.SelectedItems.Count Then Return main.FileList.SelectedItems(index).Name
+            If main IsNot Nothing AndAlso index >= 0 AndAlso index < main._imageListView.SelectedItems.Count Then Return main._imageListView.SelectedItems(index).Name
         Next
         Return Nothing
     End Function
@@ -225,7 +225,7 @@ Public Module Config
     ''' list, details, thumbnails.
     ''' </summary>
     Public Sub ApplyLevel(ByVal level As Short)
-        My.Forms.Form1.FileList.View = {View.LargeIcon, View.SmallIcon, View.List, View.Details, View.Tile}(level - 1)
+        My.Forms.Form1._imageListView.View = {View.LargeIcon, View.SmallIcon, View.List, View.Details, View.Tile}(level - 1)
     End Sub
 
     Public Sub FormatText(ByVal level As Short)

@@ -5,15 +5,15 @@ Partial Public Class Form1
     Private Sub RefreshStatus(ByVal e As LoadMode2)
         If e = LoadMode2.Normal Then
             Dim AllSeq As String = String.Empty
-            If FileList.SelectedItems.Count > 0 Then
-                AllSeq = CStr(FormatLookup.GetString(CUShort(FileList.SelectedItems.Count), Localizer.GetString(464194123)) & Localizer.GetString(464213370) & ConfigValues.Entries(79) & Localizer.GetString(464213370))
-                AllSeq &= FormatLookup.GetString(CUShort(FileList.Items.Count), Localizer.GetString(464194137))
+            If _imageListView.SelectedItems.Count > 0 Then
+                AllSeq = CStr(FormatLookup.GetString(CUShort(_imageListView.SelectedItems.Count), Localizer.GetString(464194123)) & Localizer.GetString(464213370) & ConfigValues.Entries(79) & Localizer.GetString(464213370))
+                AllSeq &= FormatLookup.GetString(CUShort(_imageListView.Items.Count), Localizer.GetString(464194137))
             Else
-                AllSeq &= FormatLookup.GetString(CUShort(FileList.Items.Count), Localizer.GetString(464194413))
+                AllSeq &= FormatLookup.GetString(CUShort(_imageListView.Items.Count), Localizer.GetString(464194413))
             End If
 
             Call RefreshFileSelection()
-            GetLabel02.Text = AllSeq
+            _filesCountLabel.Text = AllSeq
         End If
     End Sub
 
@@ -86,7 +86,7 @@ Partial Public Class Form1
 
 
             Try
-                If Me.ItalicCheck.Checked = True Then
+                If Me._stringItalicCheckBox.Checked = True Then
                     _FontStyle = FontStyle.Italic
                 Else
                     _FontStyle = FontStyle.Regular
@@ -94,7 +94,7 @@ Partial Public Class Form1
                 If Me.GrayscaleCheck.Checked = True Then
                     _FontStyle = _FontStyle Or FontStyle.Bold
                 End If
-                If Me.ItalicCheck.Checked = True Then
+                If Me._stringItalicCheckBox.Checked = True Then
                     _FontStyle = _FontStyle Or FontStyle.Italic
                 End If
             Catch ex As Exception
@@ -115,10 +115,10 @@ Partial Public Class Form1
 
             bmp_txt = Nothing
             FormatLookup.CreateText(bmp_txt, _string, tmf, _FontStyle, Me.SepiaCheck.Checked,
-                           Me.FormatComboBox.SelectedIndex, Me.SharpenCheck.Checked, Me.GetBrightnessScroll.Value,
-                           Me.TextColorButton.BackColor, Me.RotateButton.BackColor,
+                           Me.FormatComboBox.SelectedIndex, Me.SharpenCheck.Checked, Me._textBackTransHScrollBar.Value,
+                           Me._textBackgroundColorButton.BackColor, Me.RotateButton.BackColor,
                            255 - Me.PositionScroll.Value, 0,
-                           Me.ShowPreviewCheckBox.Checked, Convert.ToInt16(Me.QualityUpDown.Value),
+                           Me.ShowPreviewCheckBox.Checked, Convert.ToInt16(Me._textStrokeUpDown.Value),
                            Me.ApplyButton.BackColor, New RectangleF(x, y, size_of_text.Width, size_of_text.Height))
 
             If Not bmp_txt Is Nothing Then
@@ -146,12 +146,12 @@ Partial Public Class Form1
             _texty()
             If QueueList.Items.Count > 0 Then Texty(QueueList.SelectedIndex + 1)._FontSize = CByte(StrengthPicker.Value)
 
-            ' QualityUpDown is capped at a tenth of the font size, rounded down: size 45 allows at
+            ' _textStrokeUpDown is capped at a tenth of the font size, rounded down: size 45 allows at
             ' most 4.
             Dim _max As Short = Math.Floor(StrengthPicker.Value / 10)
             ' The value is lowered before the maximum, so it never sits above the new limit.
-            If QualityUpDown.Value > _max Then QualityUpDown.Value = _max
-            QualityUpDown.Maximum = _max
+            If _textStrokeUpDown.Value > _max Then _textStrokeUpDown.Value = _max
+            _textStrokeUpDown.Maximum = _max
         End If
     End Sub
 
@@ -162,7 +162,7 @@ Partial Public Class Form1
         _texty()
         If QueueList.Items.Count > 0 Then
 
-            Texty(QueueList.SelectedIndex + 1)._Italic = ItalicCheck.Checked
+            Texty(QueueList.SelectedIndex + 1)._Italic = _stringItalicCheckBox.Checked
         End If
 
     End Sub
@@ -175,21 +175,21 @@ Partial Public Class Form1
         If e Then
             AutoSaveTimer.Enabled = False
             ToolbarSave.Enabled = False
-            GetUndoButton.Enabled = True
-            GetExitMenuItem.Enabled = True
-            GetSaveMenuItem.Enabled = False
+            _startToolStripButton.Enabled = True
+            _commandStartMenuItem.Enabled = True
+            _commandStopMenuItem.Enabled = False
             SetBusyState(False)
         Else
             ' Controls are restored only when files remain listed. With an empty list they stay as
             ' they are.
-            If FileList.Items.Count > 0 Then
+            If _imageListView.Items.Count > 0 Then
                 SetBusyState(True)
                 AutoSaveTimer.Enabled = True
                 ToolbarSave.Enabled = True
 
-                GetUndoButton.Enabled = False
-                GetExitMenuItem.Enabled = False
-                GetSaveMenuItem.Enabled = True
+                _startToolStripButton.Enabled = False
+                _commandStartMenuItem.Enabled = False
+                _commandStopMenuItem.Enabled = True
 
             End If
         End If

@@ -4,15 +4,15 @@ Partial Public Class Form1
 
     Public Sub NactiOblibeneSlozky()
         'Vymaz predchozi polozky mimo pevne pridanych
-        If GetExportSplitButton.DropDownItems.Count > 0 Then
+        If _folderToolStripSplitButton.DropDownItems.Count > 0 Then
             ' Walks from the bottom up so RemoveAt never shifts an index not yet visited; it stops
             ' at the last separator, so the items above it stay. With no separator, every item is
             ' removed.
-            For a As Int16 = GetExportSplitButton.DropDownItems.Count - 1 To 0 Step -1
-                If TypeOf GetExportSplitButton.DropDownItems(a) Is ToolStripSeparator Then
+            For a As Int16 = _folderToolStripSplitButton.DropDownItems.Count - 1 To 0 Step -1
+                If TypeOf _folderToolStripSplitButton.DropDownItems(a) Is ToolStripSeparator Then
                     Exit For
                 Else
-                    GetExportSplitButton.DropDownItems.RemoveAt(a)
+                    _folderToolStripSplitButton.DropDownItems.RemoveAt(a)
                 End If
             Next
         End If
@@ -20,7 +20,7 @@ Partial Public Class Form1
         LoadFavoriteFolders(LoadMode.Default, -1)
 
         'Vytvoreni položky Vice..
-        Dim itm As ToolStripItem = GetExportSplitButton.DropDownItems.Add(CStr(ResourceTable.Messages(802)), Icons.FolderImage())
+        Dim itm As ToolStripItem = _folderToolStripSplitButton.DropDownItems.Add(CStr(ResourceTable.Messages(802)), Icons.FolderImage())
 
         itm.ImageScaling = ToolStripItemImageScaling.None
         AddHandler itm.Click, AddressOf OnSaveFavoriteClicked
@@ -38,7 +38,7 @@ Partial Public Class Form1
     End Sub
 
     ''' <summary>
-    ''' index is a position in FolderDropDown and must also be valid for ComboBox3. Only that item
+    ''' index is a position in _formatToolStripButton and must also be valid for _exportExtensionComboBox. Only that item
     ''' is checked and all others are unchecked; an index past the end checks nothing and leaves txt
     ''' empty.
     ''' </summary>
@@ -47,7 +47,7 @@ Partial Public Class Form1
         Dim i As Int16 = 0
         Dim txt As String = String.Empty
 
-        For Each mnu As ToolStripMenuItem In FolderDropDown.DropDownItems
+        For Each mnu As ToolStripMenuItem In _formatToolStripButton.DropDownItems
             If i = index Then
                 mnu.Checked = True
                 txt = mnu.Text
@@ -58,8 +58,8 @@ Partial Public Class Form1
         Next
 
 
-        ComboBox3.SelectedIndex = index
-        FolderDropDown.Text = txt
+        _exportExtensionComboBox.SelectedIndex = index
+        _formatToolStripButton.Text = txt
     End Sub
 
 #Region "Text"
@@ -81,9 +81,9 @@ Partial Public Class Form1
             StrengthPicker.Value = Texty(index)._FontSize
             CaptionBox.Text = Texty(index)._Text
             SharpenCheck.Checked = Texty(index)._Background
-            BackgroundColorButton.BackColor = Texty(index)._BackgroundColor
+            _textBackgroundColorButton.BackColor = Texty(index)._BackgroundColor
             GrayscaleCheck.Checked = Texty(index)._Bold
-            ItalicCheck.Checked = Texty(index)._Italic
+            _stringItalicCheckBox.Checked = Texty(index)._Italic
             SepiaCheck.Checked = Texty(index)._Underline
             HighlightCheckedBoxes()
             RotateButton.BackColor = Texty(index)._Color
@@ -91,10 +91,10 @@ Partial Public Class Form1
             ApplyButton.BackColor = Texty(index)._StrokeColor
             ' NumericUpDown.Value throws outside Minimum..Maximum, so Maximum is raised first for
             ' stored widths larger than the current limit.
-            If Texty(index)._StrokeWidth > QualityUpDown.Maximum Then QualityUpDown.Maximum = Texty(index)._StrokeWidth
-            QualityUpDown.Value = Texty(index)._StrokeWidth
+            If Texty(index)._StrokeWidth > _textStrokeUpDown.Maximum Then _textStrokeUpDown.Maximum = Texty(index)._StrokeWidth
+            _textStrokeUpDown.Value = Texty(index)._StrokeWidth
             PositionScroll.Value = Texty(index)._Transparency
-            GetBrightnessScroll.Value = Texty(index)._BackgroundTransparency
+            _textBackTransHScrollBar.Value = Texty(index)._BackgroundTransparency
             FormatComboBox.SelectedIndex = Texty(index)._Type
             ' Same as the stroke width: raise Maximum before assigning Value.
             If Texty(index)._Offset > HeightUpDown.Maximum Then HeightUpDown.Maximum = Texty(index)._Offset
@@ -118,7 +118,7 @@ Partial Public Class Form1
             End If
         End With
 
-        With ItalicCheck
+        With _stringItalicCheckBox
             If .Checked Then
                 .BackColor = design.colorActivated
             Else
@@ -151,23 +151,23 @@ Partial Public Class Form1
             r.Enabled = temp
         Next
         SharpenCheck.Enabled = temp
-        BackgroundColorButton.Enabled = temp
+        _textBackgroundColorButton.Enabled = temp
         FormatComboBox.Enabled = temp
         FormatComboBox.Enabled = temp
         CaptionBox.Enabled = temp
-        InsertItemBox.Enabled = temp
-        Button1.Enabled = temp
+        TextCharComboBox.Enabled = temp
+        _addPresetButton.Enabled = temp
         PositionScroll.Enabled = temp
 
         GrayscaleCheck.Enabled = temp
-        ItalicCheck.Enabled = temp
+        _stringItalicCheckBox.Enabled = temp
         SepiaCheck.Enabled = temp
         ShowPreviewCheckBox.Enabled = temp
         SettingsGroup.Enabled = temp
-        GetBrightnessScroll.Enabled = temp
-        GetSaturationUpDown.Enabled = temp
-        GetContrastUpDown.Enabled = temp
-        GetButton3.Enabled = temp
+        _textBackTransHScrollBar.Enabled = temp
+        _textBackgroundProcUpDown.Enabled = temp
+        _textTransUpDown.Enabled = temp
+        _textInsertButton.Enabled = temp
         HeightUpDown.Enabled = temp
 
         _texty()
@@ -206,15 +206,15 @@ Partial Public Class Form1
                     End If
                 Next
                 Texty(i)._Background = SharpenCheck.Checked
-                Texty(i)._BackgroundTransparency = GetBrightnessScroll.Value
-                Texty(i)._BackgroundColor = BackgroundColorButton.BackColor
+                Texty(i)._BackgroundTransparency = _textBackTransHScrollBar.Value
+                Texty(i)._BackgroundColor = _textBackgroundColorButton.BackColor
                 Texty(i)._Bold = GrayscaleCheck.Checked
-                Texty(i)._Italic = ItalicCheck.Checked
+                Texty(i)._Italic = _stringItalicCheckBox.Checked
                 Texty(i)._Underline = SepiaCheck.Checked
                 Texty(i)._Color = RotateButton.BackColor
                 Texty(i)._StrokeOnly = ShowPreviewCheckBox.Checked
                 Texty(i)._StrokeColor = ApplyButton.BackColor
-                Texty(i)._StrokeWidth = CShort(QualityUpDown.Value)
+                Texty(i)._StrokeWidth = CShort(_textStrokeUpDown.Value)
                 Texty(i)._Transparency = PositionScroll.Value
 
                 Texty(i)._FontFamily = PresetBox.Text
@@ -303,8 +303,8 @@ Partial Public Class Form1
 
 
     Private Sub OnInsertSnippetClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles _addPresetButton.Click
-        ' Column 0 of act holds the text inserted for the chosen InsertItemBox row.
-        TextBox_Insert(CaptionBox, act(InsertItemBox.SelectedIndex, 0))
+        ' Column 0 of act holds the text inserted for the chosen TextCharComboBox row.
+        TextBox_Insert(CaptionBox, act(TextCharComboBox.SelectedIndex, 0))
         _texty_prev(0, 0, Nothing, 0)
     End Sub
 
@@ -320,13 +320,13 @@ Partial Public Class Form1
     End Sub
 
     Private Sub OnSelectAllClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles _selectAllFilesMenuItem.Click
-        If FileList.Items.Count > 0 Then
+        If _imageListView.Items.Count > 0 Then
             ' Suspended so the preview is not recomputed per item; RefreshStatus runs once
             ' afterwards, and the flag is restored after the loop.
             _autoRefresh = False
             SetBusyState(True)
-            For x As Int16 = 0 To FileList.Items.Count - 1
-                FileList.Items(x).Selected = True
+            For x As Int16 = 0 To _imageListView.Items.Count - 1
+                _imageListView.Items(x).Selected = True
             Next
             RefreshStatus(LoadMode2.Default)
             SetBusyState(False)
@@ -335,11 +335,11 @@ Partial Public Class Form1
     End Sub
 
     Private Sub OnDeselectAllClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles _deselectAllMenuItem.Click
-        If FileList.Items.Count > 0 Then
+        If _imageListView.Items.Count > 0 Then
             _autoRefresh = False
             SetBusyState(True)
-            For x As Int16 = 0 To FileList.Items.Count - 1
-                FileList.Items(x).Selected = False
+            For x As Int16 = 0 To _imageListView.Items.Count - 1
+                _imageListView.Items(x).Selected = False
             Next
             RefreshStatus(LoadMode2.Default)
             SetBusyState(False)
@@ -348,11 +348,11 @@ Partial Public Class Form1
     End Sub
 
     Private Sub OnInvertSelectionClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles _selectInvertMenuItem.Click
-        If FileList.Items.Count > 0 Then
+        If _imageListView.Items.Count > 0 Then
             _autoRefresh = False
             SetBusyState(True)
-            For x As Int16 = 0 To FileList.Items.Count - 1
-                FileList.Items(x).Selected = Not FileList.Items(x).Selected
+            For x As Int16 = 0 To _imageListView.Items.Count - 1
+                _imageListView.Items(x).Selected = Not _imageListView.Items(x).Selected
             Next
             RefreshStatus(LoadMode2.Default)
             SetBusyState(False)
@@ -371,14 +371,14 @@ Partial Public Class Form1
     End Sub
 
     Private Sub OnModeChanged2(ByVal sender As Object, ByVal e As System.EventArgs) Handles _resultNameComboBox.SelectedIndexChanged
-        Dim i As Int32 = ComboBox2.SelectedIndex
-        ' Only mode 1 uses TextBox1; every other mode disables it together with GetButton2.
+        Dim i As Int32 = _resultNameComboBox.SelectedIndex
+        ' Only mode 1 uses _fileNamePatternTextBox; every other mode disables it together with _exportInsertButton.
         If i = 1 Then
-            TextBox1.Enabled = True
-            GetButton2.Enabled = True
+            _fileNamePatternTextBox.Enabled = True
+            _exportInsertButton.Enabled = True
         Else
-            TextBox1.Enabled = False
-            GetButton2.Enabled = False
+            _fileNamePatternTextBox.Enabled = False
+            _exportInsertButton.Enabled = False
         End If
         RefreshFileSelection()
     End Sub
@@ -388,7 +388,7 @@ Partial Public Class Form1
         ' Runs only in mode 1. Each name must contain "." plus an extension from column 2 of
         ' ImageFormats. The name is lowercased, so only lowercase entries can match, and the
         ' extension may appear anywhere in the name.
-        If ComboBox2.SelectedIndex = 1 AndAlso _effectList.Count > 0 Then
+        If _resultNameComboBox.SelectedIndex = 1 AndAlso _effectList.Count > 0 Then
             Dim done As Boolean
             Dim i As Int16
             Dim chyby As String
@@ -420,7 +420,7 @@ Partial Public Class Form1
 
 
                         MessageBox.Show(CStr(ResourceTable.Messages(1033) & StringTable.GetText(464213370) & chyby), Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
-                        TextBox1.Focus()
+                        _fileNamePatternTextBox.Focus()
                         _isBusy = False
                     End If
                     Exit For
@@ -441,38 +441,38 @@ Partial Public Class Form1
     Private Sub RefreshFileSelection()
 
         Dim chck As Boolean = False
-        Label10.Text = String.Empty
-        If FileList.SelectedItems.Count > 0 Then
-            SavedNamesLabel.Text = String.Empty
+        _exportStatusLabel.Text = String.Empty
+        If _imageListView.SelectedItems.Count > 0 Then
+            _fileNamePreviewTextBox.Text = String.Empty
             _effectList.Clear()
             Dim temp As String = Nothing
             Dim i As Int16
 
             ' Mode 0 reads each output name from Config per selected file; no duplicate check is
             ' made.
-            If ComboBox2.SelectedIndex = 0 Then
-                For i = 0 To FileList.SelectedItems.Count - 1
-                    If Not SavedNamesLabel.Text = String.Empty Then SavedNamesLabel.Text &= ", " & vbNewLine
-                    temp = dodej_priponu(CStr(Config.ReadEntry(FileList.SelectedItems(i).Name)))
-                    SavedNamesLabel.Text &= temp
+            If _resultNameComboBox.SelectedIndex = 0 Then
+                For i = 0 To _imageListView.SelectedItems.Count - 1
+                    If Not _fileNamePreviewTextBox.Text = String.Empty Then _fileNamePreviewTextBox.Text &= ", " & vbNewLine
+                    temp = dodej_priponu(CStr(Config.ReadEntry(_imageListView.SelectedItems(i).Name)))
+                    _fileNamePreviewTextBox.Text &= temp
                     _effectList.Add(temp)
 
                 Next
             Else
                 Dim j As Int16
-                For i = 0 To FileList.SelectedItems.Count - 1
-                    If Not SavedNamesLabel.Text = String.Empty Then
-                        SavedNamesLabel.Text &= ", " & vbNewLine
+                For i = 0 To _imageListView.SelectedItems.Count - 1
+                    If Not _fileNamePreviewTextBox.Text = String.Empty Then
+                        _fileNamePreviewTextBox.Text &= ", " & vbNewLine
                     End If
 
-                    temp = dodej_priponu(Config.Compose(TextBox1.Text, i, Nothing, True) & IO.Path.GetExtension(FileList.SelectedItems(i).Name))
+                    temp = dodej_priponu(Config.Compose(_fileNamePatternTextBox.Text, i, Nothing, True) & IO.Path.GetExtension(_imageListView.SelectedItems(i).Name))
 
-                    SavedNamesLabel.Text &= temp
+                    _fileNamePreviewTextBox.Text &= temp
                     ' Empty names are shown but skipped in the duplicate check.
                     If temp <> String.Empty Then
                         For j = 0 To _effectList.Count - 1
                             ' Compares as strings, case-sensitive under the default Option Compare
-                            ' Binary. The first duplicate sets Label10 and stops the preview
+                            ' Binary. The first duplicate sets _exportStatusLabel and stops the preview
                             ' there, and chck stays True so OpenButton is disabled.
                             If _effectList.Item(j) = temp Then
                                 chck = True
@@ -483,7 +483,7 @@ Partial Public Class Form1
                         If Not chck Then
                             _effectList.Add(temp)
                         Else
-                            Label10.Text = CStr(ResourceTable.Messages(1007))
+                            _exportStatusLabel.Text = CStr(ResourceTable.Messages(1007))
                             Exit For
                         End If
                     End If
@@ -492,16 +492,16 @@ Partial Public Class Form1
             End If
 
         Else
-            ' With no selection, _effectList and SavedNamesLabel keep their previous contents.
+            ' With no selection, _effectList and _fileNamePreviewTextBox keep their previous contents.
             PreviewPicture.BackgroundImage = Nothing
         End If
 
-        If ComboBox2.SelectedIndex = 0 Then
+        If _resultNameComboBox.SelectedIndex = 0 Then
             OpenButton.Enabled = True
         Else
             ' Outside mode 0, opening needs pattern text, no duplicate name and a non-empty
             ' preview.
-            If TextBox1.Text <> String.Empty And Not chck And SavedNamesLabel.Text <> String.Empty Then
+            If _fileNamePatternTextBox.Text <> String.Empty And Not chck And _fileNamePreviewTextBox.Text <> String.Empty Then
                 OpenButton.Enabled = True
 
             Else
@@ -511,8 +511,8 @@ Partial Public Class Form1
     End Sub
 
     Private Sub OnFavoriteIndexChanged(ByVal sender As Object, ByVal e As EventArgs) Handles _exportExtensionComboBox.SelectedIndexChanged
-        If ComboBox3.Items.Count > 0 Then
-            CheckFavoriteItem(ComboBox3.SelectedIndex)
+        If _exportExtensionComboBox.Items.Count > 0 Then
+            CheckFavoriteItem(_exportExtensionComboBox.SelectedIndex)
         End If
         RefreshFileSelection()
     End Sub
@@ -536,18 +536,18 @@ Partial Public Class Form1
         Try
 
             ' The confirmation is asked before the selection count is checked.
-            If MessageBox.Show(CStr(String.Format(ResourceTable.Messages(507), Config.Compose(FileList.SelectedItems.Count, StringTable.GetText(464194413)))), Application.ProductName, MessageBoxButtons.YesNo, MessageBoxIcon.Question) = System.Windows.Forms.DialogResult.No Then
+            If MessageBox.Show(CStr(String.Format(ResourceTable.Messages(507), Config.Compose(_imageListView.SelectedItems.Count, StringTable.GetText(464194413)))), Application.ProductName, MessageBoxButtons.YesNo, MessageBoxIcon.Question) = System.Windows.Forms.DialogResult.No Then
                 smaz = False
             End If
 
-            If FileList.SelectedItems.Count > 0 Then
+            If _imageListView.SelectedItems.Count > 0 Then
                 If smaz Then
                     Dim i As Short
                     ' Name holds the file path; missing files are skipped. A failing delete jumps
                     ' to the catch, leaving the remaining files and skipping the reload.
-                    For i = FileList.SelectedItems.Count - 1 To 0 Step -1
-                        If System.IO.File.Exists(FileList.SelectedItems.Item(i).Name) Then
-                            IO.File.Delete(FileList.SelectedItems(i).Name)
+                    For i = _imageListView.SelectedItems.Count - 1 To 0 Step -1
+                        If System.IO.File.Exists(_imageListView.SelectedItems.Item(i).Name) Then
+                            IO.File.Delete(_imageListView.SelectedItems(i).Name)
                         End If
 
                     Next
@@ -556,7 +556,7 @@ Partial Public Class Form1
                 End If
 
             End If
-            If FileList.Items.Count = 0 Then
+            If _imageListView.Items.Count = 0 Then
                 PreviewPicture.BackgroundImage = Nothing
             End If
             RefreshStatus(LoadMode2.Default)
@@ -567,20 +567,20 @@ Partial Public Class Form1
     End Sub
 
     Private Sub BeginRenameSelected()
-        If FileList.SelectedItems.Count > 1 Then
+        If _imageListView.SelectedItems.Count > 1 Then
             Dim i As Int16
             ' Runs from the end because deselecting removes items from SelectedItems; earlier
             ' indices stay valid and only the first selection survives.
-            For i = FileList.SelectedItems.Count - 1 To 1 Step -1
-                FileList.SelectedItems(i).Selected = False
+            For i = _imageListView.SelectedItems.Count - 1 To 1 Step -1
+                _imageListView.SelectedItems(i).Selected = False
             Next
         End If
 
 
-        If FileList.SelectedItems.Count = 1 Then
+        If _imageListView.SelectedItems.Count = 1 Then
             ' ListViewItem.BeginEdit needs LabelEdit enabled on the ListView, otherwise it throws
             ' InvalidOperationException.
-            FileList.SelectedItems(0).BeginEdit()
+            _imageListView.SelectedItems(0).BeginEdit()
 
         End If
 
@@ -595,16 +595,16 @@ Partial Public Class Form1
     End Sub
 
     Private Sub OnApplyClick(ByVal sender As Object, ByVal e As EventArgs) Handles _borderColorComboBox.SelectedIndexChanged
-        UpdateRelatedControls(ComboBox4, ApplyButton2, Button2, ComboBox5, GetSharpenCheckBox)
+        UpdateRelatedControls(_borderColorComboBox, ApplyButton2, _borderColorButton2, _borderTransTypeComboBox, _borderTransRevCheckBox)
         RefreshPreview()
     End Sub
 
     ''' <summary>
-    ''' Ignored while ComboBox4 is disabled.
+    ''' Ignored while _borderColorComboBox is disabled.
     ''' </summary>
     Private Sub OnApplyIfEnabledClick(ByVal sender As Object, ByVal e As EventArgs) Handles _borderColorComboBox.EnabledChanged
-        If ComboBox4.Enabled Then
-            UpdateRelatedControls(ComboBox4, ApplyButton2, Button2, ComboBox5, GetSharpenCheckBox)
+        If _borderColorComboBox.Enabled Then
+            UpdateRelatedControls(_borderColorComboBox, ApplyButton2, _borderColorButton2, _borderTransTypeComboBox, _borderTransRevCheckBox)
             RefreshPreview()
         End If
     End Sub

@@ -30,9 +30,9 @@ Partial Public Class Form1
                     ' Each channel is scaled by its control's percentage, so 150 gives 1.5 times
                     ' red. Alpha stays unchanged.
                     matrixRows = New Single()() {
-                        New Single() {GetRedUpDown().Value / 100, 0, 0, 0, 0},
-                        New Single() {0, NumericUpDown3().Value / 100, 0, 0, 0},
-                        New Single() {0, 0, NumericUpDown5().Value / 100, 0, 0},
+                        New Single() {_effectsRUpDown.Value / 100, 0, 0, 0, 0},
+                        New Single() {0, _effectsGUpDown.Value / 100, 0, 0, 0},
+                        New Single() {0, 0, _effectsBUpDown.Value / 100, 0, 0},
                         New Single() {0, 0, 0, 1, 0},
                         New Single() {0, 0, 0, 0, 0}}
                     matrix = New Imaging.ColorMatrix(matrixRows)
@@ -62,13 +62,13 @@ Partial Public Class Form1
                 New Single() {1.0F, 0, 0, 0, 0},
                 New Single() {0, 1.0F, 0, 0, 0},
                 New Single() {0, 0, 1.0F, 0, 0},
-                New Single() {0, 0, 0, (100 - HScrollBar1().Value) / 100, 0},
+                New Single() {0, 0, 0, (100 - _markHScrollBar.Value) / 100, 0},
                 New Single() {0, 0, 0, 0, 0}}
             matrix = New Imaging.ColorMatrix(matrixRows)
         End If
         ' Without a matrix the attributes stay empty and the image is drawn unchanged.
         If mode <> DrawMode2.nic AndAlso matrix IsNot Nothing Then attributes.SetColorMatrix(matrix)
-        If mode = DrawMode2.oriznout AndAlso GetPresetCombo().SelectedIndex = 1 Then
+        If mode = DrawMode2.oriznout AndAlso _markCountComboBox.SelectedIndex = 1 Then
             If area IsNot Nothing Then
                 tiled = True
                 ' Tile counts round up so the whole area is covered. For example, an area 1000
@@ -107,11 +107,11 @@ Partial Public Class Form1
             ' The background colour shows wherever the effect leaves transparency.
             g.Clear(BackgroundColor)
             DrawEffectImage(g, PreviewPicture().Image, Nothing, 0, 0, PreviewPicture().Image.Width, PreviewPicture().Image.Height, DrawMode2.kontrola)
-            Dim shown As Image = PictureBox2().BackgroundImage
-            PictureBox2().BackgroundImage = preview
+            Dim shown As Image = _effectsPictureBox.BackgroundImage
+            _effectsPictureBox.BackgroundImage = preview
             If shown IsNot Nothing Then shown.Dispose()
             ' The Graphics object is released, and the picture the preview replaced. The bitmap
-            ' stays in use as the background of PictureBox2.
+            ' stays in use as the background of _effectsPictureBox.
             g.Dispose()
         End If
     End Sub
@@ -119,9 +119,9 @@ Partial Public Class Form1
     Private Sub SaveSettings(ByVal sender As Object, ByVal e As EventArgs) Handles _effectsRUpDown.ValueChanged, _effectsGUpDown.ValueChanged, _effectsBUpDown.ValueChanged
         ' A scroll bar throws when given a value outside Minimum to Maximum, so its range must
         ' cover the range of the matching up-down control.
-        GetHScrollBar3().Value = GetRedUpDown().Value
-        GetHScrollBar2().Value = NumericUpDown3().Value
-        GetBlueScrollBar().Value = NumericUpDown5().Value
+        _effectsRHScrollBar.Value = _effectsRUpDown.Value
+        _effectsGHScrollBar.Value = _effectsGUpDown.Value
+        _effectsBHScrollBar.Value = _effectsBUpDown.Value
         RenderPreview()
     End Sub
 
@@ -143,20 +143,20 @@ Partial Public Class Form1
         ' Menu item 9 is checked only for the show-all filter. Item 10 is checked for any other
         ' filter.
         If fltr = filtr_vse Then
-            ToolStripMenuItem9().Checked = True
-            ToolStripMenuItem10().Checked = False
+            _viewAllMenuItem.Checked = True
+            _viewCustomMenuItem.Checked = False
         Else
-            ToolStripMenuItem9().Checked = False
-            ToolStripMenuItem10().Checked = True
+            _viewAllMenuItem.Checked = False
+            _viewCustomMenuItem.Checked = True
         End If
     End Sub
 
     Private Sub BrowseImage(ByVal sender As Object, ByVal e As EventArgs) Handles _markLoadButton.Click
-        GetOpenImageDialog().Filter = _FILTR_OBRAZKY()
-        If GetOpenImageDialog().ShowDialog() = System.Windows.Forms.DialogResult.OK Then
-            TextBox3().Text = GetOpenImageDialog().FileName
+        _openFileDialog.Filter = _FILTR_OBRAZKY()
+        If _openFileDialog.ShowDialog() = System.Windows.Forms.DialogResult.OK Then
+            _markTextBox.Text = _openFileDialog.FileName
             Dim previous As Image = LoadedImage
-            LoadedImage = Image.FromFile(GetOpenImageDialog().FileName)
+            LoadedImage = Image.FromFile(_openFileDialog.FileName)
             ' Both fields refer to the same Image object. GDI+ keeps the file locked until that
             ' image is disposed, so the image it replaces is disposed.
             BackupImage = LoadedImage
@@ -186,9 +186,9 @@ Partial Public Class Form1
     Private Sub PositionText(ByRef textX As Single, ByRef textY As Single, ByVal areaWidth As Integer, ByVal areaHeight As Integer, ByVal index As Short)
         Dim align As _text_align = Me.Texty(index)._Align
         Dim extra As Integer = 0
-        ' With combo option 1, left and top positions move inward by twice NumericUpDown1. For
+        ' With combo option 1, left and top positions move inward by twice _borderWidthUpDown. For
         ' example, 5 gives 10 pixels.
-        If GetComboBox1().SelectedIndex = 1 Then extra = NumericUpDown1().Value * 2 Else extra = 0
+        If _borderInOutComboBox.SelectedIndex = 1 Then extra = _borderWidthUpDown.Value * 2 Else extra = 0
         If align = _text_align.TopLeft Or align = _text_align.MiddleLeft Or align = _text_align.BottomLeft Then textX = extra + LeftMargin + Me.Texty(index)._Offset
         If align = _text_align.TopRight Or align = _text_align.MiddleRight Or align = _text_align.BottomRight Then textX = areaWidth - Me.Texty(index).LineWidth - LeftMargin - Me.Texty(index)._Offset
         ' Centred text ignores both LeftMargin and the line offset.
@@ -215,23 +215,23 @@ Partial Public Class Form1
     End Sub
 
     Private Sub ClearImage(ByVal sender As Object, ByVal e As EventArgs) Handles _markDeleteButton.Click
-        TextBox3().Text = String.Empty
-        GetOpenImageDialog().FileName = String.Empty
+        _markTextBox.Text = String.Empty
+        _openFileDialog.FileName = String.Empty
         If LoadedImage IsNot Nothing Then LoadedImage.Dispose()
         LoadedImage = Nothing
         BackupImage = Nothing
         markImage = Nothing
-        NumericUpDown6().Value = 100
+        _markSizeUpDown.Value = 100
         SetControlsEnabled2(False)
         _mark_prev()
     End Sub
 
     Private Sub SetControlsEnabled2(ByVal enable As Boolean)
-        GroupBox1().Enabled = enable
-        NumericUpDown6().Enabled = enable
-        HScrollBar1().Enabled = enable
-        GetSharpnessUpDown().Enabled = enable
-        GetPresetCombo().Enabled = enable
+        _markGroupBox.Enabled = enable
+        _markSizeUpDown.Enabled = enable
+        _markHScrollBar.Enabled = enable
+        _markTransparencyUpDown.Enabled = enable
+        _markCountComboBox.Enabled = enable
     End Sub
 
     Private Sub OnPreviewRequested(ByVal sender As Object, ByVal e As EventArgs) Handles _markTextValueBox.TextChanged
@@ -240,14 +240,14 @@ Partial Public Class Form1
 
     Private Sub OnBackgroundTransparencyChanged(ByVal sender As Object, ByVal e As EventArgs) Handles _textBackgroundProcUpDown.ValueChanged
         ' Converts a percentage to a 0–255 alpha. For example, 20 gives 51.
-        GetBrightnessScroll().Value = GetSaturationUpDown().Value * 255 / 100
+        _textBackTransHScrollBar.Value = _textBackgroundProcUpDown.Value * 255 / 100
         ' Texty entries are offset by one from the QueueList rows.
-        If QueueList().Items.Count > 0 Then Texty(QueueList().SelectedIndex + 1)._BackgroundTransparency = GetBrightnessScroll().Value
+        If QueueList().Items.Count > 0 Then Texty(QueueList().SelectedIndex + 1)._BackgroundTransparency = _textBackTransHScrollBar.Value
         _texty()
     End Sub
 
     Private Sub OnTextTransparencyChanged(ByVal sender As Object, ByVal e As EventArgs) Handles _textTransUpDown.ValueChanged
-        PositionScroll().Value = GetContrastUpDown().Value * 255 / 100
+        PositionScroll().Value = _textTransUpDown.Value * 255 / 100
         If QueueList().Items.Count > 0 Then Texty(QueueList().SelectedIndex + 1)._Transparency = PositionScroll().Value
         _texty()
     End Sub
@@ -257,7 +257,7 @@ Partial Public Class Form1
     End Sub
 
     Private Sub SyncPreviewValue(ByVal sender As Object, ByVal e As EventArgs) Handles _markTransparencyUpDown.ValueChanged
-        HScrollBar1().Value = GetSharpnessUpDown().Value
+        _markHScrollBar.Value = _markTransparencyUpDown.Value
         _mark_prev()
     End Sub
 
@@ -272,10 +272,10 @@ Partial Public Class Form1
 
     ''' <summary>
     ''' Saves the focused file in a format the user picks. The dialog preselects either the source
-    ''' format or the format chosen in ComboBox3.
+    ''' format or the format chosen in _exportExtensionComboBox.
     ''' </summary>
     Public Sub _uloz_jednotlive()
-        If GetFileList().Items.Count > 0 Then
+        If _imageListView.Items.Count > 0 Then
             UpdateCropSizes()
             ' This check depends on the values set by UpdateCropSizes. It returns before the busy
             ' state is set.
@@ -288,12 +288,12 @@ Partial Public Class Form1
                 Dim extension As String = String.Empty
                 Dim formatIndex As Short = -1
                 Dim index As Short
-                If ComboBox3().SelectedIndex = 0 Then
-                    extension = FormatLookup.ec(GetFileList().FocusedItem.Name, CaseMode.source)
+                If _exportExtensionComboBox.SelectedIndex = 0 Then
+                    extension = FormatLookup.ec(_imageListView.FocusedItem.Name, CaseMode.source)
                 Else
                     ' The first combo entry keeps the source format, so combo index n already
                     ' equals the 1-based FilterIndex of ImageFormats row n - 1.
-                    formatIndex = ComboBox3().SelectedIndex
+                    formatIndex = _exportExtensionComboBox.SelectedIndex
                 End If
 
                 For index = 0 To ImageFormats.GetUpperBound(0)
@@ -305,13 +305,13 @@ Partial Public Class Form1
                     If formatIndex = -1 AndAlso extension = ImageFormats(index, 2) Then formatIndex = index + 1
                 Next
 
-                GetSaveImageDialog().Filter = fltr
-                If formatIndex <> -1 Then GetSaveImageDialog().FilterIndex = formatIndex
+                _saveFileDialog.Filter = fltr
+                If formatIndex <> -1 Then _saveFileDialog.FilterIndex = formatIndex
 
-                If GetSaveImageDialog().ShowDialog() = System.Windows.Forms.DialogResult.OK Then
+                If _saveFileDialog.ShowDialog() = System.Windows.Forms.DialogResult.OK Then
                     ' Converts the 1-based filter choice back to a 0-based ImageFormats row.
-                    Dim selectedFormat As Short = GetSaveImageDialog().FilterIndex - 1
-                    If proved_upravu(GetFileList().FocusedItem.Name, GetSaveImageDialog().FileName, ProcessingMode.file, Nothing, False, selectedFormat) = ProcessResult.pouzity_stejny_format Then
+                    Dim selectedFormat As Short = _saveFileDialog.FilterIndex - 1
+                    If proved_upravu(_imageListView.FocusedItem.Name, _saveFileDialog.FileName, ProcessingMode.file, Nothing, False, selectedFormat) = ProcessResult.pouzity_stejny_format Then
                         MessageBox.Show(ConfigValues.Entries(510), Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Information)
                     Else
                         SetBusyState(False)
@@ -330,8 +330,8 @@ Partial Public Class Form1
 
     Private Sub UpdateModeControls(ByVal sender As Object, ByVal e As EventArgs) Handles _markCountComboBox.SelectedIndexChanged
         If Me.Created Then
-            If GetPresetCombo().SelectedIndex = 0 Then
-                GroupBox1().Enabled = True
+            If _markCountComboBox.SelectedIndex = 0 Then
+                _markGroupBox.Enabled = True
                 Dim orientation As Byte = CByte(ProjectStorage.GetOrientationCode())
                 ' Width can be edited only with preset 0 and orientation code 1 or 2.
                 If orientation = 1 Or orientation = 2 Then
@@ -340,7 +340,7 @@ Partial Public Class Form1
                     WidthUpDown().Enabled = False
                 End If
             Else
-                GroupBox1().Enabled = False
+                _markGroupBox.Enabled = False
                 WidthUpDown().Enabled = False
             End If
             _mark_prev()
@@ -365,7 +365,7 @@ Partial Public Class Form1
     End Function
 
     ''' <summary>
-    ''' Serves enter, drop, over and leave for TextBox3. Enter and drop load a supported image, and
+    ''' Serves enter, drop, over and leave for _markTextBox. Enter and drop load a supported image, and
     ''' over shows the hint.
     ''' </summary>
     Private Sub HandleDrag(ByVal sender As Object, ByVal e As DragEventArgs, ByVal stage As DragStage)
@@ -392,10 +392,10 @@ Partial Public Class Form1
                             If FormatLookup.ec(fileName, CaseMode.source).ToLower = ImageFormats(index, 2) Then supported = True : Exit For
                         Next
                         If supported Then
-                            TextBox3().Text = fileName
-                            GetOpenImageDialog().FileName = TextBox3().Text
+                            _markTextBox.Text = fileName
+                            _openFileDialog.FileName = _markTextBox.Text
                             Dim previous As Image = LoadedImage
-                            LoadedImage = Image.FromFile(TextBox3().Text)
+                            LoadedImage = Image.FromFile(_markTextBox.Text)
                             BackupImage = LoadedImage
                             markImage = LoadedImage
                             If previous IsNot Nothing Then previous.Dispose()
@@ -405,19 +405,19 @@ Partial Public Class Form1
                             MessageBox.Show(ConfigValues.Entries(1009), Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
                         End If
                     End If
-                    SetDropHighlight(False, TextBox3())
+                    SetDropHighlight(False, _markTextBox)
                 End If
                 If stage = DragStage.tbTexty Then
                     If CanAcceptDrop(e) Then
-                        ShowDropHint(True, TextBox3(), ConfigValues.Entries(20), e)
+                        ShowDropHint(True, _markTextBox, ConfigValues.Entries(20), e)
                         e.Effect = DragDropEffects.Move
                     Else
-                        SetDropHighlight(False, TextBox3())
+                        SetDropHighlight(False, _markTextBox)
                         e.Effect = DragDropEffects.None
                     End If
                 End If
                 If stage = DragStage.is_leave Then
-                    SetDropHighlight(False, TextBox3())
+                    SetDropHighlight(False, _markTextBox)
                 End If
             End If
         Catch : End Try
@@ -425,23 +425,23 @@ Partial Public Class Form1
 
     Private Sub ShowDropHint(ByVal show As Boolean, ByVal target As Control, ByVal hint As String, ByVal e As DragEventArgs)
         If show = True Then
-            GetFormatLabel().Text = hint
-            GetFormatLabel().Left = e.X
-            GetFormatLabel().Top = e.Y
-            GetFormatLabel().Visible = True
+            _toolTipLabel.Text = hint
+            _toolTipLabel.Left = e.X
+            _toolTipLabel.Top = e.Y
+            _toolTipLabel.Visible = True
             target.BackColor = Color.Khaki
         Else
-            GetFormatLabel().Visible = False
+            _toolTipLabel.Visible = False
             target.BackColor = Color.FromKnownColor(KnownColor.Window)
         End If
     End Sub
 
     Private Sub SetDropHighlight(ByVal show As Boolean, ByVal target As Control)
         If show = True Then
-            GetFormatLabel().Visible = True
+            _toolTipLabel.Visible = True
             target.BackColor = Color.Khaki
         Else
-            GetFormatLabel().Visible = False
+            _toolTipLabel.Visible = False
             target.BackColor = Color.FromKnownColor(KnownColor.Window)
         End If
     End Sub
@@ -469,14 +469,14 @@ Partial Public Class Form1
 
     Private Sub OnFirstCheckChanged(ByVal sender As Object, ByVal e As EventArgs) Handles _borderStrokeCheckBox.CheckedChanged
         ' Both dependent controls follow the checkbox state.
-        GetGammaUpDown().Enabled = GetAutoCorrectCheck().Checked
-        GetOpenButton2().Enabled = GetAutoCorrectCheck().Checked
+        _borderStrokeUpDown.Enabled = _borderStrokeCheckBox.Checked
+        _borderStrokeColorButton.Enabled = _borderStrokeCheckBox.Checked
         RefreshPreview()
     End Sub
 
     Private Sub OnSecondCheckChanged(ByVal sender As Object, ByVal e As EventArgs) Handles _borderBorderCheckBox.CheckedChanged
-        GetTintUpDown().Enabled = GetTintCheck().Checked
-        GetSharpenButton().Enabled = GetTintCheck().Checked
+        _borderBorderUpDown.Enabled = _borderBorderCheckBox.Checked
+        _borderBorderColorButton.Enabled = _borderBorderCheckBox.Checked
         RefreshPreview()
     End Sub
 

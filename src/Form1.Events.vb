@@ -10,7 +10,7 @@ Partial Public Class Form1
         If e.Label Is Nothing Then Exit Sub
         ' The item text is set below from the name actually given to the file.
         e.CancelEdit = True
-        Dim item As ListViewItem = FileList.Items(e.Item)
+        Dim item As ListViewItem = _imageListView.Items(e.Item)
         Dim name As String = e.Label.Trim
         If name = String.Empty OrElse name.IndexOfAny(nepovolene_znaky) <> -1 Then Exit Sub
         Dim extension As String = IO.Path.GetExtension(item.Name)
@@ -38,8 +38,8 @@ Partial Public Class Form1
     ''' </summary>
     Private Sub OnMainFormClosing(ByVal sender As Object, ByVal e As FormClosingEventArgs) Handles Me.FormClosing
         If Helpers.IsClosing Then Exit Sub
-        For column As Integer = 0 To res.Columns.Count - 1
-            Config._Alter(_misc(3 + 2 * column), res.Columns(column).Width)
+        For column As Integer = 0 To _imageListView.Columns.Count - 1
+            Config._Alter(_misc(3 + 2 * column), _imageListView.Columns(column).Width)
         Next
         Config._Alter(_misc(2), StatusMessage.Text)
     End Sub
@@ -60,8 +60,8 @@ Partial Public Class Form1
     ''' </summary>
     Private Sub OnSortClick(ByVal sender As Object, ByVal e As EventArgs) Handles _commandSortWhMenuItem.Click
         SetRunState(True)
-        Dim items(FileList.Items.Count - 1) As ListViewItem, areas(FileList.Items.Count - 1) As Long
-        FileList.Items.CopyTo(items, 0)
+        Dim items(_imageListView.Items.Count - 1) As ListViewItem, areas(_imageListView.Items.Count - 1) As Long
+        _imageListView.Items.CopyTo(items, 0)
         For index As Integer = 0 To items.Length - 1
             Try
                 Using picture As Image = Image.FromFile(items(index).Name)
@@ -72,8 +72,8 @@ Partial Public Class Form1
             End Try
         Next
         Array.Sort(areas, items)
-        FileList.Items.Clear()
-        FileList.Items.AddRange(items)
+        _imageListView.Items.Clear()
+        _imageListView.Items.AddRange(items)
     End Sub
 
 End Class

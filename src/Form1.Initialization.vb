@@ -31,7 +31,7 @@ Partial Public Class Form1
                                 ' parts(0) becomes the menu text and parts(1) the path kept in
                                 ' Tag.
                                 parts = entry.Split("|")
-                                menuItem = ExportSplitButton.DropDownItems.Add(parts(0), Icons.FolderIcon())
+                                menuItem = _folderToolStripSplitButton.DropDownItems.Add(parts(0), Icons.FolderIcon())
                                 menuItem.ImageScaling = ToolStripItemImageScaling.None
                                 menuItem.Tag = Helpers.ConvertPath(parts(1))
                                 AddHandler menuItem.Click, AddressOf OnFavoriteMenuClick
@@ -121,28 +121,28 @@ Partial Public Class Form1
         FilterBox.Items.Add(StringTable.GetString(464218153))
         FilterBox.Items.Add(StringTable.GetString(464219448))
         FilterBox.SelectedIndex = 0
-        GetComboBox4.Items.Clear()
-        GetComboBox4.Items.Add(StringTable.GetString(464218153))
-        GetComboBox4.Items.Add(StringTable.GetString(464219448))
+        _maskProcComboBox.Items.Clear()
+        _maskProcComboBox.Items.Add(StringTable.GetString(464218153))
+        _maskProcComboBox.Items.Add(StringTable.GetString(464219448))
         ' These three boxes start on the second item, FilterBox on the first.
-        GetComboBox4.SelectedIndex = 1
-        GetComboBox5.Items.Clear()
-        GetComboBox5.Items.Add(StringTable.GetString(464218153))
-        GetComboBox5.Items.Add(StringTable.GetString(464219448))
-        GetComboBox5.SelectedIndex = 1
-        ModeComboBox.Items.Clear()
-        ModeComboBox.Items.Add(StringTable.GetString(464218153))
-        ModeComboBox.Items.Add(StringTable.GetString(464219448))
-        ModeComboBox.SelectedIndex = 1
+        _maskProcComboBox.SelectedIndex = 1
+        _maskRoundProcComboBox.Items.Clear()
+        _maskRoundProcComboBox.Items.Add(StringTable.GetString(464218153))
+        _maskRoundProcComboBox.Items.Add(StringTable.GetString(464219448))
+        _maskRoundProcComboBox.SelectedIndex = 1
+        _maskPosProcComboBox.Items.Clear()
+        _maskPosProcComboBox.Items.Add(StringTable.GetString(464218153))
+        _maskPosProcComboBox.Items.Add(StringTable.GetString(464219448))
+        _maskPosProcComboBox.SelectedIndex = 1
         ResetColorsToBlack()
 
-        GetNumericUpDown1.Value = 100
-        GetMarginUpDown.Value = 100
-        LoadFontList(PresetBox) : LoadFontList(FilterCombo)
+        _maskRadius1UpDown.Value = 100
+        _maskRadius2UpDown.Value = 100
+        LoadFontList(PresetBox) : LoadFontList(_markTextComboBox)
         StrengthPicker.Value = 12
         CreateRadioButtons(StringTable.GetString(464193840), AdjustmentsGroup)
-        CreateRadioButtons(StringTable.GetString(464193985), GroupBox1)
-        DefaultOptionCheck.Checked = True
+        CreateRadioButtons(StringTable.GetString(464193985), _markGroupBox)
+        _mark1RadioButton.Checked = True
         StrengthPicker.Value = 12
         ' Relies on CreateRadioButtons above having created this button.
         DirectCast(AdjustmentsGroup.Controls(StringTable.GetString(464194006)), RadioButton).BackColor = design.colorActivated
@@ -159,12 +159,12 @@ Partial Public Class Form1
         Next
         MainMenu.Items.AddRange(menuItems)
         Dim panelLocation As Point = New Point(10, 335)
-        For pageIndex As Byte = 0 To MainTabs.TabPages.Count - 1
-            For controlIndex As Byte = 0 To MainTabs.TabPages(pageIndex).Controls.Count - 1
+        For pageIndex As Byte = 0 To _tabControl.TabPages.Count - 1
+            For controlIndex As Byte = 0 To _tabControl.TabPages(pageIndex).Controls.Count - 1
                 ' Moving a panel to the form takes it out of the tab page's Controls, so the loop
                 ' must stop right after; only the first Panel on each page is moved.
-                If TypeOf MainTabs.TabPages(pageIndex).Controls(controlIndex) Is Panel Then
-                    panelControl = MainTabs.TabPages(pageIndex).Controls(controlIndex)
+                If TypeOf _tabControl.TabPages(pageIndex).Controls(controlIndex) Is Panel Then
+                    panelControl = _tabControl.TabPages(pageIndex).Controls(controlIndex)
                     With panelControl
                         .Parent = Me
                         .Location = panelLocation
@@ -180,7 +180,7 @@ Partial Public Class Form1
         Next
         ' Disposing a control disposes its children, so the panels must be re-parented to the form
         ' before this line.
-        MainTabs.Dispose()
+        _tabControl.Dispose()
 
         SetEditorEnabled(True)
     End Sub
@@ -190,8 +190,8 @@ Partial Public Class Form1
         Dim itemText As String
         Try
             ' 32767 is the largest Int16 value.
-            ValuePicker.Maximum = 32767
-            OutputFormatBox.Items.Clear()
+            _descWidthUpDown.Maximum = 32767
+            TextCharComboBox.Items.Clear()
             For ImageCount = 0 To act.GetUpperBound(0)
                 If act(ImageCount, 2) = StringTable.GetString(464221372) Then
                     itemText = Config.FormatName(act(ImageCount, 0), 0, Nothing, False) & StringTable.GetString(464194037) & act(ImageCount, 0) & StringTable.GetString(464214986)
@@ -200,9 +200,9 @@ Partial Public Class Form1
                 Else
                     itemText = act(ImageCount, 0)
                 End If
-                OutputFormatBox.Items.Add(itemText)
+                TextCharComboBox.Items.Add(itemText)
             Next
-            OutputFormatBox.SelectedIndex = 0
+            TextCharComboBox.SelectedIndex = 0
 
             ProjectStorage.SetEffectButtons(pouzity_efekt)
             ProjectStorage.SetMaskButtons(pouzita_maska)
@@ -212,10 +212,10 @@ Partial Public Class Form1
             ' prekomponovat obrazek
             maska_polomery()
             PopulateFolderList(String.Empty)
-            ComboBox1.Items.Clear()
-            ComboBox1.Items.Add(ResourceTable.Messages(216))
-            ComboBox1.Items.Add(ResourceTable.Messages(217))
-            ComboBox1.SelectedIndex = 0
+            _borderInOutComboBox.Items.Clear()
+            _borderInOutComboBox.Items.Add(ResourceTable.Messages(216))
+            _borderInOutComboBox.Items.Add(ResourceTable.Messages(217))
+            _borderInOutComboBox.SelectedIndex = 0
             SetControlsEnabled2(False)
             FormatComboBox.Items.Add(ResourceTable.Messages(168))
             FormatComboBox.Items.Add(ResourceTable.Messages(167))
@@ -335,19 +335,19 @@ Partial Public Class Form1
     End Sub
 
     Public Sub maska_polomery()
-        ' With RadioButton9 checked only Label1 is retitled; Label2 keeps its earlier text.
-        If RadioButton9.Checked = True Then
-            Label1.Text = ResourceTable.Messages(356) & StringTable.GetString(464214173)
+        ' With _maskCircleRadioButton checked only _maskRadius1Label is retitled; _maskRadius2Label keeps its earlier text.
+        If _maskCircleRadioButton.Checked = True Then
+            _maskRadius1Label.Text = ResourceTable.Messages(356) & StringTable.GetString(464214173)
         Else
-            Label1.Text = ResourceTable.Messages(4) & StringTable.GetString(464214173)
-            Label2.Text = ResourceTable.Messages(5) & StringTable.GetString(464214173)
+            _maskRadius1Label.Text = ResourceTable.Messages(4) & StringTable.GetString(464214173)
+            _maskRadius2Label.Text = ResourceTable.Messages(5) & StringTable.GetString(464214173)
         End If
         ' prekomponovat
-        Helpers.PlaceBelow(Label1, RadioButton9, 0, True)
-        Helpers.PlaceBelow(GetNumericUpDown1, Label1, 0, True)
-        Helpers.PlaceBelow(GetComboBox4, GetNumericUpDown1, 10, True)
-        Helpers.PlaceBelow(Label2, RadioButton8, 0, True)
-        Helpers.PlaceBelow(GetMarginUpDown, Label2, 0, True)
+        Helpers.PlaceBelow(_maskRadius1Label, _maskCircleRadioButton, 0, True)
+        Helpers.PlaceBelow(_maskRadius1UpDown, _maskRadius1Label, 0, True)
+        Helpers.PlaceBelow(_maskProcComboBox, _maskRadius1UpDown, 10, True)
+        Helpers.PlaceBelow(_maskRadius2Label, _maskOvalRadioButton, 0, True)
+        Helpers.PlaceBelow(_maskRadius2UpDown, _maskRadius2Label, 0, True)
     End Sub
 
     Private Sub CreateRadioButtons(ByVal namePrefix As String, ByVal group As GroupBox)

@@ -95,7 +95,7 @@ Partial Public Class Form1
                                 Helpers.CloseProgram()
                             Case "styl"
                                 rezim = _rezim.styl
-                                GetResetButton2.Visible = True
+                                _styleRefreshButton.Visible = True
                         End Select
 
                     End If
@@ -134,42 +134,42 @@ Partial Public Class Form1
                 Config._Global(_load, ResourceTable.Messages.Item(9990))
                 If Not Helpers.IsClosing Then
 
-                    GetSizeLabel.Text = String.Empty
+                    _statusTextLabel.Text = String.Empty
 
-                    GetZoomLabel.Text = String.Empty
+                    _previewMoreLabel.Text = String.Empty
 
-                    GetLabel03.Text = String.Empty
+                    _filterLabel.Text = String.Empty
 
                     TitleLabel.Text = String.Empty
 
-                    GetLabel02.Text = String.Empty
+                    _filesCountLabel.Text = String.Empty
 
                     ' A stored width of 0 means no width was saved, so the defaults 200, 60, 120
                     ' and 200 are used. CShort throws for stored values outside -32768..32767.
                     Dim cs As Short = 0
                     cs = CShort(Config._Global(_misc(3), 0))
                     If cs <> 0 Then
-                        res.Columns.Add(_misc(4), cs)
+                        _imageListView.Columns.Add(_misc(4), cs)
                     Else
-                        res.Columns.Add(_misc(4), 200)
+                        _imageListView.Columns.Add(_misc(4), 200)
                     End If
                     cs = CShort(Config._Global(_misc(5), 0))
                     If cs <> 0 Then
-                        res.Columns.Add(_misc(6), cs)
+                        _imageListView.Columns.Add(_misc(6), cs)
                     Else
-                        res.Columns.Add(_misc(6), 60)
+                        _imageListView.Columns.Add(_misc(6), 60)
                     End If
                     cs = CShort(Config._Global(_misc(7), 0))
                     If cs <> 0 Then
-                        res.Columns.Add(_misc(8), cs)
+                        _imageListView.Columns.Add(_misc(8), cs)
                     Else
-                        res.Columns.Add(_misc(8), 120)
+                        _imageListView.Columns.Add(_misc(8), 120)
                     End If
                     cs = CShort(Config._Global(_misc(9), 0))
                     If cs <> 0 Then
-                        res.Columns.Add(_misc(10), cs)
+                        _imageListView.Columns.Add(_misc(10), cs)
                     Else
-                        res.Columns.Add(_misc(10), 200)
+                        _imageListView.Columns.Add(_misc(10), 200)
                     End If
 
                     LoadSettings()
@@ -210,7 +210,7 @@ Partial Public Class Form1
                         End If
 
                         filtr = filtr_vse
-                        GetRadioButton9.Checked = True
+                        _maskCircleRadioButton.Checked = True
 
 
                         inicializace()
@@ -258,7 +258,7 @@ Partial Public Class Form1
                                         ProjectStorage.EnsureSchema()
                                         ProjectStorage.RebuildRecentMenu()
 
-                                        GetSaveImageDialog.AddExtension = True
+                                        _saveFileDialog.AddExtension = True
                                         Config._Global(_load, ResourceTable.Messages.Item(9995))
 
                                         ' The loading form is disposed, the busy state cleared and
@@ -266,7 +266,7 @@ Partial Public Class Form1
                                         _load.Dispose()
                                         SetBusyState(False)
 
-                                        GetTimer01.Enabled = True
+                                        _runTimer.Enabled = True
                                         Exit Sub
                                     End If
                                 End If

@@ -8,9 +8,9 @@ Partial Public Class Form1
             SetBusyState(True)
             volumeText = String.Empty
             If rebuild Then
-                GetSplitButton01.DropDownItems.Clear()
+                _hddToolStripSplitButton.DropDownItems.Clear()
                 For Each drive As IO.DriveInfo In IO.DriveInfo.GetDrives
-                    item = GetSplitButton01.DropDownItems.Add(drive.Name)
+                    item = _hddToolStripSplitButton.DropDownItems.Add(drive.Name)
                     item.Tag = drive.Name
                     ' Only the first fixed drive becomes the default; once set, later drives do
                     ' not replace it. In VB, a Nothing string also compares equal to String.Empty
@@ -42,15 +42,15 @@ Partial Public Class Form1
             ' Labels are filled in a separate pass that reads only ready drives, because
             ' DriveInfo.VolumeLabel throws on a drive that is not ready.
             If rebuild = False Then
-                For index As Int16 = 0 To GetSplitButton01.DropDownItems.Count - 1
+                For index As Int16 = 0 To _hddToolStripSplitButton.DropDownItems.Count - 1
                     ' The Tag holds the drive name set when the menu was rebuilt.
-                    Dim info As New DriveInfo(GetSplitButton01.DropDownItems(index).Tag)
+                    Dim info As New DriveInfo(_hddToolStripSplitButton.DropDownItems(index).Tag)
                     If info.IsReady Then
                         If info.VolumeLabel <> String.Empty Then volumeText = ResourceTable.Messages(1018) & info.VolumeLabel & ResourceTable.Messages(19) Else volumeText = String.Empty
                     Else
                         volumeText = String.Empty
                     End If
-                    GetSplitButton01.DropDownItems(index).Text = info.Name & volumeText
+                    _hddToolStripSplitButton.DropDownItems(index).Text = info.Name & volumeText
                 Next
                 ' The flag is set only after labels are read, so RefreshDriveLabelsIfNeeded reads
                 ' them once.
@@ -65,35 +65,35 @@ Partial Public Class Form1
     Private Sub OnDriveItemClick(ByVal sender As Object, ByVal e As System.EventArgs)
         Dim item As ToolStripItem = sender
         AutoSaveTimer.Enabled = False
-        GetSplitButton01.Text = item.Tag
-        GetSplitButton01.Tag = item.Tag
+        _hddToolStripSplitButton.Text = item.Tag
+        _hddToolStripSplitButton.Tag = item.Tag
         ' Lets the new button text paint before the load blocks the UI thread.
         Application.DoEvents()
         Nacti(item.Tag, LoadMode3.None)
     End Sub
     Private Sub ReloadCurrentDrive(ByVal sender As Object, ByVal e As System.EventArgs) Handles _hddToolStripSplitButton.ButtonClick
-        If GetSplitButton01.Tag <> String.Empty Then
+        If _hddToolStripSplitButton.Tag <> String.Empty Then
             ' SetRunState is called around the load only when the timer was running at entry.
             Dim wasRunning As Boolean = AutoSaveTimer.Enabled
             If wasRunning = True Then SetRunState(True)
-            Nacti(GetSplitButton01.Tag, LoadMode3.None)
+            Nacti(_hddToolStripSplitButton.Tag, LoadMode3.None)
             If wasRunning = True Then SetRunState(False)
         End If
     End Sub
     Private Sub AdjustPanelWidth(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Resize
         ' The status message fills the width left after the other status items and a 20 px margin.
-        Me.StatusMessage.Width = Me.ClientSize.Width - 20 - (Me.GetStatusLabel01.Width + Me.TimeStatus.Width + Me.JobProgress.Width)
+        Me.StatusMessage.Width = Me.ClientSize.Width - 20 - (Me._statusTextLabel.Width + Me.TimeStatus.Width + Me.JobProgress.Width)
         If Me.Created Then PaintHandlers.RefreshLayout(Me)
     End Sub
     Private Sub ShowLocalFolderPanel(ByVal sender As Object, ByVal e As System.EventArgs)
         _slozka_mistni_vlastni(True)
     End Sub
     Private Sub ShowContextMenuBelowButton(ByVal sender As Object, ByVal e As System.EventArgs) Handles _addCharButton.Click
-        Me.GetContextMenu02.Show(Me.GetButton01, New Point(0, Me.GetButton01.Height))
+        Me._specContextMenu.Show(Me._addCharButton, New Point(0, Me._addCharButton.Height))
     End Sub
     Private Sub InsertToolItemText(ByVal sender As Object, ByVal e As System.EventArgs) Handles _specItem1MenuItem.Click, _specItem2MenuItem.Click, _specItem3MenuItem.Click, _specItem4MenuItem.Click
         Dim item As ToolStripItem = sender
-        TextBox_Insert(Me.GetNameTextBox, item.Text)
+        TextBox_Insert(Me._markTextValueBox, item.Text)
     End Sub
     Private Sub OpenInsertDialog(ByVal sender As Object, ByVal e As System.EventArgs) Handles _textInsertButton.Click, _addSpecButton.Click, _exportInsertButton.Click
         Dim dialog As New ExportOptionsForm
@@ -105,9 +105,9 @@ Partial Public Class Form1
         ' The target box is chosen from the sender's name; any sender other than these two buttons
         ' writes into CaptionBox.
         If clicked.Name = "Button37" Then
-            target = Me.TextBox1
+            target = Me._fileNamePatternTextBox
         ElseIf clicked.Name = "Button34" Then
-            target = Me.GetNameTextBox
+            target = Me._markTextValueBox
         Else
             target = Me.CaptionBox
         End If
@@ -140,36 +140,36 @@ Partial Public Class Form1
         If _drivesLoaded = False Then RefreshDriveMenu(False)
     End Sub
     Private Sub BrowseImageFile(ByVal sender As Object, ByVal e As System.EventArgs) Handles _projectLoadMenuItem.Click
-        GetOpenImageDialog.Filter = ResourceTable.Messages(2200).ToString.Replace("...", String.Empty) & ResourceTable.Messages(1155)
-        If GetOpenImageDialog.ShowDialog = DialogResult.OK Then
-            ProjectStorage.CurrentFilePath = GetOpenImageDialog.FileName
+        _openFileDialog.Filter = ResourceTable.Messages(2200).ToString.Replace("...", String.Empty) & ResourceTable.Messages(1155)
+        If _openFileDialog.ShowDialog = DialogResult.OK Then
+            ProjectStorage.CurrentFilePath = _openFileDialog.FileName
             ProjectStorage.LoadProject(String.Empty)
         End If
     End Sub
     Private Sub ApplySourceFile(ByVal sender As Object, ByVal e As System.EventArgs) Handles _projectSaveAsMenuItem.Click
         ProjectStorage.SaveProject(String.Empty)
         SaveMenuItem.Enabled = True
-        GetToolStripMenuItem2.Enabled = True
+        _projectSaveMenuItem.Enabled = True
         If ProjectStorage.CurrentFilePath <> String.Empty Then ProjectStorage.UpdateWindowTitle()
     End Sub
     Private Sub ReloadSourceFile(ByVal sender As Object, ByVal e As System.EventArgs) Handles _projectSaveMenuItem.Click
         ProjectStorage.SaveProject(ProjectStorage.CurrentFilePath)
     End Sub
     Private Sub BrowseFolder(ByVal sender As Object, ByVal e As System.EventArgs) Handles _locateToolStripButton.Click
-        Me.GetFolderBrowserDialog1.ShowNewFolderButton = True
-        Me.GetFolderBrowserDialog1.Description = ResourceTable.Messages(513)
-        If Me.GetTextBox01.Text <> String.Empty Then
-            Dim previousPath As String = Me.GetFolderBrowserDialog1.SelectedPath
+        Me._folderBrowserDialog.ShowNewFolderButton = True
+        Me._folderBrowserDialog.Description = ResourceTable.Messages(513)
+        If Me._pathToolStripTextBox.Text <> String.Empty Then
+            Dim previousPath As String = Me._folderBrowserDialog.SelectedPath
             ' If the typed path is rejected, the dialog keeps its earlier folder.
             Try
-                Me.GetFolderBrowserDialog1.SelectedPath = GetTextBox01.Text
+                Me._folderBrowserDialog.SelectedPath = _pathToolStripTextBox.Text
             Catch ex As Exception
-                Me.GetFolderBrowserDialog1.SelectedPath = previousPath
+                Me._folderBrowserDialog.SelectedPath = previousPath
             End Try
         End If
 
 
-        If GetFolderBrowserDialog1.ShowDialog = DialogResult.OK Then GetTextBox01.Text = GetFolderBrowserDialog1.SelectedPath
+        If _folderBrowserDialog.ShowDialog = DialogResult.OK Then _pathToolStripTextBox.Text = _folderBrowserDialog.SelectedPath
     End Sub
     Private Sub LoadSettings()
         AppConfig.OptionA = Config.ReadSetting(ResourceTable.Messages(1146), True)
@@ -193,11 +193,11 @@ Partial Public Class Form1
         If Config.LanguageExists(AppConfig.LanguageName) = False Then AppConfig.LanguageName = ResourceTable.Messages(49)
     End Sub
     Private Sub OnModeSelectionChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles _borderInOutComboBox.SelectedIndexChanged
-        ' CheckBox2 is only available in the first mode.
-        If Me.GetComboBox1.SelectedIndex = 0 Then
-            Me.GetCheckBox2.Enabled = True
+        ' _borderStretchCheckBox is only available in the first mode.
+        If Me._borderInOutComboBox.SelectedIndex = 0 Then
+            Me._borderStretchCheckBox.Enabled = True
         Else
-            Me.GetCheckBox2.Enabled = False
+            Me._borderStretchCheckBox.Enabled = False
         End If
         RefreshPreview()
     End Sub
@@ -214,19 +214,19 @@ Partial Public Class Form1
         pouzity_efekt = radio.Tag
         ProjectStorage.SetEffectButtons(pouzity_efekt)
         If pouzity_efekt = EffectType.RGB Then
-            Me.NumericUpDown4.Enabled = True
-            Me.NumericUpDown3.Enabled = True
-            Me.NumericUpDown5.Enabled = True
-            Me.GetHScrollBar3.Enabled = True
-            Me.GetHScrollBar2.Enabled = True
-            Me.NumericUpDown9.Enabled = True
+            Me._effectsRUpDown.Enabled = True
+            Me._effectsGUpDown.Enabled = True
+            Me._effectsBUpDown.Enabled = True
+            Me._effectsRHScrollBar.Enabled = True
+            Me._effectsGHScrollBar.Enabled = True
+            Me._effectsBHScrollBar.Enabled = True
         Else
-            Me.NumericUpDown4.Enabled = False
-            Me.NumericUpDown3.Enabled = False
-            Me.NumericUpDown5.Enabled = False
-            Me.GetHScrollBar3.Enabled = False
-            Me.GetHScrollBar2.Enabled = False
-            Me.NumericUpDown9.Enabled = False
+            Me._effectsRUpDown.Enabled = False
+            Me._effectsGUpDown.Enabled = False
+            Me._effectsBUpDown.Enabled = False
+            Me._effectsRHScrollBar.Enabled = False
+            Me._effectsGHScrollBar.Enabled = False
+            Me._effectsBHScrollBar.Enabled = False
         End If
         RenderPreview()
     End Sub
@@ -245,34 +245,34 @@ Partial Public Class Form1
             If Me.PreviewPicture.Image Is Nothing = False Then
                 preview = New Bitmap(Me.PreviewPicture.Image.Width, Me.PreviewPicture.Image.Height)
                 Dim gfx As Graphics = Graphics.FromImage(preview)
-                Dim shown As Image = Me.GetPictureBox1.BackgroundImage
+                Dim shown As Image = Me._maskPictureBox.BackgroundImage
                 gfx.Clear(BackgroundColor)
                 ' Index 0 has no fill, so its options are disabled and the opacity goes back to 0.
-                If Me.GetComboBox3.SelectedIndex = 0 Then
-                    Me.GetOptionsGroup.Enabled = False
-                    Me.GetNumericUpDown4.Value = 0
+                If Me._maskColorComboBox.SelectedIndex = 0 Then
+                    Me._maskTransGroupBox.Enabled = False
+                    Me._maskTransUpDown.Value = 0
                 Else
-                    Me.GetOptionsGroup.Enabled = True
+                    Me._maskTransGroupBox.Enabled = True
                 End If
 
                 maskImage = Nothing
                 ' With nothing selected in the list, the picture box keeps whatever background it
                 ' had.
-                If Me.ListView6.SelectedItems.Count > 0 Then
+                If Me._imageListView.SelectedItems.Count > 0 Then
                     ' Both output sizes must be positive, because the scale used by
                     ' PaintMaskedImage divides by a value derived from them.
                     If Me.PreviewPicture.Image Is Nothing = False And (_currentState.RightEdges(0) > 0 And _currentState.RightEdges(1) > 0) Then
                         PaintMaskedImage(gfx, Me.PreviewPicture.Image, New Integer() {Me.PreviewPicture.Image.Width, Me.PreviewPicture.Image.Height}, New Integer() {Me.PreviewPicture.Image.Width, Me.PreviewPicture.Image.Height}, True, _currentState.LeftEdges)
-                        Me.GetPictureBox1.BackgroundImage = preview
+                        Me._maskPictureBox.BackgroundImage = preview
                     Else
-                        Me.GetPictureBox1.BackgroundImage = Nothing
+                        Me._maskPictureBox.BackgroundImage = Nothing
                     End If
                 End If
                 gfx.Dispose()
                 ' The preview is released when it is not shown, and the picture it replaced when
                 ' it is.
-                If Me.GetPictureBox1.BackgroundImage IsNot preview Then preview.Dispose()
-                If shown IsNot Nothing AndAlso shown IsNot Me.GetPictureBox1.BackgroundImage Then shown.Dispose()
+                If Me._maskPictureBox.BackgroundImage IsNot preview Then preview.Dispose()
+                If shown IsNot Nothing AndAlso shown IsNot Me._maskPictureBox.BackgroundImage Then shown.Dispose()
             End If
 
         End If
@@ -284,7 +284,7 @@ Partial Public Class Form1
         layerGraphics = Graphics.FromImage(layer)
         Dim gpat As System.Drawing.Drawing2D.GraphicsPath = New System.Drawing.Drawing2D.GraphicsPath
         Dim fillArea As System.Drawing.Rectangle
-        Dim useOffset As Boolean = GetCheckBox5.Checked
+        Dim useOffset As Boolean = _maskPosCheckBox.Checked
         layerGraphics.Clear(Color.Transparent)
 
         Dim pp As Single = 1
@@ -307,11 +307,11 @@ Partial Public Class Form1
 
         fillArea = New System.Drawing.Rectangle(0, 0, canvasSize(0), canvasSize(1))
         If pouzita_maska = _maska.oval Then
-            DC = Me.GetNumericUpDown1.Value
-            DD = Me.NumericUpDown11.Value
+            DC = Me._maskRadius1UpDown.Value
+            DD = Me._maskRadius2UpDown.Value
             ' Index 0 means pixel values scaled by pp. Any other index means a percentage of the
             ' crop, so 25 on an 800 wide crop gives 200.
-            If Me.GetComboBox4.SelectedIndex = 0 Then
+            If Me._maskProcComboBox.SelectedIndex = 0 Then
                 DC = (DC * pp) / 100
                 DD = (DD * pp) / 100
             Else
@@ -320,10 +320,10 @@ Partial Public Class Form1
             End If
 
         ElseIf pouzita_maska = _maska.round Then
-            DC = Me.GetNumericUpDown6.Value
-            DD = Me.GetNumericUpDown5.Value
+            DC = Me._maskRoundAUpDown.Value
+            DD = Me._maskRoundBUpDown.Value
             ' The same unit choice as the oval, but read from the round mask's own combo box.
-            If Me.GetComboBox5.SelectedIndex = 0 Then
+            If Me._maskRoundProcComboBox.SelectedIndex = 0 Then
                 DC = (DC * pp) / 100
                 DD = (DD * pp) / 100
             Else
@@ -338,7 +338,7 @@ Partial Public Class Form1
             Case _maska.oval
 
                 ' With the height control hidden, the oval is a circle of width DC.
-                If Me.NumericUpDown11.Visible = False Then DD = DC
+                If Me._maskRadius2UpDown.Visible = False Then DD = DC
                 ComputeMaskOffset(DA, DB, cropSize, canvasSize, DC, DD, pp)
                 gpat.AddEllipse(New System.Drawing.Rectangle(DA, DB, DC, DD))
 
@@ -347,10 +347,10 @@ Partial Public Class Form1
                 If resized = True Then fillArea = New Rectangle(((canvasSize(0) - cropSize(0)) / 2), (canvasSize(1) - cropSize(1)) / 2, cropSize(0), cropSize(1))
             Case _maska.round
                 Dim DE As Single, DF As Single, DG As Single
-                If Me.GetComboBox5.SelectedIndex = 0 Then
-                    DF = (Me.NumericUpDown8.Value * pp) / 100
+                If Me._maskRoundProcComboBox.SelectedIndex = 0 Then
+                    DF = (Me._maskRoundRadiusUpDown.Value * pp) / 100
                 Else
-                    DF = cropSize(0) * (Me.NumericUpDown8.Value / 100)
+                    DF = cropSize(0) * (Me._maskRoundRadiusUpDown.Value / 100)
                 End If
                 DG = DF / 2
                 ' The body height is DD minus DG, and the strips added above and below are DG/2
@@ -391,9 +391,9 @@ Partial Public Class Form1
         End Select
         ' Mode 0 only clips the image itself. Modes 1 and 2 draw the whole image and then lay a
         ' fill over it, clipped to the mask, from a separate transparent layer.
-        Select Case Me.GetComboBox3.SelectedIndex
+        Select Case Me._maskColorComboBox.SelectedIndex
             Case 0
-                If Me.GetCheckBox3.Checked = True Then 'oriznuty je vnitek
+                If Me._maskInvertCheckBox.Checked = True Then 'oriznuty je vnitek
 
                     target.SetClip(gpat, Drawing2D.CombineMode.Exclude)
                 Else ' oriznuty je okoli
@@ -412,14 +412,14 @@ Partial Public Class Form1
                     DrawEffectImage(target, source, drawSize, 0, 0, drawSize(0), drawSize(1), DrawMode2.stred)
                 End If
 
-                If Me.GetCheckBox3.Checked = True Then
+                If Me._maskInvertCheckBox.Checked = True Then
                     layerGraphics.SetClip(gpat, Drawing2D.CombineMode.Exclude)
                 Else
                     layerGraphics.SetClip(gpat, Drawing2D.CombineMode.Intersect)
                 End If
                 ' Alpha is 255 minus the scroll value, so 0 is fully opaque. Color.FromArgb throws
                 ' if the result leaves 0 to 255.
-                Dim fillBrush As New SolidBrush(Color.FromArgb(255 - Me.GetHScrollBar4.Value, Me.GetButton5.BackColor))
+                Dim fillBrush As New SolidBrush(Color.FromArgb(255 - Me._maskTransHScrollBar.Value, Me._maskColor1Button.BackColor))
                 layerGraphics.FillRectangle(fillBrush, fillArea)
                 fillBrush.Dispose()
                 ' The layer is stretched from canvasSize to drawSize; in the preview both are the
@@ -435,7 +435,7 @@ Partial Public Class Form1
 
                 Dim rezim As Drawing2D.LinearGradientMode
                 ' Any index other than 0 to 2 leaves the enum at its default, which is Horizontal.
-                Select Case Me.GetComboBox2.SelectedIndex
+                Select Case Me._maskGradComboBox.SelectedIndex
                     Case 0
                         rezim = Drawing2D.LinearGradientMode.Horizontal
                     Case 1
@@ -447,18 +447,18 @@ Partial Public Class Form1
 
                 Dim brgr As Drawing2D.LinearGradientBrush, kes As Color, kes2 As Color
                 ' This check box swaps the two colours, which reverses the gradient direction.
-                If Me.GetCheckBox4.Checked = True Then
-                    kes = Me.GetButton5.BackColor
-                    kes2 = Me.GetButton6.BackColor
+                If Me._maskReverseColorCheckBox.Checked = True Then
+                    kes = Me._maskColor1Button.BackColor
+                    kes2 = Me._maskColor2Button.BackColor
                 Else
-                    kes = Me.GetButton6.BackColor
-                    kes2 = Me.GetButton5.BackColor
+                    kes = Me._maskColor2Button.BackColor
+                    kes2 = Me._maskColor1Button.BackColor
                 End If
                 ' LinearGradientBrush throws on a rectangle with zero width or height, so fillArea
                 ' must not be empty.
-                brgr = New Drawing2D.LinearGradientBrush(fillArea, Color.FromArgb(255 - Me.GetHScrollBar4.Value, kes), Color.FromArgb(255 - Me.GetHScrollBar4.Value, kes2), rezim)
+                brgr = New Drawing2D.LinearGradientBrush(fillArea, Color.FromArgb(255 - Me._maskTransHScrollBar.Value, kes), Color.FromArgb(255 - Me._maskTransHScrollBar.Value, kes2), rezim)
 
-                If Me.GetCheckBox3.Checked = True Then
+                If Me._maskInvertCheckBox.Checked = True Then
                     layerGraphics.SetClip(gpat, Drawing2D.CombineMode.Exclude)
                 Else
                     layerGraphics.SetClip(gpat, Drawing2D.CombineMode.Intersect)
@@ -472,18 +472,18 @@ Partial Public Class Form1
         layer.Dispose()
     End Sub
     ''' <summary>
-    ''' When CheckBox5 is checked, the X offset comes from GetHeightNumeric and the Y offset from
-    ''' GetWidthNumeric, either scaled by pp or taken as a percentage of the crop. Otherwise the
+    ''' When _maskPosCheckBox is checked, the X offset comes from _maskPosXUpDown and the Y offset from
+    ''' _maskPosYUpDown, either scaled by pp or taken as a percentage of the crop. Otherwise the
     ''' mask is centred: canvas 600 and mask 200 give 200.
     ''' </summary>
     Private Sub ComputeMaskOffset(ByRef offsetX As Single, ByRef offsetY As Single, ByVal cropSize As Integer(), ByVal canvasSize As Integer(), ByVal maskWidth As Single, ByVal maskHeight As Single, ByVal scale As Single)
-        If Me.GetCheckBox5.Checked = True Then
-            If Me.GetModeComboBox.SelectedIndex = 0 Then
-                offsetX = (Me.GetHeightNumeric.Value * scale) / 100
-                offsetY = (Me.GetWidthNumeric.Value * scale) / 100
+        If Me._maskPosCheckBox.Checked = True Then
+            If Me._maskPosProcComboBox.SelectedIndex = 0 Then
+                offsetX = (Me._maskPosXUpDown.Value * scale) / 100
+                offsetY = (Me._maskPosYUpDown.Value * scale) / 100
             Else
-                offsetX = (cropSize(0) * Me.GetHeightNumeric.Value) / 100
-                offsetY = (cropSize(1) * Me.GetWidthNumeric.Value) / 100
+                offsetX = (cropSize(0) * Me._maskPosXUpDown.Value) / 100
+                offsetY = (cropSize(1) * Me._maskPosYUpDown.Value) / 100
             End If
         Else
             offsetX = (canvasSize(0) - maskWidth) / 2
@@ -497,7 +497,7 @@ Partial Public Class Form1
         _mask_prev()
     End Sub
     Private Sub ApplyMaskSettings(ByVal sender As Object, ByVal e As System.EventArgs) Handles _maskColorComboBox.SelectedIndexChanged
-        UpdateRelatedControls(Me.GetComboBox3, Me.GetButton5, Me.GetButton6, Me.GetComboBox2, Me.GetCheckBox4)
+        UpdateRelatedControls(Me._maskColorComboBox, Me._maskColor1Button, Me._maskColor2Button, Me._maskGradComboBox, Me._maskReverseColorCheckBox)
 
 
         _mask_prev()
@@ -514,10 +514,10 @@ Partial Public Class Form1
             _zoomMode = ZoomMode.procenta
         Else
             If Me.FilterBox.SelectedIndex = 0 Then 'resize
-                If _currentState.RightEdges(0) > 0 And _currentState.RightEdges(1) > 0 And (Me.GetNumericUpDown01.Value > 0 And Me.GetNumericUpDown02.Value > 0) Then
+                If _currentState.RightEdges(0) > 0 And _currentState.RightEdges(1) > 0 And (Me._descWidthUpDown.Value > 0 And Me._descHeightUpDown.Value > 0) Then
 
                     Dim fitted As Integer()
-                    fitted = Config.FitSize(_currentState.RightEdges(0), _currentState.RightEdges(1), Me.GetNumericUpDown01.Value, Me.GetNumericUpDown02.Value, 0, 0, False)
+                    fitted = Config.FitSize(_currentState.RightEdges(0), _currentState.RightEdges(1), Me._descWidthUpDown.Value, Me._descHeightUpDown.Value, 0, 0, False)
                     ' The factor is the original width divided by the fitted width. For example,
                     ' 4000 fitted into 1000 gives 4, and the preview scale then divides by it.
                     _zoomFactor = _currentState.RightEdges(0) / fitted(0)
@@ -528,21 +528,21 @@ Partial Public Class Form1
                 End If
             Else
                 'pixely
-                _zoomFactor = Me.GetNumericUpDown01.Value
+                _zoomFactor = Me._descWidthUpDown.Value
                 _zoomMode = ZoomMode.pixely
             End If
         End If
 
     End Sub
     Private Sub ResetOvalMask(ByVal sender As Object, ByVal e As System.EventArgs) Handles _maskProcComboBox.SelectedIndexChanged
-        Config.ResetUnitValues(Me.GetComboBox4, False, Me.GetNumericUpDown1, Me.NumericUpDown11, Nothing)
+        Config.ResetUnitValues(Me._maskProcComboBox, False, Me._maskRadius1UpDown, Me._maskRadius2UpDown, Nothing)
         _mask_prev()
     End Sub
     Private Sub OnMaskSizeChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles _maskRadius1UpDown.ValueChanged, _maskRadius2UpDown.ValueChanged
         _mask_prev()
     End Sub
     Private Sub OnOutlineToggled(ByVal sender As Object, ByVal e As System.EventArgs) Handles _maskReverseColorCheckBox.CheckedChanged
-        SetCheckBoxHighlight(Me.GetCheckBox4)
+        SetCheckBoxHighlight(Me._maskReverseColorCheckBox)
         _mask_prev()
     End Sub
 
@@ -552,28 +552,28 @@ Partial Public Class Form1
     Private Sub OnOpacityPercentChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles _maskTransUpDown.ValueChanged
         ' Turns a 0 to 100 percentage into the 0 to 255 scroll range. For example, 40 gives 102,
         ' so the fill alpha becomes 153.
-        Me.GetHScrollBar4.Value = (Me.GetNumericUpDown4.Value * 255) / 100
+        Me._maskTransHScrollBar.Value = (Me._maskTransUpDown.Value * 255) / 100
         _mask_prev()
     End Sub
     Private Sub ResetRoundMask(ByVal sender As Object, ByVal e As System.EventArgs) Handles _maskRoundProcComboBox.SelectedIndexChanged
-        Config.ResetUnitValues(Me.GetComboBox5, False, Me.GetNumericUpDown6, Me.GetNumericUpDown5, Nothing)
+        Config.ResetUnitValues(Me._maskRoundProcComboBox, False, Me._maskRoundAUpDown, Me._maskRoundBUpDown, Nothing)
         _mask_prev()
     End Sub
     Private Sub ResetGradientSize(ByVal sender As Object, ByVal e As System.EventArgs) Handles _maskPosProcComboBox.SelectedIndexChanged
-        Config.ResetUnitValues(Me.GetModeComboBox, True, Me.GetHeightNumeric, Me.GetWidthNumeric, Nothing)
+        Config.ResetUnitValues(Me._maskPosProcComboBox, True, Me._maskPosXUpDown, Me._maskPosYUpDown, Nothing)
         _mask_prev()
     End Sub
     Private Sub OnGradientEnabledChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles _maskPosCheckBox.CheckedChanged
-        Me.GetModeComboBox.Enabled = Me.GetCheckBox5.Checked
-        Me.GetHeightNumeric.Enabled = Me.GetCheckBox5.Checked
-        Me.GetWidthNumeric.Enabled = Me.GetCheckBox5.Checked
+        Me._maskPosProcComboBox.Enabled = Me._maskPosCheckBox.Checked
+        Me._maskPosXUpDown.Enabled = Me._maskPosCheckBox.Checked
+        Me._maskPosYUpDown.Enabled = Me._maskPosCheckBox.Checked
         _mask_prev()
     End Sub
     Private Sub OnGradientStopChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles _maskPosXUpDown.ValueChanged, _maskPosYUpDown.ValueChanged
         _mask_prev()
     End Sub
     Private Sub OnFrameToggled(ByVal sender As Object, ByVal e As System.EventArgs) Handles _borderTransRevCheckBox.CheckedChanged
-        SetCheckBoxHighlight(Me.GetSharpenCheckBox)
+        SetCheckBoxHighlight(Me._borderTransRevCheckBox)
         RefreshPreview()
     End Sub
     Private Sub SetCheckBoxHighlight(ByVal box As CheckBox)
@@ -584,9 +584,9 @@ Partial Public Class Form1
         End If
     End Sub
     Public Sub nastaveni() 'nastaveni designu
-        ToolStrip_Top.RenderMode = ToolStripRenderMode.Professional
+        _mainMenuBar.RenderMode = ToolStripRenderMode.Professional
         EditToolbar.RenderMode = ToolStripRenderMode.Professional
-        GetToolStrip01.RenderMode = ToolStripRenderMode.Professional
+        _toolStrip2.RenderMode = ToolStripRenderMode.Professional
     End Sub
     Private Sub OnSecondShapeButtonClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles _maskColor2Button.Click
         ShowColorMenu(sender)

@@ -6,29 +6,29 @@ Partial Public Class Form1
     Public Sub DesignStart()
         Dim i As Byte, ir As Byte, pt As Point
         PaintHandlers.ApplyTheme(Me)
-        PaintHandlers.ApplyTheme(ViewToolStrip)
+        PaintHandlers.ApplyTheme(_resizePresetToolStrip)
         PaintHandlers.ApplyTheme(EditToolbar)
-        PaintHandlers.ApplyTheme(GetToolStrip01)
-        PaintHandlers.ApplyTheme(GetMainToolStrip)
-        PaintHandlers.ApplyTheme(GetContextMenu02)
-        PaintHandlers.ApplyTheme(GetContextMenu01)
+        PaintHandlers.ApplyTheme(_toolStrip2)
+        PaintHandlers.ApplyTheme(_mainMenuBar)
+        PaintHandlers.ApplyTheme(_specContextMenu)
+        PaintHandlers.ApplyTheme(_specContextMenu)
         PaintHandlers.ApplyTheme(ImageContextMenu)
-        PaintHandlers.ApplyTheme(ThumbnailContextMenu)
-        PaintHandlers.ApplyTheme(ContextMenuStrip1)
+        PaintHandlers.ApplyTheme(_afterRotateContextMenu)
+        PaintHandlers.ApplyTheme(_contextMenu)
         PaintHandlers.ApplyTheme(ListContextMenu)
-        PaintHandlers.ApplyTheme(GetExportSplitButton)
-        PaintHandlers.ApplyTheme(GetSplitButton01)
-        PaintHandlers.ApplyStyle(GetMainToolStrip)
+        PaintHandlers.ApplyTheme(_folderToolStripSplitButton)
+        PaintHandlers.ApplyTheme(_hddToolStripSplitButton)
+        PaintHandlers.ApplyStyle(_mainMenuBar)
         PaintHandlers.ApplyStyle(EditToolbar)
-        PaintHandlers.ApplyStyle(ViewToolStrip)
-        PaintHandlers.ApplyStyle(GetToolStrip01)
-        PaintHandlers.ApplyStyle(GetMainMenu)
-        PaintHandlers.ApplyStyle(StatusToolStrip)
+        PaintHandlers.ApplyStyle(_resizePresetToolStrip)
+        PaintHandlers.ApplyStyle(_toolStrip2)
+        PaintHandlers.ApplyStyle(_tabMenuStrip)
+        PaintHandlers.ApplyStyle(StatusBar)
         ' Tag holds the menu position, and OnModeItemClick passes it to ShowModePanel as a
         ' MainTab. Menu order must therefore follow the MainTab values, and each preview panel
         ' must be named after its MainTab.
-        For i = 0 To GetMainMenu.Items.Count - 1
-            Dim tsmi As ToolStripItem = GetMainMenu.Items.Item(i)
+        For i = 0 To _tabMenuStrip.Items.Count - 1
+            Dim tsmi As ToolStripItem = _tabMenuStrip.Items.Item(i)
             tsmi.Tag = i
             tsmi.Name = "vid" & i + 1
             ' The handler is removed before it may be added, so running DesignStart again never
@@ -51,9 +51,9 @@ Partial Public Class Form1
     End Sub
     Private Sub OnModeItemClick(ByVal e As Object, ByVal i As EventArgs)
         Dim g As ToolStripMenuItem = e, x As ToolStripMenuItem
-        ' Every item of GetMainMenu must be a ToolStripMenuItem, or this loop's cast fails. Items
+        ' Every item of _tabMenuStrip must be a ToolStripMenuItem, or this loop's cast fails. Items
         ' are matched by the Name set in DesignStart.
-        For Each x In GetMainMenu.Items
+        For Each x In _tabMenuStrip.Items
             If x.Name = g.Name Then
                 x.Checked = True
             Else : x.Checked = False
@@ -80,31 +80,31 @@ Partial Public Class Form1
             AutoLevelCheck.Checked = True
     End Sub
     Private Sub EnableSecondOption(ByVal e As System.Object, ByVal i As System.EventArgs) Handles _borderStrokeUpDown.Enter, _borderStrokeColorButton.Click
-        If GetAutoCorrectCheck.Checked = False Then _
-            GetAutoCorrectCheck.Checked = True
+        If _borderStrokeCheckBox.Checked = False Then _
+            _borderStrokeCheckBox.Checked = True
     End Sub
     Private Sub EnableThirdOption(ByVal e As System.Object, ByVal i As System.EventArgs) Handles _borderBorderUpDown.Enter, _borderBorderColorButton.Click
-        If OptionCheck3.Checked = False Then _
-            OptionCheck3.Checked = True
+        If _borderBorderCheckBox.Checked = False Then _
+            _borderBorderCheckBox.Checked = True
     End Sub
     Private Sub EnableFourthOption(ByVal e As System.Object, ByVal i As System.EventArgs) Handles _rotate90LRadioButton.Click, _rotate180LRadioButton.Click, _rotate270LRadioButton.Click, _rotate90RRadioButton.Click, _rotate180RRadioButton.Click, _rotate270RRadioButton.Click
-        If GetCheckBox01.Checked = False Then _
-            GetCheckBox01.Checked = True
+        If _rotateCheckBox.Checked = False Then _
+            _rotateCheckBox.Checked = True
     End Sub
     Private Sub EnableFifthOption(ByVal e As System.Object, ByVal i As System.EventArgs) Handles _flipHCheckBox.Click, _flipVCheckBox.Click
-        If GetCheckBox02.Checked = False Then _
-            GetCheckBox02.Checked = True
+        If _flipCheckBox.Checked = False Then _
+            _flipCheckBox.Checked = True
     End Sub
     Private Sub EnableSixthOption(ByVal e As System.Object, ByVal i As System.EventArgs) Handles _maskPosXUpDown.Enter, _maskPosYUpDown.Enter, _maskPosProcComboBox.Enter
-        If GetCheckBox5.Checked = False Then _
-            GetCheckBox5.Checked = True
+        If _maskPosCheckBox.Checked = False Then _
+            _maskPosCheckBox.Checked = True
     End Sub
 
     Private Sub OnPrevClick(ByVal e As System.Object, ByVal i As System.EventArgs) Handles _markBackground1RadioButton.CheckedChanged, _markBackground2RadioButton.CheckedChanged, _markBackground3RadioButton.CheckedChanged
         _mark_prev()
     End Sub
     Private Sub SaveRecord(ByVal e As System.Object, ByVal i As System.EventArgs) Handles _resizeSaveToolStripButton.Click
-        If _focusedIndex = -1 OrElse GetSearchTextBox.Text = String.Empty Then Exit Sub
+        If _focusedIndex = -1 OrElse _resizeToolStripTextBox.Text = String.Empty Then Exit Sub
 
         Dim key As Microsoft.Win32.RegistryKey
         ' If the subkey is missing it is created and then opened again writable. Every later
@@ -121,17 +121,17 @@ Partial Public Class Form1
             ' values, then the filter index. Whatever reads it back must split it in this order.
             ' The focused index is the value name, so saving replaces the selected preset in
             ' place.
-            key.SetValue(_focusedIndex, GetSearchTextBox.Text & "~" & _
-                         GetNumericUpDown01.Value & "~" & GetNumericUpDown02.Value & "~" & FilterBox.SelectedIndex)
+            key.SetValue(_focusedIndex, _resizeToolStripTextBox.Text & "~" & _
+                         _descWidthUpDown.Value & "~" & _descHeightUpDown.Value & "~" & FilterBox.SelectedIndex)
             MsgBox(ResourceTable.Messages(514), MsgBoxStyle.Information)
-            PopulateFolderList(GetSearchTextBox.Text)
+            PopulateFolderList(_resizeToolStripTextBox.Text)
         Catch ex As Exception
             MsgBox(ResourceTable.Messages(1034), MsgBoxStyle.Exclamation)
         End Try
         key.Close()
     End Sub
     Private Sub AddRecord(ByVal e As System.Object, ByVal i As System.EventArgs) Handles _resizeCopyToolStripButton.Click
-        Dim aShellName As String = Config.AskText(ResourceTable.Messages(105), GetSearchTextBox.Text)
+        Dim aShellName As String = Config.AskText(ResourceTable.Messages(105), _resizeToolStripTextBox.Text)
         If aShellName = String.Empty Then GoTo c
         Dim index As Short = 1
         Dim key As Microsoft.Win32.RegistryKey
@@ -164,7 +164,7 @@ Partial Public Class Form1
             End If
         Next
         Try
-            key.SetValue(index, aShellName & "~" & GetNumericUpDown01.Value & "~" & GetNumericUpDown02.Value & _
+            key.SetValue(index, aShellName & "~" & _descWidthUpDown.Value & "~" & _descHeightUpDown.Value & _
                          "~" & FilterBox.SelectedIndex)
             MsgBox(ResourceTable.Messages(514), MsgBoxStyle.Information)
             PopulateFolderList(aShellName)
@@ -181,7 +181,7 @@ c:      MsgBox(ResourceTable.Messages(1034), MsgBoxStyle.Exclamation)
         ' -1 means no preset is selected. The check is repeated after the confirmation dialog.
         If _focusedIndex = -1 Then Exit Sub
         Dim i1 As Exception
-        If MsgBox(String.Format(ResourceTable.Messages(515), GetSearchTextBox.Text), MsgBoxStyle.YesNo Or MsgBoxStyle.Question) = _
+        If MsgBox(String.Format(ResourceTable.Messages(515), _resizeToolStripTextBox.Text), MsgBoxStyle.YesNo Or MsgBoxStyle.Question) = _
             MsgBoxResult.Yes AndAlso _focusedIndex <> -1 Then
             Dim key As Microsoft.Win32.RegistryKey
             key = Microsoft.Win32.Registry.CurrentUser.OpenSubKey("Software\" & Application.ProductName & StringTable.GetString(464193635), True)
@@ -214,35 +214,35 @@ c:      MsgBox(ResourceTable.Messages(1034), MsgBoxStyle.Exclamation)
     Private Sub SyncFirstPercent(ByVal e As System.Object, ByVal i As System.EventArgs) Handles _textTransHScrollBar.Scroll
         ' The scroll range 0–255 is shown as a percentage. For example, 128 gives 12800 / 255 =
         ' 50.2, which rounds to 50.
-        GetContrastUpDown.Value = Round((PositionScroll.Value * 100) / 255)
+        _textTransUpDown.Value = Round((PositionScroll.Value * 100) / 255)
         _texty()
     End Sub
     Private Sub SyncSecondPercent(ByVal e As System.Object, ByVal i As System.EventArgs) Handles _textBackTransHScrollBar.Scroll
-        GetSaturationUpDown.Value = Round((GetBrightnessScroll.Value * 100) / 255)
+        _textBackgroundProcUpDown.Value = Round((_textBackTransHScrollBar.Value * 100) / 255)
         _texty()
     End Sub
     Private Sub ProcessPhotos(ByVal e As System.Object, ByVal i As System.EventArgs)
         Dim j As ListViewItem
         ' With no output folder, the user may cancel. On OK the folder is taken from the status
         ' text.
-        If GetTextBox01.Text = String.Empty Then
+        If _pathToolStripTextBox.Text = String.Empty Then
             If MessageBox.Show(ResourceTable.Messages(1039).ToString.Replace(StringTable.GetString(464214256), "\"), Application.ProductName, _
                                MessageBoxButtons.OKCancel, MessageBoxIcon.Question) = _
                                DialogResult.Cancel Then
                 _isDirty = False : Exit Sub
-            Else : GetTextBox01.Text = Helpers.Resolve(StatusMessage.Text)
+            Else : _pathToolStripTextBox.Text = Helpers.Resolve(StatusMessage.Text)
             End If
         End If
         SetRunState(True)
         ' The same button starts and stops the batch. While _isLocked is set, a second click only
         ' stops it and disables the timer.
         If Not _isLocked Then
-            If FileListView.Items.Count > 0 Then
-                FailedConversions.Clear() : GetTextBox01.Text = Helpers.Resolve(GetTextBox01.Text)
-                OriginalsFolder = GetTextBox01.Text & Helpers.Resolve(ResourceTable.Messages(27)) : PreviewFolder = GetTextBox01.Text & Helpers.Resolve(ResourceTable.Messages(26))
+            If _imageListView.Items.Count > 0 Then
+                FailedConversions.Clear() : _pathToolStripTextBox.Text = Helpers.Resolve(_pathToolStripTextBox.Text)
+                OriginalsFolder = _pathToolStripTextBox.Text & Helpers.Resolve(ResourceTable.Messages(27)) : PreviewFolder = _pathToolStripTextBox.Text & Helpers.Resolve(ResourceTable.Messages(26))
                 ' A file counts as existing if it is already in either the originals or the
                 ' preview folder.
-                For Each j In FileListView.Items
+                For Each j In _imageListView.Items
                     Dim name As String = Config.ReadEntry(j.Name)
                     If IO.File.Exists(OriginalsFolder & name) Or IO.File.Exists(PreviewFolder & name) Then _
                         _existingFiles.Add(name)
@@ -283,8 +283,8 @@ c:      MsgBox(ResourceTable.Messages(1034), MsgBoxStyle.Exclamation)
             AutoLevelCheck.Checked = True
     End Sub
     Private Sub EnableOtherOption(ByVal e As System.Object, ByVal i As System.EventArgs) Handles _markTextValueBox.Enter, _markTextComboBox.Enter, _markTextUpDown.Enter
-        If GetScaleRadioA.Checked = False Then
-            GetScaleRadioA.Checked = True
+        If _mark3RadioButton.Checked = False Then
+            _mark3RadioButton.Checked = True
         End If
     End Sub
     Private Sub RefreshIfEmpty(ByVal e As System.Object, ByVal i As System.EventArgs) Handles _textBox.Enter
@@ -298,20 +298,20 @@ c:      MsgBox(ResourceTable.Messages(1034), MsgBoxStyle.Exclamation)
     End Sub
     Private Sub OnEnableToggled(ByVal e As System.Object, ByVal i As System.EventArgs) Handles _borderLineCheckBox.CheckedChanged
         ' The gamma value can be edited only while the mirror option is checked.
-        GetGammaNumeric.Enabled = GetMirrorCheckBox.Checked
+        _borderLineUpDown.Enabled = _borderLineCheckBox.Checked
         RefreshPreview()
     End Sub
     Private Sub OnValueChanged(ByVal e As System.Object, ByVal i As System.EventArgs) Handles _borderLineUpDown.ValueChanged
         RefreshPreview()
     End Sub
     Private Sub OnCheckedEnableOther(ByVal e As System.Object, ByVal i As System.EventArgs) Handles _borderToothUpDown.Enter
-        If GetFlipCheckBox.Checked = False Then _
-            GetFlipCheckBox.Checked = True
+        If _borderToothCheckBox.Checked = False Then _
+            _borderToothCheckBox.Checked = True
         RefreshPreview()
     End Sub
     Private Sub OnSecondaryToggle(ByVal e As System.Object, ByVal i As System.EventArgs) Handles _borderToothCheckBox.CheckedChanged
-        ' NumericUpDown2 can be edited only while the flip option is checked.
-        NumericUpDown2.Enabled = GetFlipCheckBox.Checked
+        ' _borderToothUpDown can be edited only while _borderToothCheckBox is checked.
+        _borderToothUpDown.Enabled = _borderToothCheckBox.Checked
         RefreshPreview()
     End Sub
     Private Sub OnResetClick(ByVal e As System.Object, ByVal i As System.EventArgs) Handles _projectNewMenuItem.Click
@@ -324,67 +324,67 @@ c:      MsgBox(ResourceTable.Messages(1034), MsgBoxStyle.Exclamation)
     End Sub
     Private Sub ResetAllControls()
         PaperSizeBox.SelectedIndex = 0
-        GetGrayscaleRadio.Checked = True
+        _rotateR1RadioButton.Checked = True
         FilterBox.SelectedIndex = 0
-        GetCheckBox01.Checked = False
-        GetCheckBox02.Checked = False
+        _rotateCheckBox.Checked = False
+        _flipCheckBox.Checked = False
         QueueList.Items.Clear()
         GrayscaleCheck.Checked = False
-        OptionCheck7.Checked = False
+        _stringItalicCheckBox.Checked = False
         SepiaCheck.Checked = False
         ShowPreviewCheckBox.Checked = False
         ' Assigning a value outside Minimum–Maximum throws. These controls must allow 0, and
-        ' NumericUpDown3 to 6 must allow 100. The others are set to their Minimum.
-        QualityUpDown.Value = 0
+        ' _effectsGUpDown to 6 must allow 100. The others are set to their Minimum.
+        _textStrokeUpDown.Value = 0
         FormatComboBox.SelectedIndex = 0
-        GetSaturationUpDown.Value = GetSaturationUpDown.Minimum
-        GetContrastUpDown.Value = GetContrastUpDown.Minimum
+        _textBackgroundProcUpDown.Value = _textBackgroundProcUpDown.Minimum
+        _textTransUpDown.Value = _textTransUpDown.Minimum
         SharpenCheck.Checked = False
         CaptionBox.Text = String.Empty
-        NumericUpDown1.Value = 0
-        GetRadioButton5.Checked = True
-        GetCheckBox5.Checked = False
-        GetRadioButton9.Checked = True
-        GetComboBox3.SelectedIndex = 0
-        GetCheckBox4.Checked = False
+        _borderWidthUpDown.Value = 0
+        _mask0RadioButton.Checked = True
+        _maskPosCheckBox.Checked = False
+        _maskCircleRadioButton.Checked = True
+        _maskColorComboBox.SelectedIndex = 0
+        _maskReverseColorCheckBox.Checked = False
         AutoLevelCheck.Checked = False
-        GetCheckBox2.Checked = False
-        GetFlipCheckBox.Checked = False
-        NumericUpDown2.Value = NumericUpDown2.Minimum
-        GetMirrorCheckBox.Checked = False
-        GetGammaNumeric.Value = GetGammaNumeric.Minimum
-        ComboBox4.SelectedIndex = 0
-        GetAutoCorrectCheck.Checked = False
-        OptionCheck3.Checked = False
-        GetSharpenCheckBox.Checked = False
-        GetScaleRadioC.Checked = True
-        GetPresetCombo.SelectedIndex = 0
-        GetNoiseCheck.Checked = False
-        GetRedEyeCheck.Checked = False
-        OptionCheck8.Checked = False
-        GetContrastNumeric.Value = 0
-        GetSharpnessUpDown.Value = GetSharpnessUpDown.Minimum
-        NumericUpDown6.Value = 100
-        GetModeRadioC.Checked = True
+        _borderStretchCheckBox.Checked = False
+        _borderToothCheckBox.Checked = False
+        _borderToothUpDown.Value = _borderToothUpDown.Minimum
+        _borderLineCheckBox.Checked = False
+        _borderLineUpDown.Value = _borderLineUpDown.Minimum
+        _borderColorComboBox.SelectedIndex = 0
+        _borderStrokeCheckBox.Checked = False
+        _borderBorderCheckBox.Checked = False
+        _borderTransRevCheckBox.Checked = False
+        _mark1RadioButton.Checked = True
+        _markCountComboBox.SelectedIndex = 0
+        _markTextBoldCheckBox.Checked = False
+        _markTextItalicCheckBox.Checked = False
+        _markTextUnderlineCheckBox.Checked = False
+        _markAngleUpDown.Value = 0
+        _markTransparencyUpDown.Value = _markTransparencyUpDown.Minimum
+        _markSizeUpDown.Value = 100
+        _markBackground3RadioButton.Checked = True
         ResetColorsToBlack()
-        GetRadioButton4.Checked = True
-        NumericUpDown4.Value = 100
-        NumericUpDown3.Value = 100
-        NumericUpDown5.Value = 100
-        ComboBox2.SelectedIndex = 0
-        TextBox1.Text = String.Empty
-        ComboBox3.SelectedIndex = 0
+        _effects1RadioButton.Checked = True
+        _effectsRUpDown.Value = 100
+        _effectsGUpDown.Value = 100
+        _effectsBUpDown.Value = 100
+        _resultNameComboBox.SelectedIndex = 0
+        _fileNamePatternTextBox.Text = String.Empty
+        _exportExtensionComboBox.SelectedIndex = 0
         ' Selects the last preset. With an empty list this is -1, which clears the selection.
-        GetPresetComboBox.SelectedIndex = GetPresetComboBox.Items.Count - 1
-        GetApplyButton2.BackColor = Color.Transparent
-        GetCheckBox1.Checked = False
+        _qualityComboBox.SelectedIndex = _qualityComboBox.Items.Count - 1
+        _exportColorButton.BackColor = Color.Transparent
+        _exportShutCheckBox.Checked = False
         ' Runs last so the active tab is redrawn from the reset values.
         RefreshActiveTab()
     End Sub
     Private Sub ResetColorsToBlack()
-        GetRotateButton.BackColor = Color.Black
-        GetOpenButton2.BackColor = Color.Black
-        GetSharpenButton.BackColor = Color.Black
+        _markTextColorButton.BackColor = Color.Black
+        _borderStrokeColorButton.BackColor = Color.Black
+        _borderBorderColorButton.BackColor = Color.Black
         RotateButton.BackColor = Color.Black
         ApplyButton.BackColor = Color.Black
         ApplyButton2.BackColor = Color.Black
@@ -465,7 +465,7 @@ c:      MsgBox(ResourceTable.Messages(1034), MsgBoxStyle.Exclamation)
     Private Sub OnStrokeWidthChanged(ByVal e As System.Object, ByVal i As System.EventArgs) Handles _textStrokeUpDown.ValueChanged
         ' Texty is indexed one above the list position. With items but no selection, SelectedIndex
         ' is -1, so the write goes to slot 0.
-        If QueueList.Items.Count > 0 Then Texty(QueueList.SelectedIndex + 1)._StrokeWidth = Convert.ToInt16(QualityUpDown.Value)
+        If QueueList.Items.Count > 0 Then Texty(QueueList.SelectedIndex + 1)._StrokeWidth = Convert.ToInt16(_textStrokeUpDown.Value)
         _texty()
     End Sub
     Private Sub OnStrokeOnlyChanged(ByVal e As System.Object, ByVal i As System.EventArgs) Handles _textStrokeCheckBox.CheckedChanged

@@ -23,7 +23,7 @@ Partial Public Class Form1
 
                     ' Offsets are computed only when the preset index is 0. Otherwise the image is
                     ' drawn at 0,0.
-                    If GetPresetCombo.SelectedIndex = 0 Then _mark_align(offsetX, offsetY, targetWidth, targetHeight, canvasSize, WidthUpDown.Value)
+                    If _markCountComboBox.SelectedIndex = 0 Then _mark_align(offsetX, offsetY, targetWidth, targetHeight, canvasSize, WidthUpDown.Value)
 
                     DrawEffectImage(g, BackupImage, canvasSize, offsetX, offsetY, targetWidth, targetHeight, DrawMode2.conv_Aux)
 
@@ -40,39 +40,39 @@ Partial Public Class Form1
                 Dim alpha, diagonal, radA, radB As Single
                 Dim columns, rows As Int16
 
-                If GetRedEyeCheck.Checked = True Then
+                If _markTextItalicCheckBox.Checked = True Then
                     textStyle = FontStyle.Italic
                 Else
                     textStyle = FontStyle.Regular
                 End If
-                If UnderlineCheck.Checked = True Then
+                If _markTextUnderlineCheckBox.Checked = True Then
                     textStyle = textStyle Or FontStyle.Underline
                 End If
-                If GetNoiseCheck.Checked = True Then
+                If _markTextBoldCheckBox.Checked = True Then
                     textStyle = textStyle Or FontStyle.Bold
                 End If
                 'Create font and measure text
-                textFont = New Font(GetFilterCombo.Text, FontSizeNumeric.Value, textStyle)
-                textValue = Config.ec(GetNameTextBox.Text, 0, Nothing, True)
+                textFont = New Font(_markTextComboBox.Text, _markTextUpDown.Value, textStyle)
+                textValue = Config.ec(_markTextValueBox.Text, 0, Nothing, True)
                 textSize = g.MeasureString(textValue, textFont)
 
                 'Transparency
-                alpha = 255.0# - ((255 * HScrollBar1.Value / 100))
+                alpha = 255.0# - ((255 * _markHScrollBar.Value / 100))
 
                 diagonal = Math.Sqrt((canvasSize(0) ^ 2) + (canvasSize(1) ^ 2))
                 'Change 'new canvas' size according rotation angle
                 angle = 0
-                If GetPresetCombo.SelectedIndex = 0 Then 'If the image is not overlay
+                If _markCountComboBox.SelectedIndex = 0 Then 'If the image is not overlay
                     If AutoRotateCheckBox.Checked = False Then
                         ' Without auto-rotate the canvas is a square with the text width plus
                         ' border on each side, even though the rotation is still applied below.
                         canvasWidth = textSize.Width + (border * 2)
                         canvasHeight = canvasWidth
                     Else
-                        angle = GetContrastNumeric.Value
+                        angle = _markAngleUpDown.Value
                         ' Negative angles are mapped into 0-360 so the range tests below match,
                         ' for example -30 becomes 330.
-                        If angle < 0 Then angle = 360 + GetContrastNumeric.Value
+                        If angle < 0 Then angle = 360 + _markAngleUpDown.Value
                         If angle = 0 Or angle = 180 Or angle = 360 Then
                             canvasWidth = textSize.Width + (border * 2)
                             canvasHeight = textSize.Height + (border * 2)
@@ -128,19 +128,19 @@ Partial Public Class Form1
                 textGraphics.TextRenderingHint = System.Drawing.Text.TextRenderingHint.AntiAlias
 
 
-                If GetPresetCombo.SelectedIndex = 0 Then
+                If _markCountComboBox.SelectedIndex = 0 Then
                     ' The transform is translate to center, rotate, translate back, so the text
                     ' turns about the canvas center and not the top-left corner.
                     textGraphics.TranslateTransform(CSng(canvasWidth / 2.0#), CSng(canvasHeight / 2.0#))
-                    textGraphics.RotateTransform(GetContrastNumeric.Value) 'Rotate
+                    textGraphics.RotateTransform(_markAngleUpDown.Value) 'Rotate
                     textGraphics.TranslateTransform(CSng(-(canvasWidth / 2.0#)), CSng(-(canvasHeight / 2.0#))) 'move to canvas
                     _mark_align(offsetX, offsetY, canvasWidth, canvasHeight, {targetWidth, targetHeight}, WidthUpDown.Value)
                     ' The alpha value comes from the scrollbar. At 40 it is 255 - 102 = 153.
-                    textGraphics.DrawString(textValue, textFont, New SolidBrush(Color.FromArgb(alpha, GetRotateButton.BackColor)), CSng((canvasWidth - textSize.Width) / 2.0#), CSng((canvasHeight - textSize.Height) / 2.0#))
+                    textGraphics.DrawString(textValue, textFont, New SolidBrush(Color.FromArgb(alpha, _markTextColorButton.BackColor)), CSng((canvasWidth - textSize.Width) / 2.0#), CSng((canvasHeight - textSize.Height) / 2.0#))
                     g.DrawImage(textBitmap, New Rectangle(CInt(offsetX), CInt(offsetY), CInt(canvasWidth), CInt(canvasHeight)), New Rectangle(0, 0, CInt(canvasWidth), CInt(canvasHeight)), GraphicsUnit.Pixel)
                 Else
                     textGraphics.TranslateTransform(CSng(targetWidth / 2.0#), CSng(targetHeight / 2.0#))
-                    textGraphics.RotateTransform(GetContrastNumeric.Value)
+                    textGraphics.RotateTransform(_markAngleUpDown.Value)
                     textGraphics.TranslateTransform(CSng(-(targetWidth / 2.0#)), CSng(-(targetHeight / 2.0#)))
                     ' With empty text the measured size is zero and the division would not be
                     ' finite, so tiling is skipped.
@@ -149,7 +149,7 @@ Partial Public Class Form1
                         ' column, so partial tiles at the right and bottom edges are filled.
                         columns = Math.Ceiling(CSng(targetWidth / CSng(textSize.Width)))
                         rows = Math.Ceiling(CSng(targetHeight / CSng(textSize.Height)))
-                        Dim tileBrush As New SolidBrush(Color.FromArgb(alpha, GetRotateButton.BackColor))
+                        Dim tileBrush As New SolidBrush(Color.FromArgb(alpha, _markTextColorButton.BackColor))
                         For row As Int16 = 0 To rows
                             For col As Int16 = 0 To columns
                                 textGraphics.DrawString(textValue, textFont, tileBrush, (CSng(col) * textSize.Width) + textShift, CSng(row) * textSize.Height)
@@ -168,15 +168,15 @@ Partial Public Class Form1
         If Created = True Then
             Dim previewBitmap As Bitmap
             Dim previewGraphics As Graphics
-            Dim game_dimension_canvas() As Integer = {GetImageDropBox.Width, GetImageDropBox.Height}
+            Dim game_dimension_canvas() As Integer = {_markPictureBox.Width, _markPictureBox.Height}
             Dim aux_img_new_size() As Integer = {0, 0}
             Dim choosed As Int16 = ProjectStorage.GetOrientationCode()
-            If choosed = 2 AndAlso LoadedImage IsNot Nothing Then aux_img_new_size = Config.ec(BackupImage.Width, BackupImage.Height, GetImageDropBox.Width, GetImageDropBox.Height, BackupImage.HorizontalResolution, BackupImage.VerticalResolution, False)
+            If choosed = 2 AndAlso LoadedImage IsNot Nothing Then aux_img_new_size = Config.ec(BackupImage.Width, BackupImage.Height, _markPictureBox.Width, _markPictureBox.Height, BackupImage.HorizontalResolution, BackupImage.VerticalResolution, False)
             If choosed = 2 Or choosed = 3 Then 'If conversion is aux image or text
 
                 ' Image mode without a loaded image clears the box instead of drawing.
                 If choosed = 2 And LoadedImage Is Nothing Then
-                    GetImageDropBox.BackgroundImage = Nothing
+                    _markPictureBox.BackgroundImage = Nothing
                     Exit Sub
                 End If
                 ' A Bitmap cannot have a zero side, so nothing is drawn while the drop box has no
@@ -186,9 +186,9 @@ Partial Public Class Form1
                     previewGraphics = Graphics.FromImage(previewBitmap)
                     previewGraphics.SmoothingMode = Drawing2D.SmoothingMode.AntiAlias
                     previewGraphics.TextRenderingHint = System.Drawing.Text.TextRenderingHint.AntiAliasGridFit
-                    If GetModeRadioC.Checked = True Then
+                    If _markBackground3RadioButton.Checked = True Then
                         previewGraphics.Clear(Color.Transparent)
-                    ElseIf GetModeRadioB.Checked = True Then
+                    ElseIf _markBackground2RadioButton.Checked = True Then
                         previewGraphics.Clear(Color.Black)
                     Else
                         previewGraphics.Clear(Color.White)
@@ -197,23 +197,23 @@ Partial Public Class Form1
                     previewGraphics.Dispose()
                     ' The preview is drawn off-screen and assigned in one step, so the box never
                     ' shows a half-drawn frame; the frame it replaces is released.
-                    Dim shown As Image = GetImageDropBox.BackgroundImage
-                    GetImageDropBox.BackgroundImage = previewBitmap
+                    Dim shown As Image = _markPictureBox.BackgroundImage
+                    _markPictureBox.BackgroundImage = previewBitmap
                     If shown IsNot Nothing Then shown.Dispose()
                 End If
             Else
-                GetImageDropBox.BackgroundImage = Nothing
+                _markPictureBox.BackgroundImage = Nothing
             End If
         End If
     End Sub
     Private Sub RotateImage(ByVal direction As RotateDirection)
         Dim rotated As Bitmap = Nothing
         Try
-            If FileListView.Items.Count > 0 Then
+            If _imageListView.Items.Count > 0 Then
                 SetBusyState(True)
                 ' The Bitmap keeps the source file open until Dispose, so it is disposed before
                 ' the original is deleted.
-                rotated = New Bitmap(FileListView.FocusedItem.Name)
+                rotated = New Bitmap(_imageListView.FocusedItem.Name)
                 Dim parameters As Imaging.EncoderParameters
                 Dim codec As Imaging.ImageCodecInfo
                 ' rrot turns 270° clockwise, which is a quarter turn counterclockwise. The other
@@ -229,17 +229,17 @@ Partial Public Class Form1
                 parameters.Param(0) = quality
                 ' Saving goes to a second name first, so the original is deleted and replaced only
                 ' after a successful save.
-                rotated.Save(FileListView.FocusedItem.Name & StringTable.gz(464194459), codec, parameters)
+                rotated.Save(_imageListView.FocusedItem.Name & StringTable.gz(464194459), codec, parameters)
                 rotated.Dispose()
-                If IO.File.Exists(FileListView.FocusedItem.Name & StringTable.gz(464194459)) = True Then
-                    IO.File.Delete(FileListView.FocusedItem.Name)
-                    IO.File.Move(FileListView.FocusedItem.Name & StringTable.gz(464194459), FileListView.FocusedItem.Name)
+                If IO.File.Exists(_imageListView.FocusedItem.Name & StringTable.gz(464194459)) = True Then
+                    IO.File.Delete(_imageListView.FocusedItem.Name)
+                    IO.File.Move(_imageListView.FocusedItem.Name & StringTable.gz(464194459), _imageListView.FocusedItem.Name)
                     SHOWimgPrev()
                     ' When both menu items are checked, the selection moves back and then forward.
-                    If GetMenuItem04.Checked = True Then
+                    If _rotPrevMenuItem.Checked = True Then
                         SelectPreviousItem()
                     End If
-                    If GetMenuItem05.Checked = True Then
+                    If _rotNextMenuItem.Checked = True Then
                         SelectNextItem()
                     End If
 
@@ -256,7 +256,7 @@ Partial Public Class Form1
     End Sub
 
     Private Sub OnPreviewClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles _previousButton.Click
-        If FileListView.Items.Count > 0 Then
+        If _imageListView.Items.Count > 0 Then
             ' The timer state is saved first, so the same state is restored at 243 after the
             ' preview.
             Dim timerWasEnabled As Boolean = AutoSaveTimer.Enabled
@@ -265,11 +265,11 @@ Partial Public Class Form1
             ' A preview runs with the first paper size, or with any other paper size only when
             ' some padding is set.
             If PaperSizeBox.SelectedIndex = 0 Or (PaperSizeBox.SelectedIndex > 0 And (PaddingX > 0 Or PaddingY > 0)) Then
-                If FileListView.SelectedItems.Count > 0 Then
+                If _imageListView.SelectedItems.Count > 0 Then
                     SetBusyState(True)
                     ' Only the proved_befng result opens the preview window. Any other result
                     ' shows a message instead.
-                    If proved_upravu(FileListView.FocusedItem.Name, Helpers.bz(Application.UserAppDataPath) & StringTable.gz(464194451), ProcessingMode.Preview, Nothing, False, -1) = ProcessResult.proved_befng Then
+                    If proved_upravu(_imageListView.FocusedItem.Name, Helpers.bz(Application.UserAppDataPath) & StringTable.gz(464194451), ProcessingMode.Preview, Nothing, False, -1) = ProcessResult.proved_befng Then
                         Dim previewForm As New frmPrev
                         previewForm.ShowDialog()
                         SetBusyState(False)
@@ -289,13 +289,13 @@ Partial Public Class Form1
     Private Sub OnEnableOptionsChanged(ByVal sender As Object, ByVal e As EventArgs) Handles _borderCheckBox.CheckedChanged
         If Created Then
             ' Every dependent control follows AutoLevelCheck.
-            NumericUpDown1.Enabled = AutoLevelCheck.Checked
+            _borderWidthUpDown.Enabled = AutoLevelCheck.Checked
             ApplyButton2.Enabled = AutoLevelCheck.Checked
-            Button2.Enabled = AutoLevelCheck.Checked
-            ComboBox4.Enabled = AutoLevelCheck.Checked
-            ComboBox5.Enabled = AutoLevelCheck.Checked
-            GetSharpenCheckBox.Enabled = AutoLevelCheck.Checked
-            GetComboBox1.Enabled = AutoLevelCheck.Checked
+            _borderColorButton2.Enabled = AutoLevelCheck.Checked
+            _borderColorComboBox.Enabled = AutoLevelCheck.Checked
+            _borderTransTypeComboBox.Enabled = AutoLevelCheck.Checked
+            _borderTransRevCheckBox.Enabled = AutoLevelCheck.Checked
+            _borderInOutComboBox.Enabled = AutoLevelCheck.Checked
             RefreshPreview()
         End If
     End Sub
@@ -308,43 +308,43 @@ Partial Public Class Form1
         Helpers.bz(Helpers.TextAction.Help)
     End Sub
     Private Sub SelectPreviousItem()
-        If FileListView.Items.Count > 0 Then
-            If FileListView.FocusedItem.Index > 0 Then
-                FileListView.SelectedItems.Clear()
+        If _imageListView.Items.Count > 0 Then
+            If _imageListView.FocusedItem.Index > 0 Then
+                _imageListView.SelectedItems.Clear()
                 ' Focus moves first, so FocusedItem on the next line already refers to the new
                 ' item that gets selected.
-                FileListView.Items.Item(FileListView.FocusedItem.Index - 1).Focused = True
-                FileListView.Items.Item(FileListView.FocusedItem.Index).Selected = True
+                _imageListView.Items.Item(_imageListView.FocusedItem.Index - 1).Focused = True
+                _imageListView.Items.Item(_imageListView.FocusedItem.Index).Selected = True
                 SHOWimgPrev()
             End If
         End If
     End Sub
     Private Sub SelectNextItem()
-        If FileListView.Items.Count > 0 Then
-            If FileListView.FocusedItem.Index < FileListView.Items.Count - 1 Then
-                FileListView.SelectedItems.Clear()
-                FileListView.Items.Item(FileListView.FocusedItem.Index + 1).Focused = True
-                FileListView.Items.Item(FileListView.FocusedItem.Index).Selected = True
+        If _imageListView.Items.Count > 0 Then
+            If _imageListView.FocusedItem.Index < _imageListView.Items.Count - 1 Then
+                _imageListView.SelectedItems.Clear()
+                _imageListView.Items.Item(_imageListView.FocusedItem.Index + 1).Focused = True
+                _imageListView.Items.Item(_imageListView.FocusedItem.Index).Selected = True
                 SHOWimgPrev()
             End If
         End If
     End Sub
     Private Sub OnModeChanged(ByVal sender As Object, ByVal e As EventArgs) Handles _sizeProcComboBox.SelectedIndexChanged
-        Dim unit As Helpers.SizeUnit = Config.ec(FilterBox, False, GetNumericUpDown01, GetNumericUpDown02, Nothing)
+        Dim unit As Helpers.SizeUnit = Config.ec(FilterBox, False, _descWidthUpDown, _descHeightUpDown, Nothing)
         If Created Then _isInitialized = True
         ' The px unit shows the second numeric and the DPI label. The procenta unit hides them.
         If unit = Helpers.SizeUnit.px Then
             DetailLabel.Text = ResourceTable.Messages(4) & StringTable.gz(464214173)
-            Helpers.bz(GetNumericUpDown01, DetailLabel, 0, True)
-            GetNumericUpDown02.Visible = True
+            Helpers.bz(_descWidthUpDown, DetailLabel, 0, True)
+            _descHeightUpDown.Visible = True
             HeaderLabel.Visible = True
-            DpiLabel.Visible = True
+            _heightCaptionLabel.Visible = True
         ElseIf unit = Helpers.SizeUnit.procenta Then
             DetailLabel.Text = ResourceTable.Messages(30) & StringTable.gz(464214173)
-            Helpers.bz(GetNumericUpDown01, DetailLabel, 0, True)
-            GetNumericUpDown02.Visible = False
+            Helpers.bz(_descWidthUpDown, DetailLabel, 0, True)
+            _descHeightUpDown.Visible = False
             HeaderLabel.Visible = False
-            DpiLabel.Visible = False
+            _heightCaptionLabel.Visible = False
         End If
         FooterLabel.Text = FilterBox.Items.Item(FilterBox.SelectedIndex)
     End Sub
@@ -353,10 +353,10 @@ Partial Public Class Form1
     End Sub
 
     Private Sub OnSecondaryActionClick(ByVal sender As Object, ByVal e As EventArgs) Handles _textBackgroundColorButton.Click
-        ShowColorMenu(BackgroundColorButton)
+        ShowColorMenu(_textBackgroundColorButton)
     End Sub
     Private Sub OnBackgroundToggled(ByVal sender As Object, ByVal e As EventArgs) Handles _textBackgroundCheckBox.CheckedChanged
-        BackgroundColorButton.Enabled = SharpenCheck.Checked
+        _textBackgroundColorButton.Enabled = SharpenCheck.Checked
         ' Texty is offset by one from QueueList. The flag is stored before _texty redraws.
         If QueueList.Items.Count > 0 Then Texty(QueueList.SelectedIndex + 1)._Background = SharpenCheck.Checked
         _texty()
@@ -401,11 +401,11 @@ Partial Public Class Form1
             Dim family As FontFamily = New FontFamily(fontCombo.Text)
 
             If fontCombo.Name = StringTable.gz(464218720) Then
-                TextItalicCheck.Enabled = True
+                _stringItalicCheckBox.Enabled = True
                 GrayscaleCheck.Enabled = True
             Else
-                GetRedEyeCheck.Enabled = True
-                GetNoiseCheck.Enabled = True
+                _markTextItalicCheckBox.Enabled = True
+                _markTextBoldCheckBox.Enabled = True
             End If
             ' When a family has no regular style, the only available style is forced on and its
             ' check box is locked, so the preview never requests a missing style.
@@ -416,27 +416,27 @@ Partial Public Class Form1
                             GrayscaleCheck.Checked = True
                             GrayscaleCheck.Enabled = False
                         Else
-                            GetNoiseCheck.Checked = True
-                            GetNoiseCheck.Enabled = False
+                            _markTextBoldCheckBox.Checked = True
+                            _markTextBoldCheckBox.Enabled = False
 
                         End If
                     End If
                 Else
                     If fontCombo.Name = StringTable.gz(464218720) Then
-                        TextItalicCheck.Checked = True
-                        TextItalicCheck.Enabled = False
+                        _stringItalicCheckBox.Checked = True
+                        _stringItalicCheckBox.Enabled = False
                     Else
-                        GetRedEyeCheck.Checked = True
-                        GetRedEyeCheck.Enabled = False
+                        _markTextItalicCheckBox.Checked = True
+                        _markTextItalicCheckBox.Enabled = False
                     End If
                 End If
             Else
                 If fontCombo.Name = StringTable.gz(464218720) Then
-                    TextItalicCheck.Checked = False
-                    TextItalicCheck.Enabled = True
+                    _stringItalicCheckBox.Checked = False
+                    _stringItalicCheckBox.Enabled = True
                 Else
-                    GetRedEyeCheck.Checked = False
-                    GetRedEyeCheck.Enabled = True
+                    _markTextItalicCheckBox.Checked = False
+                    _markTextItalicCheckBox.Enabled = True
                 End If
             End If
 
@@ -468,12 +468,12 @@ Partial Public Class Form1
         If QueueList.Items.Count > 0 Then Texty(QueueList.SelectedIndex + 1)._Underline = SepiaCheck.Checked
     End Sub
     Private Sub OnThumbnailTimerTick(ByVal sender As Object, ByVal e As EventArgs) Handles _thumbTimer.Tick
-        If GetSplitButton01.DropDownButtonPressed = False Then
+        If _hddToolStripSplitButton.DropDownButtonPressed = False Then
             CreateThumbnail(PageIndex)
             ' One thumbnail is built per tick. After the last item the index wraps to 0 and the
             ' timer stops.
             PageIndex += 1
-            If PageIndex >= FileListView.Items.Count Then
+            If PageIndex >= _imageListView.Items.Count Then
                 PageIndex = 0
                 SetRunState(True)
                 AutoSaveTimer.Enabled = False
@@ -482,14 +482,14 @@ Partial Public Class Form1
     End Sub
     'Pridá obrázok daného indexu do Image Listu pre lepšie vykreslenie listview 
     Private Sub CreateThumbnail(ByVal index As Int16)
-        If FileListView.Items.Count > 0 Then
+        If _imageListView.Items.Count > 0 Then
             Try
                 Dim permission As FileIOPermission = New FileIOPermission(PermissionState.Unrestricted)
                 ' Demand throws when full file access is not granted. The catch then gives the
                 ' item the fallback image key.
                 permission.Demand()
                 Dim s As String
-                s = FileListView.Items.Item(index).Name
+                s = _imageListView.Items.Item(index).Name
 
                 Dim original_image As Bitmap = New Bitmap(s) 'Original image
                 Dim new_image As Bitmap = New Bitmap(48, 48) 'New, small image
@@ -505,15 +505,15 @@ Partial Public Class Form1
                 ' The tag is set on the last entry, which relies on the Add above having appended
                 ' the image at the end.
                 ToolIcons.Images.Item(ToolIcons.Images.Count - 1).Tag = ne_rozmer(0) & StringTable.gz(464221236) & ne_rozmer(1)
-                FileListView.Items.Item(index).ImageKey = StringTable.gz(464194517) & index.ToString
+                _imageListView.Items.Item(index).ImageKey = StringTable.gz(464194517) & index.ToString
                 original_image.Dispose() 'Immediately free resource (garbage collector)
                 gra.Dispose() 'Immediately free resource (garbage collector)
                 new_image.Dispose() 'Immediately free resource (garbage collector)
             Catch ex As Exception
                 ' The index may no longer exist if items were removed, so the fallback key is set
                 ' only when it is still in range.
-                If FileListView.Items.Count > index Then
-                    FileListView.Items.Item(index).ImageKey = StringTable.gz(464194492)
+                If _imageListView.Items.Count > index Then
+                    _imageListView.Items.Item(index).ImageKey = StringTable.gz(464194492)
                 End If
             End Try
         Else
@@ -523,7 +523,7 @@ Partial Public Class Form1
     End Sub
     Private Sub ClearItemHover(ByVal sender As Object, ByVal e As MouseEventArgs) Handles _imageListView.MouseMove
         Try
-            If FileListView.GetItemAt(e.X, e.Y) Is Nothing Then
+            If _imageListView.GetItemAt(e.X, e.Y) Is Nothing Then
                 _previewEnabled = False
             End If
         Catch ex As Exception
@@ -532,10 +532,10 @@ Partial Public Class Form1
     'Fired after end of RAISED MOUSE EVENT (MOUSE DOWN) in listview
     Private Sub OnListMouseDown(ByVal sender As Object, ByVal e As MouseEventArgs) Handles _imageListView.MouseDown
         If e.Button = Windows.Forms.MouseButtons.Right Then
-            If FileListView.GetItemAt(e.Location.X, e.Location.Y) IsNot Nothing Then
+            If _imageListView.GetItemAt(e.Location.X, e.Location.Y) IsNot Nothing Then
                 ' The context menu opens only when the right click lands on an item. The preview
                 ' flag is set on every mouse down.
-                ContextMenuStrip1.Show(FileListView, New Point(e.X, e.Y))
+                _contextMenu.Show(_imageListView, New Point(e.X, e.Y))
             End If
         End If
         _previewEnabled = True
@@ -547,10 +547,10 @@ Partial Public Class Form1
         If Created AndAlso _autoRefresh = True Then
             ' The status and the target names are rebuilt only for a changed selection: with many
             ' files selected that takes longer than a tick.
-            Dim selection As String = String.Join("|", FileListView.SelectedItems.Cast(Of ListViewItem).Select(Function(i) i.Name)) & "|" & FileListView.Items.Count
+            Dim selection As String = String.Join("|", _imageListView.SelectedItems.Cast(Of ListViewItem).Select(Function(i) i.Name)) & "|" & _imageListView.Items.Count
             If selection <> _tickSelection Then _tickSelection = selection : RefreshStatus(LoadMode2.start_upd)
-            If FileListView.Items.Count > 0 Then
-                If FileListView.SelectedItems.Count > 0 Then
+            If _imageListView.Items.Count > 0 Then
+                If _imageListView.SelectedItems.Count > 0 Then
                     ' The timer is paused while the preview loads, so thumbnail ticks do not
                     ' interleave with it. It restarts only when the toolbar tag matches.
                     AutoSaveTimer.Enabled = False

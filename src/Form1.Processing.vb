@@ -34,8 +34,8 @@ Partial Public Class Form1
 
             ' An outside frame widens the canvas by the frame on every side.
             Dim total() As Integer = {size(0), size(1)}
-            If AutoLevelCheck.Checked AndAlso GetComboBox1.SelectedIndex = 1 Then
-                total = New Integer() {size(0) + CInt(NumericUpDown1.Value) * 2, size(1) + CInt(NumericUpDown1.Value) * 2}
+            If AutoLevelCheck.Checked AndAlso _borderInOutComboBox.SelectedIndex = 1 Then
+                total = New Integer() {size(0) + CInt(_borderWidthUpDown.Value) * 2, size(1) + CInt(_borderWidthUpDown.Value) * 2}
             End If
             Dim framed As Bitmap = NewCanvas(total(0), total(1), g)
             zobrazDetaily(Nothing, size, g, work, False, True)
@@ -59,7 +59,7 @@ Partial Public Class Form1
                     If candidate.FormatID = sourceFormat Then codec = candidate
                 Next
             End If
-            _jpegQuality = CInt(GetBrightnessNumeric.Value)
+            _jpegQuality = CInt(_qualityUpDown.Value)
             Dim parameters As New EncoderParameters(1)
             parameters.Param(0) = New EncoderParameter(Encoder.Quality, CLng(_jpegQuality))
             If codec.FormatID = ImageFormat.Jpeg.Guid Then
@@ -100,7 +100,7 @@ Partial Public Class Form1
     ''' The rotation and flip of the resize tab, as RenderOutputImage shows them.
     ''' </summary>
     Private Sub RotateOutput(ByVal image As Bitmap)
-        If GetCheckBox01.Checked Then
+        If _rotateCheckBox.Checked Then
             Select Case pouzite_otoceni
                 Case otoceni.R90, otoceni.L270
                     image.RotateFlip(RotateFlipType.Rotate90FlipNone)
@@ -110,10 +110,10 @@ Partial Public Class Form1
                     image.RotateFlip(RotateFlipType.Rotate270FlipNone)
             End Select
         End If
-        If GetCheckBox02.Checked Then
+        If _flipCheckBox.Checked Then
             ' libgdiplus ignores RotateNoneFlipX/Y on this copy: a flip between two turns mirrors.
-            If GetCheckBox04.Checked Then image.RotateFlip(RotateFlipType.Rotate90FlipY) : image.RotateFlip(RotateFlipType.Rotate270FlipNone)
-            If GetCheckBox03.Checked Then image.RotateFlip(RotateFlipType.Rotate90FlipX) : image.RotateFlip(RotateFlipType.Rotate270FlipNone)
+            If _flipHCheckBox.Checked Then image.RotateFlip(RotateFlipType.Rotate90FlipY) : image.RotateFlip(RotateFlipType.Rotate270FlipNone)
+            If _flipVCheckBox.Checked Then image.RotateFlip(RotateFlipType.Rotate90FlipX) : image.RotateFlip(RotateFlipType.Rotate270FlipNone)
         End If
     End Sub
 
@@ -126,7 +126,7 @@ Partial Public Class Form1
         If Not (_isDirty Or _isLocked) Then UpdateCropSizes()
         If PaperSizeBox.SelectedIndex <= 0 Then Return New Integer() {width, height}
         If FilterBox.SelectedIndex = 1 Then
-            Dim percent As Double = GetNumericUpDown01.Value
+            Dim percent As Double = _descWidthUpDown.Value
             Return New Integer() {Math.Max(1, CInt(width * percent / 100)), Math.Max(1, CInt(height * percent / 100))}
         End If
         If PaddingX > 0 And PaddingY > 0 Then Return CType(Config.ScaleToFit(width, height, PaddingX, PaddingY, CSng(0), CSng(0), False), Integer())
@@ -184,11 +184,11 @@ Partial Public Class Form1
 
     ''' <summary>
     ''' The target name the batch writes for a file name (Config.ReadEntry): with an output format
-    ''' chosen in ComboBox3 (row n = ImageFormats row n - 1) its extension replaces the source's;
+    ''' chosen in _exportExtensionComboBox (row n = ImageFormats row n - 1) its extension replaces the source's;
     ''' row 0 (the source's own format) keeps the name.
     ''' </summary>
     Private Function dodej_priponu(ByVal name As String) As String
-        If ComboBox3.SelectedIndex > 0 Then Return IO.Path.ChangeExtension(name, ImageFormats(ComboBox3.SelectedIndex - 1, 2))
+        If _exportExtensionComboBox.SelectedIndex > 0 Then Return IO.Path.ChangeExtension(name, ImageFormats(_exportExtensionComboBox.SelectedIndex - 1, 2))
         Return name
     End Function
 
@@ -200,20 +200,20 @@ Partial Public Class Form1
     ''' Draws img (an image of size(0) x size(1) output pixels) with the border tab's frame onto g.
     ''' The whole framed picture is fitted into g's area, so a preview canvas shows it scaled and an
     ''' output canvas of the framed size shows it 1:1. Inside: the frame covers the picture's edge,
-    ''' or with GetCheckBox2 the picture shrinks into it; outside: the frame surrounds it.
+    ''' or with _borderStretchCheckBox the picture shrinks into it; outside: the frame surrounds it.
     ''' </summary>
     Private Sub zobrazDetaily(ByVal box As PictureBox, ByVal size() As Integer, ByRef g As Graphics, ByVal img As Image, ByVal preview As Boolean, ByVal drawImage As Boolean)
         Dim area As RectangleF = g.VisibleClipBounds
         Dim frame As Single = 0
-        If AutoLevelCheck.Checked Then frame = CSng(NumericUpDown1.Value)
-        Dim outside As Boolean = GetComboBox1.SelectedIndex = 1
+        If AutoLevelCheck.Checked Then frame = CSng(_borderWidthUpDown.Value)
+        Dim outside As Boolean = _borderInOutComboBox.SelectedIndex = 1
         Dim totalW As Single = size(0), totalH As Single = size(1)
         If outside Then totalW += frame * 2 : totalH += frame * 2
         Dim k As Single = Math.Min(area.Width / totalW, area.Height / totalH)
         Dim outer As New RectangleF(area.X + (area.Width - totalW * k) / 2, area.Y + (area.Height - totalH * k) / 2, totalW * k, totalH * k)
         Dim inner As RectangleF = RectangleF.Inflate(outer, -frame * k, -frame * k)
         Dim picture As RectangleF = outer
-        If outside Or (frame > 0 And GetCheckBox2.Checked) Then picture = inner
+        If outside Or (frame > 0 And _borderStretchCheckBox.Checked) Then picture = inner
         If drawImage Then
             If Not preview Then g.InterpolationMode = InterpolationMode.HighQualityBicubic
             g.DrawImage(img, picture)
@@ -221,15 +221,15 @@ Partial Public Class Form1
         If frame <= 0 Or inner.Width <= 0 Or inner.Height <= 0 Then Exit Sub
 
         Dim brush As Brush
-        If ComboBox4.SelectedIndex = 1 Then
+        If _borderColorComboBox.SelectedIndex = 1 Then
             Dim direction As LinearGradientMode = LinearGradientMode.Horizontal
-            If ComboBox5.SelectedIndex = 1 Then direction = LinearGradientMode.Vertical
-            If ComboBox5.SelectedIndex = 2 Then direction = LinearGradientMode.BackwardDiagonal
-            Dim first As Color = ApplyButton2.BackColor, second As Color = Button2.BackColor
-            If GetSharpenCheckBox.Checked Then first = Button2.BackColor : second = ApplyButton2.BackColor
+            If _borderTransTypeComboBox.SelectedIndex = 1 Then direction = LinearGradientMode.Vertical
+            If _borderTransTypeComboBox.SelectedIndex = 2 Then direction = LinearGradientMode.BackwardDiagonal
+            Dim first As Color = ApplyButton2.BackColor, second As Color = _borderColorButton2.BackColor
+            If _borderTransRevCheckBox.Checked Then first = _borderColorButton2.BackColor : second = ApplyButton2.BackColor
             ' With the line option the gradient repeats that many times across the frame.
             Dim bands As Single = 1
-            If GetMirrorCheckBox.Checked AndAlso GetGammaNumeric.Value > 1 Then bands = CSng(GetGammaNumeric.Value)
+            If _borderLineCheckBox.Checked AndAlso _borderLineUpDown.Value > 1 Then bands = CSng(_borderLineUpDown.Value)
             Dim gradient As New LinearGradientBrush(New RectangleF(outer.X, outer.Y, outer.Width / bands, outer.Height / bands), first, second, direction)
             gradient.WrapMode = WrapMode.TileFlipXY
             brush = gradient
@@ -243,8 +243,8 @@ Partial Public Class Form1
         brush.Dispose()
 
         ' Teeth: half discs punched out of the outer edge in the background colour.
-        If GetFlipCheckBox.Checked AndAlso NumericUpDown2.Value > 0 Then
-            Dim tooth As Single = CSng(NumericUpDown2.Value) * k
+        If _borderToothCheckBox.Checked AndAlso _borderToothUpDown.Value > 0 Then
+            Dim tooth As Single = CSng(_borderToothUpDown.Value) * k
             Dim mode As CompositingMode = g.CompositingMode
             g.CompositingMode = CompositingMode.SourceCopy
             Using punch As New SolidBrush(BackgroundColor)
@@ -264,17 +264,17 @@ Partial Public Class Form1
             g.CompositingMode = mode
         End If
         ' Stroke: a line round the picture, only where the frame does not cover it.
-        If GetAutoCorrectCheck.Checked AndAlso picture.Equals(inner) AndAlso GetGammaUpDown.Value > 0 Then
-            Dim w As Single = CSng(GetGammaUpDown.Value) * k
-            Using pen As New Pen(GetOpenButton2.BackColor, w)
+        If _borderStrokeCheckBox.Checked AndAlso picture.Equals(inner) AndAlso _borderStrokeUpDown.Value > 0 Then
+            Dim w As Single = CSng(_borderStrokeUpDown.Value) * k
+            Using pen As New Pen(_borderStrokeColorButton.BackColor, w)
                 Dim r As RectangleF = RectangleF.Inflate(picture, w / 2, w / 2)
                 g.DrawRectangle(pen, r.X, r.Y, r.Width, r.Height)
             End Using
         End If
         ' Border: a line along the frame's outer edge.
-        If GetTintCheck.Checked AndAlso GetTintUpDown.Value > 0 Then
-            Dim w As Single = CSng(GetTintUpDown.Value) * k
-            Using pen As New Pen(GetSharpenButton.BackColor, w)
+        If _borderBorderCheckBox.Checked AndAlso _borderBorderUpDown.Value > 0 Then
+            Dim w As Single = CSng(_borderBorderUpDown.Value) * k
+            Using pen As New Pen(_borderBorderColorButton.BackColor, w)
                 Dim r As RectangleF = RectangleF.Inflate(outer, -w / 2, -w / 2)
                 g.DrawRectangle(pen, r.X, r.Y, r.Width, r.Height)
             End Using
@@ -355,25 +355,25 @@ Partial Public Class Form1
     ''' One file per tick. OnStartClick (_isDirty) runs the selected files into SourceFolder under
     ''' the _effectList names; ProcessPhotos (_isLocked) runs every listed file into OriginalsFolder
     ''' at full size and into PreviewFolder resized. Names the user chose not to overwrite are
-    ''' skipped; failures go to FailedConversions and LogBox. After the last file: idle.
+    ''' skipped; failures go to FailedConversions and _fileNamePreviewTextBox. After the last file: idle.
     ''' </summary>
     Private Sub OnRunTimerTick(ByVal sender As Object, ByVal e As EventArgs) Handles RefreshTimer.Tick
         RefreshTimer.Enabled = False
         If Not (_isDirty Or _isLocked) Then Exit Sub
         Dim count As Integer
-        If _isDirty Then count = FilesList.SelectedItems.Count Else count = FileListView.Items.Count
+        If _isDirty Then count = _imageListView.SelectedItems.Count Else count = _imageListView.Items.Count
         If FileIndex < count Then
             If JobProgress.Maximum <> count Then JobProgress.Maximum = count
             Dim item As ListViewItem, ok As Boolean = True
             If _isDirty Then
-                item = FilesList.SelectedItems(FileIndex)
+                item = _imageListView.SelectedItems(FileIndex)
                 Dim name As String
                 If FileIndex < _effectList.Count Then name = CStr(_effectList(FileIndex)) Else name = dodej_priponu(Config.ReadEntry(item.Name))
                 If _overwriteAll OrElse Not _existingFiles.Contains(name) Then
-                    ok = proved_upravu(item.Name, SourceFolder & name, ProcessingMode.file, FileIndex, False, CShort(ComboBox3.SelectedIndex - 1)) <> ProcessResult.chyba
+                    ok = proved_upravu(item.Name, SourceFolder & name, ProcessingMode.file, FileIndex, False, CShort(_exportExtensionComboBox.SelectedIndex - 1)) <> ProcessResult.chyba
                 End If
             Else
-                item = FileListView.Items(FileIndex)
+                item = _imageListView.Items(FileIndex)
                 Dim name As String = Config.ReadEntry(item.Name)
                 If _overwriteAll OrElse Not _existingFiles.Contains(name) Then
                     IO.Directory.CreateDirectory(OriginalsFolder)
@@ -384,7 +384,7 @@ Partial Public Class Form1
             End If
             If Not ok Then
                 FailedConversions.Add(item.Name)
-                LogBox.AppendText(item.Name & Environment.NewLine)
+                _fileNamePreviewTextBox.AppendText(item.Name & Environment.NewLine)
             End If
             FileIndex += 1
             JobProgress.Value = FileIndex

@@ -10,21 +10,21 @@ Partial Public Class Form1
         ' search box.
         _focusedIndex = CShort(_itemList.Item(PaperSizeBox.SelectedIndex)(5))
         If _itemList.Item(PaperSizeBox.SelectedIndex)(6) <> String.Empty Then
-            GetSearchTextBox.Text = CStr(_itemList.Item(PaperSizeBox.SelectedIndex)(6))
+            _resizeToolStripTextBox.Text = CStr(_itemList.Item(PaperSizeBox.SelectedIndex)(6))
         Else
-            GetSearchTextBox.Text = String.Empty
+            _resizeToolStripTextBox.Text = String.Empty
         End If
         Select Case _itemList.Item(PaperSizeBox.SelectedIndex)(0)
             Case StringTable.GetString(464193969)
-                GetNumericUpDown01.Enabled = False
-                GetNumericUpDown02.Enabled = False
+                _descWidthUpDown.Enabled = False
+                _descHeightUpDown.Enabled = False
                 FilterBox.Enabled = False
                 FilterBox.SelectedIndex = 0
                 ProjectStorage.SetPanelEnabled(False)
-                GetSearchTextBox.Enabled = False
-                GetOpenButton.Enabled = False
-                GetSaveButton.Enabled = False
-                FileNameButton.Enabled = False
+                _resizeToolStripTextBox.Enabled = False
+                _resizeSaveToolStripButton.Enabled = False
+                _resizeCopyToolStripButton.Enabled = False
+                _resizeDeleteToolStripButton.Enabled = False
                 ' This entry disables all size controls and fixes the zoom at 1.0 in pixels. Exit
                 ' Sub skips the zoom calculation and resizeVelikosti.
                 _zoomFactor = 1.0F
@@ -32,15 +32,15 @@ Partial Public Class Form1
                 PreviousIndex = CShort(PaperSizeBox.SelectedIndex)
                 Exit Sub
             Case StringTable.GetString(464193624)
-                GetNumericUpDown01.Enabled = True
-                GetNumericUpDown02.Enabled = True
+                _descWidthUpDown.Enabled = True
+                _descHeightUpDown.Enabled = True
                 FilterBox.Enabled = True
                 FilterBox.SelectedIndex = 0
                 ProjectStorage.SetPanelEnabled(True)
-                GetSearchTextBox.Enabled = False
-                GetOpenButton.Enabled = False
-                GetSaveButton.Enabled = True
-                FileNameButton.Enabled = False
+                _resizeToolStripTextBox.Enabled = False
+                _resizeSaveToolStripButton.Enabled = False
+                _resizeCopyToolStripButton.Enabled = True
+                _resizeDeleteToolStripButton.Enabled = False
             ' This entry cannot stay selected. The selection moves one further in the direction
             ' the user moved, judged against PreviousIndex, and that change raises this handler
             ' again. PreviousIndex is left unchanged so the second pass still sees the same
@@ -55,20 +55,20 @@ Partial Public Class Form1
                 Exit Sub
             Case Else
                 Dim mAddSizeIndex As Short = CShort(PaperSizeBox.SelectedIndex)
-                GetNumericUpDown01.Enabled = True
-                GetNumericUpDown02.Enabled = True
+                _descWidthUpDown.Enabled = True
+                _descHeightUpDown.Enabled = True
                 FilterBox.Enabled = True
                 If _itemList.Item(mAddSizeIndex)(0) = StringTable.GetString(464193544) Then
-                    GetSearchTextBox.Enabled = True
-                    GetOpenButton.Enabled = True
-                    GetSaveButton.Enabled = True
-                    FileNameButton.Enabled = True
+                    _resizeToolStripTextBox.Enabled = True
+                    _resizeSaveToolStripButton.Enabled = True
+                    _resizeCopyToolStripButton.Enabled = True
+                    _resizeDeleteToolStripButton.Enabled = True
                     ProjectStorage.SetPanelEnabled(True)
                 Else
-                    GetSearchTextBox.Enabled = False
-                    GetOpenButton.Enabled = False
-                    GetSaveButton.Enabled = True
-                    FileNameButton.Enabled = False
+                    _resizeToolStripTextBox.Enabled = False
+                    _resizeSaveToolStripButton.Enabled = False
+                    _resizeCopyToolStripButton.Enabled = True
+                    _resizeDeleteToolStripButton.Enabled = False
                     ProjectStorage.SetPanelEnabled(False)
                 End If
                 If _itemList.Item(mAddSizeIndex)(4) = SizeUnit.px Then
@@ -76,21 +76,21 @@ Partial Public Class Form1
                     ' Width and height are copied only when both are positive. Otherwise the spin
                     ' boxes keep their previous values.
                     If _itemList.Item(mAddSizeIndex)(2) > 0 And _itemList.Item(mAddSizeIndex)(3) > 0 Then
-                        GetNumericUpDown01.Value = CDec(_itemList.Item(mAddSizeIndex)(2))
-                        GetNumericUpDown02.Value = CDec(_itemList.Item(mAddSizeIndex)(3))
+                        _descWidthUpDown.Value = CDec(_itemList.Item(mAddSizeIndex)(2))
+                        _descHeightUpDown.Value = CDec(_itemList.Item(mAddSizeIndex)(3))
                     End If
                 Else
                     ' Any unit other than px switches to percent and copies only field 2.
                     FilterBox.SelectedIndex = 1
-                    GetNumericUpDown01.Value = CDec(_itemList.Item(mAddSizeIndex)(2))
+                    _descWidthUpDown.Value = CDec(_itemList.Item(mAddSizeIndex)(2))
                 End If
         End Select
         If FilterBox.SelectedIndex = 0 Then
             _zoomMode = ZoomMode.Pixels
             Dim mGcd() As Integer
             If _currentState.RightEdges(0) > 0 And _currentState.RightEdges(1) > 0 Then
-                If GetNumericUpDown01.Value > 0 And GetNumericUpDown02.Value > 0 Then
-                    mGcd = CType(Config.ScaleToFit(_currentState.RightEdges(0), _currentState.RightEdges(1), CInt(GetNumericUpDown01.Value), CInt(GetNumericUpDown02.Value), CSng(0), CSng(0), False), Integer())
+                If _descWidthUpDown.Value > 0 And _descHeightUpDown.Value > 0 Then
+                    mGcd = CType(Config.ScaleToFit(_currentState.RightEdges(0), _currentState.RightEdges(1), CInt(_descWidthUpDown.Value), CInt(_descHeightUpDown.Value), CSng(0), CSng(0), False), Integer())
                     ' The factor is the source width divided by the first fitted value, so a 4000
                     ' px source with a fitted width of 800 gives 5.0. A zero edge or a zero spin
                     ' box gives 1.0 instead.
@@ -103,7 +103,7 @@ Partial Public Class Form1
             End If
         Else
             ' In percent mode the spin box value becomes the factor unchanged, so 50 gives 50.
-            _zoomFactor = CSng(GetNumericUpDown01.Value)
+            _zoomFactor = CSng(_descWidthUpDown.Value)
             _zoomMode = ZoomMode.Percent
         End If
         PreviousIndex = CShort(PaperSizeBox.SelectedIndex)
@@ -120,17 +120,17 @@ Partial Public Class Form1
             Then
             Select Case ProjectStorage.ViewMode
                 Case 0
-                    GetNumericUpDown01.Enabled = True
-                    GetNumericUpDown02.Enabled = True
+                    _descWidthUpDown.Enabled = True
+                    _descHeightUpDown.Enabled = True
                 Case 1
                     FilterBox.SelectedIndex = 0
-                    GetNumericUpDown01.Enabled = True
-                    GetNumericUpDown02.Enabled = False
+                    _descWidthUpDown.Enabled = True
+                    _descHeightUpDown.Enabled = False
 
                 Case 2
                     FilterBox.SelectedIndex = 0
-                    GetNumericUpDown01.Enabled = False
-                    GetNumericUpDown02.Enabled = True
+                    _descWidthUpDown.Enabled = False
+                    _descHeightUpDown.Enabled = True
 
             End Select
         End If
@@ -141,13 +141,13 @@ Partial Public Class Form1
     ''' OnStartClick.
     ''' </summary>
     Private Sub UpdateCropSizes()
-        If GetNumericUpDown01.Enabled Then
-            PaddingX = CInt(GetNumericUpDown01.Value)
+        If _descWidthUpDown.Enabled Then
+            PaddingX = CInt(_descWidthUpDown.Value)
         Else
             PaddingX = 0
         End If
-        If GetNumericUpDown02.Enabled Then
-            PaddingY = CInt(GetNumericUpDown02.Value)
+        If _descHeightUpDown.Enabled Then
+            PaddingY = CInt(_descHeightUpDown.Value)
         Else
             PaddingY = 0
         End If
@@ -155,33 +155,33 @@ Partial Public Class Form1
     Private Sub OnStartClick(ByVal e As Object, ByVal i As System.EventArgs) Handles _playButton.Click
         ' If no output folder is given, OK falls back to StatusMessage.Text with a trailing
         ' backslash. Cancel ends the start here.
-        If GetTextBox01.Text = String.Empty Then
+        If _pathToolStripTextBox.Text = String.Empty Then
             If MessageBox.Show(ResourceTable.Messages.Item(1039).ToString.Replace(StringTable.GetString(464214256), StringTable.GetString(464214434)), Application.ProductName, MessageBoxButtons.OKCancel, MessageBoxIcon.Question) = Windows.Forms.DialogResult.Cancel Then
                 _isDirty = False
                 Exit Sub
             Else
-                GetTextBox01.Text = CStr(Helpers.AddBackslash(StatusMessage.Text))
+                _pathToolStripTextBox.Text = CStr(Helpers.AddBackslash(StatusMessage.Text))
             End If
         End If
         ' The paths are compared without regard to case, and the job is refused when both folders
         ' match.
-        If CStr(Helpers.AddBackslash(GetTextBox01.Text) & AppConfig.SubfolderName).TrimEnd("/"c, "\"c).ToLower = StatusMessage.Text.TrimEnd("/"c, "\"c).ToLower Then
+        If CStr(Helpers.AddBackslash(_pathToolStripTextBox.Text) & AppConfig.SubfolderName).TrimEnd("/"c, "\"c).ToLower = StatusMessage.Text.TrimEnd("/"c, "\"c).ToLower Then
             MessageBox.Show(CStr(ResourceTable.Messages(1012)), Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Warning)
             _isDirty = False
             Exit Sub
         Else
             FailedConversions.Clear()
-            Config.WriteValue(StringTable.GetString(464194530), GetTextBox01.Text)
+            Config.WriteValue(StringTable.GetString(464194530), _pathToolStripTextBox.Text)
             ' This is read once, so the SetRunState(False) near the end, and the one before each
             ' early exit, pairs with the SetRunState(True) here.
             Dim mOptionChecked As Boolean = AutoSaveTimer.Enabled
             If mOptionChecked Then
                 SetRunState(True)
             End If
-            GetTextBox01.Text = CStr(Helpers.AddBackslash(GetTextBox01.Text))
+            _pathToolStripTextBox.Text = CStr(Helpers.AddBackslash(_pathToolStripTextBox.Text))
             ' SourceFolder ends with a backslash, so names from _effectList can be appended to it
             ' directly when the code checks for existing files.
-            SourceFolder = CStr(GetTextBox01.Text & Helpers.AddBackslash(AppConfig.SubfolderName))
+            SourceFolder = CStr(_pathToolStripTextBox.Text & Helpers.AddBackslash(AppConfig.SubfolderName))
             Try
                 If Not Directory.Exists(SourceFolder) Then
                     ' The inner catch reports a failure to create the folder. The outer catch
@@ -200,7 +200,7 @@ Partial Public Class Form1
                 Exit Sub
             End Try
             If Not (_isDirty Or _isLocked) Then
-                If FilesList.SelectedItems.Count > 0 Then
+                If _imageListView.SelectedItems.Count > 0 Then
                     If Not _isDirty Then
 
                         UpdateCropSizes()
@@ -235,12 +235,12 @@ Partial Public Class Form1
                             End If
                             ' And binds tighter than Or here, so pixel mode (index 0) always
                             ' passes. Percent mode (index 1) passes only with a nonzero value.
-                            If FilterBox.SelectedIndex = 0 Or FilterBox.SelectedIndex = 1 And GetNumericUpDown01.Value <> 0 Then
-                                LogBox.Clear()
+                            If FilterBox.SelectedIndex = 0 Or FilterBox.SelectedIndex = 1 And _descWidthUpDown.Value <> 0 Then
+                                _fileNamePreviewTextBox.Clear()
                                 If FilterBox.SelectedIndex = 1 Then
                                     ' A percent value above 100 starts nothing and shows no
                                     ' message.
-                                    If GetNumericUpDown01.Value <= 100 Then
+                                    If _descWidthUpDown.Value <= 100 Then
                                         FileIndex = 0
                                         ' _isDirty must be set before SetWorkingState, which reads
                                         ' it to pick the busy layout and to create SourceFolder.
@@ -277,34 +277,34 @@ Partial Public Class Form1
         End If
     End Sub
     Private Sub SetNavigationEnabled(ByVal e As Boolean)
-        ToolStripButton1.Enabled = e
-        GetPrintMenuItem.Enabled = e
+        _refreshToolStripButton.Enabled = e
+        _commandSortWhMenuItem.Enabled = e
     End Sub
     Private Sub SetToolsEnabled(ByVal e As Boolean)
-        GetToolButton04.Enabled = e
-        ToolButton05.Enabled = e
-        GetToolButton06.Enabled = e
-        GetToolButton07.Enabled = e
+        _rotLeftToolStripButton.Enabled = e
+        _rotRightToolStripButton.Enabled = e
+        _leftToolStripButton.Enabled = e
+        _rightToolStripButton.Enabled = e
     End Sub
     Private Sub LayoutButtons()
         ' OpenButton sits 10 px from the right edge, and the other buttons follow it with a 5 px
         ' gap. The fourth button is placed only in styl mode.
         OpenButton.Left = ClientSize.Width - OpenButton.Width - 10
         Helpers.PlaceBeside(ResetButton, OpenButton, 5, False)
-        Helpers.PlaceBeside(GetResetButton, ResetButton, 5, False)
+        Helpers.PlaceBeside(_saveImageButton, ResetButton, 5, False)
         If rezim = _rezim.styl Then
-            Helpers.PlaceBeside(GetResetButton2, GetResetButton, 5, False)
+            Helpers.PlaceBeside(_styleRefreshButton, _saveImageButton, 5, False)
         End If
     End Sub
     Private Sub SetWorkingState()
         If _isDirty Or _isLocked Then
             SetBusyState(True)
             If _isDirty Then
-                GetSizeLabel.Text = CStr(ResourceTable.Messages(502))
+                _statusTextLabel.Text = CStr(ResourceTable.Messages(502))
             End If
             ' If both flags are set, this later assignment decides the label.
             If _isLocked Then
-                GetSizeLabel.Text = CStr(ResourceTable.Messages(503))
+                _statusTextLabel.Text = CStr(ResourceTable.Messages(503))
             End If
             SetControlsEnabled(False)
             OpenButton.Text = CStr(ResourceTable.Messages(29) & StringTable.GetString(464194444))
@@ -317,7 +317,7 @@ Partial Public Class Form1
                 End If
             End If
             ' Progress runs from 0 up to the number of selected files.
-            JobProgress.Maximum = FilesList.SelectedItems.Count
+            JobProgress.Maximum = _imageListView.SelectedItems.Count
         Else
             SetBusyState(False)
             SetControlsEnabled(True)
@@ -326,12 +326,12 @@ Partial Public Class Form1
             OriginalsFolder = String.Empty
             PreviewFolder = String.Empty
             SourceFolder = String.Empty
-            GetSizeLabel.Text = Nothing
+            _statusTextLabel.Text = Nothing
             SetToolsEnabled(True)
             SetNavigationEnabled(True)
             ResetButton.Enabled = True
             OpenButton.Text = CStr(ResourceTable.Messages(8))
-            TimeStatus.Text = StringTable.GetString(464194432) & CStr(FilesList.Items.Count)
+            TimeStatus.Text = StringTable.GetString(464194432) & CStr(_imageListView.Items.Count)
             JobProgress.Value = 0
             ' In this branch both flags are False, so both loads always run.
             If _isDirty = False Then
@@ -347,12 +347,12 @@ Partial Public Class Form1
     End Sub
     Private Sub SetControlsEnabled(ByVal e As Boolean)
         ResultsList.Enabled = e
-        FilesList.Enabled = e
+        _imageListView.Enabled = e
         ResultsList.Enabled = e
-        GetTextBox01.Enabled = e
-        GetMainMenu.Enabled = e
+        _pathToolStripTextBox.Enabled = e
+        _tabMenuStrip.Enabled = e
         EditToolbar.Enabled = e
-        GetToolStrip01.Enabled = e
+        _toolStrip2.Enabled = e
         InputPanel.Enabled = e
         Dim mIndexStat As Byte
         ' _previewPanels must hold between 1 and 256 panels, because a Byte counter cannot hold
@@ -363,30 +363,30 @@ Partial Public Class Form1
     End Sub
     Private Sub OnSizePresetChanged(ByVal e As Object, ByVal i As System.EventArgs) Handles _qualityComboBox.SelectedIndexChanged
         ' Index 0 leaves the value editable. Indexes 1 to 3 set 50, 75 or 100 and lock the value.
-        Select Case GetPresetComboBox.SelectedIndex
+        Select Case _qualityComboBox.SelectedIndex
             Case Is = 0
-                GetBrightnessNumeric.Enabled = True
+                _qualityUpDown.Enabled = True
             Case Is = 1
-                GetBrightnessNumeric.Value = 50
+                _qualityUpDown.Value = 50
             Case Is = 2
-                GetBrightnessNumeric.Value = 75
+                _qualityUpDown.Value = 75
             Case Is = 3
-                GetBrightnessNumeric.Value = 100
+                _qualityUpDown.Value = 100
         End Select
-        If GetPresetComboBox.SelectedIndex <> 0 Then
-            GetBrightnessNumeric.Enabled = False
+        If _qualityComboBox.SelectedIndex <> 0 Then
+            _qualityUpDown.Enabled = False
         End If
     End Sub
     Private Sub OnPresetButtonClick(ByVal e As Object, ByVal i As System.EventArgs) Handles _borderColorButton1.Click, _borderColorButton2.Click, _exportColorButton.Click
         ShowColorMenu(CType(e, Button))
     End Sub
     Private Sub RenderOutputImage()
-        If FilesList.SelectedItems.Count = 1 Then
+        If _imageListView.SelectedItems.Count = 1 Then
             ' This works on a copy, so the turns and flips below never change
             ' PreviewPicture.Image.
             Dim mSource As Drawing.Bitmap = New Drawing.Bitmap(PreviewPicture.Image)
             If Not mSource Is Nothing Then
-                If GetCheckBox01.Checked Then
+                If _rotateCheckBox.Checked Then
                     Select Case pouzite_otoceni
                         Case otoceni.R90
                             mSource.RotateFlip(RotateFlipType.Rotate90FlipNone)
@@ -404,31 +404,31 @@ Partial Public Class Form1
                             mSource.RotateFlip(RotateFlipType.Rotate90FlipNone)
                     End Select
                 End If
-                If GetCheckBox02.Checked Then
+                If _flipCheckBox.Checked Then
                     ' A flip on both axes is the same as a 180 degree turn.
-                    If GetCheckBox04.Checked And GetCheckBox03.Checked Then
+                    If _flipHCheckBox.Checked And _flipVCheckBox.Checked Then
                         mSource.RotateFlip(RotateFlipType.Rotate180FlipNone)
                     Else
-                        If GetCheckBox04.Checked Then
+                        If _flipHCheckBox.Checked Then
                             mSource.RotateFlip(RotateFlipType.RotateNoneFlipX)
                         End If
-                        If GetCheckBox03.Checked Then
+                        If _flipVCheckBox.Checked Then
                             ' Rotate180FlipX gives the same result as a vertical flip.
                             mSource.RotateFlip(RotateFlipType.Rotate180FlipX)
                         End If
                     End If
                 End If
-                Dim mHH() As Integer = CType(Config.ScaleToFit(mSource.Width, mSource.Height, GetImagePicture.Width, GetImagePicture.Height, mSource.HorizontalResolution, mSource.VerticalResolution, False), Integer())
-                Dim mTemp As New Drawing.Bitmap(GetImagePicture.Width, GetImagePicture.Height)
+                Dim mHH() As Integer = CType(Config.ScaleToFit(mSource.Width, mSource.Height, _resizePictureBox.Width, _resizePictureBox.Height, mSource.HorizontalResolution, mSource.VerticalResolution, False), Integer())
+                Dim mTemp As New Drawing.Bitmap(_resizePictureBox.Width, _resizePictureBox.Height)
                 Dim mGr As Drawing.Graphics = Drawing.Graphics.FromImage(mTemp)
                 ' This centres the fitted image in the box. A 400 px wide box with a fitted width
                 ' of 300 gives an offset of 50.
-                Dim xbitmap11 As Single = CSng(((GetImagePicture.Width - mHH(0)) / 2))
-                Dim ybitmap11 As Single = CSng(((GetImagePicture.Height - mHH(1)) / 2))
+                Dim xbitmap11 As Single = CSng(((_resizePictureBox.Width - mHH(0)) / 2))
+                Dim ybitmap11 As Single = CSng(((_resizePictureBox.Height - mHH(1)) / 2))
                 mGr.Clear(BackgroundColor)
                 DrawEffectImage(mGr, mSource, mHH, xbitmap11, ybitmap11, mHH(0), mHH(1), DrawMode2.draw2)
-                Dim shown As Image = GetImagePicture.Image
-                GetImagePicture.Image = CType(mTemp, Image)
+                Dim shown As Image = _resizePictureBox.Image
+                _resizePictureBox.Image = CType(mTemp, Image)
                 If shown IsNot Nothing Then shown.Dispose()
                 mSource.Dispose()
                 mGr.Dispose()
@@ -440,24 +440,24 @@ Partial Public Class Form1
         ' effect.
         If Me.Created Then
             ' And binds tighter than Or, so the histogram controls are enabled for index 1, or for
-            ' index 0 with GetCheckBox2 checked.
-            If GetComboBox1.SelectedIndex = 0 And GetCheckBox2.Checked Or GetComboBox1.SelectedIndex = 1 Then
-                GetHistogramGroup.Enabled = True
-                GetAutoCorrectCheck.Enabled = True
+            ' index 0 with _borderStretchCheckBox checked.
+            If _borderInOutComboBox.SelectedIndex = 0 And _borderStretchCheckBox.Checked Or _borderInOutComboBox.SelectedIndex = 1 Then
+                _borderStrokeGroupBox.Enabled = True
+                _borderStrokeCheckBox.Enabled = True
             Else
-                GetHistogramGroup.Enabled = False
-                GetAutoCorrectCheck.Enabled = False
+                _borderStrokeGroupBox.Enabled = False
+                _borderStrokeCheckBox.Enabled = False
             End If
-            If ComboBox4.SelectedIndex = 1 Then
-                GetMirrorCheckBox.Enabled = True
+            If _borderColorComboBox.SelectedIndex = 1 Then
+                _borderLineCheckBox.Enabled = True
             Else
-                GetMirrorCheckBox.Enabled = False
+                _borderLineCheckBox.Enabled = False
             End If
             If PreviewPicture.Image IsNot Nothing Then
                 Dim mNewWH(1) As Integer
                 mNewWH(0) = _currentState.RightEdges(0)
                 mNewWH(1) = _currentState.RightEdges(1)
-                If GetComboBox1.SelectedIndex = 1 Then
+                If _borderInOutComboBox.SelectedIndex = 1 Then
                     mNewWH(0) = _currentState.RightEdges(0)
                     mNewWH(1) = _currentState.RightEdges(1)
                 Else
@@ -468,23 +468,23 @@ Partial Public Class Form1
                 ' size from RightEdges.
                 Dim mTemp As New Drawing.Bitmap(_currentState.LeftEdges(0), _currentState.LeftEdges(1))
                 Dim mGr As Drawing.Graphics = Drawing.Graphics.FromImage(mTemp)
-                Dim shown As Image = PictureBox1.BackgroundImage
+                Dim shown As Image = _borderPreviewPictureBox.BackgroundImage
                 mGr.Clear(BackgroundColor)
-                If FilesList.SelectedItems.Count > 0 Then
+                If _imageListView.SelectedItems.Count > 0 Then
                     ' The detail view is drawn only when both edges are positive. Otherwise the
                     ' background image is cleared.
                     If Not PreviewPicture.Image Is Nothing And (_currentState.RightEdges(0) > 0 And _currentState.RightEdges(1) > 0) Then
-                        zobrazDetaily(PictureBox1, New Integer() {mNewWH(0), mNewWH(1)}, mGr, PreviewPicture.Image, True, True)
-                        PictureBox1.BackgroundImage = CType(mTemp, Image)
+                        zobrazDetaily(_borderPreviewPictureBox, New Integer() {mNewWH(0), mNewWH(1)}, mGr, PreviewPicture.Image, True, True)
+                        _borderPreviewPictureBox.BackgroundImage = CType(mTemp, Image)
                     Else
-                        PictureBox1.BackgroundImage = Nothing
+                        _borderPreviewPictureBox.BackgroundImage = Nothing
                     End If
                 End If
                 mGr.Dispose()
                 ' The canvas is released when it is not shown, and the picture it replaced when
                 ' it is.
-                If PictureBox1.BackgroundImage IsNot mTemp Then mTemp.Dispose()
-                If shown IsNot Nothing AndAlso shown IsNot PictureBox1.BackgroundImage Then shown.Dispose()
+                If _borderPreviewPictureBox.BackgroundImage IsNot mTemp Then mTemp.Dispose()
+                If shown IsNot Nothing AndAlso shown IsNot _borderPreviewPictureBox.BackgroundImage Then shown.Dispose()
             End If
         End If
     End Sub

@@ -22,10 +22,10 @@ Partial Public Class Form1
                 End If
             End If
 
-            If GetToolButton02.Checked Then
+            If _folderSelectionToolStripButton.Checked Then
                 If folder = String.Empty Then
-                    For i As Integer = FileList.Items.Count - 1 To 0 Step -1
-                        If Not IO.File.Exists(FileList.Items(i).Name) Then FileList.Items.RemoveAt(i) : f_dat.RemoveAt(i)
+                    For i As Integer = _imageListView.Items.Count - 1 To 0 Step -1
+                        If Not IO.File.Exists(_imageListView.Items(i).Name) Then _imageListView.Items.RemoveAt(i) : f_dat.RemoveAt(i)
                     Next
                     For i As Integer = customFiles.Count - 1 To 0 Step -1
                         If Not IO.File.Exists(CStr(customFiles(i)(0))) Then customFiles.RemoveAt(i)
@@ -69,13 +69,13 @@ Partial Public Class Form1
             CurrentFolder = folder
             Array.Sort(files, Function(a As IO.FileInfo, b As IO.FileInfo) String.Compare(a.Name, b.Name, StringComparison.CurrentCultureIgnoreCase))
             AutoSaveTimer.Enabled = False
-            FileList.BeginUpdate()
-            FileList.Items.Clear()
+            _imageListView.BeginUpdate()
+            _imageListView.Items.Clear()
             f_dat.Clear()
             For Each file As IO.FileInfo In files
                 If file.Extension.Length < 2 OrElse Not formats.Contains(file.Extension.Substring(1).ToLower) Then Continue For
                 Dim stamp As String = GetFileTimestamp(file)
-                Dim itm As ListViewItem = FileList.Items.Add(Config.FormatText(file.Name, CaseMode._nazev))
+                Dim itm As ListViewItem = _imageListView.Items.Add(Config.FormatText(file.Name, CaseMode._nazev))
                 itm.Tag = file.Name
                 itm.Name = file.FullName
                 itm.SubItems.Add(Config.FormatText(file.Name, CaseMode._tip))
@@ -84,26 +84,26 @@ Partial Public Class Form1
                 itm.ToolTipText = Config.FormatText(file.Extension.ToUpper.Substring(1), file.Name, stamp)
                 f_dat.Add(stamp)
             Next
-            FileList.EndUpdate()
+            _imageListView.EndUpdate()
 
             StatusMessage.Text = CurrentFolder
             ShowListCounts()
             SetBusyState(False)
-            If FileList.Items.Count > 0 Then createThumbs()
+            If _imageListView.Items.Count > 0 Then createThumbs()
         Catch ex As Exception
             SetBusyState(False)
             MessageBox.Show(CStr(ResourceTable.Messages(1027)), Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
         End Try
         ' The selection timer runs again after a reload, as the load leaves it (the local folder
         ' button stops it first).
-        GetTimer01.Enabled = True
+        _runTimer.Enabled = True
     End Sub
 
     ' The folder count (the ".." row is not counted), the file count in the status bar and the
     ' "n of m" selection label.
     Private Sub ShowListCounts()
         If ResultsList.Enabled AndAlso ResultsList.Items.Count > 0 Then TitleLabel.Text = Config.FormatCount(ResultsList.Items.Count - 1, String.Empty)
-        TimeStatus.Text = StringTable.GetString(464194432) & CStr(FileList.Items.Count)
+        TimeStatus.Text = StringTable.GetString(464194432) & CStr(_imageListView.Items.Count)
         RefreshStatus(LoadMode2.Normal)
     End Sub
 
@@ -125,7 +125,7 @@ Partial Public Class Form1
         ThumbnailImages.Images.Clear()
         ToolIcons.Images.Add(StringTable.gz(464194492), Icons.DefaultThumbnail)
         ThumbnailImages.Images.Add(StringTable.gz(464194492), Icons.DefaultThumbnail)
-        For Each itm As ListViewItem In FileListView.Items
+        For Each itm As ListViewItem In _imageListView.Items
             itm.ImageKey = StringTable.gz(464194492)
         Next
         SetRunState(False)
@@ -144,8 +144,8 @@ Partial Public Class Form1
     ''' and the preview's in LeftEdges, and redraws the preview of the active tab.
     ''' </summary>
     Public Sub SHOWimgPrev()
-        Dim itm As ListViewItem = FileListView.FocusedItem
-        If itm Is Nothing AndAlso FileListView.SelectedItems.Count > 0 Then itm = FileListView.SelectedItems(0)
+        Dim itm As ListViewItem = _imageListView.FocusedItem
+        If itm Is Nothing AndAlso _imageListView.SelectedItems.Count > 0 Then itm = _imageListView.SelectedItems(0)
         If itm Is Nothing Then Exit Sub
         ' Drawn again only for another picture, a changed file or a resized box (the selection
         ' timer asks on every tick).
@@ -183,9 +183,9 @@ Partial Public Class Form1
     ''' Unix the desktop's opener, since Mono would try to run the file itself).
     ''' </summary>
     Private Sub OpenFocusedFile()
-        If FileListView.FocusedItem Is Nothing Then Exit Sub
+        If _imageListView.FocusedItem Is Nothing Then Exit Sub
         Try
-            Helpers.OpenLink(Helpers.LinkAction.Open, FileListView.FocusedItem.Name)
+            Helpers.OpenLink(Helpers.LinkAction.Open, _imageListView.FocusedItem.Name)
         Catch ex As Exception
             MessageBox.Show(ex.Message, Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
         End Try

@@ -18,56 +18,56 @@ Partial Public Class Form1
         ' other Tag changes nothing.
         Select Case rb.Tag
             Case 1
-                TextBox3.Enabled = False
-                Button3.Enabled = False
-                GroupBox1.Enabled = False
-                ' For Each casts every child to RadioButton, so GroupBox1 must contain only radio
+                _markTextBox.Enabled = False
+                _markLoadButton.Enabled = False
+                _markGroupBox.Enabled = False
+                ' For Each casts every child to RadioButton, so _markGroupBox must contain only radio
                 ' buttons.
-                For Each tbn As Windows.Forms.RadioButton In GroupBox1.Controls
+                For Each tbn As Windows.Forms.RadioButton In _markGroupBox.Controls
                     tbn.Enabled = False
                 Next
-                NumericUpDown6.Enabled = False
-                GetToolsGroup.Enabled = False
-                HScrollBar1.Enabled = False
-                GetSharpnessUpDown.Enabled = False
-                GetPresetCombo.Enabled = False
-                GetRotateButton.Enabled = False
-                GetResultGroup.Enabled = False
-                GetContrastNumeric.Enabled = False
+                _markSizeUpDown.Enabled = False
+                _markTextGroupBox.Enabled = False
+                _markHScrollBar.Enabled = False
+                _markTransparencyUpDown.Enabled = False
+                _markCountComboBox.Enabled = False
+                _markTextColorButton.Enabled = False
+                _markBackgroundGroupBox.Enabled = False
+                _markAngleUpDown.Enabled = False
                 AutoRotateCheckBox.Enabled = False
                 WidthUpDown.Enabled = False
             Case 2
-                TextBox3.Enabled = True
-                Button3.Enabled = True
-                GroupBox1.Enabled = True
-                For Each tbn As Windows.Forms.RadioButton In GroupBox1.Controls
+                _markTextBox.Enabled = True
+                _markLoadButton.Enabled = True
+                _markGroupBox.Enabled = True
+                For Each tbn As Windows.Forms.RadioButton In _markGroupBox.Controls
                     tbn.Enabled = True
                 Next
-                NumericUpDown6.Enabled = True
-                GetToolsGroup.Enabled = False
-                HScrollBar1.Enabled = True
-                GetSharpnessUpDown.Enabled = True
-                GetPresetCombo.Enabled = True
-                GetRotateButton.Enabled = False
-                GetResultGroup.Enabled = True
-                GetContrastNumeric.Enabled = False
+                _markSizeUpDown.Enabled = True
+                _markTextGroupBox.Enabled = False
+                _markHScrollBar.Enabled = True
+                _markTransparencyUpDown.Enabled = True
+                _markCountComboBox.Enabled = True
+                _markTextColorButton.Enabled = False
+                _markBackgroundGroupBox.Enabled = True
+                _markAngleUpDown.Enabled = False
                 AutoRotateCheckBox.Enabled = False
                 WidthUpDown.Enabled = True
-            ' TextBox3 and Button3 are not touched here and keep the state left by the previous
+            ' _markTextBox and _markLoadButton are not touched here and keep the state left by the previous
             ' mode.
             Case 3
-                GroupBox1.Enabled = True
-                For Each tbn As Windows.Forms.RadioButton In GroupBox1.Controls
+                _markGroupBox.Enabled = True
+                For Each tbn As Windows.Forms.RadioButton In _markGroupBox.Controls
                     tbn.Enabled = True
                 Next
-                NumericUpDown6.Enabled = False
-                GetToolsGroup.Enabled = True
-                HScrollBar1.Enabled = True
-                GetSharpnessUpDown.Enabled = True
-                GetPresetCombo.Enabled = True
-                GetRotateButton.Enabled = True
-                GetResultGroup.Enabled = True
-                GetContrastNumeric.Enabled = True
+                _markSizeUpDown.Enabled = False
+                _markTextGroupBox.Enabled = True
+                _markHScrollBar.Enabled = True
+                _markTransparencyUpDown.Enabled = True
+                _markCountComboBox.Enabled = True
+                _markTextColorButton.Enabled = True
+                _markBackgroundGroupBox.Enabled = True
+                _markAngleUpDown.Enabled = True
                 AutoRotateCheckBox.Enabled = True
                 WidthUpDown.Enabled = True
         End Select
@@ -124,9 +124,9 @@ Partial Public Class Form1
     End Sub
     Private Sub LoadFolder(ByVal caption As String, ByVal icon As System.Drawing.Image, ByVal folder As String)
         ' The folder is kept in Tag so the export button can load it again later.
-        GetExportSplitButton.Tag = DirectCast(folder, Object)
-        GetExportSplitButton.Text = caption
-        GetExportSplitButton.Image = icon
+        _folderToolStripSplitButton.Tag = DirectCast(folder, Object)
+        _folderToolStripSplitButton.Text = caption
+        _folderToolStripSplitButton.Image = icon
         ' Lets the button repaint with its new caption and icon before the load blocks the UI.
         Application.DoEvents()
         Nacti(folder, LoadMode3._k_analyze)
@@ -135,8 +135,8 @@ Partial Public Class Form1
     Private Sub OnExportButtonClick(ByVal sender As Object, ByVal e As EventArgs) Handles _folderToolStripSplitButton.ButtonClick
         ' An unset Tag compares equal to String.Empty, so nothing loads until a folder has been
         ' chosen.
-        If Not (GetExportSplitButton.Tag = String.Empty) Then
-            Nacti(CType(GetExportSplitButton.Tag, String), LoadMode3._k_analyze)
+        If Not (_folderToolStripSplitButton.Tag = String.Empty) Then
+            Nacti(CType(_folderToolStripSplitButton.Tag, String), LoadMode3._k_analyze)
         End If
     End Sub
 #End Region
@@ -177,11 +177,11 @@ Partial Public Class Form1
             SetBusyState(True)
 
             Dim newHeight, newWidth As Integer
-            ' NumericUpDown6 is a percentage. At 50, a 400 x 200 mark becomes 200 x 100.
+            ' _markSizeUpDown is a percentage. At 50, a 400 x 200 mark becomes 200 x 100.
             ' Convert.ToInt32 rounds the Decimal to the nearest integer, and Bitmap needs both
             ' sides to be at least 1.
-            newWidth = Convert.ToInt32((markImage.Width * NumericUpDown6.Value / 100))
-            newHeight = Convert.ToInt32((markImage.Height * NumericUpDown6.Value / 100))
+            newWidth = Convert.ToInt32((markImage.Width * _markSizeUpDown.Value / 100))
+            newHeight = Convert.ToInt32((markImage.Height * _markSizeUpDown.Value / 100))
 
             If scaledMarkImage IsNot Nothing Then scaledMarkImage.Dispose()
             scaledMarkImage = New System.Drawing.Bitmap(newWidth, newHeight)
@@ -217,21 +217,21 @@ Partial Public Class Form1
         ' ResultsList.
         If mistni Then
             AutoSaveTimer.Enabled = False
-            GetTimer01.Enabled = False
+            _runTimer.Enabled = False
             ToolIcons.Images.Clear()
             ThumbnailImages.Images.Clear()
             thumbCounter = 0
-            GetToolButton01.Checked = True
-            GetToolButton02.Checked = False
+            _localFolderToolStripButton.Checked = True
+            _folderSelectionToolStripButton.Checked = False
             ResultsList.Enabled = True
-            ToolStripButton1.Enabled = True
+            _refreshToolStripButton.Enabled = True
             Nacti(String.Empty, LoadMode3._k_analyze)
         Else
             AutoSaveTimer.Enabled = False
             ToolIcons.Images.Clear()
             ThumbnailImages.Images.Clear()
-            GetToolButton01.Checked = False
-            GetToolButton02.Checked = True
+            _localFolderToolStripButton.Checked = False
+            _folderSelectionToolStripButton.Checked = True
             TitleLabel.Text = String.Empty
 
             thumbCounter = 0
@@ -239,8 +239,8 @@ Partial Public Class Form1
             ResultsList.Items.Clear()
             ResultsList.Items.Add(ResourceTable.Messages(1903))
             ResultsList.Enabled = False
-            ToolStripButton1.Enabled = False
-            CheckedListBox2.Items.Clear()
+            _refreshToolStripButton.Enabled = False
+            _imageListView.Items.Clear()
             f_dat.Clear()
             ' The guard is needed because obf is sized Count - 1, which would be -1 on an empty
             ' list.
@@ -263,9 +263,9 @@ Partial Public Class Form1
 
                     f_dat.Add(customFiles(u)(2))
                 Next
-                CheckedListBox2.Items.AddRange(obf)
+                _imageListView.Items.AddRange(obf)
 
-                If CheckedListBox2.Items.Count > 0 Then
+                If _imageListView.Items.Count > 0 Then
                     createThumbs()
                 End If
                 ResultsList.Focus()
@@ -312,11 +312,11 @@ Partial Public Class Form1
 
 
             If jose Then
-                For uh = 0 To CShort(CheckedListBox2.Items.Count - 1)
-                    jkj &= [file] & StringTable.GetText(464194088) & CheckedListBox2.Items.Item(uh).Name & StringTable.GetText(464214434)
+                For uh = 0 To CShort(_imageListView.Items.Count - 1)
+                    jkj &= [file] & StringTable.GetText(464194088) & _imageListView.Items.Item(uh).Name & StringTable.GetText(464214434)
                     ' Duplicates are detected by full path, ignoring case, against the item Name
                     ' set below.
-                    If [file].ToLower = CheckedListBox2.Items.Item(uh).Name.ToLower Then
+                    If [file].ToLower = _imageListView.Items.Item(uh).Name.ToLower Then
 
                         jso = True
                         Exit For
@@ -324,7 +324,7 @@ Partial Public Class Form1
                 Next
 
                 If Not jso Then
-                    Dim itm As System.Windows.Forms.ListViewItem = CheckedListBox2.Items.Add(Config.FormatText(file_proc.Name, CaseMode._nazev))
+                    Dim itm As System.Windows.Forms.ListViewItem = _imageListView.Items.Add(Config.FormatText(file_proc.Name, CaseMode._nazev))
                     itm.Tag = file_proc.Name
                     itm.Name = file_proc.FullName
                     Dim fg As String = GetFileTimestamp(file_proc)
@@ -358,19 +358,19 @@ Partial Public Class Form1
     End Sub
 #End Region
     Private Sub OnRotateOptionsChanged(ByVal sender As Object, ByVal e As EventArgs) Handles _rotateCheckBox.CheckedChanged
-        GetRadioButton04.Enabled = GetCheckBox01.Checked
-        _rotate90RRadioButton.Enabled = GetCheckBox01.Checked
-        GetRadioButton03.Enabled = GetCheckBox01.Checked
-        GetRadioButton06.Enabled = GetCheckBox01.Checked
-        GetRadioButton02.Enabled = GetCheckBox01.Checked
-        GetRadioButton05.Enabled = GetCheckBox01.Checked
+        _rotate90LRadioButton.Enabled = _rotateCheckBox.Checked
+        _rotate90RRadioButton.Enabled = _rotateCheckBox.Checked
+        _rotate180LRadioButton.Enabled = _rotateCheckBox.Checked
+        _rotate180RRadioButton.Enabled = _rotateCheckBox.Checked
+        _rotate270LRadioButton.Enabled = _rotateCheckBox.Checked
+        _rotate270RRadioButton.Enabled = _rotateCheckBox.Checked
         ' Switching rotation off resets the stored rotation to none. Switching it on clears
         ' mirroring, so the two are never active together.
-        If Not GetCheckBox01.Checked Then
+        If Not _rotateCheckBox.Checked Then
             ProjectStorage.SetRotation(otoceni.None)
         Else
-            If GetCheckBox02.Checked Then
-                GetCheckBox02.Checked = False
+            If _flipCheckBox.Checked Then
+                _flipCheckBox.Checked = False
             End If
         End If
         RenderOutputImage()
@@ -378,17 +378,17 @@ Partial Public Class Form1
 
 
     Private Sub OnMirrorOptionsChanged(ByVal sender As Object, ByVal e As EventArgs) Handles _flipCheckBox.CheckedChanged
-        GetCheckBox04.Enabled = GetCheckBox02.Checked
-        GetCheckBox03.Enabled = GetCheckBox02.Checked
+        _flipHCheckBox.Enabled = _flipCheckBox.Checked
+        _flipVCheckBox.Enabled = _flipCheckBox.Checked
         ' Unchecking mirroring also clears both sub-options and their highlight.
-        If Not GetCheckBox02.Checked Then
-            GetCheckBox04.BackColor = Color.Transparent
-            GetCheckBox03.BackColor = Color.Transparent
-            GetCheckBox04.Checked = False
-            GetCheckBox03.Checked = False
+        If Not _flipCheckBox.Checked Then
+            _flipHCheckBox.BackColor = Color.Transparent
+            _flipVCheckBox.BackColor = Color.Transparent
+            _flipHCheckBox.Checked = False
+            _flipVCheckBox.Checked = False
         Else
-            If GetCheckBox01.Checked Then
-                GetCheckBox01.Checked = False
+            If _rotateCheckBox.Checked Then
+                _rotateCheckBox.Checked = False
             End If
         End If
         RenderOutputImage()
@@ -410,32 +410,32 @@ Partial Public Class Form1
         RemoveSelectedItems()
     End Sub
     Private Sub RemoveSelectedItems()
-        If CheckedListBox2.SelectedItems.Count > 0 Then
+        If _imageListView.SelectedItems.Count > 0 Then
 
             Dim odeb As Boolean = True
-            If MessageBox.Show(String.Concat(ResourceTable.Messages(CInt(&H200)), Config.FormatText(CUShort(CheckedListBox2.SelectedItems.Count), StringTable.GetText(464194413))).ToString, Application.ProductName, MessageBoxButtons.YesNo, MessageBoxIcon.Question) = Windows.Forms.DialogResult.No Then
+            If MessageBox.Show(String.Concat(ResourceTable.Messages(CInt(&H200)), Config.FormatText(CUShort(_imageListView.SelectedItems.Count), StringTable.GetText(464194413))).ToString, Application.ProductName, MessageBoxButtons.YesNo, MessageBoxIcon.Question) = Windows.Forms.DialogResult.No Then
                 odeb = False
             End If
             If odeb Then
                 Dim yi As Int16
                 ' Walks backwards because each RemoveAt also shrinks SelectedItems. Counting
                 ' upwards would skip entries and run past the end.
-                For yi = CShort(CheckedListBox2.SelectedItems.Count - 1) To 0 Step -1
+                For yi = CShort(_imageListView.SelectedItems.Count - 1) To 0 Step -1
 
                     ' Both image lists share the item's ImageKey, so the thumbnail and the icon
                     ' are dropped together.
-                    ToolIcons.Images.RemoveByKey(CheckedListBox2.SelectedItems.Item(yi).ImageKey)
-                    ThumbnailImages.Images.RemoveByKey(CheckedListBox2.SelectedItems.Item(yi).ImageKey)
+                    ToolIcons.Images.RemoveByKey(_imageListView.SelectedItems.Item(yi).ImageKey)
+                    ThumbnailImages.Images.RemoveByKey(_imageListView.SelectedItems.Item(yi).ImageKey)
                     ' The custom selection is rebuilt from customFiles, so the file leaves it too.
                     For Each entry As Object In customFiles.ToArray()
-                        If GetToolButton02.Checked AndAlso entry(0) = CheckedListBox2.SelectedItems.Item(yi).Name Then customFiles.Remove(entry)
+                        If _folderSelectionToolStripButton.Checked AndAlso entry(0) = _imageListView.SelectedItems.Item(yi).Name Then customFiles.Remove(entry)
                     Next
-                    f_dat.RemoveAt(CheckedListBox2.SelectedItems.Item(yi).Index)
-                    CheckedListBox2.Items.RemoveAt(CheckedListBox2.SelectedItems.Item(yi).Index)
+                    f_dat.RemoveAt(_imageListView.SelectedItems.Item(yi).Index)
+                    _imageListView.Items.RemoveAt(_imageListView.SelectedItems.Item(yi).Index)
                 Next
             End If
             ' With the list empty, the preview must not keep showing a removed picture.
-            If CheckedListBox2.Items.Count = 0 Then
+            If _imageListView.Items.Count = 0 Then
                 PreviewPicture.BackgroundImage = Nothing
             End If
             RefreshStatus(LoadMode2._aktual)
@@ -470,33 +470,33 @@ Partial Public Class Form1
     Private Sub OnFirstOptionClick(ByVal sender As Object, ByVal e As EventArgs) Handles _rotNotToolStripMenuItem.Click
         ' These three menu items behave as one choice. Each handler checks its own item and clears
         ' the other two.
-        ToolStripMenuItem30.Checked = True
-        GetMenuItem04.Checked = False
-        GetMenuItem05.Checked = False
+        _rotNotToolStripMenuItem.Checked = True
+        _rotPrevMenuItem.Checked = False
+        _rotNextMenuItem.Checked = False
     End Sub
 
 
     Private Sub OnSecondOptionClick(ByVal sender As Object, ByVal e As EventArgs) Handles _rotPrevMenuItem.Click
-        ToolStripMenuItem30.Checked = False
-        GetMenuItem04.Checked = True
-        GetMenuItem05.Checked = False
+        _rotNotToolStripMenuItem.Checked = False
+        _rotPrevMenuItem.Checked = True
+        _rotNextMenuItem.Checked = False
     End Sub
 
 
     Private Sub OnThirdOptionClick(ByVal sender As Object, ByVal e As EventArgs) Handles _rotNextMenuItem.Click
-        ToolStripMenuItem30.Checked = False
-        GetMenuItem04.Checked = False
-        GetMenuItem05.Checked = True
+        _rotNotToolStripMenuItem.Checked = False
+        _rotPrevMenuItem.Checked = False
+        _rotNextMenuItem.Checked = True
     End Sub
     ''' <summary>
     ''' If the last folder of the path equals stary_nazev, ignoring case, it is replaced with
     ''' AppConfig._up_folder. Otherwise, or on any error, the text is returned unchanged.
     ''' </summary>
     Public Function _tPath_obnova(Optional ByVal stary_nazev As String = "")
-        Dim hs As String = GetTextBox01.Text
+        Dim hs As String = _pathToolStripTextBox.Text
         Try
-            If GetTextBox01.Text <> String.Empty AndAlso stary_nazev <> String.Empty Then
-                Dim path As String = Helpers.NormalizePath(GetTextBox01.Text).ToString
+            If _pathToolStripTextBox.Text <> String.Empty AndAlso stary_nazev <> String.Empty Then
+                Dim path As String = Helpers.NormalizePath(_pathToolStripTextBox.Text).ToString
                 ' Drops the trailing separator left by NormalizePath so the last folder name can
                 ' be cut out.
                 path = path.Substring(0, path.Length - 1)
@@ -511,7 +511,7 @@ Partial Public Class Form1
         Return hs
     End Function
     Private Sub OnPathClick(ByVal sender As Object, ByVal e As EventArgs) Handles _pathAddToolStripButton.Click
-        GetTextBox01.Text = CStr(Helpers.NormalizePath(StatusMessage.Text))
+        _pathToolStripTextBox.Text = CStr(Helpers.NormalizePath(StatusMessage.Text))
 
     End Sub
 End Class

@@ -26,12 +26,12 @@ Partial Public Class Form1
             DeleteMenuItem.Text = ConfigValues.Entries(89)
             SelectAllMenuItem.Text = ConfigValues.Entries(34)
             ToolbarSave.Text = ConfigValues.Entries(1904)
-            UndoButton.Text = ConfigValues.Entries(1905)
+            _startToolStripButton.Text = ConfigValues.Entries(1905)
 
             SetRunState(True)
 
             HelpLink.Text = ConfigValues.Entries(163)
-            LinkLabel01.Text = ConfigValues.Entries(163)
+            _exportSpecLinkLabel.Text = ConfigValues.Entries(163)
 
             MainMenu.Items(0).Text = ConfigValues.Entries(50)
             MainMenu.Items(1).Text = ConfigValues.Entries(51)
@@ -43,14 +43,14 @@ Partial Public Class Form1
 
             OpenButton.Text = ConfigValues.Entries(8)
             ResetButton.Text = ConfigValues.Entries(7)
-            ResetButton1.Text = ConfigValues.Entries(19)
+            _saveImageButton.Text = ConfigValues.Entries(19)
             ' Concatenating "" turns a Nothing entry into an empty string before it reaches
             ' Text.
-            ResetButton2.Text = ConfigValues.Entries(10005) & ""
+            _styleRefreshButton.Text = ConfigValues.Entries(10005) & ""
 
             LayoutButtons()
 
-            ExposureGroup2.Text = ConfigValues.Entries(100) & ""
+            _presetsGroupBox.Text = ConfigValues.Entries(100) & ""
 
             ' The label text is set before the placement calls, so the controls are lined up
             ' against the label's new text.
@@ -58,16 +58,16 @@ Partial Public Class Form1
             ' Each call lines the first control up against the second. A chain runs label,
             ' field, trailing label, and must keep that order so each anchor is already
             ' placed.
-            Messages.PopulateFromTo(NumericUpDown01, DetailLabel, 0, True)
-            Messages.PopulateFromTo(FooterLabel, NumericUpDown01, 0, True)
+            Messages.PopulateFromTo(_descWidthUpDown, DetailLabel, 0, True)
+            Messages.PopulateFromTo(FooterLabel, _descWidthUpDown, 0, True)
 
             HeaderLabel.Text = ConfigValues.Entries(5) & ""
-            Messages.PopulateFromTo(NumericUpDown02, HeaderLabel, 0, True)
-            Messages.PopulateFromTo(CaptionLabel, NumericUpDown02, 0, True)
-            BrightnessLabel2.Text = ConfigValues.Entries(6) & ""
-            HintTips.SetToolTip(GrayscaleRadio, ConfigValues.Entries(109))
-            HintTips.SetToolTip(InvertRadio, ConfigValues.Entries(110))
-            HintTips.SetToolTip(SepiaRadio, ConfigValues.Entries(111))
+            Messages.PopulateFromTo(_descHeightUpDown, HeaderLabel, 0, True)
+            Messages.PopulateFromTo(CaptionLabel, _descHeightUpDown, 0, True)
+            _qualityLabel.Text = ConfigValues.Entries(6) & ""
+            HintTips.SetToolTip(_rotateR1RadioButton, ConfigValues.Entries(109))
+            HintTips.SetToolTip(_rotateR2RadioButton, ConfigValues.Entries(110))
+            HintTips.SetToolTip(_rotateR3RadioButton, ConfigValues.Entries(111))
 
             ScaleLabel.Text = ConfigValues.Entries(151) & ""
             Messages.PopulateFromTo(PresetBox, ScaleLabel, 0, True)
@@ -80,26 +80,26 @@ Partial Public Class Form1
 
             HistogramTitle.Text = ConfigValues.Entries(154) & ""
             Messages.PopulateFromTo(PositionScroll, HistogramTitle, 0, True)
-            Messages.PopulateFromTo(ContrastUpDown, PositionScroll, 0, True)
-            Messages.PopulateFromTo(HistogramLabel, ContrastUpDown, 0, True)
+            Messages.PopulateFromTo(_textTransUpDown, PositionScroll, 0, True)
+            Messages.PopulateFromTo(HistogramLabel, _textTransUpDown, 0, True)
 
             HintTips.SetToolTip(GrayscaleCheck, ConfigValues.Entries(155))
-            HintTips.SetToolTip(MaskOption, ConfigValues.Entries(156))
+            HintTips.SetToolTip(_stringItalicCheckBox, ConfigValues.Entries(156))
             HintTips.SetToolTip(SepiaCheck, ConfigValues.Entries(157))
 
             SaveButton.Text = ConfigValues.Entries(164)
             ClearButton.Text = ConfigValues.Entries(165)
-            ExposureGroup.Text = ConfigValues.Entries(162)
-            ColorGroup.Text = ConfigValues.Entries(158)
-            FilterGroup.Text = ConfigValues.Entries(160)
+            _backgroundGroupBox.Text = ConfigValues.Entries(162)
+            _textTextGroupBox.Text = ConfigValues.Entries(158)
+            _textSetGroupBox.Text = ConfigValues.Entries(160)
 
-            BrightnessLabel.Text = ConfigValues.Entries(154)
-            Messages.PopulateFromTo(SaturationUpDown, BrightnessScroll, 0, True)
-            Messages.PopulateFromTo(StatusLabel1, SaturationUpDown, 0, True)
+            _textBackTransLabel.Text = ConfigValues.Entries(154)
+            Messages.PopulateFromTo(_textBackgroundProcUpDown, _textBackTransHScrollBar, 0, True)
+            Messages.PopulateFromTo(_textBackTransValueLabel, _textBackgroundProcUpDown, 0, True)
             ZoomLabel.Text = ConfigValues.Entries(159)
 
             SharpenCheck.Text = ConfigValues.Entries(35)
-            PageSetupButton.Text = ConfigValues.Entries(34)
+            _textBackgroundColorButton.Text = ConfigValues.Entries(34)
 
             CaptionHint.Text = ConfigValues.Entries(158) & ""
             Messages.PopulateFromTo(CaptionBox, CaptionHint, 0, True)
@@ -107,65 +107,65 @@ Partial Public Class Form1
             SettingsGroup.Text = ConfigValues.Entries(153)
 
             StatusLabel.Text = ConfigValues.Entries(169) & ""
-            Messages.PopulateFromTo(QualityUpDown, StatusLabel, 0, True)
-            Messages.PopulateFromTo(ApplyButton, QualityUpDown, 0, True)
+            Messages.PopulateFromTo(_textStrokeUpDown, StatusLabel, 0, True)
+            Messages.PopulateFromTo(ApplyButton, _textStrokeUpDown, 0, True)
 
             ApplyButton.Text = ConfigValues.Entries(21)
 
             ZoomLabel2.Text = ConfigValues.Entries(316) & ""
             Messages.PopulateFromTo(ZoomLabel2, HeightUpDown, 0, False)
 
-            PrintMenuItem1.Text = ConfigValues.Entries(1900)
-            ToolStripButton1.Text = ConfigValues.Entries(1901)
+            _commandSortWhMenuItem.Text = ConfigValues.Entries(1900)
+            _refreshToolStripButton.Text = ConfigValues.Entries(1901)
 
-            Label3.Text = ConfigValues.Entries(400) & ""
+            _resultNameLabel.Text = ConfigValues.Entries(400) & ""
 
 
             ' Clearing first keeps a repeated call from adding the two choices again.
-            ComboBox2.Items.Clear()
-            ComboBox2.Items.Add(ConfigValues.Entries(401))
-            ComboBox2.Items.Add(ConfigValues.Entries(402))
+            _resultNameComboBox.Items.Clear()
+            _resultNameComboBox.Items.Add(ConfigValues.Entries(401))
+            _resultNameComboBox.Items.Add(ConfigValues.Entries(402))
 
             ' SelectedIndex must be below the number of items just added, or an
             ' ArgumentOutOfRangeException goes to the Catch block.
-            ComboBox2.SelectedIndex = 0
+            _resultNameComboBox.SelectedIndex = 0
 
-            Messages.PopulateFromTo(ComboBox2, Label3, 0, True)
+            Messages.PopulateFromTo(_resultNameComboBox, _resultNameLabel, 0, True)
 
-            ToolButton04.Text = ConfigValues.Entries(10)
-            ToolButton05.Text = ConfigValues.Entries(11)
-            ToolButton06.Text = ConfigValues.Entries(12)
-            ToolButton07.Text = ConfigValues.Entries(13)
-            DropDownButton01.Text = ConfigValues.Entries(14)
-            MenuItem03.Text = ConfigValues.Entries(1906)
-            MenuItem04.Text = ConfigValues.Entries(1907)
-            MenuItem05.Text = ConfigValues.Entries(1908)
-            Button1.Text = ConfigValues.Entries(36)
+            _rotLeftToolStripButton.Text = ConfigValues.Entries(10)
+            _rotRightToolStripButton.Text = ConfigValues.Entries(11)
+            _leftToolStripButton.Text = ConfigValues.Entries(12)
+            _rightToolStripButton.Text = ConfigValues.Entries(13)
+            _rotOptToolStripDropDownButton.Text = ConfigValues.Entries(14)
+            _rotNotToolStripMenuItem.Text = ConfigValues.Entries(1906)
+            _rotPrevMenuItem.Text = ConfigValues.Entries(1907)
+            _rotNextMenuItem.Text = ConfigValues.Entries(1908)
+            _addPresetButton.Text = ConfigValues.Entries(36)
 
             _textPresetLabel.Text = ConfigValues.Entries(161) & ""
-            Messages.PopulateFromTo(InsertItemBox, _textPresetLabel, 0, True)
-            Messages.PopulateFromTo(Button1, InsertItemBox, 0, True)
+            Messages.PopulateFromTo(TextCharComboBox, _textPresetLabel, 0, True)
+            Messages.PopulateFromTo(_addPresetButton, TextCharComboBox, 0, True)
 
-            PresetComboBox.Items.Clear()
-            PresetComboBox.Items.Add(ConfigValues.Entries(32))
-            PresetComboBox.Items.Add(ConfigValues.Entries(16))
-            PresetComboBox.Items.Add(ConfigValues.Entries(17))
-            PresetComboBox.Items.Add(ConfigValues.Entries(18))
+            _qualityComboBox.Items.Clear()
+            _qualityComboBox.Items.Add(ConfigValues.Entries(32))
+            _qualityComboBox.Items.Add(ConfigValues.Entries(16))
+            _qualityComboBox.Items.Add(ConfigValues.Entries(17))
+            _qualityComboBox.Items.Add(ConfigValues.Entries(18))
 
             ' Index 3 selects the fourth and last of the four presets added above, which is
             ' Entries(18).
-            PresetComboBox.SelectedIndex = 3
-            Messages.PopulateFromTo(PresetComboBox, BrightnessLabel2, 0, True)
+            _qualityComboBox.SelectedIndex = 3
+            Messages.PopulateFromTo(_qualityComboBox, _qualityLabel, 0, True)
 
-            Messages.PopulateFromTo(BrightnessNumeric, PresetComboBox, 0, True)
+            Messages.PopulateFromTo(_qualityUpDown, _qualityComboBox, 0, True)
 
-            Messages.PopulateFromTo(ContrastLabel, BrightnessNumeric, 0, True)
+            Messages.PopulateFromTo(_qualityProcLabel, _qualityUpDown, 0, True)
 
-            OpenButton1.Text = ConfigValues.Entries(106)
-            SaveButton1.Text = ConfigValues.Entries(107)
-            ActionButton.Text = ConfigValues.Entries(108)
-            GroupBox01.Text = ConfigValues.Entries(103) & ""
-            GroupBox02.Text = ConfigValues.Entries(104) & ""
+            _resizeSaveToolStripButton.Text = ConfigValues.Entries(106)
+            _resizeCopyToolStripButton.Text = ConfigValues.Entries(107)
+            _resizeDeleteToolStripButton.Text = ConfigValues.Entries(108)
+            _rotateGroupBox.Text = ConfigValues.Entries(103) & ""
+            _flipGroupBox.Text = ConfigValues.Entries(104) & ""
 
             ' The guard keeps Count - 1 from reaching -1. CUShort still throws
             ' OverflowException once Count - 1 exceeds 65535, and the Catch block handles it.
@@ -173,249 +173,249 @@ Partial Public Class Form1
             If ResultsList.Items.Count > 0 Then
                 TitleLabel.Text = FormatLookup.FormatCount(CUShort(ResultsList.Items.Count - 1), "")
             End If
-            If ListView01.Items.Count > 0 Then
-                Label02.Text = FormatLookup.FormatCount(CUShort(ListView01.Items.Count - 1), "")
+            If _imageListView.Items.Count > 0 Then
+                _filesCountLabel.Text = FormatLookup.FormatCount(CUShort(_imageListView.Items.Count - 1), "")
             End If
 
-            ToolGroup.Text = ConfigValues.Entries(34)
+            _borderColorGroupBox.Text = ConfigValues.Entries(34)
 
             ElapsedLabel.Text = ConfigValues.Entries(4) & ""
-            Messages.PopulateFromTo(NumericUpDown1, ElapsedLabel, 0, True)
-            Messages.PopulateFromTo(ExposureLabel, NumericUpDown1, 0, True)
+            Messages.PopulateFromTo(_borderWidthUpDown, ElapsedLabel, 0, True)
+            Messages.PopulateFromTo(ExposureLabel, _borderWidthUpDown, 0, True)
 
             TintLabel.Text = ConfigValues.Entries(34) & ""
-            Messages.PopulateFromTo(ComboBox4, TintLabel, 0, True)
+            Messages.PopulateFromTo(_borderColorComboBox, TintLabel, 0, True)
 
-            ComboBox4.Items.Clear()
-            ComboBox4.Items.Add(ConfigValues.Entries(206))
-            ComboBox4.Items.Add(ConfigValues.Entries(207))
+            _borderColorComboBox.Items.Clear()
+            _borderColorComboBox.Items.Add(ConfigValues.Entries(206))
+            _borderColorComboBox.Items.Add(ConfigValues.Entries(207))
 
-            ComboBox4.SelectedIndex = 0
+            _borderColorComboBox.SelectedIndex = 0
 
-            GroupBox03.Text = ConfigValues.Entries(202)
-            CropGroup.Text = ConfigValues.Entries(203)
-            MirrorCheckBox.Text = ConfigValues.Entries(219)
+            _borderGroupBox.Text = ConfigValues.Entries(202)
+            _borderToothGroupBox.Text = ConfigValues.Entries(203)
+            _borderLineCheckBox.Text = ConfigValues.Entries(219)
 
-            ComboBox5.Items.Clear()
-            ComboBox5.Items.Add(ConfigValues.Entries(208))
-            ComboBox5.Items.Add(ConfigValues.Entries(209))
-            ComboBox5.Items.Add(ConfigValues.Entries(210))
-            ComboBox5.SelectedIndex = 0
+            _borderTransTypeComboBox.Items.Clear()
+            _borderTransTypeComboBox.Items.Add(ConfigValues.Entries(208))
+            _borderTransTypeComboBox.Items.Add(ConfigValues.Entries(209))
+            _borderTransTypeComboBox.Items.Add(ConfigValues.Entries(210))
+            _borderTransTypeComboBox.SelectedIndex = 0
 
-            Label6.Text = ConfigValues.Entries(211)
-            Messages.PopulateFromTo(NumericUpDown2, Label6, 0, True)
+            _borderToothLabel.Text = ConfigValues.Entries(211)
+            Messages.PopulateFromTo(_borderToothUpDown, _borderToothLabel, 0, True)
 
             ApplyButton2.Text = ConfigValues.Entries(21)
-            Button2.Text = ConfigValues.Entries(21)
-            OpenButton2.Text = ConfigValues.Entries(21)
-            SharpenButton.Text = ConfigValues.Entries(21)
+            _borderColorButton2.Text = ConfigValues.Entries(21)
+            _borderStrokeColorButton.Text = ConfigValues.Entries(21)
+            _borderBorderColorButton.Text = ConfigValues.Entries(21)
 
-            HistogramGroup.Text = ConfigValues.Entries(212)
-            CurveGroup.Text = ConfigValues.Entries(213)
+            _borderStrokeGroupBox.Text = ConfigValues.Entries(212)
+            _borderBorderGroupBox.Text = ConfigValues.Entries(213)
 
-            HistogramLabel1.Text = ConfigValues.Entries(4) & ""
-            CurveValueLabel.Text = ConfigValues.Entries(4) & ""
-            SharpenLabel.Text = ConfigValues.Entries(34) & ""
-            CurveLabel.Text = ConfigValues.Entries(34) & ""
+            _borderStrokeWidthLabel.Text = ConfigValues.Entries(4) & ""
+            _borderBorderWidthLabel.Text = ConfigValues.Entries(4) & ""
+            _borderStrokeColorLabel.Text = ConfigValues.Entries(34) & ""
+            _borderBorderColorLabel.Text = ConfigValues.Entries(34) & ""
 
-            CheckBox2.Text = ConfigValues.Entries(218)
+            _borderStretchCheckBox.Text = ConfigValues.Entries(218)
 
 
-            UpdateRelatedControls(ComboBox4, ApplyButton2, Button2, ComboBox5, SharpenCheckBox)
+            UpdateRelatedControls(_borderColorComboBox, ApplyButton2, _borderColorButton2, _borderTransTypeComboBox, _borderTransRevCheckBox)
 
-            RadioButton4.Text = ConfigValues.Entries(250)
-            RadioButton1.Text = ConfigValues.Entries(255)
-            RadioButton3.Text = ConfigValues.Entries(252)
-            RadioButton2.Text = ConfigValues.Entries(253)
+            _effects1RadioButton.Text = ConfigValues.Entries(250)
+            _effects2RadioButton.Text = ConfigValues.Entries(255)
+            _effects3RadioButton.Text = ConfigValues.Entries(252)
+            _effects4RadioButton.Text = ConfigValues.Entries(253)
 
-            Label7.Text = ConfigValues.Entries(256) & ""
-            Label9.Text = ConfigValues.Entries(257) & ""
-            Label8.Text = ConfigValues.Entries(258) & ""
+            _effectsRLabel.Text = ConfigValues.Entries(256) & ""
+            _effectsGLabel.Text = ConfigValues.Entries(257) & ""
+            _effectsBLabel.Text = ConfigValues.Entries(258) & ""
 
             ' The three scroll bars are lined up against one shared label, so they start at
             ' the same left edge.
             Dim LabelVybratEllipsa As Label
 
-            ' Label7 is chosen when its text is at least as long as Label9's and Label8's.
-            ' Otherwise the longer of Label9 and Label8 is chosen. Example: lengths 5, 8 and 3
-            ' choose Label9.
-            If Label7.Text.Length >= Label9.Text.Length AndAlso Label7.Text.Length >= Label8.Text.Length Then
+            ' _effectsRLabel is chosen when its text is at least as long as _effectsGLabel's and _effectsBLabel's.
+            ' Otherwise the longer of _effectsGLabel and _effectsBLabel is chosen. Example: lengths 5, 8 and 3
+            ' choose _effectsGLabel.
+            If _effectsRLabel.Text.Length >= _effectsGLabel.Text.Length AndAlso _effectsRLabel.Text.Length >= _effectsBLabel.Text.Length Then
 
-                LabelVybratEllipsa = Label7
+                LabelVybratEllipsa = _effectsRLabel
 
-            ElseIf (Label9.Text.Length >= Label8.Text.Length) Then
+            ElseIf (_effectsGLabel.Text.Length >= _effectsBLabel.Text.Length) Then
 
-                LabelVybratEllipsa = Label9
+                LabelVybratEllipsa = _effectsGLabel
 
             Else
 
-                LabelVybratEllipsa = Label8
+                LabelVybratEllipsa = _effectsBLabel
             End If
 
-            Messages.PopulateFromTo(HScrollBar3, LabelVybratEllipsa, 0, True)
-            Messages.PopulateFromTo(HScrollBar2, LabelVybratEllipsa, 0, True)
-            Messages.PopulateFromTo(HScrollBar01, LabelVybratEllipsa, 0, True)
+            Messages.PopulateFromTo(_effectsRHScrollBar, LabelVybratEllipsa, 0, True)
+            Messages.PopulateFromTo(_effectsGHScrollBar, LabelVybratEllipsa, 0, True)
+            Messages.PopulateFromTo(_effectsBHScrollBar, LabelVybratEllipsa, 0, True)
 
             ' Each number box is placed after its scroll bar, because the scroll bar is the
             ' anchor it is lined up against.
-            Messages.PopulateFromTo(NumericUpDown4, HScrollBar3, 0, True)
-            Messages.PopulateFromTo(NumericUpDown3, HScrollBar2, 0, True)
-            Messages.PopulateFromTo(NumericUpDown5, HScrollBar01, 0, True)
+            Messages.PopulateFromTo(_effectsRUpDown, _effectsRHScrollBar, 0, True)
+            Messages.PopulateFromTo(_effectsGUpDown, _effectsGHScrollBar, 0, True)
+            Messages.PopulateFromTo(_effectsBUpDown, _effectsBHScrollBar, 0, True)
 
-            Button3.Text = ConfigValues.Entries(44)
+            _markLoadButton.Text = ConfigValues.Entries(44)
 
-            Label11.Text = ConfigValues.Entries(300) & ""
+            _markSourceLabel.Text = ConfigValues.Entries(300) & ""
 
-            Messages.PopulateFromTo(TextBox3, Label11, 0, True)
-            Messages.PopulateFromTo(Button3, TextBox3, 0, True)
-
-
-            ApplyButton1.Text = ConfigValues.Entries(46)
-            Messages.PopulateFromTo(ApplyButton1, Button3, 0, True)
-
-            Label15.Text = ConfigValues.Entries(154) & ""
-            Messages.PopulateFromTo(HScrollBar1, Label15, 0, True)
-            Messages.PopulateFromTo(SharpnessUpDown, HScrollBar1, 0, True)
-            Messages.PopulateFromTo(Label14, SharpnessUpDown, 0, True)
-
-            Label13.Text = ConfigValues.Entries(301) & ""
-            Messages.PopulateFromTo(NumericUpDown6, Label13, 0, True)
-            Messages.PopulateFromTo(Label12, NumericUpDown6, 0, True)
-
-            ResultGroup.Text = ConfigValues.Entries(302)
-            ModeRadioC.Text = ConfigValues.Entries(303)
-            ModeRadioB.Text = ConfigValues.Entries(304)
-            ModeRadioA.Text = ConfigValues.Entries(305)
-
-            PresetLabel1.Text = ConfigValues.Entries(306) & ""
-            PresetCombo.Items.Clear()
-            PresetCombo.Items.Add(ConfigValues.Entries(307))
-            PresetCombo.Items.Add(ConfigValues.Entries(308))
-            PresetCombo.SelectedIndex = 0
-
-            ToolsGroup.Text = ConfigValues.Entries(150)
-
-            RotateLabel.Text = ConfigValues.Entries(151) & ""
-            FlipLabel.Text = ConfigValues.Entries(152) & ""
-            RotateButton1.Text = ConfigValues.Entries(34)
-            NoiseCheck.Text = ConfigValues.Entries(155)
-            RedEyeCheck.Text = ConfigValues.Entries(156)
-            EffectCheck.Text = ConfigValues.Entries(157)
-
-            VignetteCheck.Text = ConfigValues.Entries(153)
+            Messages.PopulateFromTo(_markTextBox, _markSourceLabel, 0, True)
+            Messages.PopulateFromTo(_markLoadButton, _markTextBox, 0, True)
 
 
-            NameLabel.Text = ConfigValues.Entries(312) & ""
+            _markDeleteButton.Text = ConfigValues.Entries(46)
+            Messages.PopulateFromTo(_markDeleteButton, _markLoadButton, 0, True)
 
-            HintTips.SetToolTip(NumericUpDown6, ConfigValues.Entries(215))
-            ScaleRadioC.Text = ConfigValues.Entries(310)
-            ScaleRadioB.Text = ConfigValues.Entries(311)
-            ScaleRadioA.Text = ConfigValues.Entries(312)
-            Button01.Text = ConfigValues.Entries(313)
-            Button4.Text = ConfigValues.Entries(314)
+            _markTransparencyLabel.Text = ConfigValues.Entries(154) & ""
+            Messages.PopulateFromTo(_markHScrollBar, _markTransparencyLabel, 0, True)
+            Messages.PopulateFromTo(_markTransparencyUpDown, _markHScrollBar, 0, True)
+            Messages.PopulateFromTo(_markTransLabel, _markTransparencyUpDown, 0, True)
+
+            _markProcLabel.Text = ConfigValues.Entries(301) & ""
+            Messages.PopulateFromTo(_markSizeUpDown, _markProcLabel, 0, True)
+            Messages.PopulateFromTo(_markProcValueLabel, _markSizeUpDown, 0, True)
+
+            _markBackgroundGroupBox.Text = ConfigValues.Entries(302)
+            _markBackground3RadioButton.Text = ConfigValues.Entries(303)
+            _markBackground2RadioButton.Text = ConfigValues.Entries(304)
+            _markBackground1RadioButton.Text = ConfigValues.Entries(305)
+
+            _markCountLabel.Text = ConfigValues.Entries(306) & ""
+            _markCountComboBox.Items.Clear()
+            _markCountComboBox.Items.Add(ConfigValues.Entries(307))
+            _markCountComboBox.Items.Add(ConfigValues.Entries(308))
+            _markCountComboBox.SelectedIndex = 0
+
+            _markTextGroupBox.Text = ConfigValues.Entries(150)
+
+            _markTextFontLabel.Text = ConfigValues.Entries(151) & ""
+            _markTextSizeLabel.Text = ConfigValues.Entries(152) & ""
+            _markTextColorButton.Text = ConfigValues.Entries(34)
+            _markTextBoldCheckBox.Text = ConfigValues.Entries(155)
+            _markTextItalicCheckBox.Text = ConfigValues.Entries(156)
+            _markTextUnderlineCheckBox.Text = ConfigValues.Entries(157)
+
+            _markTextStrokeCheckBox.Text = ConfigValues.Entries(153)
+
+
+            _markTextTextLabel.Text = ConfigValues.Entries(312) & ""
+
+            HintTips.SetToolTip(_markSizeUpDown, ConfigValues.Entries(215))
+            _mark1RadioButton.Text = ConfigValues.Entries(310)
+            _mark2RadioButton.Text = ConfigValues.Entries(311)
+            _mark3RadioButton.Text = ConfigValues.Entries(312)
+            _addCharButton.Text = ConfigValues.Entries(313)
+            _addSpecButton.Text = ConfigValues.Entries(314)
 
 
             WidthLabel.Text = ConfigValues.Entries(316) & ""
             Messages.PopulateFromTo(WidthUpDown, WidthLabel, 0, True)
-            Messages.PopulateFromTo(ProgressLabel, WidthUpDown, 0, True)
+            Messages.PopulateFromTo(_markMarginPxLabel, WidthUpDown, 0, True)
 
             HeightLabel.Text = ConfigValues.Entries(317) & ""
-            Messages.PopulateFromTo(ContrastNumeric, HeightLabel, 0, True)
-            Messages.PopulateFromTo(SaturationLabel, ContrastNumeric, 0, True)
+            Messages.PopulateFromTo(_markAngleUpDown, HeightLabel, 0, True)
+            Messages.PopulateFromTo(_markAngleLabel, _markAngleUpDown, 0, True)
 
-            Label03.Text = ConfigValues.Entries(34) & ""
-            Messages.PopulateFromTo(ComboBox03, Label03, 0, True)
+            _maskColorLabel.Text = ConfigValues.Entries(34) & ""
+            Messages.PopulateFromTo(_maskColorComboBox, _maskColorLabel, 0, True)
 
 
             ' Cleared before adding so a repeated call does not duplicate the three choices.
-            ' Item 0 here is Entries(359), followed by the same two entries ComboBox4 uses.
-            ComboBox03.Items.Clear()
-            ComboBox03.Items.Add(ConfigValues.Entries(359))
-            ComboBox03.Items.Add(ConfigValues.Entries(206))
-            ComboBox03.Items.Add(ConfigValues.Entries(207))
+            ' Item 0 here is Entries(359), followed by the same two entries _borderColorComboBox uses.
+            _maskColorComboBox.Items.Clear()
+            _maskColorComboBox.Items.Add(ConfigValues.Entries(359))
+            _maskColorComboBox.Items.Add(ConfigValues.Entries(206))
+            _maskColorComboBox.Items.Add(ConfigValues.Entries(207))
 
-            ComboBox03.SelectedIndex = 0
+            _maskColorComboBox.SelectedIndex = 0
 
-            ComboBox02.Items.Clear()
-            ComboBox02.Items.Add(ConfigValues.Entries(208))
-            ComboBox02.Items.Add(ConfigValues.Entries(209))
-            ComboBox02.Items.Add(ConfigValues.Entries(210))
+            _maskGradComboBox.Items.Clear()
+            _maskGradComboBox.Items.Add(ConfigValues.Entries(208))
+            _maskGradComboBox.Items.Add(ConfigValues.Entries(209))
+            _maskGradComboBox.Items.Add(ConfigValues.Entries(210))
 
-            ComboBox02.SelectedIndex = 0
+            _maskGradComboBox.SelectedIndex = 0
 
-            CheckBox3.Text = ConfigValues.Entries(361)
+            _maskInvertCheckBox.Text = ConfigValues.Entries(361)
 
-            Button5.Text = ConfigValues.Entries(21)
-            Button6.Text = ConfigValues.Entries(21)
+            _maskColor1Button.Text = ConfigValues.Entries(21)
+            _maskColor2Button.Text = ConfigValues.Entries(21)
 
-            RadioButton5.Text = ConfigValues.Entries(350)
-            RadioButton7.Text = ConfigValues.Entries(351)
-            RadioButton6.Text = ConfigValues.Entries(352)
-            RadioButton9.Text = ConfigValues.Entries(353)
-            RadioButton8.Text = ConfigValues.Entries(354)
+            _mask0RadioButton.Text = ConfigValues.Entries(350)
+            _mask1RadioButton.Text = ConfigValues.Entries(351)
+            _mask2RadioButton.Text = ConfigValues.Entries(352)
+            _maskCircleRadioButton.Text = ConfigValues.Entries(353)
+            _maskOvalRadioButton.Text = ConfigValues.Entries(354)
 
-            GetGroupBox1.Text = ConfigValues.Entries(351)
-            GroupBox2.Text = ConfigValues.Entries(352)
-            Button5.Text = ConfigValues.Entries(21)
-            Button6.Text = ConfigValues.Entries(21)
+            _ellipseGroupBox.Text = ConfigValues.Entries(351)
+            _roundGroupBox.Text = ConfigValues.Entries(352)
+            _maskColor1Button.Text = ConfigValues.Entries(21)
+            _maskColor2Button.Text = ConfigValues.Entries(21)
 
-            Label03.Text = ConfigValues.Entries(34) & ""
+            _maskColorLabel.Text = ConfigValues.Entries(34) & ""
 
-            Messages.PopulateFromTo(ComboBox03, Label03, 0, True)
+            Messages.PopulateFromTo(_maskColorComboBox, _maskColorLabel, 0, True)
 
-            Label04.Text = ConfigValues.Entries(356) & ""
-            Messages.PopulateFromTo(NumericUpDown03, Label04, 0, True)
-            Messages.PopulateFromTo(StatusLabel2, NumericUpDown03, 0, True)
+            _maskRoundRadiusLabel.Text = ConfigValues.Entries(356) & ""
+            Messages.PopulateFromTo(_maskRoundRadiusUpDown, _maskRoundRadiusLabel, 0, True)
+            Messages.PopulateFromTo(_maskRoundRadiusPxLabel, _maskRoundRadiusUpDown, 0, True)
 
-            HintTips.SetToolTip(CheckBox4, ConfigValues.Entries(360))
-            HintTips.SetToolTip(SharpenCheckBox, ConfigValues.Entries(360))
+            HintTips.SetToolTip(_maskReverseColorCheckBox, ConfigValues.Entries(360))
+            HintTips.SetToolTip(_borderTransRevCheckBox, ConfigValues.Entries(360))
 
             maska_polomery()
 
-            GroupBox3.Text = ConfigValues.Entries(34)
-            OptionsGroup.Text = ConfigValues.Entries(154)
+            _maskColorGroupBox.Text = ConfigValues.Entries(34)
+            _maskTransGroupBox.Text = ConfigValues.Entries(154)
 
-            Messages.PopulateFromTo(NumericUpDown04, HScrollBar4, 0, True)
-            Messages.PopulateFromTo(Label05, NumericUpDown04, 0, True)
+            Messages.PopulateFromTo(_maskTransUpDown, _maskTransHScrollBar, 0, True)
+            Messages.PopulateFromTo(_maskTransProcLabel, _maskTransUpDown, 0, True)
 
-            Label07.Text = ConfigValues.Entries(4) & ""
-            Messages.PopulateFromTo(NumericUpDown06, Label07, 0, True)
-            Messages.PopulateFromTo(ComboBox05, NumericUpDown06, 10, True)
+            _maskRoundALabel.Text = ConfigValues.Entries(4) & ""
+            Messages.PopulateFromTo(_maskRoundAUpDown, _maskRoundALabel, 0, True)
+            Messages.PopulateFromTo(_maskRoundProcComboBox, _maskRoundAUpDown, 10, True)
 
-            Label06.Text = ConfigValues.Entries(5) & ""
-            Messages.PopulateFromTo(NumericUpDown05, Label06, 0, True)
+            _maskRoundBLabel.Text = ConfigValues.Entries(5) & ""
+            Messages.PopulateFromTo(_maskRoundBUpDown, _maskRoundBLabel, 0, True)
 
-            GroupBox4.Text = ConfigValues.Entries(357)
+            _maskPosGroupBox.Text = ConfigValues.Entries(357)
 
-            HintTips.SetToolTip(CheckBox5, ConfigValues.Entries(358))
+            HintTips.SetToolTip(_maskPosCheckBox, ConfigValues.Entries(358))
 
-            Label4.Text = ConfigValues.Entries(403) & ""
-            Messages.PopulateFromTo(TextBox1, Label4, 0, True)
-            Messages.PopulateFromTo(Button02, TextBox1, 0, True)
-            Messages.PopulateFromTo(LinkLabel01, Button02, 0, True)
+            _fileNamePatternLabel.Text = ConfigValues.Entries(403) & ""
+            Messages.PopulateFromTo(_fileNamePatternTextBox, _fileNamePatternLabel, 0, True)
+            Messages.PopulateFromTo(_exportInsertButton, _fileNamePatternTextBox, 0, True)
+            Messages.PopulateFromTo(_exportSpecLinkLabel, _exportInsertButton, 0, True)
 
-            CheckBox1.Text = ConfigValues.Entries(407)
+            _exportShutCheckBox.Text = ConfigValues.Entries(407)
 
-            CaptionLabel1.Text = ConfigValues.Entries(408) & ""
-            Messages.PopulateFromTo(ApplyButton02, CaptionLabel1, 0, True)
-            ApplyButton02.Text = ConfigValues.Entries(21)
+            _exportBgColorLabel.Text = ConfigValues.Entries(408) & ""
+            Messages.PopulateFromTo(_exportColorButton, _exportBgColorLabel, 0, True)
+            _exportColorButton.Text = ConfigValues.Entries(21)
 
-            Label5.Text = ConfigValues.Entries(404) & ""
-            Messages.PopulateFromTo(ComboBox3, Label5, 0, True)
+            _exportFormatLabel.Text = ConfigValues.Entries(404) & ""
+            Messages.PopulateFromTo(_exportExtensionComboBox, _exportFormatLabel, 0, True)
 
-            Label01.Text = ConfigValues.Entries(406) & ""
+            _exportExportLabel.Text = ConfigValues.Entries(406) & ""
 
-            ComboBox3.Items.Clear()
+            _exportExtensionComboBox.Items.Clear()
             ' Item 0 is the combined entry listing every format, with Entries(405) between the
             ' GIF and WMF patterns. The per-format entries follow from index 1.
-            ComboBox3.Items.Add("  *.BMP; *.JPG; *.GIF; " & ConfigValues.Entries(405) & "; *.WMF")
+            _exportExtensionComboBox.Items.Add("  *.BMP; *.JPG; *.GIF; " & ConfigValues.Entries(405) & "; *.WMF")
 
             ' Clearing the drop-down first keeps a repeated call from leaving a second
             ' combined item.
-            FormatMenuItem.DropDownItems.Clear()
+            _formatToolStripButton.DropDownItems.Clear()
             ' The combined menu item starts checked, and Tag 0 matches its position as item 0
-            ' in ComboBox3.
-            Dim ItalicMenuItem As ToolStripMenuItem = DirectCast(FormatMenuItem.DropDownItems.Add("  *.BMP; *.JPG; *.GIF; " & ConfigValues.Entries(405) & "; *.WMF"), ToolStripMenuItem)
+            ' in _exportExtensionComboBox.
+            Dim ItalicMenuItem As ToolStripMenuItem = DirectCast(_formatToolStripButton.DropDownItems.Add("  *.BMP; *.JPG; *.GIF; " & ConfigValues.Entries(405) & "; *.WMF"), ToolStripMenuItem)
             ItalicMenuItem.Checked = True
             ItalicMenuItem.Tag = 0
             AddHandler ItalicMenuItem.Click, AddressOf OnFavoriteItemClicked
@@ -432,15 +432,15 @@ Partial Public Class Form1
             ' 0 and 255. Outside that range the conversion throws and the Catch block runs.
             For i As Byte = 0 To ImageFormats.GetUpperBound(0)
 
-                ' ComboBox3 and the context menu receive the rows in the same order as
+                ' _exportExtensionComboBox and the context menu receive the rows in the same order as
                 ' ImageFormats.
-                ComboBox3.Items.Add(ImageFormats(i, 0))
+                _exportExtensionComboBox.Items.Add(ImageFormats(i, 0))
 
                 ItalicMenuItem = DirectCast(ImageContextMenu.Items.Add(ImageFormats(i, 0)), ToolStripMenuItem)
 
-                ' Tag i + 1 matches the row's index in ComboBox3, because item 0 there is the
+                ' Tag i + 1 matches the row's index in _exportExtensionComboBox, because item 0 there is the
                 ' combined entry. Example: the first row, i = 0, gets Tag 1, which is its
-                ' ComboBox3 index.
+                ' _exportExtensionComboBox index.
                 ItalicMenuItem.Tag = i + 1
 
                 AddHandler ItalicMenuItem.Click, AddressOf OnFavoriteItemClicked
@@ -452,29 +452,29 @@ Partial Public Class Form1
             Next
 
 
-            Button02.Text = ConfigValues.Entries(314)
+            _exportInsertButton.Text = ConfigValues.Entries(314)
             ' The link's left edge is set to the button's left edge after the button has
             ' received its text.
-            LinkLabel01.Left = Button02.Left
-            Button03.Text = ConfigValues.Entries(314)
+            _exportSpecLinkLabel.Left = _exportInsertButton.Left
+            _textInsertButton.Text = ConfigValues.Entries(314)
 
-            ListView01.Columns(0).Text = ConfigValues.Entries(10010)
-            ListView01.Columns(1).Text = ConfigValues.Entries(10011)
-            ListView01.Columns(2).Text = ConfigValues.Entries(10012)
-            ListView01.Columns(3).Text = ConfigValues.Entries(10013)
+            _imageListView.Columns(0).Text = ConfigValues.Entries(10010)
+            _imageListView.Columns(1).Text = ConfigValues.Entries(10011)
+            _imageListView.Columns(2).Text = ConfigValues.Entries(10012)
+            _imageListView.Columns(3).Text = ConfigValues.Entries(10013)
 
             ExitMenuItem.Text = ConfigValues.Entries(2000)
-            ToolStripMenuItem5.Text = ConfigValues.Entries(2001)
-            SaveMenuItem02.Text = ConfigValues.Entries(2003)
-            ToolStripMenuItem6.Text = ConfigValues.Entries(2002)
+            _programOptionsMenuItem.Text = ConfigValues.Entries(2001)
+            _languageMenuItem.Text = ConfigValues.Entries(2003)
+            _programEndMenuItem.Text = ConfigValues.Entries(2002)
             ExportMenuItem.Text = ConfigValues.Entries(2004)
 
             PrintMenuItem.Text = ConfigValues.Entries(2005)
 
-            ToolStripMenuItem1.Text = ConfigValues.Entries(2050)
-            ToolStripMenuItem2.Text = ConfigValues.Entries(2051)
-            ToolStripMenuItem3.Text = ConfigValues.Entries(2052)
-            ToolStripMenuItem4.Text = ConfigValues.Entries(2053)
+            _selectMenuItem.Text = ConfigValues.Entries(2050)
+            _selectAllFilesMenuItem.Text = ConfigValues.Entries(2051)
+            _deselectAllMenuItem.Text = ConfigValues.Entries(2052)
+            _selectInvertMenuItem.Text = ConfigValues.Entries(2053)
 
             UndoMenuItem.Text = ConfigValues.Entries(2153)
             RedoMenuItem.Text = ConfigValues.Entries(2154)
@@ -484,44 +484,44 @@ Partial Public Class Form1
 
             FileMenu.Text = ConfigValues.Entries(2500)
             OpenMenuItem2.Text = ConfigValues.Entries(2501)
-            FilterMenuItem.Text = ConfigValues.Entries(2502)
-            ToolStripMenuItem04.Text = ConfigValues.Entries(2503)
+            _helpAboutMenuItem.Text = ConfigValues.Entries(2502)
+            _helpUpdateMenuItem.Text = ConfigValues.Entries(2503)
 
-            ToolStripMenuItem7.Text = ConfigValues.Entries(2100)
-            ToolStripMenuItem13.Text = ConfigValues.Entries(2101)
-            MenuItem02.Text = ConfigValues.Entries(2104)
-            ToolStripMenuItem11.Text = ConfigValues.Entries(2103)
-            ToolStripMenuItem12.Text = ConfigValues.Entries(2102)
+            _commandMenuItem.Text = ConfigValues.Entries(2100)
+            _fileOpenMenuItem.Text = ConfigValues.Entries(2101)
+            _fileDeleteSelectionMenuItem.Text = ConfigValues.Entries(2104)
+            _fileDeleteMenuItem.Text = ConfigValues.Entries(2103)
+            _fileRenameMenuItem.Text = ConfigValues.Entries(2102)
 
-            ToolStripMenuItem14.Text = ConfigValues.Entries(10)
-            ToolStripMenuItem15.Text = ConfigValues.Entries(11)
+            _fileRotateCcwMenuItem.Text = ConfigValues.Entries(10)
+            _fileRotateCwMenuItem.Text = ConfigValues.Entries(11)
 
-            ToolStripMenuItem8.Text = ConfigValues.Entries(2150)
-            ToolStripMenuItem9.Text = ConfigValues.Entries(2151)
-            ToolStripMenuItem10.Text = ConfigValues.Entries(2152)
+            _viewMenuItem.Text = ConfigValues.Entries(2150)
+            _viewAllMenuItem.Text = ConfigValues.Entries(2151)
+            _viewCustomMenuItem.Text = ConfigValues.Entries(2152)
 
-            ToolStripMenuItem02.Text = ConfigValues.Entries(2201)
-            ToolStripMenuItem03.Text = ConfigValues.Entries(2203)
-            ToolStripMenuItem01.Text = ConfigValues.Entries(2202)
+            _projectLoadMenuItem.Text = ConfigValues.Entries(2201)
+            _projectSaveAsMenuItem.Text = ConfigValues.Entries(2203)
+            _projectSaveMenuItem.Text = ConfigValues.Entries(2202)
             OpenMenuItem.Text = ConfigValues.Entries(2204)
             SaveMenuItem.Text = ConfigValues.Entries(2205)
-            FileMenuItem.Text = ConfigValues.Entries(2250)
-            ExitMenuItem1.Text = ConfigValues.Entries(1905)
-            SaveMenuItem1.Text = ConfigValues.Entries(1904)
-            AboutMenuItem.Text = ConfigValues.Entries(1901)
+            _fileMenuItem.Text = ConfigValues.Entries(2250)
+            _commandStartMenuItem.Text = ConfigValues.Entries(1905)
+            _commandStopMenuItem.Text = ConfigValues.Entries(1904)
+            _commandRefreshMenuItem.Text = ConfigValues.Entries(1901)
             RotateMenuItem.Text = ConfigValues.Entries(9807)
-            ExportSplitButton.Text = ConfigValues.Entries(803)
-            ToolButton01.Text = ConfigValues.Entries(1902)
-            ToolButton02.Text = ConfigValues.Entries(1903)
+            _folderToolStripSplitButton.Text = ConfigValues.Entries(803)
+            _localFolderToolStripButton.Text = ConfigValues.Entries(1902)
+            _folderSelectionToolStripButton.Text = ConfigValues.Entries(1903)
 
-            TextBox01.ToolTipText = ConfigValues.Entries(1909)
-            ToolButton03.Text = ConfigValues.Entries(1910)
+            _pathToolStripTextBox.ToolTipText = ConfigValues.Entries(1909)
+            _pathAddToolStripButton.Text = ConfigValues.Entries(1910)
 
-            ToolStripButton01.Text = ConfigValues.Entries(1911)
+            _locateToolStripButton.Text = ConfigValues.Entries(1911)
 
-            ExportMenuItem1.Text = ConfigValues.Entries(800)
+            _folderDocumentsMenuItem.Text = ConfigValues.Entries(800)
 
-            MenuItem01.Text = ConfigValues.Entries(801)
+            _folderImagesMenuItem.Text = ConfigValues.Entries(801)
 
             NactiOblibeneSlozky()
             ' Busy is cleared only after the folder list has been loaded, as the last step of

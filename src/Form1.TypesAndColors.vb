@@ -97,6 +97,35 @@ Partial Public Class Form1
         Dim colorActivated As Color
     End Structure
 
+    ''' <summary>
+    ''' The colours of DesignOptions until a style file sets them, so that highlights, the font
+    ''' list and the panels paint in plain system colours.
+    ''' </summary>
+    Private Shared Function DefaultDesign() As DesignOptions
+        Dim d As DesignOptions
+        d.imgName = String.Empty
+        d.statusBarColor1 = SystemColors.Control : d.statusBarColor2 = SystemColors.Control
+        d.topMenuColor1 = SystemColors.MenuBar : d.topMenuColor2 = SystemColors.MenuBar
+        d.topMenuCheckedColor1 = SystemColors.MenuHighlight : d.topMenuCheckedColor2 = SystemColors.MenuHighlight
+        d.topMenuColorBorder = SystemColors.ControlDark : d.topMenuTextColor = SystemColors.MenuText
+        d.toolBarColor1 = SystemColors.Control : d.toolBarColor2 = SystemColors.Control
+        d.toolBarTBoxBgColor = SystemColors.Window : d.toolBarTBoxTextColor = SystemColors.WindowText
+        d.menuItemBackgroundColor1 = SystemColors.Menu : d.menuItemBackgroundColor2 = SystemColors.Menu
+        d.menuItemHighlightColor1 = SystemColors.MenuHighlight : d.menuItemHighlightColor2 = SystemColors.MenuHighlight
+        d.menuItemSquareColor1 = SystemColors.Control : d.menuItemSquareColor2 = SystemColors.Control
+        d.menuItemColorBorder = SystemColors.ControlDark : d.menuItemTextColor = SystemColors.MenuText
+        d.menuItemTextColorOver = SystemColors.HighlightText : d.menuItemTextColorDisabled = SystemColors.GrayText
+        d.bgColor1 = SystemColors.Control : d.bgColor2 = SystemColors.Control : d.bgTextColor = SystemColors.ControlText
+        d.tabHyperlinkColor = Color.Blue
+        d.tabBarBorder = SystemColors.ControlDark : d.tabBarForeColor = SystemColors.ControlText
+        d.tabBarColor1 = SystemColors.Control : d.tabBarColor2 = SystemColors.Control
+        d.tabBarCheckedColor1 = SystemColors.ControlLightLight : d.tabBarCheckedColor2 = SystemColors.ControlLightLight
+        d.tabBgColor = SystemColors.Control : d.tabTextColor = SystemColors.ControlText
+        d.tabComboBoxColor = SystemColors.Window : d.tabComboBoxTextColor = SystemColors.WindowText
+        d.colorActivated = Color.LightSkyBlue
+        Return d
+    End Function
+
     Public Enum _rezim
         _normalni
         styl
@@ -297,7 +326,7 @@ Partial Public Class Form1
 
         ' The scroll bar's range must fit inside the up-down's Minimum and Maximum, or setting
         ' Value throws.
-        GetSharpnessUpDown.Value = HScrollBar1.Value
+        _markTransparencyUpDown.Value = _markHScrollBar.Value
         _mark_prev()
 
     End Sub
@@ -305,16 +334,16 @@ Partial Public Class Form1
     Private Sub SyncNumericBoxes(ByVal e As System.Object, ByVal i As System.EventArgs) Handles _effectsRHScrollBar.Scroll, _effectsGHScrollBar.Scroll, _effectsBHScrollBar.Scroll
 
         ' All three pairs are copied whichever scroll bar fired.
-        NumericUpDown4.Value = GetHScrollBar3.Value
-        NumericUpDown3.Value = GetHScrollBar2.Value
-        NumericUpDown5.Value = HScrollBar5.Value
+        _effectsRUpDown.Value = _effectsRHScrollBar.Value
+        _effectsGUpDown.Value = _effectsGHScrollBar.Value
+        _effectsBUpDown.Value = _effectsBHScrollBar.Value
 
     End Sub
 
     Private Sub OnAlphaPercentChanged(ByVal e As System.Object, ByVal i As System.EventArgs) Handles _maskTransHScrollBar.Scroll
 
         ' Maps alpha 0-255 to percent: 255 gives 100, 128 gives about 50.2.
-        GetNumericUpDown4.Value = GetHScrollBar4.Value / 255 * 100
+        _maskTransUpDown.Value = _maskTransHScrollBar.Value / 255 * 100
         _mask_prev()
 
     End Sub

@@ -157,7 +157,7 @@ Module ProjectStorage
     ''' item stay disabled until LoadProject enables them again.
     ''' </summary>
     Public Sub NewProject()
-        My.Forms.Form1.GetSaveImageDialog().FileName = Nothing
+        My.Forms.Form1._saveFileDialog.FileName = Nothing
         CurrentFilePath = String.Empty
         ' A load that failed before its file was read leaves no table, so the schema is built
         ' again.
@@ -169,7 +169,7 @@ Module ProjectStorage
         ReDim My.Forms.Form1.Texty(0) ' the captions go with the other settings
         Helpers.RefreshForm(My.Forms.Form1)
         My.Forms.Form1.SaveMenuItem().Enabled = False
-        My.Forms.Form1.GetToolStripMenuItem2().Enabled = False
+        My.Forms.Form1._projectSaveMenuItem.Enabled = False
     End Sub
 
     Public Sub RebuildRecentMenu()
@@ -338,7 +338,7 @@ Module ProjectStorage
             End If
 
             My.Forms.Form1.SaveMenuItem().Enabled = True
-            My.Forms.Form1.GetToolStripMenuItem2().Enabled = True
+            My.Forms.Form1._projectSaveMenuItem.Enabled = True
 
             UpdateWindowTitle()
 
@@ -359,96 +359,96 @@ Module ProjectStorage
             Try
                 With My.Forms.Form1
                     .PaperSizeBox().SelectedIndex = CInt(SettingsDataSet.Tables(StringTable.GetString(464192384)).Rows(0).Item(StringTable.GetString(464192438)))
-                    .GetNumericUpDown01().Value = CDec(SettingsDataSet.Tables(StringTable.GetString(464192384)).Rows(0).Item(StringTable.GetString(464192087)))
-                    .GetNumericUpDown02().Value = CDec(SettingsDataSet.Tables(StringTable.GetString(464192384)).Rows(0).Item(StringTable.GetString(464192103)))
+                    ._descWidthUpDown.Value = CDec(SettingsDataSet.Tables(StringTable.GetString(464192384)).Rows(0).Item(StringTable.GetString(464192087)))
+                    ._descHeightUpDown.Value = CDec(SettingsDataSet.Tables(StringTable.GetString(464192384)).Rows(0).Item(StringTable.GetString(464192103)))
                     .FilterBox().SelectedIndex = CInt(SettingsDataSet.Tables(StringTable.GetString(464192384)).Rows(0).Item(StringTable.GetString(464192118)))
-                    .GetPresetComboBox().SelectedIndex = CInt(SettingsDataSet.Tables(StringTable.GetString(464192384)).Rows(0).Item(StringTable.GetString(464192007)))
-                    .GetBrightnessNumeric().Value = CInt(SettingsDataSet.Tables(StringTable.GetString(464192384)).Rows(0).Item(StringTable.GetString(464192017)))
+                    ._qualityComboBox.SelectedIndex = CInt(SettingsDataSet.Tables(StringTable.GetString(464192384)).Rows(0).Item(StringTable.GetString(464192007)))
+                    ._qualityUpDown.Value = CInt(SettingsDataSet.Tables(StringTable.GetString(464192384)).Rows(0).Item(StringTable.GetString(464192017)))
                     ' A checkbox is checked only when the stored text equals the entry SaveProject
                     ' writes for a checked box. Any other value, including an empty one, unchecks
                     ' it.
                     .AutoLevelCheck().Checked = IIf(SettingsDataSet.Tables(StringTable.GetString(464192384)).Rows(0).Item(StringTable.GetString(464192547)) = StringTable.GetString(464216013), True, False)
-                    .GetCheckBox01().Checked = IIf(SettingsDataSet.Tables(StringTable.GetString(464192384)).Rows(0).Item(StringTable.GetString(464192062)) = StringTable.GetString(464216013), True, False)
+                    ._rotateCheckBox.Checked = IIf(SettingsDataSet.Tables(StringTable.GetString(464192384)).Rows(0).Item(StringTable.GetString(464192062)) = StringTable.GetString(464216013), True, False)
                     SetRotation(CType(CInt(SettingsDataSet.Tables(StringTable.GetString(464192384)).Rows(0).Item(StringTable.GetString(464192201))), Form1.otoceni))
-                    .GetCheckBox02().Checked = IIf(SettingsDataSet.Tables(StringTable.GetString(464192384)).Rows(0).Item(StringTable.GetString(464192215)) = StringTable.GetString(464216013), True, False)
-                    .GetCheckBox04().Checked = IIf(SettingsDataSet.Tables(StringTable.GetString(464192384)).Rows(0).Item(StringTable.GetString(464192228)) = StringTable.GetString(464216013), True, False)
-                    .GetCheckBox03().Checked = IIf(SettingsDataSet.Tables(StringTable.GetString(464192384)).Rows(0).Item(StringTable.GetString(464192143)) = StringTable.GetString(464216013), True, False)
-                    .NumericUpDown1().Value = CInt(SettingsDataSet.Tables(StringTable.GetString(464192384)).Rows(0).Item(StringTable.GetString(464192566)))
-                    .ComboBox4().SelectedIndex = CInt(SettingsDataSet.Tables(StringTable.GetString(464192384)).Rows(0).Item(StringTable.GetString(464192766)))
+                    ._flipCheckBox.Checked = IIf(SettingsDataSet.Tables(StringTable.GetString(464192384)).Rows(0).Item(StringTable.GetString(464192215)) = StringTable.GetString(464216013), True, False)
+                    ._flipHCheckBox.Checked = IIf(SettingsDataSet.Tables(StringTable.GetString(464192384)).Rows(0).Item(StringTable.GetString(464192228)) = StringTable.GetString(464216013), True, False)
+                    ._flipVCheckBox.Checked = IIf(SettingsDataSet.Tables(StringTable.GetString(464192384)).Rows(0).Item(StringTable.GetString(464192143)) = StringTable.GetString(464216013), True, False)
+                    ._borderWidthUpDown.Value = CInt(SettingsDataSet.Tables(StringTable.GetString(464192384)).Rows(0).Item(StringTable.GetString(464192566)))
+                    ._borderColorComboBox.SelectedIndex = CInt(SettingsDataSet.Tables(StringTable.GetString(464192384)).Rows(0).Item(StringTable.GetString(464192766)))
                     ' Colors are stored as the signed Int32 from ToArgb and restored with
                     ' FromArgb, alpha included; opaque white, for example, is stored as -1.
                     .ApplyButton2().BackColor = Color.FromArgb(CInt(SettingsDataSet.Tables(StringTable.GetString(464192384)).Rows(0).Item(StringTable.GetString(464192649))))
-                    .Button2().BackColor = Color.FromArgb(CInt(SettingsDataSet.Tables(StringTable.GetString(464192384)).Rows(0).Item(StringTable.GetString(464192666))))
-                    .ComboBox5().SelectedIndex = CInt(SettingsDataSet.Tables(StringTable.GetString(464192384)).Rows(0).Item(StringTable.GetString(464193358)))
-                    .GetMirrorCheckBox().Checked = IIf(SettingsDataSet.Tables(StringTable.GetString(464192384)).Rows(0).Item(StringTable.GetString(464193375)) = StringTable.GetString(464216013), True, False)
-                    .GetGammaNumeric().Value = CInt(SettingsDataSet.Tables(StringTable.GetString(464192384)).Rows(0).Item(StringTable.GetString(464193380)))
-                    .GetFlipCheckBox().Checked = IIf(SettingsDataSet.Tables(StringTable.GetString(464192384)).Rows(0).Item(StringTable.GetString(464193294)) = StringTable.GetString(464216013), True, False)
-                    .NumericUpDown2().Value = CInt(SettingsDataSet.Tables(StringTable.GetString(464192384)).Rows(0).Item(StringTable.GetString(464193310)))
-                    .GetAutoCorrectCheck().Checked = (True = IIf(SettingsDataSet.Tables(StringTable.GetString(464192384)).Rows(0).Item(StringTable.GetString(464193317)) = StringTable.GetString(464216013), True, False))
-                    .GetGammaUpDown().Value = CInt(SettingsDataSet.Tables(StringTable.GetString(464192384)).Rows(0).Item(StringTable.GetString(464193334)))
-                    .GetOpenButton2().BackColor = Color.FromArgb(CInt(SettingsDataSet.Tables(StringTable.GetString(464192384)).Rows(0).Item(StringTable.GetString(464193502))))
-                    .GetCheckBox7().Checked = (True = IIf(SettingsDataSet.Tables(StringTable.GetString(464192384)).Rows(0).Item(StringTable.GetString(464193510)) = StringTable.GetString(464216013), True, False))
-                    .GetTintUpDown().Value = CInt(SettingsDataSet.Tables(StringTable.GetString(464192384)).Rows(0).Item(StringTable.GetString(464193523)))
-                    .GetSharpenButton().BackColor = Color.FromArgb(CInt(SettingsDataSet.Tables(StringTable.GetString(464192384)).Rows(0).Item(StringTable.GetString(464193435))))
+                    ._borderColorButton2.BackColor = Color.FromArgb(CInt(SettingsDataSet.Tables(StringTable.GetString(464192384)).Rows(0).Item(StringTable.GetString(464192666))))
+                    ._borderTransTypeComboBox.SelectedIndex = CInt(SettingsDataSet.Tables(StringTable.GetString(464192384)).Rows(0).Item(StringTable.GetString(464193358)))
+                    ._borderLineCheckBox.Checked = IIf(SettingsDataSet.Tables(StringTable.GetString(464192384)).Rows(0).Item(StringTable.GetString(464193375)) = StringTable.GetString(464216013), True, False)
+                    ._borderLineUpDown.Value = CInt(SettingsDataSet.Tables(StringTable.GetString(464192384)).Rows(0).Item(StringTable.GetString(464193380)))
+                    ._borderToothCheckBox.Checked = IIf(SettingsDataSet.Tables(StringTable.GetString(464192384)).Rows(0).Item(StringTable.GetString(464193294)) = StringTable.GetString(464216013), True, False)
+                    ._borderToothUpDown.Value = CInt(SettingsDataSet.Tables(StringTable.GetString(464192384)).Rows(0).Item(StringTable.GetString(464193310)))
+                    ._borderStrokeCheckBox.Checked = (True = IIf(SettingsDataSet.Tables(StringTable.GetString(464192384)).Rows(0).Item(StringTable.GetString(464193317)) = StringTable.GetString(464216013), True, False))
+                    ._borderStrokeUpDown.Value = CInt(SettingsDataSet.Tables(StringTable.GetString(464192384)).Rows(0).Item(StringTable.GetString(464193334)))
+                    ._borderStrokeColorButton.BackColor = Color.FromArgb(CInt(SettingsDataSet.Tables(StringTable.GetString(464192384)).Rows(0).Item(StringTable.GetString(464193502))))
+                    ._borderBorderCheckBox.Checked = (True = IIf(SettingsDataSet.Tables(StringTable.GetString(464192384)).Rows(0).Item(StringTable.GetString(464193510)) = StringTable.GetString(464216013), True, False))
+                    ._borderBorderUpDown.Value = CInt(SettingsDataSet.Tables(StringTable.GetString(464192384)).Rows(0).Item(StringTable.GetString(464193523)))
+                    ._borderBorderColorButton.BackColor = Color.FromArgb(CInt(SettingsDataSet.Tables(StringTable.GetString(464192384)).Rows(0).Item(StringTable.GetString(464193435))))
                     SetViewMode(CInt(SettingsDataSet.Tables(StringTable.GetString(464192384)).Rows(0).Item(StringTable.GetString(464192065))))
                     SetMaskType(CInt(SettingsDataSet.Tables(StringTable.GetString(464192384)).Rows(0).Item(StringTable.GetString(464206319))))
                     SetMaskMode(CInt(SettingsDataSet.Tables(StringTable.GetString(464192384)).Rows(0).Item(StringTable.GetString(464206020))))
-                    .GetComboBox1().SelectedIndex = CInt(SettingsDataSet.Tables(StringTable.GetString(464192384)).Rows(0).Item(StringTable.GetString(464192704)))
-                    .GetCheckBox2().Checked = IIf(SettingsDataSet.Tables(StringTable.GetString(464192384)).Rows(0).Item(StringTable.GetString(464192722)) = StringTable.GetString(464216013), True, False)
-                    .GetSharpenCheckBox().Checked = IIf(SettingsDataSet.Tables(StringTable.GetString(464192384)).Rows(0).Item(StringTable.GetString(464192679)) = StringTable.GetString(464216013), True, False)
-                    .GetApplyButton2().BackColor = Color.FromArgb(CInt(SettingsDataSet.Tables(StringTable.GetString(464192384)).Rows(0).Item(StringTable.GetString(464206273))))
-                    .GetContrastNumeric().Value = CInt(SettingsDataSet.Tables(StringTable.GetString(464192384)).Rows(0).Item(StringTable.GetString(464206184)))
-                    .GetComboBox3().SelectedIndex = CInt(SettingsDataSet.Tables(StringTable.GetString(464192384)).Rows(0).Item(StringTable.GetString(464206332)))
-                    .GetComboBox2().SelectedIndex = CInt(SettingsDataSet.Tables(StringTable.GetString(464192384)).Rows(0).Item(StringTable.GetString(464206256)))
-                    .GetCheckBox3().Checked = IIf(SettingsDataSet.Tables(StringTable.GetString(464192384)).Rows(0).Item(StringTable.GetString(464205877)) = StringTable.GetString(464216013), True, False)
-                    .GetButton5().BackColor = Color.FromArgb(CInt(SettingsDataSet.Tables(StringTable.GetString(464192384)).Rows(0).Item(StringTable.GetString(464206216))))
-                    .GetButton6().BackColor = Color.FromArgb(CInt(SettingsDataSet.Tables(StringTable.GetString(464192384)).Rows(0).Item(StringTable.GetString(464206235))))
-                    .GetNumericUpDown7().Value = CInt(SettingsDataSet.Tables(StringTable.GetString(464192384)).Rows(0).Item(StringTable.GetString(464205994)))
-                    .GetNumericUpDown6().Value = CInt(SettingsDataSet.Tables(StringTable.GetString(464192384)).Rows(0).Item(StringTable.GetString(464206000)))
-                    .GetNumericUpDown5().Value = CInt(SettingsDataSet.Tables(StringTable.GetString(464192384)).Rows(0).Item(StringTable.GetString(464206687)))
-                    .GetComboBox5().SelectedIndex = CInt(SettingsDataSet.Tables(StringTable.GetString(464192384)).Rows(0).Item(StringTable.GetString(464206693)))
-                    .GetCheckBox4().Checked = IIf(SettingsDataSet.Tables(StringTable.GetString(464192384)).Rows(0).Item(StringTable.GetString(464206250)) = StringTable.GetString(464216013), True, False)
-                    .GetCheckBox5().Checked = IIf(SettingsDataSet.Tables(StringTable.GetString(464192384)).Rows(0).Item(StringTable.GetString(464205890)) = StringTable.GetString(464216013), True, False)
-                    .GetHeightNumeric().Value = CInt(SettingsDataSet.Tables(StringTable.GetString(464192384)).Rows(0).Item(StringTable.GetString(464205935)))
-                    .GetWidthNumeric().Value = CInt(SettingsDataSet.Tables(StringTable.GetString(464192384)).Rows(0).Item(StringTable.GetString(464205947)))
-                    .GetModeComboBox().SelectedIndex = CInt(SettingsDataSet.Tables(StringTable.GetString(464192384)).Rows(0).Item(StringTable.GetString(464205831)))
-                    .GetNumericUpDown4().Value = CInt(SettingsDataSet.Tables(StringTable.GetString(464192384)).Rows(0).Item(StringTable.GetString(464205868)))
-                    .GetNumericUpDown1().Value = CInt(SettingsDataSet.Tables(StringTable.GetString(464192384)).Rows(0).Item(StringTable.GetString(464206034)))
-                    .GetMarginUpDown().Value = CInt(SettingsDataSet.Tables(StringTable.GetString(464192384)).Rows(0).Item(StringTable.GetString(464206069)))
-                    .GetComboBox4().SelectedIndex = CInt(SettingsDataSet.Tables(StringTable.GetString(464192384)).Rows(0).Item(StringTable.GetString(464205980)))
+                    ._borderInOutComboBox.SelectedIndex = CInt(SettingsDataSet.Tables(StringTable.GetString(464192384)).Rows(0).Item(StringTable.GetString(464192704)))
+                    ._borderStretchCheckBox.Checked = IIf(SettingsDataSet.Tables(StringTable.GetString(464192384)).Rows(0).Item(StringTable.GetString(464192722)) = StringTable.GetString(464216013), True, False)
+                    ._borderTransRevCheckBox.Checked = IIf(SettingsDataSet.Tables(StringTable.GetString(464192384)).Rows(0).Item(StringTable.GetString(464192679)) = StringTable.GetString(464216013), True, False)
+                    ._exportColorButton.BackColor = Color.FromArgb(CInt(SettingsDataSet.Tables(StringTable.GetString(464192384)).Rows(0).Item(StringTable.GetString(464206273))))
+                    ._markAngleUpDown.Value = CInt(SettingsDataSet.Tables(StringTable.GetString(464192384)).Rows(0).Item(StringTable.GetString(464206184)))
+                    ._maskColorComboBox.SelectedIndex = CInt(SettingsDataSet.Tables(StringTable.GetString(464192384)).Rows(0).Item(StringTable.GetString(464206332)))
+                    ._maskGradComboBox.SelectedIndex = CInt(SettingsDataSet.Tables(StringTable.GetString(464192384)).Rows(0).Item(StringTable.GetString(464206256)))
+                    ._maskInvertCheckBox.Checked = IIf(SettingsDataSet.Tables(StringTable.GetString(464192384)).Rows(0).Item(StringTable.GetString(464205877)) = StringTable.GetString(464216013), True, False)
+                    ._maskColor1Button.BackColor = Color.FromArgb(CInt(SettingsDataSet.Tables(StringTable.GetString(464192384)).Rows(0).Item(StringTable.GetString(464206216))))
+                    ._maskColor2Button.BackColor = Color.FromArgb(CInt(SettingsDataSet.Tables(StringTable.GetString(464192384)).Rows(0).Item(StringTable.GetString(464206235))))
+                    ._maskRoundRadiusUpDown.Value = CInt(SettingsDataSet.Tables(StringTable.GetString(464192384)).Rows(0).Item(StringTable.GetString(464205994)))
+                    ._maskRoundAUpDown.Value = CInt(SettingsDataSet.Tables(StringTable.GetString(464192384)).Rows(0).Item(StringTable.GetString(464206000)))
+                    ._maskRoundBUpDown.Value = CInt(SettingsDataSet.Tables(StringTable.GetString(464192384)).Rows(0).Item(StringTable.GetString(464206687)))
+                    ._maskRoundProcComboBox.SelectedIndex = CInt(SettingsDataSet.Tables(StringTable.GetString(464192384)).Rows(0).Item(StringTable.GetString(464206693)))
+                    ._maskReverseColorCheckBox.Checked = IIf(SettingsDataSet.Tables(StringTable.GetString(464192384)).Rows(0).Item(StringTable.GetString(464206250)) = StringTable.GetString(464216013), True, False)
+                    ._maskPosCheckBox.Checked = IIf(SettingsDataSet.Tables(StringTable.GetString(464192384)).Rows(0).Item(StringTable.GetString(464205890)) = StringTable.GetString(464216013), True, False)
+                    ._maskPosXUpDown.Value = CInt(SettingsDataSet.Tables(StringTable.GetString(464192384)).Rows(0).Item(StringTable.GetString(464205935)))
+                    ._maskPosYUpDown.Value = CInt(SettingsDataSet.Tables(StringTable.GetString(464192384)).Rows(0).Item(StringTable.GetString(464205947)))
+                    ._maskPosProcComboBox.SelectedIndex = CInt(SettingsDataSet.Tables(StringTable.GetString(464192384)).Rows(0).Item(StringTable.GetString(464205831)))
+                    ._maskTransUpDown.Value = CInt(SettingsDataSet.Tables(StringTable.GetString(464192384)).Rows(0).Item(StringTable.GetString(464205868)))
+                    ._maskRadius1UpDown.Value = CInt(SettingsDataSet.Tables(StringTable.GetString(464192384)).Rows(0).Item(StringTable.GetString(464206034)))
+                    ._maskRadius2UpDown.Value = CInt(SettingsDataSet.Tables(StringTable.GetString(464192384)).Rows(0).Item(StringTable.GetString(464206069)))
+                    ._maskProcComboBox.SelectedIndex = CInt(SettingsDataSet.Tables(StringTable.GetString(464192384)).Rows(0).Item(StringTable.GetString(464205980)))
                     .pouzity_efekt = CType(CInt(SettingsDataSet.Tables(StringTable.GetString(464192384)).Rows(0).Item(StringTable.GetString(464193443))), Form1.EffectType)
                     SetEffectButtons(.pouzity_efekt)
-                    CType(.GetFilterPanel().Controls(StringTable.GetString(464206634) & (.pouzity_efekt + 1)), RadioButton).Checked = True ' the effect's button shows it, and New's None then changes it
-                    .GetNumericUpDown2().Value = CInt(SettingsDataSet.Tables(StringTable.GetString(464192384)).Rows(0).Item(StringTable.GetString(464193103)))
-                    .NumericUpDown3().Value = CInt(SettingsDataSet.Tables(StringTable.GetString(464192384)).Rows(0).Item(StringTable.GetString(464193116)))
-                    .NumericUpDown5().Value = CInt(SettingsDataSet.Tables(StringTable.GetString(464192384)).Rows(0).Item(StringTable.GetString(464193133)))
-                    .ComboBox2().SelectedIndex = CInt(SettingsDataSet.Tables(StringTable.GetString(464192384)).Rows(0).Item(StringTable.GetString(464206103)))
-                    .TextBox1().Text = CStr(SettingsDataSet.Tables(StringTable.GetString(464192384)).Rows(0).Item(StringTable.GetString(464206116)))
-                    .ComboBox3().SelectedIndex = CInt(SettingsDataSet.Tables(StringTable.GetString(464192384)).Rows(0).Item(StringTable.GetString(464206134)))
+                    CType(._effectsTabPanel.Controls(StringTable.GetString(464206634) & (.pouzity_efekt + 1)), RadioButton).Checked = True ' the effect's button shows it, and New's None then changes it
+                    ._effectsRUpDown.Value = CInt(SettingsDataSet.Tables(StringTable.GetString(464192384)).Rows(0).Item(StringTable.GetString(464193103)))
+                    ._effectsGUpDown.Value = CInt(SettingsDataSet.Tables(StringTable.GetString(464192384)).Rows(0).Item(StringTable.GetString(464193116)))
+                    ._effectsBUpDown.Value = CInt(SettingsDataSet.Tables(StringTable.GetString(464192384)).Rows(0).Item(StringTable.GetString(464193133)))
+                    ._resultNameComboBox.SelectedIndex = CInt(SettingsDataSet.Tables(StringTable.GetString(464192384)).Rows(0).Item(StringTable.GetString(464206103)))
+                    ._fileNamePatternTextBox.Text = CStr(SettingsDataSet.Tables(StringTable.GetString(464192384)).Rows(0).Item(StringTable.GetString(464206116)))
+                    ._exportExtensionComboBox.SelectedIndex = CInt(SettingsDataSet.Tables(StringTable.GetString(464192384)).Rows(0).Item(StringTable.GetString(464206134)))
 
                     ' Reads the code GetOrientationCode wrote into polozka(62). 2 selects B, 3
                     ' selects A, and any other value, including 1, selects C.
                     Select Case CInt(SettingsDataSet.Tables(StringTable.GetString(464192384)).Rows(0).Item(StringTable.GetString(464193122)))
                         Case 2
-                            .GetScaleRadioB().Checked = True
+                            ._mark2RadioButton.Checked = True
                         Case 3
-                            .GetScaleRadioA().Checked = True
+                            ._mark3RadioButton.Checked = True
                         Case Else
-                            .GetScaleRadioC().Checked = True
+                            ._mark1RadioButton.Checked = True
                     End Select
 
-                    .TextBox3().Text = CStr(SettingsDataSet.Tables(StringTable.GetString(464192384)).Rows(0).Item(StringTable.GetString(464193042)))
-                    .NumericUpDown6().Value = CInt(SettingsDataSet.Tables(StringTable.GetString(464192384)).Rows(0).Item(StringTable.GetString(464193085)))
-                    .GetNameTextBox().Text = CStr(SettingsDataSet.Tables(StringTable.GetString(464192384)).Rows(0).Item(StringTable.GetString(464193074)))
-                    .GetFilterCombo().SelectedIndex = CInt(SettingsDataSet.Tables(StringTable.GetString(464192384)).Rows(0).Item(StringTable.GetString(464193219)))
-                    .GetNumericUpDown3().Value = CInt(SettingsDataSet.Tables(StringTable.GetString(464192384)).Rows(0).Item(StringTable.GetString(464193260)))
-                    SelectRadioByTag(.GroupBox1(), CStr(SettingsDataSet.Tables(StringTable.GetString(464192384)).Rows(0).Item(StringTable.GetString(464193139))))
-                    .GetPresetCombo().SelectedIndex = CInt(SettingsDataSet.Tables(StringTable.GetString(464192384)).Rows(0).Item(StringTable.GetString(464193027)))
-                    .GetRotateButton().BackColor = Color.FromArgb(CInt(SettingsDataSet.Tables(StringTable.GetString(464192384)).Rows(0).Item(StringTable.GetString(464193273))))
-                    .GetNoiseCheck().Checked = IIf(SettingsDataSet.Tables(StringTable.GetString(464192384)).Rows(0).Item(StringTable.GetString(464193157)) = StringTable.GetString(464216013), True, False)
-                    .GetRedEyeCheck().Checked = IIf(SettingsDataSet.Tables(StringTable.GetString(464192384)).Rows(0).Item(StringTable.GetString(464193178)) = StringTable.GetString(464216013), True, False)
-                    .GetCheckBox6().Checked = IIf(SettingsDataSet.Tables(StringTable.GetString(464192384)).Rows(0).Item(StringTable.GetString(464193189)) = StringTable.GetString(464216013), True, False)
-                    .HScrollBar1().Value = CInt(SettingsDataSet.Tables(StringTable.GetString(464192384)).Rows(0).Item(StringTable.GetString(464193201)))
+                    ._markTextBox.Text = CStr(SettingsDataSet.Tables(StringTable.GetString(464192384)).Rows(0).Item(StringTable.GetString(464193042)))
+                    ._markSizeUpDown.Value = CInt(SettingsDataSet.Tables(StringTable.GetString(464192384)).Rows(0).Item(StringTable.GetString(464193085)))
+                    ._markTextValueBox.Text = CStr(SettingsDataSet.Tables(StringTable.GetString(464192384)).Rows(0).Item(StringTable.GetString(464193074)))
+                    ._markTextComboBox.SelectedIndex = CInt(SettingsDataSet.Tables(StringTable.GetString(464192384)).Rows(0).Item(StringTable.GetString(464193219)))
+                    ._markTextUpDown.Value = CInt(SettingsDataSet.Tables(StringTable.GetString(464192384)).Rows(0).Item(StringTable.GetString(464193260)))
+                    SelectRadioByTag(._markGroupBox, CStr(SettingsDataSet.Tables(StringTable.GetString(464192384)).Rows(0).Item(StringTable.GetString(464193139))))
+                    ._markCountComboBox.SelectedIndex = CInt(SettingsDataSet.Tables(StringTable.GetString(464192384)).Rows(0).Item(StringTable.GetString(464193027)))
+                    ._markTextColorButton.BackColor = Color.FromArgb(CInt(SettingsDataSet.Tables(StringTable.GetString(464192384)).Rows(0).Item(StringTable.GetString(464193273))))
+                    ._markTextBoldCheckBox.Checked = IIf(SettingsDataSet.Tables(StringTable.GetString(464192384)).Rows(0).Item(StringTable.GetString(464193157)) = StringTable.GetString(464216013), True, False)
+                    ._markTextItalicCheckBox.Checked = IIf(SettingsDataSet.Tables(StringTable.GetString(464192384)).Rows(0).Item(StringTable.GetString(464193178)) = StringTable.GetString(464216013), True, False)
+                    ._markTextUnderlineCheckBox.Checked = IIf(SettingsDataSet.Tables(StringTable.GetString(464192384)).Rows(0).Item(StringTable.GetString(464193189)) = StringTable.GetString(464216013), True, False)
+                    ._markHScrollBar.Value = CInt(SettingsDataSet.Tables(StringTable.GetString(464192384)).Rows(0).Item(StringTable.GetString(464193201)))
                     .AutoRotateCheckBox().Checked = IIf(SettingsDataSet.Tables(StringTable.GetString(464192384)).Rows(0).Item(StringTable.GetString(464206200)) = StringTable.GetString(464216013), True, False)
 
                     ' The stored width may exceed the control's current Maximum, so Maximum is
@@ -465,11 +465,11 @@ Module ProjectStorage
                     ' these numbers.
                     Select Case CInt(SettingsDataSet.Tables(StringTable.GetString(464192384)).Rows(0).Item(StringTable.GetString(464206145)))
                         Case 1
-                            .GetModeRadioC().Checked = True
+                            ._markBackground3RadioButton.Checked = True
                         Case 2
-                            .GetModeRadioB().Checked = True
+                            ._markBackground2RadioButton.Checked = True
                         Case Else
-                            .GetModeRadioA().Checked = True
+                            ._markBackground1RadioButton.Checked = True
                     End Select
 
                     ' Each overlay field is one column holding every overlay's value joined by the
@@ -550,11 +550,11 @@ Module ProjectStorage
 
         If nic = String.Empty Then
             With My.Forms.Form1
-                .GetSaveImageDialog().Filter = ResourceTable.Messages(2200).ToString.Replace(StringTable.GetString(464223814), String.Empty) & StringTable.GetString(464194082)
+                ._saveFileDialog.Filter = ResourceTable.Messages(2200).ToString.Replace(StringTable.GetString(464223814), String.Empty) & StringTable.GetString(464194082)
 
-                If .GetSaveImageDialog().ShowDialog = Windows.Forms.DialogResult.OK Then
-                    cesta = .GetSaveImageDialog().FileName
-                    CurrentFilePath = .GetSaveImageDialog().FileName
+                If ._saveFileDialog.ShowDialog = Windows.Forms.DialogResult.OK Then
+                    cesta = ._saveFileDialog.FileName
+                    CurrentFilePath = ._saveFileDialog.FileName
                 End If
             End With
         Else
@@ -617,16 +617,16 @@ Module ProjectStorage
                 polozka(3) = Helpers.GetAppValue(FolderKind.Application)
                 polozka(4) = .PaperSizeBox().SelectedIndex
                 polozka(5) = ViewMode
-                polozka(6) = .GetNumericUpDown01().Value
-                polozka(7) = .GetNumericUpDown02().Value
+                polozka(6) = ._descWidthUpDown.Value
+                polozka(7) = ._descHeightUpDown.Value
                 polozka(8) = .FilterBox().SelectedIndex
-                polozka(9) = .GetPresetComboBox().SelectedIndex
-                polozka(10) = .GetBrightnessNumeric().Value
-                polozka(11) = IIf(.GetCheckBox01().Checked, StringTable.GetString(464216013), StringTable.GetString(464215837))
+                polozka(9) = ._qualityComboBox.SelectedIndex
+                polozka(10) = ._qualityUpDown.Value
+                polozka(11) = IIf(._rotateCheckBox.Checked, StringTable.GetString(464216013), StringTable.GetString(464215837))
                 polozka(12) = CStr(.pouzite_otoceni)
-                polozka(13) = IIf(.GetCheckBox02().Checked, StringTable.GetString(464216013), StringTable.GetString(464215837))
-                polozka(14) = IIf(.GetCheckBox04().Checked, StringTable.GetString(464216013), StringTable.GetString(464215837))
-                polozka(15) = IIf(.GetCheckBox03().Checked, StringTable.GetString(464216013), StringTable.GetString(464215837))
+                polozka(13) = IIf(._flipCheckBox.Checked, StringTable.GetString(464216013), StringTable.GetString(464215837))
+                polozka(14) = IIf(._flipHCheckBox.Checked, StringTable.GetString(464216013), StringTable.GetString(464215837))
+                polozka(15) = IIf(._flipVCheckBox.Checked, StringTable.GetString(464216013), StringTable.GetString(464215837))
                 'TEXTY
                 polozka(16) = .Texty.GetUpperBound(0)
                 polozka(17) = seznam(0)
@@ -652,69 +652,69 @@ Module ProjectStorage
                 polozka(37) = seznam(20)
                 polozka(38) = seznam(21)
                 polozka(39) = IIf(.AutoLevelCheck().Checked, StringTable.GetString(464216013), StringTable.GetString(464215837))
-                polozka(40) = .NumericUpDown1().Value
-                polozka(41) = .GetComboBox1().SelectedIndex
-                polozka(42) = IIf(.GetCheckBox2().Checked, StringTable.GetString(464216013), StringTable.GetString(464215837))
-                polozka(43) = .ComboBox4().SelectedIndex
+                polozka(40) = ._borderWidthUpDown.Value
+                polozka(41) = ._borderInOutComboBox.SelectedIndex
+                polozka(42) = IIf(._borderStretchCheckBox.Checked, StringTable.GetString(464216013), StringTable.GetString(464215837))
+                polozka(43) = ._borderColorComboBox.SelectedIndex
                 polozka(44) = .ApplyButton2().BackColor.ToArgb
-                polozka(45) = .Button2().BackColor.ToArgb
-                polozka(46) = IIf(.GetSharpenCheckBox().Checked, StringTable.GetString(464216013), StringTable.GetString(464215837))
-                polozka(47) = .ComboBox5().SelectedIndex
-                polozka(48) = IIf(.GetMirrorCheckBox().Checked, StringTable.GetString(464216013), StringTable.GetString(464215837))
-                polozka(49) = .GetGammaNumeric().Value
-                polozka(50) = IIf(.GetFlipCheckBox().Checked, StringTable.GetString(464216013), StringTable.GetString(464215837))
-                polozka(51) = .NumericUpDown2().Value
-                polozka(52) = IIf(.GetAutoCorrectCheck().Checked, StringTable.GetString(464216013), StringTable.GetString(464215837))
-                polozka(53) = .GetGammaUpDown().Value
-                polozka(54) = .GetOpenButton2().BackColor.ToArgb
-                polozka(55) = IIf(.GetCheckBox7().Checked, StringTable.GetString(464216013), StringTable.GetString(464215837))
-                polozka(56) = .GetTintUpDown().Value
-                polozka(57) = .GetSharpenButton().BackColor.ToArgb
+                polozka(45) = ._borderColorButton2.BackColor.ToArgb
+                polozka(46) = IIf(._borderTransRevCheckBox.Checked, StringTable.GetString(464216013), StringTable.GetString(464215837))
+                polozka(47) = ._borderTransTypeComboBox.SelectedIndex
+                polozka(48) = IIf(._borderLineCheckBox.Checked, StringTable.GetString(464216013), StringTable.GetString(464215837))
+                polozka(49) = ._borderLineUpDown.Value
+                polozka(50) = IIf(._borderToothCheckBox.Checked, StringTable.GetString(464216013), StringTable.GetString(464215837))
+                polozka(51) = ._borderToothUpDown.Value
+                polozka(52) = IIf(._borderStrokeCheckBox.Checked, StringTable.GetString(464216013), StringTable.GetString(464215837))
+                polozka(53) = ._borderStrokeUpDown.Value
+                polozka(54) = ._borderStrokeColorButton.BackColor.ToArgb
+                polozka(55) = IIf(._borderBorderCheckBox.Checked, StringTable.GetString(464216013), StringTable.GetString(464215837))
+                polozka(56) = ._borderBorderUpDown.Value
+                polozka(57) = ._borderBorderColorButton.BackColor.ToArgb
                 polozka(58) = CStr(.pouzity_efekt)
-                polozka(59) = .GetNumericUpDown2().Value
-                polozka(60) = .NumericUpDown3().Value
-                polozka(61) = .NumericUpDown5().Value
+                polozka(59) = ._effectsRUpDown.Value
+                polozka(60) = ._effectsGUpDown.Value
+                polozka(61) = ._effectsBUpDown.Value
                 polozka(62) = GetOrientationCode()
                 polozka(63) = CStr(.mark_align)
-                polozka(64) = .GetPresetCombo().SelectedIndex
-                polozka(65) = .TextBox3().Text
-                polozka(66) = .NumericUpDown6().Value
-                polozka(67) = .GetNameTextBox().Text
-                polozka(68) = .GetFilterCombo().SelectedIndex
-                polozka(69) = .GetNumericUpDown3().Value
-                polozka(70) = .GetRotateButton().BackColor.ToArgb
-                polozka(71) = IIf(.GetNoiseCheck().Checked, StringTable.GetString(464216013), StringTable.GetString(464215837))
-                polozka(72) = IIf(.GetRedEyeCheck().Checked, StringTable.GetString(464216013), StringTable.GetString(464215837))
-                polozka(73) = IIf(.GetCheckBox6().Checked, StringTable.GetString(464216013), StringTable.GetString(464215837))
-                polozka(74) = IIf(.GetSharpnessUpDown().Value >= 0, .GetSharpnessUpDown().Value, StringTable.GetString(464215837))
-                polozka(75) = IIf(.GetModeRadioB().Checked, StringTable.GetString(464215829), IIf(.GetModeRadioA().Checked, StringTable.GetString(464215853), StringTable.GetString(464216013)))
-                polozka(76) = .GetContrastNumeric().Value
+                polozka(64) = ._markCountComboBox.SelectedIndex
+                polozka(65) = ._markTextBox.Text
+                polozka(66) = ._markSizeUpDown.Value
+                polozka(67) = ._markTextValueBox.Text
+                polozka(68) = ._markTextComboBox.SelectedIndex
+                polozka(69) = ._markTextUpDown.Value
+                polozka(70) = ._markTextColorButton.BackColor.ToArgb
+                polozka(71) = IIf(._markTextBoldCheckBox.Checked, StringTable.GetString(464216013), StringTable.GetString(464215837))
+                polozka(72) = IIf(._markTextItalicCheckBox.Checked, StringTable.GetString(464216013), StringTable.GetString(464215837))
+                polozka(73) = IIf(._markTextUnderlineCheckBox.Checked, StringTable.GetString(464216013), StringTable.GetString(464215837))
+                polozka(74) = IIf(._markTransparencyUpDown.Value >= 0, ._markTransparencyUpDown.Value, StringTable.GetString(464215837))
+                polozka(75) = IIf(._markBackground2RadioButton.Checked, StringTable.GetString(464215829), IIf(._markBackground1RadioButton.Checked, StringTable.GetString(464215853), StringTable.GetString(464216013)))
+                polozka(76) = ._markAngleUpDown.Value
                 polozka(77) = IIf(.AutoRotateCheckBox().Checked, StringTable.GetString(464216013), StringTable.GetString(464215837))
                 polozka(78) = .WidthUpDown().Value
-                polozka(79) = .ComboBox2().SelectedIndex
-                polozka(80) = .TextBox1().Text
-                polozka(81) = .ComboBox3().SelectedIndex
-                polozka(82) = .GetApplyButton2().BackColor.ToArgb
+                polozka(79) = ._resultNameComboBox.SelectedIndex
+                polozka(80) = ._fileNamePatternTextBox.Text
+                polozka(81) = ._exportExtensionComboBox.SelectedIndex
+                polozka(82) = ._exportColorButton.BackColor.ToArgb
                 polozka(83) = CStr(Int(.pouzita_maska))
-                polozka(84) = .GetComboBox3().SelectedIndex
-                polozka(85) = .GetButton5().BackColor.ToArgb
-                polozka(86) = .GetButton6().BackColor.ToArgb
-                polozka(87) = IIf(.GetCheckBox4().Checked, StringTable.GetString(464216013), StringTable.GetString(464215837))
-                polozka(88) = .GetComboBox2().SelectedIndex
-                polozka(89) = IIf(.GetCheckBox5().Checked, StringTable.GetString(464216013), StringTable.GetString(464215837))
-                polozka(90) = .GetHeightNumeric().Value
-                polozka(91) = .GetWidthNumeric().Value
-                polozka(92) = .GetModeComboBox().SelectedIndex
-                polozka(93) = .GetNumericUpDown4().Value
-                polozka(94) = IIf(.GetCheckBox3().Checked, StringTable.GetString(464216013), StringTable.GetString(464215837))
+                polozka(84) = ._maskColorComboBox.SelectedIndex
+                polozka(85) = ._maskColor1Button.BackColor.ToArgb
+                polozka(86) = ._maskColor2Button.BackColor.ToArgb
+                polozka(87) = IIf(._maskReverseColorCheckBox.Checked, StringTable.GetString(464216013), StringTable.GetString(464215837))
+                polozka(88) = ._maskGradComboBox.SelectedIndex
+                polozka(89) = IIf(._maskPosCheckBox.Checked, StringTable.GetString(464216013), StringTable.GetString(464215837))
+                polozka(90) = ._maskPosXUpDown.Value
+                polozka(91) = ._maskPosYUpDown.Value
+                polozka(92) = ._maskPosProcComboBox.SelectedIndex
+                polozka(93) = ._maskTransUpDown.Value
+                polozka(94) = IIf(._maskInvertCheckBox.Checked, StringTable.GetString(464216013), StringTable.GetString(464215837))
                 polozka(95) = MaskMode
-                polozka(96) = .GetNumericUpDown1().Value
-                polozka(97) = .GetMarginUpDown().Value
-                polozka(98) = .GetComboBox4().SelectedIndex
-                polozka(99) = .GetNumericUpDown7().Value
-                polozka(100) = .GetNumericUpDown6().Value
-                polozka(101) = .GetNumericUpDown5().Value
-                polozka(102) = .GetComboBox5().SelectedIndex
+                polozka(96) = ._maskRadius1UpDown.Value
+                polozka(97) = ._maskRadius2UpDown.Value
+                polozka(98) = ._maskProcComboBox.SelectedIndex
+                polozka(99) = ._maskRoundRadiusUpDown.Value
+                polozka(100) = ._maskRoundAUpDown.Value
+                polozka(101) = ._maskRoundBUpDown.Value
+                polozka(102) = ._maskRoundProcComboBox.SelectedIndex
 
                 ' Rows.Add maps the array onto columns by position and throws if the array is
                 ' longer than the table's column count, as it is after loading a file that had
@@ -739,7 +739,7 @@ Module ProjectStorage
     ''' </summary>
     Public Sub SetRotation(ByVal nazev As Form1.otoceni)
         Dim _RadioButton As New RadioButton
-        For Each _castItem As Control In My.Forms.Form1.GetGroupBox01().Controls
+        For Each _castItem As Control In My.Forms.Form1._rotateGroupBox.Controls
             If TypeOf (_castItem) Is RadioButton Then
                 _RadioButton = CType(_castItem, RadioButton)
                 If _RadioButton.Tag = nazev Then
@@ -762,17 +762,17 @@ Module ProjectStorage
         With My.Forms.Form1
             Select Case jaky
                 Case 0
-                    .GetGrayscaleRadio().BackColor = .design.colorActivated
-                    .GetInvertRadio().BackColor = Color.Transparent
-                    .GetSepiaRadio().BackColor = Color.Transparent
+                    ._rotateR1RadioButton.BackColor = .design.colorActivated
+                    ._rotateR2RadioButton.BackColor = Color.Transparent
+                    ._rotateR3RadioButton.BackColor = Color.Transparent
                 Case 1
-                    .GetGrayscaleRadio().BackColor = Color.Transparent
-                    .GetInvertRadio().BackColor = .design.colorActivated
-                    .GetSepiaRadio().BackColor = Color.Transparent
+                    ._rotateR1RadioButton.BackColor = Color.Transparent
+                    ._rotateR2RadioButton.BackColor = .design.colorActivated
+                    ._rotateR3RadioButton.BackColor = Color.Transparent
                 Case 2
-                    .GetGrayscaleRadio().BackColor = Color.Transparent
-                    .GetInvertRadio().BackColor = Color.Transparent
-                    .GetSepiaRadio().BackColor = .design.colorActivated
+                    ._rotateR1RadioButton.BackColor = Color.Transparent
+                    ._rotateR2RadioButton.BackColor = Color.Transparent
+                    ._rotateR3RadioButton.BackColor = .design.colorActivated
             End Select
 
             ViewMode = jaky
@@ -786,10 +786,10 @@ Module ProjectStorage
     ''' </summary>
     Public Sub SetPanelEnabled(ByVal povoleno As Boolean)
         With My.Forms.Form1
-            .GetGrayscaleRadio().Enabled = povoleno
-            .GetInvertRadio().Enabled = povoleno
-            .GetSepiaRadio().Enabled = povoleno
-            .GetGrayscaleRadio().Checked = True
+            ._rotateR1RadioButton.Enabled = povoleno
+            ._rotateR2RadioButton.Enabled = povoleno
+            ._rotateR3RadioButton.Enabled = povoleno
+            ._rotateR1RadioButton.Checked = True
         End With
     End Sub
 
@@ -803,25 +803,25 @@ Module ProjectStorage
             .pouzita_maska = CType(jemyto, Form1._maska)
 
             If .pouzita_maska > 0 Then
-                .GetOptionsGroup().Enabled = True
+                ._maskTransGroupBox.Enabled = True
             Else
-                .GetOptionsGroup().Enabled = False
+                ._maskTransGroupBox.Enabled = False
             End If
 
             If .pouzita_maska = Form1._maska.oval Then
-                .GetGroupBox1().Visible = True
-                .GetGroupBox1().Left = 6
-                .GetGroupBox1().Top = 96
+                ._ellipseGroupBox.Visible = True
+                ._ellipseGroupBox.Left = 6
+                ._ellipseGroupBox.Top = 96
             Else
-                .GetGroupBox1().Visible = False
+                ._ellipseGroupBox.Visible = False
             End If
 
             If .pouzita_maska = Form1._maska.round Then
-                .GetGroupBox2().Visible = True
-                .GetGroupBox2().Left = 6
-                .GetGroupBox2().Top = 96
+                ._roundGroupBox.Visible = True
+                ._roundGroupBox.Left = 6
+                ._roundGroupBox.Top = 96
             Else
-                .GetGroupBox2().Visible = False
+                ._roundGroupBox.Visible = False
             End If
 
             SetMaskButtons(.pouzita_maska)
@@ -830,8 +830,8 @@ Module ProjectStorage
     End Sub
 
     ''' <summary>
-    ''' 0 is one mode and every other value the second; only mode 0 rebinds NumericUpDown1 and hides
-    ''' the margin control. The value is kept in MaskMode and saved to polozka(95).
+    ''' 0 is one mode and every other value the second; only mode 0 places _maskRadius1UpDown
+    ''' beside its label and hides the second radius. The value is kept in MaskMode and saved to polozka(95).
     ''' </summary>
     Public Sub SetMaskMode(ByVal rezim As Short)
 
@@ -839,24 +839,19 @@ Module ProjectStorage
 
             Select Case rezim
                 Case 0
-                    .GetRadioButton9().BackColor = .design.colorActivated
-                    .GetRadioButton8().BackColor = Color.Transparent
+                    ._maskCircleRadioButton.BackColor = .design.colorActivated
+                    ._maskOvalRadioButton.BackColor = Color.Transparent
 
-                    ' The control goes through a local variable and is stored back with
-                    ' SetNumericUpDown1, so whatever BindControl leaves in ovladac becomes the
-                    ' form's NumericUpDown1.
-                    Dim ovladac As Control = .GetNumericUpDown1()
-                    Helpers.BindControl(ovladac, .GetLabel1(), 0, True)
-                    .SetNumericUpDown1(CType(ovladac, NumericUpDown))
-                    .GetMarginUpDown().Visible = False
-                    .GetLabel2().Visible = False
+                    Helpers.BindControl(._maskRadius1UpDown, ._maskRadius1Label, 0, True)
+                    ._maskRadius2UpDown.Visible = False
+                    ._maskRadius2Label.Visible = False
 
                 Case Else
-                    .GetRadioButton9().BackColor = Color.Transparent
-                    .GetRadioButton8().BackColor = .design.colorActivated
+                    ._maskCircleRadioButton.BackColor = Color.Transparent
+                    ._maskOvalRadioButton.BackColor = .design.colorActivated
 
-                    .GetMarginUpDown().Visible = True
-                    .GetLabel2().Visible = True
+                    ._maskRadius2UpDown.Visible = True
+                    ._maskRadius2Label.Visible = True
 
             End Select
 
@@ -900,9 +895,9 @@ Module ProjectStorage
     Public Sub SetEffectButtons(ByVal rezim As Form1.EffectType)
         For cisloefektu As Byte = 1 To 4
             If cisloefektu = CInt(rezim) + 1 Then
-                My.Forms.Form1.GetFilterPanel().Controls(StringTable.GetString(464206634) & cisloefektu).BackColor = My.Forms.Form1.design.colorActivated
+                My.Forms.Form1._effectsTabPanel.Controls(StringTable.GetString(464206634) & cisloefektu).BackColor = My.Forms.Form1.design.colorActivated
             Else
-                My.Forms.Form1.GetFilterPanel().Controls(StringTable.GetString(464206634) & cisloefektu).BackColor = Color.Transparent
+                My.Forms.Form1._effectsTabPanel.Controls(StringTable.GetString(464206634) & cisloefektu).BackColor = Color.Transparent
             End If
         Next
     End Sub
@@ -915,25 +910,25 @@ Module ProjectStorage
     Public Sub SetMaskButtons(ByVal rezim As Form1._maska)
         If My.Forms.Form1.Created = True Then
             If rezim = Form1._maska._nic Then
-                My.Forms.Form1.GetCheckBox3().Enabled = False
-                My.Forms.Form1.GetComboBox3().Enabled = False
-                My.Forms.Form1.GetGroupBox4().Enabled = False
+                My.Forms.Form1._maskInvertCheckBox.Enabled = False
+                My.Forms.Form1._maskColorComboBox.Enabled = False
+                My.Forms.Form1._maskPosGroupBox.Enabled = False
 
-                If My.Forms.Form1.GetComboBox3().Items.Count > 0 Then
-                    My.Forms.Form1.GetComboBox3().SelectedIndex = 0
+                If My.Forms.Form1._maskColorComboBox.Items.Count > 0 Then
+                    My.Forms.Form1._maskColorComboBox.SelectedIndex = 0
                 End If
             Else
-                My.Forms.Form1.GetCheckBox3().Enabled = True
-                My.Forms.Form1.GetComboBox3().Enabled = True
-                My.Forms.Form1.GetGroupBox4().Enabled = True
+                My.Forms.Form1._maskInvertCheckBox.Enabled = True
+                My.Forms.Form1._maskColorComboBox.Enabled = True
+                My.Forms.Form1._maskPosGroupBox.Enabled = True
             End If
         End If
 
         For cisloefektu As Byte = 0 To 2
             If cisloefektu = CInt(rezim) Then
-                My.Forms.Form1.GetAdjustPanel().Controls(StringTable.GetString(464206651) & cisloefektu).BackColor = My.Forms.Form1.design.colorActivated
+                My.Forms.Form1._maskTabPanel.Controls(StringTable.GetString(464206651) & cisloefektu).BackColor = My.Forms.Form1.design.colorActivated
             Else
-                My.Forms.Form1.GetAdjustPanel().Controls(StringTable.GetString(464206651) & cisloefektu).BackColor = Color.Transparent
+                My.Forms.Form1._maskTabPanel.Controls(StringTable.GetString(464206651) & cisloefektu).BackColor = Color.Transparent
             End If
         Next
     End Sub
@@ -943,9 +938,9 @@ Module ProjectStorage
     ''' polozka(62).
     ''' </summary>
     Function GetOrientationCode() As Object
-        If My.Forms.Form1.GetScaleRadioC().Checked = True Then
+        If My.Forms.Form1._mark1RadioButton.Checked = True Then
             GetOrientationCode = 1
-        ElseIf My.Forms.Form1.GetScaleRadioB().Checked = True Then
+        ElseIf My.Forms.Form1._mark2RadioButton.Checked = True Then
             GetOrientationCode = 2
         Else
             GetOrientationCode = 3

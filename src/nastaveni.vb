@@ -128,7 +128,7 @@ Public Class nastaveni
                 savePath = txtDest.Text
                 If savePath = vbNullString Then savePath = ResourceTable.Messages.Item(49)
                 regSave(SavePazz, savePath)
-                MainForm.GetTextBox01.Text = MainForm._tPath_obnova(testpath)
+                MainForm._pathToolStripTextBox.Text = MainForm._tPath_obnova(testpath)
             Else
                 ' Returns without setting DialogResult, so the dialog stays open; preview quality
                 ' is already stored, the remaining settings are not.

@@ -22,15 +22,15 @@ Public Class ProcessingTests
         state.GetType().GetField("RightEdges").SetValue(state, New Integer() {0, 0})
         stateField.SetValue(form, state)
         Fill(form.PaperSizeBox, 2) : Fill(form.FilterBox, 2)
-        Fill(form.GetComboBox1, 2) : Fill(form.ComboBox4, 2) : Fill(form.GetComboBox4, 2) : Fill(form.GetComboBox3, 3) : Fill(form.GetPresetCombo, 2)
+        Fill(form._borderInOutComboBox, 2) : Fill(form._borderColorComboBox, 2) : Fill(form._maskProcComboBox, 2) : Fill(form._maskColorComboBox, 3) : Fill(form._markCountComboBox, 2)
         ChooseSize(0, 0, 1, 1)
-        form.GetCheckBox01.Checked = False
-        form.GetCheckBox02.Checked = False
+        form._rotateCheckBox.Checked = False
+        form._flipCheckBox.Checked = False
         form._effects1RadioButton.Checked = True
         form._mask0RadioButton.Checked = True
         form.AutoLevelCheck.Checked = False
         form.Texty = New Form1.Text_Format(0) {}
-        form.GetScaleRadioC.Checked = True
+        form._mark1RadioButton.Checked = True
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose
@@ -60,10 +60,10 @@ Public Class ProcessingTests
         box.SelectedIndex = row
         form._basicSizeComboBox = box
         form.FilterBox.SelectedIndex = unit
-        form.GetNumericUpDown01.Enabled = row > 0
-        form.GetNumericUpDown02.Enabled = row > 0
-        SetValue(form.GetNumericUpDown01, width)
-        SetValue(form.GetNumericUpDown02, height)
+        form._descWidthUpDown.Enabled = row > 0
+        form._descHeightUpDown.Enabled = row > 0
+        SetValue(form._descWidthUpDown, width)
+        SetValue(form._descHeightUpDown, height)
     End Sub
 
     ''' <summary>A click on a control of the unshown form (PerformClick needs a shown one).</summary>
@@ -128,7 +128,7 @@ Public Class ProcessingTests
     <InlineData(1, 1, 25, 1, True, 100, 75)>
     Public Sub ResizeByPixelsAndPercent(ByVal row As Integer, ByVal unit As Integer, ByVal width As Integer, ByVal height As Integer, ByVal heightOpen As Boolean, ByVal w As Integer, ByVal h As Integer)
         ChooseSize(row, unit, width, height)
-        If Not heightOpen Then form.GetNumericUpDown02.Enabled = False
+        If Not heightOpen Then form._descHeightUpDown.Enabled = False
         Using result As Bitmap = Run()
             Assert.Equal(New Size(w, h), result.Size)
             Assert.Equal(Color.Red.ToArgb(), result.GetPixel(w \ 8, h \ 2).ToArgb())
@@ -159,9 +159,9 @@ Public Class ProcessingTests
     <Fact>
     Public Sub OutsideBorderWidensTheCanvasAndFramesThePicture()
         form.AutoLevelCheck.Checked = True
-        SetValue(form.NumericUpDown1, 10)
-        form.GetComboBox1.SelectedIndex = 1
-        form.ComboBox4.SelectedIndex = 0
+        SetValue(form._borderWidthUpDown, 10)
+        form._borderInOutComboBox.SelectedIndex = 1
+        form._borderColorComboBox.SelectedIndex = 0
         form.ApplyButton2.BackColor = Color.Lime
         Using result As Bitmap = Run()
             Assert.Equal(New Size(420, 320), result.Size)
@@ -173,13 +173,13 @@ Public Class ProcessingTests
     <Fact>
     Public Sub CircleMaskFillsOutsideTheCircle()
         form._mask1RadioButton.Checked = True
-        form.GetComboBox4.SelectedIndex = 0
-        SetValue(form.GetNumericUpDown1, 100)
-        form.GetComboBox3.SelectedIndex = 1
-        form.GetCheckBox3.Checked = True
-        form.GetCheckBox5.Checked = False
-        form.GetHScrollBar4.Value = 0
-        form.GetButton5.BackColor = Color.Black
+        form._maskProcComboBox.SelectedIndex = 0
+        SetValue(form._maskRadius1UpDown, 100)
+        form._maskColorComboBox.SelectedIndex = 1
+        form._maskInvertCheckBox.Checked = True
+        form._maskPosCheckBox.Checked = False
+        form._maskTransHScrollBar.Value = 0
+        form._maskColor1Button.BackColor = Color.Black
         Using result As Bitmap = Run()
             Assert.Equal(Color.Black.ToArgb(), result.GetPixel(5, 5).ToArgb())
             Assert.Equal(Color.Blue.ToArgb(), result.GetPixel(220, 150).ToArgb())
@@ -197,13 +197,13 @@ Public Class ProcessingTests
 
     <Fact>
     Public Sub TextWatermarkIsDrawnAtItsAlignment()
-        form.GetScaleRadioA.Checked = True
-        form.GetNameTextBox.Text = "WWWW"
-        form.GetFilterCombo.Text = FontFamily.GenericSansSerif.Name
-        SetValue(form.FontSizeNumeric, 40)
-        form.GetRotateButton.BackColor = Color.Yellow
-        form.HScrollBar1.Value = 0
-        form.GetPresetCombo.SelectedIndex = 0
+        form._mark3RadioButton.Checked = True
+        form._markTextValueBox.Text = "WWWW"
+        form._markTextComboBox.Text = FontFamily.GenericSansSerif.Name
+        SetValue(form._markTextUpDown, 40)
+        form._markTextColorButton.BackColor = Color.Yellow
+        form._markHScrollBar.Value = 0
+        form._markCountComboBox.SelectedIndex = 0
         form.AutoRotateCheckBox.Checked = False
         form.mark_align = Form1._text_align.BottomRight
         Using result As Bitmap = Run()
@@ -218,14 +218,14 @@ Public Class ProcessingTests
     ''' </summary>
     Private Function List(ByVal ParamArray edges() As Integer) As String()
         ResourceTable._prepare_data()
-        Dim handle As IntPtr = form.Handle : handle = form.FileList.Handle
+        Dim handle As IntPtr = form.Handle : handle = form._imageListView.Handle
         If form.filtr_vse Is Nothing Then
             Dim prefix As String = CStr(GetType(Form1).GetMethod("_misc", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(form, New Object() {11}))
             form.filtr_vse = String.Join(";", Enumerable.Range(0, form.ImageFormats.GetLength(0)).Select(Function(i) prefix & form.ImageFormats(i, 2)))
         End If
         form.filtr = form.filtr_vse
         ' The tab panels inicializace collects after its stop (SetControlsEnabled disables them).
-        Dim panels As Panel() = form.MainTabs.TabPages.Cast(Of TabPage).Select(Function(p) p.Controls.OfType(Of Panel).First()).ToArray()
+        Dim panels As Panel() = form._tabControl.TabPages.Cast(Of TabPage).Select(Function(p) p.Controls.OfType(Of Panel).First()).ToArray()
         GetType(Form1).GetField("_previewPanels", BindingFlags.NonPublic Or BindingFlags.Instance).SetValue(form, panels)
         Dim names(edges.Length \ 2 - 1) As String
         For i As Integer = 0 To names.Length - 1
@@ -242,12 +242,12 @@ Public Class ProcessingTests
     Public Sub BatchWritesTheSelectedFilesResizedAndCaptioned()
         Dim names() As String = List(400, 300, 300, 400)
         ' Names kept, source format kept; select all makes the output names of the selection.
-        Fill(form.ComboBox2, 1) : form.ComboBox2.SelectedIndex = 0
-        Fill(form.ComboBox3, 1) : form.ComboBox3.SelectedIndex = 0
+        Fill(form._resultNameComboBox, 1) : form._resultNameComboBox.SelectedIndex = 0
+        Fill(form._exportExtensionComboBox, 1) : form._exportExtensionComboBox.SelectedIndex = 0
         form._selectAllFilesMenuItem.PerformClick()
         ChooseSize(1, 0, 200, 200)
         Caption("WWWW", Form1._text_align.TopLeft)
-        form.GetTextBox01.Text = Path.Combine(folder, "out")
+        form._pathToolStripTextBox.Text = Path.Combine(folder, "out")
         Press(form.OpenButton)
         Assert.True(form.RefreshTimer.Enabled)
         TestProgram.Pump(Function() Not form.RefreshTimer.Enabled, 20)
@@ -266,18 +266,18 @@ Public Class ProcessingTests
     <Fact>
     Public Sub StartRefusesAnOutputFolderItCannotUse()
         List(40, 30)
-        Fill(form.ComboBox2, 1) : form.ComboBox2.SelectedIndex = 0
-        Fill(form.ComboBox3, 1) : form.ComboBox3.SelectedIndex = 0
+        Fill(form._resultNameComboBox, 1) : form._resultNameComboBox.SelectedIndex = 0
+        Fill(form._exportExtensionComboBox, 1) : form._exportExtensionComboBox.SelectedIndex = 0
         form._selectAllFilesMenuItem.PerformClick()
         Dim subfolder As String = AppConfig.SubfolderName
         Try
             AppConfig.SubfolderName = String.Empty
-            form.GetTextBox01.Text = folder
+            form._pathToolStripTextBox.Text = folder
             Answering(Nothing, Sub() Press(form.OpenButton))
             Assert.False(form.RefreshTimer.Enabled)
 
             AppConfig.SubfolderName = subfolder
-            form.GetTextBox01.Text = Picture("taken.png", 4, 4)
+            form._pathToolStripTextBox.Text = Picture("taken.png", 4, 4)
             form.AutoSaveTimer.Enabled = True
             Answering(Nothing, Sub() Press(form.OpenButton))
             Assert.False(form.RefreshTimer.Enabled)
@@ -285,7 +285,7 @@ Public Class ProcessingTests
         Finally
             AppConfig.SubfolderName = subfolder
             form.AutoSaveTimer.Enabled = False
-            form.FileList.SelectedItems.Clear()
+            form._imageListView.SelectedItems.Clear()
         End Try
     End Sub
 
@@ -295,7 +295,7 @@ Public Class ProcessingTests
     Public Sub FailedSaveLeavesTheFormIdle()
         List(40, 30)
         form.AutoSaveTimer.Enabled = False
-        form.FileList.Items(0).Focused = True
+        form._imageListView.Items(0).Focused = True
         Answering(Nothing, Sub() Press(form._saveImageButton))
         Assert.Equal(Cursors.Default, form.Cursor)
     End Sub
@@ -323,11 +323,11 @@ Public Class ProcessingTests
         For Each name As String In New String() {"LoadedImage", "BackupImage", "markImage"}
             GetType(Form1).GetField(name, BindingFlags.NonPublic Or BindingFlags.Instance).SetValue(form, bmp)
         Next
-        form.GetScaleRadioB.Checked = True
-        form.HScrollBar1.Value = 0
-        form.GetPresetCombo.SelectedIndex = count
+        form._mark2RadioButton.Checked = True
+        form._markHScrollBar.Value = 0
+        form._markCountComboBox.SelectedIndex = count
         Try
-            form.NumericUpDown6.Value = scale
+            form._markSizeUpDown.Value = scale
             Return Run()
         Finally
             Press(form._markDeleteButton)
@@ -339,7 +339,7 @@ Public Class ProcessingTests
     <Fact>
     Public Sub RoundCornersMaskTakesTheLowestRadiusItsBoxAllows()
         form._mask2RadioButton.Checked = True
-        form.NumericUpDown8.Value = form.NumericUpDown8.Minimum
+        form._maskRoundRadiusUpDown.Value = form._maskRoundRadiusUpDown.Minimum
         Run().Dispose()
     End Sub
 
@@ -359,7 +359,7 @@ Public Class ProcessingTests
 
     <Fact>
     Public Sub TabPreviewsShowTheWholePicture()
-        For Each box As PictureBox In New PictureBox() {form.PictureBox2, form.PictureBox1, form.GetPictureBox1}
+        For Each box As PictureBox In New PictureBox() {form._effectsPictureBox, form._borderPreviewPictureBox, form._maskPictureBox}
             Using wide As Bitmap = Load(Picture("wide.png", 4 * box.Width, box.Height)), shot As New Bitmap(box.Width, box.Height)
                 box.BackgroundImage = wide
                 box.DrawToBitmap(shot, New Rectangle(0, 0, box.Width, box.Height))
@@ -374,19 +374,19 @@ Public Class ProcessingTests
     <Fact>
     Public Sub PreviewsReleaseThePicturesTheyReplace()
         List(40, 30)
-        form.FileList.Items(0).Focused = True
-        form.FileList.Items(0).Selected = True
+        form._imageListView.Items(0).Focused = True
+        form._imageListView.Items(0).Selected = True
         form.SHOWimgPrev()
         Dim created As FieldInfo = GetType(Control).GetField("is_created", BindingFlags.NonPublic Or BindingFlags.Instance)
         created.SetValue(form, True)
         Try
             form._mask_prev()
-            Dim replaced As Image = form.GetPictureBox1.BackgroundImage
+            Dim replaced As Image = form._maskPictureBox.BackgroundImage
             form._mask_prev()
             Assert.Throws(Of ArgumentException)(Function() replaced.Width)
         Finally
             created.SetValue(form, False)
-            form.FileList.SelectedItems.Clear()
+            form._imageListView.SelectedItems.Clear()
         End Try
 
         ' The crop window draws over vspl.bmp in the working folder.
@@ -414,18 +414,18 @@ Public Class ProcessingTests
     <Fact>
     Public Sub BatchListsTheNamesItWrites()
         Dim names() As String = List(40, 30)
-        Fill(form.ComboBox2, 2) : form.ComboBox2.SelectedIndex = 0
-        Fill(form.ComboBox3, 1) : form.ComboBox3.SelectedIndex = 0
+        Fill(form._resultNameComboBox, 2) : form._resultNameComboBox.SelectedIndex = 0
+        Fill(form._exportExtensionComboBox, 1) : form._exportExtensionComboBox.SelectedIndex = 0
         form._selectAllFilesMenuItem.PerformClick()
         Try
-            Assert.Equal(names(0), form.SavedNamesLabel.Text)
-            form.ComboBox2.SelectedIndex = 1
-            form.TextBox1.Text = "out"
-            Assert.Equal("out." & form.ImageFormats(0, 2), form.SavedNamesLabel.Text)
+            Assert.Equal(names(0), form._fileNamePreviewTextBox.Text)
+            form._resultNameComboBox.SelectedIndex = 1
+            form._fileNamePatternTextBox.Text = "out"
+            Assert.Equal("out." & form.ImageFormats(0, 2), form._fileNamePreviewTextBox.Text)
         Finally
-            form.TextBox1.Text = String.Empty
-            form.ComboBox2.SelectedIndex = 0
-            form.FileList.SelectedItems.Clear()
+            form._fileNamePatternTextBox.Text = String.Empty
+            form._resultNameComboBox.SelectedIndex = 0
+            form._imageListView.SelectedItems.Clear()
         End Try
     End Sub
 
@@ -457,10 +457,10 @@ Public Class ProcessingTests
     <Fact>
     Public Sub CustomQualityBoxLiesBesideTheQualityCombo()
         ApplyTexts()
-        form.GetPresetComboBox.SelectedIndex = 0
-        Assert.True(form.GetBrightnessNumeric.Enabled)
-        Assert.False(form.GetBrightnessNumeric.Bounds.IntersectsWith(form.GetPresetComboBox.Bounds))
-        form.GetPresetComboBox.SelectedIndex = 3
+        form._qualityComboBox.SelectedIndex = 0
+        Assert.True(form._qualityUpDown.Enabled)
+        Assert.False(form._qualityUpDown.Bounds.IntersectsWith(form._qualityComboBox.Bounds))
+        form._qualityComboBox.SelectedIndex = 3
     End Sub
 
     <Fact>
@@ -468,7 +468,7 @@ Public Class ProcessingTests
         ApplyTexts()
         Try
             For Each effect As KeyValuePair(Of String, Form1.EffectType) In New Dictionary(Of String, Form1.EffectType) From {{"Sepia", Form1.EffectType.Sepia}, {"Black and white", Form1.EffectType.BW}, {"Colours (RGB)", Form1.EffectType.RGB}}
-                form.GetFilterPanel.Controls.OfType(Of RadioButton)().Single(Function(r) r.Text = effect.Key).Checked = True
+                form._effectsTabPanel.Controls.OfType(Of RadioButton)().Single(Function(r) r.Text = effect.Key).Checked = True
                 Assert.Equal(effect.Value, form.pouzity_efekt)
             Next
         Finally
@@ -546,15 +546,15 @@ Public Class ProcessingTests
 
     <Fact>
     Public Sub HorizontalFlipMirrorsTheOutput()
-        form.GetCheckBox02.Checked = True
-        form.GetCheckBox04.Checked = True
+        form._flipCheckBox.Checked = True
+        form._flipHCheckBox.Checked = True
         Try
             Using result As Bitmap = Run()
                 Assert.Equal(Color.Blue.ToArgb(), result.GetPixel(50, 150).ToArgb())
                 Assert.Equal(Color.Red.ToArgb(), result.GetPixel(350, 150).ToArgb())
             End Using
         Finally
-            form.GetCheckBox02.Checked = False
+            form._flipCheckBox.Checked = False
         End Try
     End Sub
 

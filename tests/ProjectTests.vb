@@ -26,14 +26,14 @@ Public Class ProjectTests
     <Fact>
     Public Sub SaveWritesTheTabsIntoTheProjectFile()
         Dim f As Form1 = MainForm()
-        f.GetCheckBox01.Checked = True
-        f.GetNumericUpDown01.Value = f.GetNumericUpDown01.Maximum
+        f._rotateCheckBox.Checked = True
+        f._descWidthUpDown.Value = f._descWidthUpDown.Maximum
         Using saved As New System.Data.DataSet()
             saved.ReadXml(SaveAs())
             ' The columns LoadProject reads these two controls back from.
             Dim row As System.Data.DataRow = saved.Tables(StringTable.GetString(464192384)).Rows(0)
             Assert.Equal(StringTable.GetString(464216013), CStr(row(StringTable.GetString(464192062))))
-            Assert.Equal(f.GetNumericUpDown01.Maximum, CDec(row(StringTable.GetString(464192087))))
+            Assert.Equal(f._descWidthUpDown.Maximum, CDec(row(StringTable.GetString(464192087))))
         End Using
     End Sub
 
@@ -58,7 +58,7 @@ Public Class ProjectTests
         f._basicSizeComboBox = Nothing
         GetType(Form1).GetMethod("PopulateFolderList", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(f, New Object() {String.Empty})
         f._basicSizeComboBox = box
-        For Each combo As ComboBox In New ComboBox() {f.FilterBox, f.FormatComboBox, f.GetComboBox3, f.ComboBox4, f.GetPresetCombo, f.ComboBox2, f.ComboBox3}
+        For Each combo As ComboBox In New ComboBox() {f.FilterBox, f.FormatComboBox, f._maskColorComboBox, f._borderColorComboBox, f._markCountComboBox, f._resultNameComboBox, f._exportExtensionComboBox}
             If combo.Items.Count = 0 Then combo.Items.Add("item")
         Next
     End Sub

@@ -15,7 +15,7 @@ Public Class SourcesTests
 
     Public Sub New()
         ' Selection works on created lists; the form itself is not shown (see TestProgram).
-        Dim handle As IntPtr = form.FileList.Handle : handle = form.ResultsList.Handle
+        Dim handle As IntPtr = form._imageListView.Handle : handle = form.ResultsList.Handle
         Directory.CreateDirectory(Path.Combine(folder, "sub"))
         first = Picture("a", 0, 40, 30)
         second = Picture("b", 1, 30, 40)
@@ -52,7 +52,7 @@ Public Class SourcesTests
     End Function
 
     Private Function Listed() As List(Of String)
-        Return form.FileList.Items.Cast(Of ListViewItem).Select(Function(i) i.Name).ToList()
+        Return form._imageListView.Items.Cast(Of ListViewItem).Select(Function(i) i.Name).ToList()
     End Function
 
     Private Function Folders() As List(Of String)
@@ -60,8 +60,8 @@ Public Class SourcesTests
     End Function
 
     Private Sub Focus(ByVal file As String)
-        form.FileList.SelectedItems.Clear()
-        Dim item As ListViewItem = form.FileList.Items(file)
+        form._imageListView.SelectedItems.Clear()
+        Dim item As ListViewItem = form._imageListView.Items(file)
         item.Focused = True
         item.Selected = True
     End Sub
@@ -82,7 +82,7 @@ Public Class SourcesTests
     Public Sub FileArgumentSwitchesToTheCustomSelection()
         form._pridej_soubor(first)
         form._pridej_soubor(text)
-        Assert.True(form.GetToolButton02.Checked)
+        Assert.True(form._folderSelectionToolStripButton.Checked)
         Assert.False(form.ResultsList.Enabled)
         Assert.Equal(New String() {CStr(ResourceTable.Messages(1903))}, Folders().ToArray())
         Assert.DoesNotContain(text, Listed())
@@ -94,7 +94,7 @@ Public Class SourcesTests
         ' The drive menu is built by the load sequence, which stops before it on this form.
         GetType(Form1).GetMethod("RefreshDriveMenu", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(form, New Object() {True})
         Dim root As String = Path.GetPathRoot(folder)
-        form.GetSplitButton01.DropDownItems.Cast(Of ToolStripItem).First(Function(i) CStr(i.Tag) = root).PerformClick()
+        form._hddToolStripSplitButton.DropDownItems.Cast(Of ToolStripItem).First(Function(i) CStr(i.Tag) = root).PerformClick()
         Assert.Equal(root, form.StatusMessage.Text)
         Assert.Contains(folder.Substring(root.Length).Split(Path.DirectorySeparatorChar)(0), Folders())
         Assert.Empty(Listed().Where(Function(n) n.StartsWith(folder)))
@@ -105,7 +105,7 @@ Public Class SourcesTests
         Dim home As String = Environment.GetFolderPath(Environment.SpecialFolder.MyDocuments).TrimEnd(Path.DirectorySeparatorChar) & Path.DirectorySeparatorChar
         form._folderDocumentsMenuItem.PerformClick()
         Assert.Equal(home, form.StatusMessage.Text)
-        Assert.Equal(form._folderDocumentsMenuItem.Text, form.GetExportSplitButton.Text)
+        Assert.Equal(form._folderDocumentsMenuItem.Text, form._folderToolStripSplitButton.Text)
 
         form.Nacti(folder, LoadMode3.None)
         form._folderToolStripSplitButton.PerformButtonClick()
@@ -119,7 +119,7 @@ Public Class SourcesTests
         Dim key As String = StringTable.GetString(464212014) & Product() & StringTable.GetString(464221222)
         Using t As Timer = Modal(Sub(box) box.Close())
             form.NactiOblibeneSlozky()
-            form.GetExportSplitButton.DropDownItems(form.GetExportSplitButton.DropDownItems.Count - 1).PerformClick()
+            form._folderToolStripSplitButton.DropDownItems(form._folderToolStripSplitButton.DropDownItems.Count - 1).PerformClick()
         End Using
         Dim expected As String = StringTable.GetString(464221236) & folder & Path.DirectorySeparatorChar
         Dim stored As String
@@ -255,7 +255,7 @@ Public Class SourcesTests
     <Fact>
     Public Sub ThumbnailsBuildInTheBackgroundAndTheButtonsStartAndStopThem()
         TestProgram.Pump(Function() Not form._thumbTimer.Enabled, 10)
-        Dim keys As String() = form.FileList.Items.Cast(Of ListViewItem).Select(Function(i) i.ImageKey).ToArray()
+        Dim keys As String() = form._imageListView.Items.Cast(Of ListViewItem).Select(Function(i) i.ImageKey).ToArray()
         Assert.All(keys, Sub(k) Assert.True(form.ThumbnailImages.Images.ContainsKey(k)))
         Assert.NotEqual(keys(0), keys(1))
 
@@ -268,22 +268,22 @@ Public Class SourcesTests
     <Fact>
     Public Sub ViewItemSwitchesTheListAndIsStored()
         form._view2MenuItem.PerformClick()
-        Assert.Equal(View.SmallIcon, form.FileList.View)
+        Assert.Equal(View.SmallIcon, form._imageListView.View)
         Assert.Equal("2", CStr(Config.ReadSetting(StringTable.GetString(464194216), String.Empty)))
     End Sub
 
     <Fact>
     Public Sub SelectionItemsInvertSelectAndClearWithTheirStatus()
-        Dim none As String = form.GetLabel02.Text
+        Dim none As String = form._filesCountLabel.Text
         Focus(first)
         form._selectInvertMenuItem.PerformClick()
-        Assert.Equal(New String() {second}, form.FileList.SelectedItems.Cast(Of ListViewItem).Select(Function(i) i.Name).ToArray())
+        Assert.Equal(New String() {second}, form._imageListView.SelectedItems.Cast(Of ListViewItem).Select(Function(i) i.Name).ToArray())
         form._selectAllFilesMenuItem.PerformClick()
-        Assert.Equal(2, form.FileList.SelectedItems.Count)
-        Assert.NotEqual(none, form.GetLabel02.Text)
+        Assert.Equal(2, form._imageListView.SelectedItems.Count)
+        Assert.NotEqual(none, form._filesCountLabel.Text)
         form._deselectAllMenuItem.PerformClick()
-        Assert.Equal(0, form.FileList.SelectedItems.Count)
-        Assert.Equal(none, form.GetLabel02.Text)
+        Assert.Equal(0, form._imageListView.SelectedItems.Count)
+        Assert.Equal(none, form._filesCountLabel.Text)
     End Sub
 
     <Fact>
@@ -294,7 +294,7 @@ Public Class SourcesTests
         Using t As Timer = Modal(Sub(box) box.DialogResult = DialogResult.Yes)
             form._fileDeleteSelectionMenuItem.PerformClick()
         End Using
-        Assert.StartsWith("1 ", form.GetLabel02.Text)
+        Assert.StartsWith("1 ", form._filesCountLabel.Text)
     End Sub
 
     <Fact>
@@ -305,10 +305,10 @@ Public Class SourcesTests
 
         form._rightToolStripButton.PerformClick()
         form._rightToolStripButton.PerformClick()
-        Assert.Equal(second, form.FileList.FocusedItem.Name)
+        Assert.Equal(second, form._imageListView.FocusedItem.Name)
         Assert.Equal(New Size(30, 40), form.PreviewPicture.Image.Size)
         form._leftToolStripButton.PerformClick()
-        Assert.Equal(first, form.FileList.FocusedItem.Name)
+        Assert.Equal(first, form._imageListView.FocusedItem.Name)
     End Sub
 
     ' The selection timer asks for the preview on every tick; it ticks only on a created form, so
@@ -330,19 +330,19 @@ Public Class SourcesTests
     ' made after the load's stop (Form1.Initialization, Form1.Load), so they are made here first.
     <Fact>
     Public Sub TextsNameTheListColumnsAndTheMenuItems()
-        Dim tabs As Integer = form.MainMenu.Items.Count, columns As Integer = form.FileList.Columns.Count
+        Dim tabs As Integer = form.MainMenu.Items.Count, columns As Integer = form._imageListView.Columns.Count
         While form.MainMenu.Items.Count < 7 : form.MainMenu.Items.Add(New ToolStripMenuItem) : End While
-        While form.FileList.Columns.Count < 4 : form.FileList.Columns.Add(String.Empty) : End While
+        While form._imageListView.Columns.Count < 4 : form._imageListView.Columns.Add(String.Empty) : End While
         Try
             Using t As Timer = Modal(Sub(box) box.Close())
                 form.NactiTexty()
             End Using
-            Assert.Equal({"Name", "Type", "Date", "File"}, form.FileList.Columns.Cast(Of ColumnHeader).Select(Function(c) c.Text).Take(4).ToArray())
+            Assert.Equal({"Name", "Type", "Date", "File"}, form._imageListView.Columns.Cast(Of ColumnHeader).Select(Function(c) c.Text).Take(4).ToArray())
             Assert.Equal(ConfigValues.Entries(1900), form._commandSortWhMenuItem.Text)
             Assert.Equal(ConfigValues.Entries(2104), form._fileDeleteSelectionMenuItem.Text)
         Finally
             While form.MainMenu.Items.Count > tabs : form.MainMenu.Items.RemoveAt(tabs) : End While
-            While form.FileList.Columns.Count > columns : form.FileList.Columns.RemoveAt(columns) : End While
+            While form._imageListView.Columns.Count > columns : form._imageListView.Columns.RemoveAt(columns) : End While
         End Try
     End Sub
 
@@ -375,13 +375,13 @@ Public Class SourcesTests
     Public Sub RenameKeepsTheExtensionAndRefusesForbiddenNames()
         Focus(first)
         form._fileRenameMenuItem.PerformClick()
-        Dim item As ListViewItem = form.FileList.FocusedItem
-        TestProgram.Raise(form.FileList, "OnAfterLabelEdit", New LabelEditEventArgs(item.Index, "renamed"))
+        Dim item As ListViewItem = form._imageListView.FocusedItem
+        TestProgram.Raise(form._imageListView, "OnAfterLabelEdit", New LabelEditEventArgs(item.Index, "renamed"))
         Dim renamed As String = Path.Combine(folder, "renamed." & form.ImageFormats(0, 2))
         Assert.Equal(renamed, item.Name)
         Assert.Equal("renamed", item.Text)
         Assert.True(File.Exists(renamed))
-        TestProgram.Raise(form.FileList, "OnAfterLabelEdit", New LabelEditEventArgs(item.Index, "c?d"))
+        TestProgram.Raise(form._imageListView, "OnAfterLabelEdit", New LabelEditEventArgs(item.Index, "c?d"))
         Assert.Equal(renamed, item.Name)
         Assert.True(File.Exists(renamed))
     End Sub
@@ -401,8 +401,8 @@ Public Class SourcesTests
     <Fact>
     Public Sub RotateKeepsTheFileWholeAndTheAfterRotateChoiceIsOne()
         form._rotNextMenuItem.PerformClick()
-        Assert.True(form.GetMenuItem05.Checked)
-        Assert.False(form.GetMenuItem04.Checked Or form.ToolStripMenuItem30.Checked)
+        Assert.True(form._rotNextMenuItem.Checked)
+        Assert.False(form._rotPrevMenuItem.Checked Or form._rotNotToolStripMenuItem.Checked)
 
         Focus(first)
         Using t As Timer = Modal(Sub(box) box.Close())

@@ -98,7 +98,7 @@ Public Class WiringTests
         Next
         f.Nacti(folder, LoadMode3.None)
         f._commandSortWhMenuItem.PerformClick()
-        Assert.Equal(New String() {"b", "a"}, f.FileList.Items.Cast(Of ListViewItem).Select(Function(i) i.Text).ToArray())
+        Assert.Equal(New String() {"b", "a"}, f._imageListView.Items.Cast(Of ListViewItem).Select(Function(i) i.Text).ToArray())
         Directory.Delete(folder, True)
     End Sub
 
@@ -114,8 +114,8 @@ Public Class WiringTests
 
     <Fact>
     Public Sub ClosingStoresTheColumnWidths()
-        If f.res.Columns.Count = 0 Then f.res.Columns.Add("name")
-        f.res.Columns(0).Width = 123
+        If f._imageListView.Columns.Count = 0 Then f._imageListView.Columns.Add("name")
+        f._imageListView.Columns(0).Width = 123
         TestProgram.Raise(f, "OnFormClosing", New FormClosingEventArgs(CloseReason.UserClosing, False))
         Assert.Equal(123, CInt(Config._Global(StringTable.GetString(3), 0)))
     End Sub
