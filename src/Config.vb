@@ -1,8 +1,8 @@
 Imports System.Drawing.Drawing2D
 
 ''' <summary>
-''' Settings in the program's registry key, size fitting, the size-unit setup, name patterns and
-''' the small text formatters the set-B files call. FormatLookup holds the set-A names.
+''' Settings in the program's registry key, size fitting, the size-unit setup, name patterns, the
+''' small text formatters and the caption renderer.
 ''' </summary>
 Public Module Config
 
@@ -254,34 +254,7 @@ Public Module Config
 
 #End Region
 
-End Module
-
-''' <summary>The set-A names of the Config routines, and the caption renderer.</summary>
-Public Module FormatLookup
-
-    Public Function GetString(ByVal count As UShort, ByVal word As String) As String
-        Return Config.FormatCount(count, word)
-    End Function
-
-    Public Function GetString(ByVal pattern As String, ByVal index As Short) As String
-        Return Config.Compose(pattern, index, Nothing, True)
-    End Function
-
-    Public Function FormatCount(ByVal count As UShort, ByVal word As String) As String
-        Return Config.FormatCount(count, word)
-    End Function
-
-    Public Function ec(ByVal fileName As String, ByVal part As CaseMode) As String
-        Return Config.FormatText(fileName, part)
-    End Function
-
-    Public Function Read(ByVal name As String, ByVal defaultValue As Object) As Object
-        Return Config.ReadSetting(name, defaultValue)
-    End Function
-
-    Public Function Proportion(ByVal w As Integer, ByVal h As Integer, ByVal maxW As Integer, ByVal maxH As Integer, ByVal hRes As Single, ByVal vRes As Single, ByVal enlarge As Boolean) As Integer()
-        Return Config.FitSize(w, h, maxW, maxH, hRes, vRes, enlarge)
-    End Function
+#Region "Captions"
 
     ''' <summary>
     ''' Draws a caption into a new bitmap reaching to the bottom right of area, the text at the
@@ -324,5 +297,7 @@ Public Module FormatLookup
     Private Function Clamp(ByVal value As Integer) As Integer
         Return Math.Max(0, Math.Min(255, value))
     End Function
+
+#End Region
 
 End Module

@@ -8,7 +8,7 @@ Public Class FilterDialog
 	Private Sub Filter_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
 		Me.Text = Application.ProductName
 		'Translater
-		Me.grbFilter.Text = ConfigValues.Entries(2152) & "галереи"
+		Me.grbFilter.Text = ResourceTable.Messages(2152) & "галереи"
 		Dim i As Integer = 0
 		Dim filt As CheckBox
 		Dim lastTop As Short
@@ -32,7 +32,7 @@ Public Class FilterDialog
 		Me.grbFilter.Height = lastTop + 30
 		Me.Height = lastTop + Me.grbFilter.Height + 15
 
-		Me.btnOk.Text = ConfigValues.Entries(39)
+		Me.btnOk.Text = ResourceTable.Messages(39)
 
 		Me.btnOk.Left = Me.ClientSize.Width / 2 - Me.btnOk.Width / 2
 	End Sub

@@ -6,10 +6,10 @@ Partial Public Class Form1
         If e = LoadMode2.Normal Then
             Dim AllSeq As String = String.Empty
             If _imageListView.SelectedItems.Count > 0 Then
-                AllSeq = CStr(FormatLookup.GetString(CUShort(_imageListView.SelectedItems.Count), Localizer.GetString(464194123)) & Localizer.GetString(464213370) & ConfigValues.Entries(79) & Localizer.GetString(464213370))
-                AllSeq &= FormatLookup.GetString(CUShort(_imageListView.Items.Count), Localizer.GetString(464194137))
+                AllSeq = CStr(Config.FormatCount(CUShort(_imageListView.SelectedItems.Count), StringTable.GetString(464194123)) & StringTable.GetString(464213370) & ResourceTable.Messages(79) & StringTable.GetString(464213370))
+                AllSeq &= Config.FormatCount(CUShort(_imageListView.Items.Count), StringTable.GetString(464194137))
             Else
-                AllSeq &= FormatLookup.GetString(CUShort(_imageListView.Items.Count), Localizer.GetString(464194413))
+                AllSeq &= Config.FormatCount(CUShort(_imageListView.Items.Count), StringTable.GetString(464194413))
             End If
 
             Call RefreshFileSelection()
@@ -109,12 +109,12 @@ Partial Public Class Form1
             Dim size_of_text As SizeF
             Dim index As Integer = 0
 
-            _string = CStr(FormatLookup.GetString(_string_as_array, CShort(index)))
+            _string = Config.Compose(_string_as_array, index, Nothing, True)
 
             size_of_text = gr2.MeasureString(_string, tmf)
 
             bmp_txt = Nothing
-            FormatLookup.CreateText(bmp_txt, _string, tmf, _FontStyle, Me.SepiaCheck.Checked,
+            Config.CreateText(bmp_txt, _string, tmf, _FontStyle, Me.SepiaCheck.Checked,
                            Me.FormatComboBox.SelectedIndex, Me.SharpenCheck.Checked, Me._textBackTransHScrollBar.Value,
                            Me._textBackgroundColorButton.BackColor, Me.RotateButton.BackColor,
                            255 - Me.PositionScroll.Value, 0,

@@ -259,7 +259,7 @@ Partial Public Class Form1
                     If Texty(i)._TitleInList = String.Empty Then
                         ' Untitled entries get a label built from message 22, a StringTable text
                         ' and their number i.
-                        s = ResourceTable.Messages(22) & StringTable.GetText(464213370) & i
+                        s = ResourceTable.Messages(22) & StringTable.GetString(464213370) & i
                     Else
                         s = Texty(i)._TitleInList
                     End If
@@ -419,7 +419,7 @@ Partial Public Class Form1
                     If _isBusy Then
 
 
-                        MessageBox.Show(CStr(ResourceTable.Messages(1033) & StringTable.GetText(464213370) & chyby), Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
+                        MessageBox.Show(CStr(ResourceTable.Messages(1033) & StringTable.GetString(464213370) & chyby), Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
                         _fileNamePatternTextBox.Focus()
                         _isBusy = False
                     End If
@@ -536,7 +536,7 @@ Partial Public Class Form1
         Try
 
             ' The confirmation is asked before the selection count is checked.
-            If MessageBox.Show(CStr(String.Format(ResourceTable.Messages(507), Config.Compose(_imageListView.SelectedItems.Count, StringTable.GetText(464194413)))), Application.ProductName, MessageBoxButtons.YesNo, MessageBoxIcon.Question) = System.Windows.Forms.DialogResult.No Then
+            If MessageBox.Show(CStr(String.Format(ResourceTable.Messages(507), Config.Compose(_imageListView.SelectedItems.Count, StringTable.GetString(464194413)))), Application.ProductName, MessageBoxButtons.YesNo, MessageBoxIcon.Question) = System.Windows.Forms.DialogResult.No Then
                 smaz = False
             End If
 
@@ -618,7 +618,7 @@ Partial Public Class Form1
     Private Sub UpdateRelatedControls(ByVal source As ComboBox, ByRef primary As Button, ByRef secondary As Button, ByRef options As ComboBox, ByRef toggle As CheckBox)
         Select Case source.SelectedIndex
             Case 0
-                If source.Name = StringTable.GetText(464219852) Then
+                If source.Name = StringTable.GetString(464219852) Then
                     primary.Enabled = True
                     secondary.Enabled = False
                     options.Enabled = False
@@ -630,7 +630,7 @@ Partial Public Class Form1
                     toggle.Enabled = False
                 End If
             Case 1
-                If source.Name = StringTable.GetText(464219852) Then
+                If source.Name = StringTable.GetString(464219852) Then
                     primary.Enabled = True
                     secondary.Enabled = True
                     options.Enabled = True

@@ -490,11 +490,11 @@ Partial Public Class Form1
         Me._view3MenuItem.Tag = 3
         Me._view4MenuItem.Tag = 4
         Me._view5MenuItem.Tag = 5
-        Me._folderDocumentsMenuItem.Tag = StringTable.GetText(464199368)
-        Me._folderImagesMenuItem.Tag = StringTable.GetText(464199413)
-        Me._localFolderToolStripButton.Name = StringTable.GetText(464195913)
+        Me._folderDocumentsMenuItem.Tag = StringTable.GetString(464199368)
+        Me._folderImagesMenuItem.Tag = StringTable.GetString(464199413)
+        Me._localFolderToolStripButton.Name = StringTable.GetString(464195913)
         Me._localFolderToolStripButton.Checked = True
-        Me._stopToolStripButton.Tag = StringTable.gz(464194486)
+        Me._stopToolStripButton.Tag = StringTable.GetString(464194486)
         Me._formatToolStripButton.DropDown = Me._formatContextMenu
         Me._rotOptToolStripDropDownButton.DropDown = Me._afterRotateContextMenu
         Me._pathToolStripTextBox.Size = New Size(300, 25)
@@ -672,7 +672,7 @@ Partial Public Class Form1
         Me._fontNameLabel.Location = New Point(8, 70)
         Me._comboBox.SetBounds(60, 67, 182, 21)
         Me._comboBox.DropDownStyle = ComboBoxStyle.DropDownList
-        Me._comboBox.Name = StringTable.gz(464218720)
+        Me._comboBox.Name = StringTable.GetString(464218720)
         Me._stringSizeLabel.AutoSize = True
         Me._stringSizeLabel.Location = New Point(8, 96)
         Me._stringSizeUpDown.SetBounds(60, 93, 50, 20)
@@ -807,7 +807,7 @@ Partial Public Class Form1
         Me._borderColorLabel.Location = New Point(8, 22)
         Me._borderColorComboBox.SetBounds(60, 19, 100, 21)
         Me._borderColorComboBox.DropDownStyle = ComboBoxStyle.DropDownList
-        Me._borderColorComboBox.Name = StringTable.GetText(464219852)
+        Me._borderColorComboBox.Name = StringTable.GetString(464219852)
         Me._borderColorButton1.SetBounds(165, 18, 45, 23)
         Me._borderColorButton1.Name = "_labelSimpleFrameColor"
         Me._borderColorButton2.SetBounds(214, 18, 45, 23)

@@ -168,13 +168,13 @@ Partial Public Class Form1
     End Sub
 
     Public Function _FILTR_OBRAZKY()
-        Dim filter As String = ConfigValues.Entries(45) & Localizer.gz(464221236)
+        Dim filter As String = ResourceTable.Messages(45) & StringTable.GetString(464221236)
         For index As Short = 0 To ImageFormats.GetUpperBound(0)
             ' The separator goes only between formats, never before the first one.
             If index > 0 Then
-                filter = filter & Localizer.gz(464221484)
+                filter = filter & StringTable.GetString(464221484)
             End If
-            filter = filter & Localizer.gz(464221461) & ImageFormats(index, 2)
+            filter = filter & StringTable.GetString(464221461) & ImageFormats(index, 2)
         Next
         Return filter
     End Function
@@ -253,7 +253,7 @@ Partial Public Class Form1
     End Sub
 
     Private Sub OnHelpClicked(ByVal sender As Object, ByVal e As EventArgs) Handles Me.HelpRequested
-        Messages.bz(Messages.HelpTopic.Manual)
+        Helpers.bz(Helpers.TextAction.Help)
     End Sub
 
     Private Sub SyncPreviewValue(ByVal sender As Object, ByVal e As EventArgs) Handles _markTransparencyUpDown.ValueChanged
@@ -279,7 +279,7 @@ Partial Public Class Form1
             UpdateCropSizes()
             ' This check depends on the values set by UpdateCropSizes. It returns before the busy
             ' state is set.
-            If PaperSizeBox().SelectedIndex > 0 And (PaddingX = 0 And PaddingY = 0) Then MessageBox.Show(ConfigValues.Entries(511), Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Error) : Return
+            If PaperSizeBox().SelectedIndex > 0 And (PaddingX = 0 And PaddingY = 0) Then MessageBox.Show(ResourceTable.Messages(511), Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Error) : Return
 
             Try
                 SetBusyState(True)
@@ -289,7 +289,7 @@ Partial Public Class Form1
                 Dim formatIndex As Short = -1
                 Dim index As Short
                 If _exportExtensionComboBox.SelectedIndex = 0 Then
-                    extension = FormatLookup.ec(_imageListView.FocusedItem.Name, CaseMode.source)
+                    extension = Config.FormatText(_imageListView.FocusedItem.Name, CaseMode.source)
                 Else
                     ' The first combo entry keeps the source format, so combo index n already
                     ' equals the 1-based FilterIndex of ImageFormats row n - 1.
@@ -297,9 +297,9 @@ Partial Public Class Form1
                 End If
 
                 For index = 0 To ImageFormats.GetUpperBound(0)
-                    fltr = fltr & NewLateBinding.LateGet(Nothing, GetType(String), Localizer.gz(464194400), New Object() {ConfigValues.Entries(43), ImageFormats(index, 0)}, Nothing, Nothing, Nothing) & Localizer.gz(464221236)
-                    fltr = fltr & Localizer.gz(464221461) & ImageFormats(index, 2)
-                    If index < ImageFormats.GetUpperBound(0) Then fltr = fltr & Localizer.gz(464221236)
+                    fltr = fltr & NewLateBinding.LateGet(Nothing, GetType(String), StringTable.GetString(464194400), New Object() {ResourceTable.Messages(43), ImageFormats(index, 0)}, Nothing, Nothing, Nothing) & StringTable.GetString(464221236)
+                    fltr = fltr & StringTable.GetString(464221461) & ImageFormats(index, 2)
+                    If index < ImageFormats.GetUpperBound(0) Then fltr = fltr & StringTable.GetString(464221236)
                     ' FilterIndex is 1-based, so the matching row is shifted by one. The first row
                     ' with a matching extension wins.
                     If formatIndex = -1 AndAlso extension = ImageFormats(index, 2) Then formatIndex = index + 1
@@ -312,10 +312,10 @@ Partial Public Class Form1
                     ' Converts the 1-based filter choice back to a 0-based ImageFormats row.
                     Dim selectedFormat As Short = _saveFileDialog.FilterIndex - 1
                     If proved_upravu(_imageListView.FocusedItem.Name, _saveFileDialog.FileName, ProcessingMode.file, Nothing, False, selectedFormat) = ProcessResult.pouzity_stejny_format Then
-                        MessageBox.Show(ConfigValues.Entries(510), Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Information)
+                        MessageBox.Show(ResourceTable.Messages(510), Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Information)
                     Else
                         SetBusyState(False)
-                        MessageBox.Show(ConfigValues.Entries(511), Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Error)
+                        MessageBox.Show(ResourceTable.Messages(511), Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Error)
                         Exit Sub
                     End If
                 End If
@@ -323,7 +323,7 @@ Partial Public Class Form1
                 SetBusyState(False)
             Catch ex As Exception
                 SetBusyState(False)
-                MessageBox.Show(ConfigValues.Entries(1018), Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Warning)
+                MessageBox.Show(ResourceTable.Messages(1018), Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Warning)
             End Try
         End If
     End Sub
@@ -389,7 +389,7 @@ Partial Public Class Form1
                         For index As Short = 0 To ImageFormats.GetUpperBound(0)
                             ' Only the extension is compared, in lowercase, so column 2 of
                             ' ImageFormats must hold lowercase extensions.
-                            If FormatLookup.ec(fileName, CaseMode.source).ToLower = ImageFormats(index, 2) Then supported = True : Exit For
+                            If Config.FormatText(fileName, CaseMode.source).ToLower = ImageFormats(index, 2) Then supported = True : Exit For
                         Next
                         If supported Then
                             _markTextBox.Text = fileName
@@ -402,14 +402,14 @@ Partial Public Class Form1
                             SetControlsEnabled2(True)
                             _mark_prev()
                         Else
-                            MessageBox.Show(ConfigValues.Entries(1009), Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
+                            MessageBox.Show(ResourceTable.Messages(1009), Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
                         End If
                     End If
                     SetDropHighlight(False, _markTextBox)
                 End If
                 If stage = DragStage.tbTexty Then
                     If CanAcceptDrop(e) Then
-                        ShowDropHint(True, _markTextBox, ConfigValues.Entries(20), e)
+                        ShowDropHint(True, _markTextBox, ResourceTable.Messages(20), e)
                         e.Effect = DragDropEffects.Move
                     Else
                         SetDropHighlight(False, _markTextBox)

@@ -224,16 +224,16 @@ Partial Public Class Form1
                     rotated.RotateFlip(RotateFlipType.Rotate90FlipNone)
                 End If
                 Dim quality As Imaging.EncoderParameter = New Imaging.EncoderParameter(Imaging.Encoder.Quality, _jpegQuality)
-                codec = FindImageEncoder(StringTable.gz(464222079))
+                codec = FindImageEncoder(StringTable.GetString(464222079))
                 parameters = New Imaging.EncoderParameters(1)
                 parameters.Param(0) = quality
                 ' Saving goes to a second name first, so the original is deleted and replaced only
                 ' after a successful save.
-                rotated.Save(_imageListView.FocusedItem.Name & StringTable.gz(464194459), codec, parameters)
+                rotated.Save(_imageListView.FocusedItem.Name & StringTable.GetString(464194459), codec, parameters)
                 rotated.Dispose()
-                If IO.File.Exists(_imageListView.FocusedItem.Name & StringTable.gz(464194459)) = True Then
+                If IO.File.Exists(_imageListView.FocusedItem.Name & StringTable.GetString(464194459)) = True Then
                     IO.File.Delete(_imageListView.FocusedItem.Name)
-                    IO.File.Move(_imageListView.FocusedItem.Name & StringTable.gz(464194459), _imageListView.FocusedItem.Name)
+                    IO.File.Move(_imageListView.FocusedItem.Name & StringTable.GetString(464194459), _imageListView.FocusedItem.Name)
                     SHOWimgPrev()
                     ' When both menu items are checked, the selection moves back and then forward.
                     If _rotPrevMenuItem.Checked = True Then
@@ -269,7 +269,7 @@ Partial Public Class Form1
                     SetBusyState(True)
                     ' Only the proved_befng result opens the preview window. Any other result
                     ' shows a message instead.
-                    If proved_upravu(_imageListView.FocusedItem.Name, Helpers.bz(Application.UserAppDataPath) & StringTable.gz(464194451), ProcessingMode.Preview, Nothing, False, -1) = ProcessResult.proved_befng Then
+                    If proved_upravu(_imageListView.FocusedItem.Name, Helpers.bz(Application.UserAppDataPath) & StringTable.GetString(464194451), ProcessingMode.Preview, Nothing, False, -1) = ProcessResult.proved_befng Then
                         Dim previewForm As New frmPrev
                         previewForm.ShowDialog()
                         SetBusyState(False)
@@ -334,13 +334,13 @@ Partial Public Class Form1
         If Created Then _isInitialized = True
         ' The px unit shows the second numeric and the DPI label. The procenta unit hides them.
         If unit = Helpers.SizeUnit.px Then
-            DetailLabel.Text = ResourceTable.Messages(4) & StringTable.gz(464214173)
+            DetailLabel.Text = ResourceTable.Messages(4) & StringTable.GetString(464214173)
             Helpers.bz(_descWidthUpDown, DetailLabel, 0, True)
             _descHeightUpDown.Visible = True
             HeaderLabel.Visible = True
             _heightCaptionLabel.Visible = True
         ElseIf unit = Helpers.SizeUnit.procenta Then
-            DetailLabel.Text = ResourceTable.Messages(30) & StringTable.gz(464214173)
+            DetailLabel.Text = ResourceTable.Messages(30) & StringTable.GetString(464214173)
             Helpers.bz(_descWidthUpDown, DetailLabel, 0, True)
             _descHeightUpDown.Visible = False
             HeaderLabel.Visible = False
@@ -388,9 +388,9 @@ Partial Public Class Form1
             ' If drawing the item fails, the item is redrawn with a fixed bold font. If that also
             ' fails, a black brush is used.
             Try
-                e.Graphics.DrawString(itemText, New Font(StringTable.gz(464214888), 12, FontStyle.Bold), New SolidBrush(design.tabComboBoxTextColor), e.Bounds.X, e.Bounds.Y)
+                e.Graphics.DrawString(itemText, New Font(StringTable.GetString(464214888), 12, FontStyle.Bold), New SolidBrush(design.tabComboBoxTextColor), e.Bounds.X, e.Bounds.Y)
             Catch ex2 As Exception
-                e.Graphics.DrawString(itemText, New Font(StringTable.gz(464214888), 12, FontStyle.Bold), Brushes.Black, e.Bounds.X, e.Bounds.Y)
+                e.Graphics.DrawString(itemText, New Font(StringTable.GetString(464214888), 12, FontStyle.Bold), Brushes.Black, e.Bounds.X, e.Bounds.Y)
             End Try
         End Try
 
@@ -400,7 +400,7 @@ Partial Public Class Form1
             Dim fontCombo As ComboBox = sender
             Dim family As FontFamily = New FontFamily(fontCombo.Text)
 
-            If fontCombo.Name = StringTable.gz(464218720) Then
+            If fontCombo.Name = StringTable.GetString(464218720) Then
                 _stringItalicCheckBox.Enabled = True
                 GrayscaleCheck.Enabled = True
             Else
@@ -412,7 +412,7 @@ Partial Public Class Form1
             If Not family.IsStyleAvailable(FontStyle.Regular) Then
                 If Not family.IsStyleAvailable(FontStyle.Italic) Then
                     If family.IsStyleAvailable(FontStyle.Bold) Then
-                        If fontCombo.Name = StringTable.gz(464218720) Then
+                        If fontCombo.Name = StringTable.GetString(464218720) Then
                             GrayscaleCheck.Checked = True
                             GrayscaleCheck.Enabled = False
                         Else
@@ -422,7 +422,7 @@ Partial Public Class Form1
                         End If
                     End If
                 Else
-                    If fontCombo.Name = StringTable.gz(464218720) Then
+                    If fontCombo.Name = StringTable.GetString(464218720) Then
                         _stringItalicCheckBox.Checked = True
                         _stringItalicCheckBox.Enabled = False
                     Else
@@ -431,7 +431,7 @@ Partial Public Class Form1
                     End If
                 End If
             Else
-                If fontCombo.Name = StringTable.gz(464218720) Then
+                If fontCombo.Name = StringTable.GetString(464218720) Then
                     _stringItalicCheckBox.Checked = False
                     _stringItalicCheckBox.Enabled = True
                 Else
@@ -441,7 +441,7 @@ Partial Public Class Form1
             End If
 
 
-            If fontCombo.Name = StringTable.gz(464218720) Then
+            If fontCombo.Name = StringTable.GetString(464218720) Then
                 If QueueList.Items.Count > 0 AndAlso PresetBox.Items.Count > 0 Then
                     ' Texty is indexed one above QueueList, so entry SelectedIndex + 1 belongs to
                     ' the selected queue item.
@@ -500,12 +500,12 @@ Partial Public Class Form1
                 ' at (0, 8), because 24 - 32/2 = 8.
                 gra.DrawImage(original_image, CSng(24.0# - (ne_rozmer(0) / 2.0#)), CSng(24.0# - (ne_rozmer(1) / 2.0#)), ne_rozmer(0), ne_rozmer(1)) 'Draw original image to new small image canvas
                 ' The same key is used in both image lists and as the item's ImageKey.
-                ToolIcons.Images.Add(StringTable.gz(464194517) & index.ToString, new_image)
-                ThumbnailImages.Images.Add(StringTable.gz(464194517) & index.ToString, new_image)
+                ToolIcons.Images.Add(StringTable.GetString(464194517) & index.ToString, new_image)
+                ThumbnailImages.Images.Add(StringTable.GetString(464194517) & index.ToString, new_image)
                 ' The tag is set on the last entry, which relies on the Add above having appended
                 ' the image at the end.
-                ToolIcons.Images.Item(ToolIcons.Images.Count - 1).Tag = ne_rozmer(0) & StringTable.gz(464221236) & ne_rozmer(1)
-                _imageListView.Items.Item(index).ImageKey = StringTable.gz(464194517) & index.ToString
+                ToolIcons.Images.Item(ToolIcons.Images.Count - 1).Tag = ne_rozmer(0) & StringTable.GetString(464221236) & ne_rozmer(1)
+                _imageListView.Items.Item(index).ImageKey = StringTable.GetString(464194517) & index.ToString
                 original_image.Dispose() 'Immediately free resource (garbage collector)
                 gra.Dispose() 'Immediately free resource (garbage collector)
                 new_image.Dispose() 'Immediately free resource (garbage collector)
@@ -513,7 +513,7 @@ Partial Public Class Form1
                 ' The index may no longer exist if items were removed, so the fallback key is set
                 ' only when it is still in range.
                 If _imageListView.Items.Count > index Then
-                    _imageListView.Items.Item(index).ImageKey = StringTable.gz(464194492)
+                    _imageListView.Items.Item(index).ImageKey = StringTable.GetString(464194492)
                 End If
             End Try
         Else
@@ -555,7 +555,7 @@ Partial Public Class Form1
                     ' interleave with it. It restarts only when the toolbar tag matches.
                     AutoSaveTimer.Enabled = False
                     SHOWimgPrev()
-                    If ToolbarSave.Tag = StringTable.gz(464194486) Then AutoSaveTimer.Enabled = True
+                    If ToolbarSave.Tag = StringTable.GetString(464194486) Then AutoSaveTimer.Enabled = True
                 End If
             End If
         End If

@@ -136,7 +136,7 @@ Partial Public Class Form1
     End Function
 
     ''' <summary>
-    ''' Draws every caption of Texty (slot 0 holds none) with FormatLookup.CreateText, placed by
+    ''' Draws every caption of Texty (slot 0 holds none) with Config.CreateText, placed by
     ''' PositionText in an area of width x height.
     ''' </summary>
     Private Sub DrawCaptions(ByVal g As Graphics, ByVal width As Integer, ByVal height As Integer, ByVal index As Short)
@@ -150,7 +150,7 @@ Partial Public Class Form1
             If Texty(i)._Italic Then styles(i) = styles(i) Or FontStyle.Italic
             If Texty(i)._Bold Then styles(i) = styles(i) Or FontStyle.Bold
             fonts(i) = New Font(Texty(i)._FontFamily, Math.Max(1, CInt(Texty(i)._FontSize)), styles(i), GraphicsUnit.Pixel)
-            texts(i) = CStr(FormatLookup.GetString(Texty(i)._Text, index))
+            texts(i) = Config.Compose(Texty(i)._Text, index, Nothing, True)
             Dim measured As SizeF = g.MeasureString(texts(i), fonts(i))
             Texty(i).LineWidth = measured.Width
             Texty(i).LineHeight = measured.Height
@@ -162,7 +162,7 @@ Partial Public Class Form1
             PositionText(x, y, width, height, CShort(i))
             Dim caption As Bitmap = Nothing
             With Texty(i)
-                FormatLookup.CreateText(caption, texts(i), fonts(i), styles(i), ._Underline, ._Type, ._Background, ._BackgroundTransparency, ._BackgroundColor, ._Color, 255 - ._Transparency, 0, ._StrokeOnly, ._StrokeWidth, ._StrokeColor, New RectangleF(0, 0, .LineWidth, .LineHeight))
+                Config.CreateText(caption, texts(i), fonts(i), styles(i), ._Underline, ._Type, ._Background, ._BackgroundTransparency, ._BackgroundColor, ._Color, 255 - ._Transparency, 0, ._StrokeOnly, ._StrokeWidth, ._StrokeColor, New RectangleF(0, 0, .LineWidth, .LineHeight))
             End With
             If caption IsNot Nothing Then
                 g.DrawImage(caption, x, y)

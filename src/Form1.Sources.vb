@@ -123,10 +123,10 @@ Partial Public Class Form1
         PageIndex = 0
         ToolIcons.Images.Clear()
         ThumbnailImages.Images.Clear()
-        ToolIcons.Images.Add(StringTable.gz(464194492), Icons.DefaultThumbnail)
-        ThumbnailImages.Images.Add(StringTable.gz(464194492), Icons.DefaultThumbnail)
+        ToolIcons.Images.Add(StringTable.GetString(464194492), Icons.DefaultThumbnail)
+        ThumbnailImages.Images.Add(StringTable.GetString(464194492), Icons.DefaultThumbnail)
         For Each itm As ListViewItem In _imageListView.Items
-            itm.ImageKey = StringTable.gz(464194492)
+            itm.ImageKey = StringTable.GetString(464194492)
         Next
         SetRunState(False)
     End Sub

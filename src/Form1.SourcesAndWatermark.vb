@@ -110,15 +110,15 @@ Partial Public Class Form1
     End Sub
 
     Private Sub OnHelpLinkClicked(ByVal sender As Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles _textSpecLinkLabel.LinkClicked
-        Helpers.OpenLink(LinkAction.Open, StringTable.GetText(464194168))
+        Helpers.OpenLink(LinkAction.Open, StringTable.GetString(464194168))
     End Sub
 #Region "Nacte obrazky"
     Private Sub OnSpecialFolderClick(ByVal sender As Object, ByVal e As EventArgs) Handles _folderDocumentsMenuItem.Click, _folderImagesMenuItem.Click
         Dim item As ToolStripItem = CType(sender, ToolStripItem)
         Select Case item.Tag
-            Case StringTable.GetText(464199368)
+            Case StringTable.GetString(464199368)
                 LoadFolder(item.Text, item.Image, CStr(Helpers.NormalizePath(My.Computer.FileSystem.SpecialDirectories.MyDocuments)))
-            Case StringTable.GetText(464199413)
+            Case StringTable.GetString(464199413)
                 LoadFolder(item.Text, item.Image, CStr(Helpers.NormalizePath(My.Computer.FileSystem.SpecialDirectories.MyPictures)))
         End Select
     End Sub
@@ -205,7 +205,7 @@ Partial Public Class Form1
         thumbCounter = 0
         SetRunState(True)
 
-        If button.Name = StringTable.GetText(464195913) Then
+        If button.Name = StringTable.GetString(464195913) Then
             _slozka_mistni_vlastni(True)
         Else
             _slozka_mistni_vlastni(False)
@@ -278,7 +278,7 @@ Partial Public Class Form1
 
             Dim file_proc As IO.FileInfo = New IO.FileInfo([file])
             ' A project file is loaded as a whole and returns before any list switching happens.
-            If file_proc.Extension.ToLower = StringTable.GetText(464194074) Then
+            If file_proc.Extension.ToLower = StringTable.GetString(464194074) Then
                 ProjectStorage.LoadProject(file_proc.FullName)
                 Exit Sub
             End If
@@ -291,8 +291,8 @@ Partial Public Class Form1
                 _slozka_mistni_vlastni(False)
                 ToolIcons.Images.Clear()
                 ThumbnailImages.Images.Clear()
-                ToolIcons.Images.Add(StringTable.GetText(464194492), Icons.DefaultThumbnail)
-                ThumbnailImages.Images.Add(StringTable.GetText(464194492), Icons.DefaultThumbnail)
+                ToolIcons.Images.Add(StringTable.GetString(464194492), Icons.DefaultThumbnail)
+                ThumbnailImages.Images.Add(StringTable.GetString(464194492), Icons.DefaultThumbnail)
                 My.Application.SourceMode = -1
             End If
             Dim jose As Boolean = False
@@ -301,7 +301,7 @@ Partial Public Class Form1
             ' ui is a Byte, so ImageFormats may hold at most 256 rows. Column 2 holds the
             ' extension without its leading prefix.
             For ui = 0 To CByte(ImageFormats.GetUpperBound(0))
-                If file_proc.Extension.ToLower = StringTable.GetText(464212278) & ImageFormats(ui, 2) Then
+                If file_proc.Extension.ToLower = StringTable.GetString(464212278) & ImageFormats(ui, 2) Then
                     jose = True
                     Exit For
                 End If
@@ -313,7 +313,7 @@ Partial Public Class Form1
 
             If jose Then
                 For uh = 0 To CShort(_imageListView.Items.Count - 1)
-                    jkj &= [file] & StringTable.GetText(464194088) & _imageListView.Items.Item(uh).Name & StringTable.GetText(464214434)
+                    jkj &= [file] & StringTable.GetString(464194088) & _imageListView.Items.Item(uh).Name & StringTable.GetString(464214434)
                     ' Duplicates are detected by full path, ignoring case, against the item Name
                     ' set below.
                     If [file].ToLower = _imageListView.Items.Item(uh).Name.ToLower Then
@@ -413,7 +413,7 @@ Partial Public Class Form1
         If _imageListView.SelectedItems.Count > 0 Then
 
             Dim odeb As Boolean = True
-            If MessageBox.Show(String.Concat(ResourceTable.Messages(CInt(&H200)), Config.FormatText(CUShort(_imageListView.SelectedItems.Count), StringTable.GetText(464194413))).ToString, Application.ProductName, MessageBoxButtons.YesNo, MessageBoxIcon.Question) = Windows.Forms.DialogResult.No Then
+            If MessageBox.Show(String.Concat(ResourceTable.Messages(CInt(&H200)), Config.FormatText(CUShort(_imageListView.SelectedItems.Count), StringTable.GetString(464194413))).ToString, Application.ProductName, MessageBoxButtons.YesNo, MessageBoxIcon.Question) = Windows.Forms.DialogResult.No Then
                 odeb = False
             End If
             If odeb Then
@@ -500,9 +500,9 @@ Partial Public Class Form1
                 ' Drops the trailing separator left by NormalizePath so the last folder name can
                 ' be cut out.
                 path = path.Substring(0, path.Length - 1)
-                Dim ii As String = path.Substring(path.LastIndexOf(StringTable.GetText(464215741)) + 1)
+                Dim ii As String = path.Substring(path.LastIndexOf(StringTable.GetString(464215741)) + 1)
                 If ii.ToLower = stary_nazev.ToLower Then
-                    hs = CStr(Helpers.NormalizePath(path.Substring(0, path.LastIndexOf(StringTable.GetText(464215741)) + 1) & AppConfig._up_folder))
+                    hs = CStr(Helpers.NormalizePath(path.Substring(0, path.LastIndexOf(StringTable.GetString(464215741)) + 1) & AppConfig._up_folder))
                 End If
             End If
         Catch exp As Exception

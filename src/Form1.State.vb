@@ -32,10 +32,10 @@ Partial Public Class Form1
     ''' The numbers become strings in this String array, so readers must convert them back. Rows 8
     ''' to 10 have zero width and height and carry only the third value.
     ''' </summary>
-    Private _formatTable(,) As String = {{0, 0, 0, ""}, {0, 0, 0, Localizer.gz(464221382)}, {0, 0, 0, ""}, {640, 480, 0, Localizer.gz(464221399)}, {720, 486, 0, Localizer.gz(464221419)}, {720, 576, 0, Localizer.gz(464221438)}, {800, 600, 0, ""}, _
+    Private _formatTable(,) As String = {{0, 0, 0, ""}, {0, 0, 0, StringTable.GetString(464221382)}, {0, 0, 0, ""}, {640, 480, 0, StringTable.GetString(464221399)}, {720, 486, 0, StringTable.GetString(464221419)}, {720, 576, 0, StringTable.GetString(464221438)}, {800, 600, 0, ""}, _
     {0, 0, 0, ""}, {0, 0, 25, ""}, {0, 0, 50, ""}, {0, 0, 75, ""}}    'velikosti formatu 0-10
-    Private Shared _formatTypes(,) As String = {{Localizer.gz(464215709), Localizer.gz(464221426), Localizer.gz(464215709)}, {Localizer.gz(464221316), "", ""}, {Localizer.gz(464221342), "", ""}, {Localizer.gz(464221331), "", Localizer.gz(464221372)}, {Localizer.gz(464221360), "", Localizer.gz(464221372)}, {Localizer.gz(464222043), "", Localizer.gz(464221372)}}    'typy formatu 0-5
-    Public ImageFormats(,) As String = {{Localizer.gz(464222058), Localizer.gz(464222079), Localizer.gz(464221966)}, {Localizer.gz(464221952), Localizer.gz(464221978), Localizer.gz(464221994)}, {Localizer.gz(464222012), Localizer.gz(464222006), Localizer.gz(464222150)}, {Localizer.gz(464222168), Localizer.gz(464222189), Localizer.gz(464222204)}}
+    Private Shared _formatTypes(,) As String = {{StringTable.GetString(464215709), StringTable.GetString(464221426), StringTable.GetString(464215709)}, {StringTable.GetString(464221316), "", ""}, {StringTable.GetString(464221342), "", ""}, {StringTable.GetString(464221331), "", StringTable.GetString(464221372)}, {StringTable.GetString(464221360), "", StringTable.GetString(464221372)}, {StringTable.GetString(464222043), "", StringTable.GetString(464221372)}}    'typy formatu 0-5
+    Public ImageFormats(,) As String = {{StringTable.GetString(464222058), StringTable.GetString(464222079), StringTable.GetString(464221966)}, {StringTable.GetString(464221952), StringTable.GetString(464221978), StringTable.GetString(464221994)}, {StringTable.GetString(464222012), StringTable.GetString(464222006), StringTable.GetString(464222150)}, {StringTable.GetString(464222168), StringTable.GetString(464222189), StringTable.GetString(464222204)}}
     ''' <summary>
     ''' Windows does not allow these characters in file names; Chr(34) supplies the double quote.
     ''' </summary>

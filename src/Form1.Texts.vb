@@ -13,7 +13,7 @@ Partial Public Class Form1
     Sub NactiTexty()
         ' Without loaded texts the routine returns at once, so the controls keep the texts
         ' they already have.
-        If ConfigValues.TextyNacteny = False Then Exit Sub
+        If ResourceTable.TextyNacteny = False Then Exit Sub
 
         Try
 
@@ -23,214 +23,214 @@ Partial Public Class Form1
 
             LoadDefaults()
 
-            DeleteMenuItem.Text = ConfigValues.Entries(89)
-            SelectAllMenuItem.Text = ConfigValues.Entries(34)
-            ToolbarSave.Text = ConfigValues.Entries(1904)
-            _startToolStripButton.Text = ConfigValues.Entries(1905)
+            DeleteMenuItem.Text = ResourceTable.Messages(89)
+            SelectAllMenuItem.Text = ResourceTable.Messages(34)
+            ToolbarSave.Text = ResourceTable.Messages(1904)
+            _startToolStripButton.Text = ResourceTable.Messages(1905)
 
             SetRunState(True)
 
-            HelpLink.Text = ConfigValues.Entries(163)
-            _exportSpecLinkLabel.Text = ConfigValues.Entries(163)
+            HelpLink.Text = ResourceTable.Messages(163)
+            _exportSpecLinkLabel.Text = ResourceTable.Messages(163)
 
-            MainMenu.Items(0).Text = ConfigValues.Entries(50)
-            MainMenu.Items(1).Text = ConfigValues.Entries(51)
-            MainMenu.Items(2).Text = ConfigValues.Entries(54)
-            MainMenu.Items(3).Text = ConfigValues.Entries(53)
-            MainMenu.Items(4).Text = ConfigValues.Entries(57)
-            MainMenu.Items(5).Text = ConfigValues.Entries(55)
-            MainMenu.Items(6).Text = ConfigValues.Entries(56)
+            MainMenu.Items(0).Text = ResourceTable.Messages(50)
+            MainMenu.Items(1).Text = ResourceTable.Messages(51)
+            MainMenu.Items(2).Text = ResourceTable.Messages(54)
+            MainMenu.Items(3).Text = ResourceTable.Messages(53)
+            MainMenu.Items(4).Text = ResourceTable.Messages(57)
+            MainMenu.Items(5).Text = ResourceTable.Messages(55)
+            MainMenu.Items(6).Text = ResourceTable.Messages(56)
 
-            OpenButton.Text = ConfigValues.Entries(8)
-            ResetButton.Text = ConfigValues.Entries(7)
-            _saveImageButton.Text = ConfigValues.Entries(19)
+            OpenButton.Text = ResourceTable.Messages(8)
+            ResetButton.Text = ResourceTable.Messages(7)
+            _saveImageButton.Text = ResourceTable.Messages(19)
             ' Concatenating "" turns a Nothing entry into an empty string before it reaches
             ' Text.
-            _styleRefreshButton.Text = ConfigValues.Entries(10005) & ""
+            _styleRefreshButton.Text = ResourceTable.Messages(10005) & ""
 
             LayoutButtons()
 
-            _presetsGroupBox.Text = ConfigValues.Entries(100) & ""
+            _presetsGroupBox.Text = ResourceTable.Messages(100) & ""
 
             ' The label text is set before the placement calls, so the controls are lined up
             ' against the label's new text.
-            DetailLabel.Text = ConfigValues.Entries(4) & ""
+            DetailLabel.Text = ResourceTable.Messages(4) & ""
             ' Each call lines the first control up against the second. A chain runs label,
             ' field, trailing label, and must keep that order so each anchor is already
             ' placed.
-            Messages.PopulateFromTo(_descWidthUpDown, DetailLabel, 0, True)
-            Messages.PopulateFromTo(FooterLabel, _descWidthUpDown, 0, True)
+            Helpers.PlaceBeside(_descWidthUpDown, DetailLabel, 0, True)
+            Helpers.PlaceBeside(FooterLabel, _descWidthUpDown, 0, True)
 
-            HeaderLabel.Text = ConfigValues.Entries(5) & ""
-            Messages.PopulateFromTo(_descHeightUpDown, HeaderLabel, 0, True)
-            Messages.PopulateFromTo(CaptionLabel, _descHeightUpDown, 0, True)
-            _qualityLabel.Text = ConfigValues.Entries(6) & ""
-            HintTips.SetToolTip(_rotateR1RadioButton, ConfigValues.Entries(109))
-            HintTips.SetToolTip(_rotateR2RadioButton, ConfigValues.Entries(110))
-            HintTips.SetToolTip(_rotateR3RadioButton, ConfigValues.Entries(111))
+            HeaderLabel.Text = ResourceTable.Messages(5) & ""
+            Helpers.PlaceBeside(_descHeightUpDown, HeaderLabel, 0, True)
+            Helpers.PlaceBeside(CaptionLabel, _descHeightUpDown, 0, True)
+            _qualityLabel.Text = ResourceTable.Messages(6) & ""
+            HintTips.SetToolTip(_rotateR1RadioButton, ResourceTable.Messages(109))
+            HintTips.SetToolTip(_rotateR2RadioButton, ResourceTable.Messages(110))
+            HintTips.SetToolTip(_rotateR3RadioButton, ResourceTable.Messages(111))
 
-            ScaleLabel.Text = ConfigValues.Entries(151) & ""
-            Messages.PopulateFromTo(PresetBox, ScaleLabel, 0, True)
+            ScaleLabel.Text = ResourceTable.Messages(151) & ""
+            Helpers.PlaceBeside(PresetBox, ScaleLabel, 0, True)
 
-            PresetLabel.Text = ConfigValues.Entries(152) & ""
-            Messages.PopulateFromTo(StrengthPicker, PresetLabel, 0, True)
-            Messages.PopulateFromTo(RotateButton, StrengthPicker, 0, True)
+            PresetLabel.Text = ResourceTable.Messages(152) & ""
+            Helpers.PlaceBeside(StrengthPicker, PresetLabel, 0, True)
+            Helpers.PlaceBeside(RotateButton, StrengthPicker, 0, True)
 
-            RotateButton.Text = ConfigValues.Entries(34)
+            RotateButton.Text = ResourceTable.Messages(34)
 
-            HistogramTitle.Text = ConfigValues.Entries(154) & ""
-            Messages.PopulateFromTo(PositionScroll, HistogramTitle, 0, True)
-            Messages.PopulateFromTo(_textTransUpDown, PositionScroll, 0, True)
-            Messages.PopulateFromTo(HistogramLabel, _textTransUpDown, 0, True)
+            HistogramTitle.Text = ResourceTable.Messages(154) & ""
+            Helpers.PlaceBeside(PositionScroll, HistogramTitle, 0, True)
+            Helpers.PlaceBeside(_textTransUpDown, PositionScroll, 0, True)
+            Helpers.PlaceBeside(HistogramLabel, _textTransUpDown, 0, True)
 
-            HintTips.SetToolTip(GrayscaleCheck, ConfigValues.Entries(155))
-            HintTips.SetToolTip(_stringItalicCheckBox, ConfigValues.Entries(156))
-            HintTips.SetToolTip(SepiaCheck, ConfigValues.Entries(157))
+            HintTips.SetToolTip(GrayscaleCheck, ResourceTable.Messages(155))
+            HintTips.SetToolTip(_stringItalicCheckBox, ResourceTable.Messages(156))
+            HintTips.SetToolTip(SepiaCheck, ResourceTable.Messages(157))
 
-            SaveButton.Text = ConfigValues.Entries(164)
-            ClearButton.Text = ConfigValues.Entries(165)
-            _backgroundGroupBox.Text = ConfigValues.Entries(162)
-            _textTextGroupBox.Text = ConfigValues.Entries(158)
-            _textSetGroupBox.Text = ConfigValues.Entries(160)
+            SaveButton.Text = ResourceTable.Messages(164)
+            ClearButton.Text = ResourceTable.Messages(165)
+            _backgroundGroupBox.Text = ResourceTable.Messages(162)
+            _textTextGroupBox.Text = ResourceTable.Messages(158)
+            _textSetGroupBox.Text = ResourceTable.Messages(160)
 
-            _textBackTransLabel.Text = ConfigValues.Entries(154)
-            Messages.PopulateFromTo(_textBackgroundProcUpDown, _textBackTransHScrollBar, 0, True)
-            Messages.PopulateFromTo(_textBackTransValueLabel, _textBackgroundProcUpDown, 0, True)
-            ZoomLabel.Text = ConfigValues.Entries(159)
+            _textBackTransLabel.Text = ResourceTable.Messages(154)
+            Helpers.PlaceBeside(_textBackgroundProcUpDown, _textBackTransHScrollBar, 0, True)
+            Helpers.PlaceBeside(_textBackTransValueLabel, _textBackgroundProcUpDown, 0, True)
+            ZoomLabel.Text = ResourceTable.Messages(159)
 
-            SharpenCheck.Text = ConfigValues.Entries(35)
-            _textBackgroundColorButton.Text = ConfigValues.Entries(34)
+            SharpenCheck.Text = ResourceTable.Messages(35)
+            _textBackgroundColorButton.Text = ResourceTable.Messages(34)
 
-            CaptionHint.Text = ConfigValues.Entries(158) & ""
-            Messages.PopulateFromTo(CaptionBox, CaptionHint, 0, True)
+            CaptionHint.Text = ResourceTable.Messages(158) & ""
+            Helpers.PlaceBeside(CaptionBox, CaptionHint, 0, True)
 
-            SettingsGroup.Text = ConfigValues.Entries(153)
+            SettingsGroup.Text = ResourceTable.Messages(153)
 
-            StatusLabel.Text = ConfigValues.Entries(169) & ""
-            Messages.PopulateFromTo(_textStrokeUpDown, StatusLabel, 0, True)
-            Messages.PopulateFromTo(ApplyButton, _textStrokeUpDown, 0, True)
+            StatusLabel.Text = ResourceTable.Messages(169) & ""
+            Helpers.PlaceBeside(_textStrokeUpDown, StatusLabel, 0, True)
+            Helpers.PlaceBeside(ApplyButton, _textStrokeUpDown, 0, True)
 
-            ApplyButton.Text = ConfigValues.Entries(21)
+            ApplyButton.Text = ResourceTable.Messages(21)
 
-            ZoomLabel2.Text = ConfigValues.Entries(316) & ""
-            Messages.PopulateFromTo(ZoomLabel2, HeightUpDown, 0, False)
+            ZoomLabel2.Text = ResourceTable.Messages(316) & ""
+            Helpers.PlaceBeside(ZoomLabel2, HeightUpDown, 0, False)
 
-            _commandSortWhMenuItem.Text = ConfigValues.Entries(1900)
-            _refreshToolStripButton.Text = ConfigValues.Entries(1901)
+            _commandSortWhMenuItem.Text = ResourceTable.Messages(1900)
+            _refreshToolStripButton.Text = ResourceTable.Messages(1901)
 
-            _resultNameLabel.Text = ConfigValues.Entries(400) & ""
+            _resultNameLabel.Text = ResourceTable.Messages(400) & ""
 
 
             ' Clearing first keeps a repeated call from adding the two choices again.
             _resultNameComboBox.Items.Clear()
-            _resultNameComboBox.Items.Add(ConfigValues.Entries(401))
-            _resultNameComboBox.Items.Add(ConfigValues.Entries(402))
+            _resultNameComboBox.Items.Add(ResourceTable.Messages(401))
+            _resultNameComboBox.Items.Add(ResourceTable.Messages(402))
 
             ' SelectedIndex must be below the number of items just added, or an
             ' ArgumentOutOfRangeException goes to the Catch block.
             _resultNameComboBox.SelectedIndex = 0
 
-            Messages.PopulateFromTo(_resultNameComboBox, _resultNameLabel, 0, True)
+            Helpers.PlaceBeside(_resultNameComboBox, _resultNameLabel, 0, True)
 
-            _rotLeftToolStripButton.Text = ConfigValues.Entries(10)
-            _rotRightToolStripButton.Text = ConfigValues.Entries(11)
-            _leftToolStripButton.Text = ConfigValues.Entries(12)
-            _rightToolStripButton.Text = ConfigValues.Entries(13)
-            _rotOptToolStripDropDownButton.Text = ConfigValues.Entries(14)
-            _rotNotToolStripMenuItem.Text = ConfigValues.Entries(1906)
-            _rotPrevMenuItem.Text = ConfigValues.Entries(1907)
-            _rotNextMenuItem.Text = ConfigValues.Entries(1908)
-            _addPresetButton.Text = ConfigValues.Entries(36)
+            _rotLeftToolStripButton.Text = ResourceTable.Messages(10)
+            _rotRightToolStripButton.Text = ResourceTable.Messages(11)
+            _leftToolStripButton.Text = ResourceTable.Messages(12)
+            _rightToolStripButton.Text = ResourceTable.Messages(13)
+            _rotOptToolStripDropDownButton.Text = ResourceTable.Messages(14)
+            _rotNotToolStripMenuItem.Text = ResourceTable.Messages(1906)
+            _rotPrevMenuItem.Text = ResourceTable.Messages(1907)
+            _rotNextMenuItem.Text = ResourceTable.Messages(1908)
+            _addPresetButton.Text = ResourceTable.Messages(36)
 
-            _textPresetLabel.Text = ConfigValues.Entries(161) & ""
-            Messages.PopulateFromTo(TextCharComboBox, _textPresetLabel, 0, True)
-            Messages.PopulateFromTo(_addPresetButton, TextCharComboBox, 0, True)
+            _textPresetLabel.Text = ResourceTable.Messages(161) & ""
+            Helpers.PlaceBeside(TextCharComboBox, _textPresetLabel, 0, True)
+            Helpers.PlaceBeside(_addPresetButton, TextCharComboBox, 0, True)
 
             _qualityComboBox.Items.Clear()
-            _qualityComboBox.Items.Add(ConfigValues.Entries(32))
-            _qualityComboBox.Items.Add(ConfigValues.Entries(16))
-            _qualityComboBox.Items.Add(ConfigValues.Entries(17))
-            _qualityComboBox.Items.Add(ConfigValues.Entries(18))
+            _qualityComboBox.Items.Add(ResourceTable.Messages(32))
+            _qualityComboBox.Items.Add(ResourceTable.Messages(16))
+            _qualityComboBox.Items.Add(ResourceTable.Messages(17))
+            _qualityComboBox.Items.Add(ResourceTable.Messages(18))
 
             ' Index 3 selects the fourth and last of the four presets added above, which is
             ' Entries(18).
             _qualityComboBox.SelectedIndex = 3
-            Messages.PopulateFromTo(_qualityComboBox, _qualityLabel, 0, True)
+            Helpers.PlaceBeside(_qualityComboBox, _qualityLabel, 0, True)
 
-            Messages.PopulateFromTo(_qualityUpDown, _qualityComboBox, 0, True)
+            Helpers.PlaceBeside(_qualityUpDown, _qualityComboBox, 0, True)
 
-            Messages.PopulateFromTo(_qualityProcLabel, _qualityUpDown, 0, True)
+            Helpers.PlaceBeside(_qualityProcLabel, _qualityUpDown, 0, True)
 
-            _resizeSaveToolStripButton.Text = ConfigValues.Entries(106)
-            _resizeCopyToolStripButton.Text = ConfigValues.Entries(107)
-            _resizeDeleteToolStripButton.Text = ConfigValues.Entries(108)
-            _rotateGroupBox.Text = ConfigValues.Entries(103) & ""
-            _flipGroupBox.Text = ConfigValues.Entries(104) & ""
+            _resizeSaveToolStripButton.Text = ResourceTable.Messages(106)
+            _resizeCopyToolStripButton.Text = ResourceTable.Messages(107)
+            _resizeDeleteToolStripButton.Text = ResourceTable.Messages(108)
+            _rotateGroupBox.Text = ResourceTable.Messages(103) & ""
+            _flipGroupBox.Text = ResourceTable.Messages(104) & ""
 
             ' The guard keeps Count - 1 from reaching -1. CUShort still throws
             ' OverflowException once Count - 1 exceeds 65535, and the Catch block handles it.
             ' Example: 12 items pass 11.
             If ResultsList.Items.Count > 0 Then
-                TitleLabel.Text = FormatLookup.FormatCount(CUShort(ResultsList.Items.Count - 1), "")
+                TitleLabel.Text = Config.FormatCount(CUShort(ResultsList.Items.Count - 1), "")
             End If
             If _imageListView.Items.Count > 0 Then
-                _filesCountLabel.Text = FormatLookup.FormatCount(CUShort(_imageListView.Items.Count - 1), "")
+                _filesCountLabel.Text = Config.FormatCount(CUShort(_imageListView.Items.Count - 1), "")
             End If
 
-            _borderColorGroupBox.Text = ConfigValues.Entries(34)
+            _borderColorGroupBox.Text = ResourceTable.Messages(34)
 
-            ElapsedLabel.Text = ConfigValues.Entries(4) & ""
-            Messages.PopulateFromTo(_borderWidthUpDown, ElapsedLabel, 0, True)
-            Messages.PopulateFromTo(ExposureLabel, _borderWidthUpDown, 0, True)
+            ElapsedLabel.Text = ResourceTable.Messages(4) & ""
+            Helpers.PlaceBeside(_borderWidthUpDown, ElapsedLabel, 0, True)
+            Helpers.PlaceBeside(ExposureLabel, _borderWidthUpDown, 0, True)
 
-            TintLabel.Text = ConfigValues.Entries(34) & ""
-            Messages.PopulateFromTo(_borderColorComboBox, TintLabel, 0, True)
+            TintLabel.Text = ResourceTable.Messages(34) & ""
+            Helpers.PlaceBeside(_borderColorComboBox, TintLabel, 0, True)
 
             _borderColorComboBox.Items.Clear()
-            _borderColorComboBox.Items.Add(ConfigValues.Entries(206))
-            _borderColorComboBox.Items.Add(ConfigValues.Entries(207))
+            _borderColorComboBox.Items.Add(ResourceTable.Messages(206))
+            _borderColorComboBox.Items.Add(ResourceTable.Messages(207))
 
             _borderColorComboBox.SelectedIndex = 0
 
-            _borderGroupBox.Text = ConfigValues.Entries(202)
-            _borderToothGroupBox.Text = ConfigValues.Entries(203)
-            _borderLineCheckBox.Text = ConfigValues.Entries(219)
+            _borderGroupBox.Text = ResourceTable.Messages(202)
+            _borderToothGroupBox.Text = ResourceTable.Messages(203)
+            _borderLineCheckBox.Text = ResourceTable.Messages(219)
 
             _borderTransTypeComboBox.Items.Clear()
-            _borderTransTypeComboBox.Items.Add(ConfigValues.Entries(208))
-            _borderTransTypeComboBox.Items.Add(ConfigValues.Entries(209))
-            _borderTransTypeComboBox.Items.Add(ConfigValues.Entries(210))
+            _borderTransTypeComboBox.Items.Add(ResourceTable.Messages(208))
+            _borderTransTypeComboBox.Items.Add(ResourceTable.Messages(209))
+            _borderTransTypeComboBox.Items.Add(ResourceTable.Messages(210))
             _borderTransTypeComboBox.SelectedIndex = 0
 
-            _borderToothLabel.Text = ConfigValues.Entries(211)
-            Messages.PopulateFromTo(_borderToothUpDown, _borderToothLabel, 0, True)
+            _borderToothLabel.Text = ResourceTable.Messages(211)
+            Helpers.PlaceBeside(_borderToothUpDown, _borderToothLabel, 0, True)
 
-            ApplyButton2.Text = ConfigValues.Entries(21)
-            _borderColorButton2.Text = ConfigValues.Entries(21)
-            _borderStrokeColorButton.Text = ConfigValues.Entries(21)
-            _borderBorderColorButton.Text = ConfigValues.Entries(21)
+            ApplyButton2.Text = ResourceTable.Messages(21)
+            _borderColorButton2.Text = ResourceTable.Messages(21)
+            _borderStrokeColorButton.Text = ResourceTable.Messages(21)
+            _borderBorderColorButton.Text = ResourceTable.Messages(21)
 
-            _borderStrokeGroupBox.Text = ConfigValues.Entries(212)
-            _borderBorderGroupBox.Text = ConfigValues.Entries(213)
+            _borderStrokeGroupBox.Text = ResourceTable.Messages(212)
+            _borderBorderGroupBox.Text = ResourceTable.Messages(213)
 
-            _borderStrokeWidthLabel.Text = ConfigValues.Entries(4) & ""
-            _borderBorderWidthLabel.Text = ConfigValues.Entries(4) & ""
-            _borderStrokeColorLabel.Text = ConfigValues.Entries(34) & ""
-            _borderBorderColorLabel.Text = ConfigValues.Entries(34) & ""
+            _borderStrokeWidthLabel.Text = ResourceTable.Messages(4) & ""
+            _borderBorderWidthLabel.Text = ResourceTable.Messages(4) & ""
+            _borderStrokeColorLabel.Text = ResourceTable.Messages(34) & ""
+            _borderBorderColorLabel.Text = ResourceTable.Messages(34) & ""
 
-            _borderStretchCheckBox.Text = ConfigValues.Entries(218)
+            _borderStretchCheckBox.Text = ResourceTable.Messages(218)
 
 
             UpdateRelatedControls(_borderColorComboBox, ApplyButton2, _borderColorButton2, _borderTransTypeComboBox, _borderTransRevCheckBox)
 
-            _effects1RadioButton.Text = ConfigValues.Entries(250)
-            _effects2RadioButton.Text = ConfigValues.Entries(255)
-            _effects3RadioButton.Text = ConfigValues.Entries(252)
-            _effects4RadioButton.Text = ConfigValues.Entries(253)
+            _effects1RadioButton.Text = ResourceTable.Messages(250)
+            _effects2RadioButton.Text = ResourceTable.Messages(255)
+            _effects3RadioButton.Text = ResourceTable.Messages(252)
+            _effects4RadioButton.Text = ResourceTable.Messages(253)
 
-            _effectsRLabel.Text = ConfigValues.Entries(256) & ""
-            _effectsGLabel.Text = ConfigValues.Entries(257) & ""
-            _effectsBLabel.Text = ConfigValues.Entries(258) & ""
+            _effectsRLabel.Text = ResourceTable.Messages(256) & ""
+            _effectsGLabel.Text = ResourceTable.Messages(257) & ""
+            _effectsBLabel.Text = ResourceTable.Messages(258) & ""
 
             ' The three scroll bars are lined up against one shared label, so they start at
             ' the same left edge.
@@ -252,170 +252,170 @@ Partial Public Class Form1
                 LabelVybratEllipsa = _effectsBLabel
             End If
 
-            Messages.PopulateFromTo(_effectsRHScrollBar, LabelVybratEllipsa, 0, True)
-            Messages.PopulateFromTo(_effectsGHScrollBar, LabelVybratEllipsa, 0, True)
-            Messages.PopulateFromTo(_effectsBHScrollBar, LabelVybratEllipsa, 0, True)
+            Helpers.PlaceBeside(_effectsRHScrollBar, LabelVybratEllipsa, 0, True)
+            Helpers.PlaceBeside(_effectsGHScrollBar, LabelVybratEllipsa, 0, True)
+            Helpers.PlaceBeside(_effectsBHScrollBar, LabelVybratEllipsa, 0, True)
 
             ' Each number box is placed after its scroll bar, because the scroll bar is the
             ' anchor it is lined up against.
-            Messages.PopulateFromTo(_effectsRUpDown, _effectsRHScrollBar, 0, True)
-            Messages.PopulateFromTo(_effectsGUpDown, _effectsGHScrollBar, 0, True)
-            Messages.PopulateFromTo(_effectsBUpDown, _effectsBHScrollBar, 0, True)
+            Helpers.PlaceBeside(_effectsRUpDown, _effectsRHScrollBar, 0, True)
+            Helpers.PlaceBeside(_effectsGUpDown, _effectsGHScrollBar, 0, True)
+            Helpers.PlaceBeside(_effectsBUpDown, _effectsBHScrollBar, 0, True)
 
-            _markLoadButton.Text = ConfigValues.Entries(44)
+            _markLoadButton.Text = ResourceTable.Messages(44)
 
-            _markSourceLabel.Text = ConfigValues.Entries(300) & ""
+            _markSourceLabel.Text = ResourceTable.Messages(300) & ""
 
-            Messages.PopulateFromTo(_markTextBox, _markSourceLabel, 0, True)
-            Messages.PopulateFromTo(_markLoadButton, _markTextBox, 0, True)
+            Helpers.PlaceBeside(_markTextBox, _markSourceLabel, 0, True)
+            Helpers.PlaceBeside(_markLoadButton, _markTextBox, 0, True)
 
 
-            _markDeleteButton.Text = ConfigValues.Entries(46)
-            Messages.PopulateFromTo(_markDeleteButton, _markLoadButton, 0, True)
+            _markDeleteButton.Text = ResourceTable.Messages(46)
+            Helpers.PlaceBeside(_markDeleteButton, _markLoadButton, 0, True)
 
-            _markTransparencyLabel.Text = ConfigValues.Entries(154) & ""
-            Messages.PopulateFromTo(_markHScrollBar, _markTransparencyLabel, 0, True)
-            Messages.PopulateFromTo(_markTransparencyUpDown, _markHScrollBar, 0, True)
-            Messages.PopulateFromTo(_markTransLabel, _markTransparencyUpDown, 0, True)
+            _markTransparencyLabel.Text = ResourceTable.Messages(154) & ""
+            Helpers.PlaceBeside(_markHScrollBar, _markTransparencyLabel, 0, True)
+            Helpers.PlaceBeside(_markTransparencyUpDown, _markHScrollBar, 0, True)
+            Helpers.PlaceBeside(_markTransLabel, _markTransparencyUpDown, 0, True)
 
-            _markProcLabel.Text = ConfigValues.Entries(301) & ""
-            Messages.PopulateFromTo(_markSizeUpDown, _markProcLabel, 0, True)
-            Messages.PopulateFromTo(_markProcValueLabel, _markSizeUpDown, 0, True)
+            _markProcLabel.Text = ResourceTable.Messages(301) & ""
+            Helpers.PlaceBeside(_markSizeUpDown, _markProcLabel, 0, True)
+            Helpers.PlaceBeside(_markProcValueLabel, _markSizeUpDown, 0, True)
 
-            _markBackgroundGroupBox.Text = ConfigValues.Entries(302)
-            _markBackground3RadioButton.Text = ConfigValues.Entries(303)
-            _markBackground2RadioButton.Text = ConfigValues.Entries(304)
-            _markBackground1RadioButton.Text = ConfigValues.Entries(305)
+            _markBackgroundGroupBox.Text = ResourceTable.Messages(302)
+            _markBackground3RadioButton.Text = ResourceTable.Messages(303)
+            _markBackground2RadioButton.Text = ResourceTable.Messages(304)
+            _markBackground1RadioButton.Text = ResourceTable.Messages(305)
 
-            _markCountLabel.Text = ConfigValues.Entries(306) & ""
+            _markCountLabel.Text = ResourceTable.Messages(306) & ""
             _markCountComboBox.Items.Clear()
-            _markCountComboBox.Items.Add(ConfigValues.Entries(307))
-            _markCountComboBox.Items.Add(ConfigValues.Entries(308))
+            _markCountComboBox.Items.Add(ResourceTable.Messages(307))
+            _markCountComboBox.Items.Add(ResourceTable.Messages(308))
             _markCountComboBox.SelectedIndex = 0
 
-            _markTextGroupBox.Text = ConfigValues.Entries(150)
+            _markTextGroupBox.Text = ResourceTable.Messages(150)
 
-            _markTextFontLabel.Text = ConfigValues.Entries(151) & ""
-            _markTextSizeLabel.Text = ConfigValues.Entries(152) & ""
-            _markTextColorButton.Text = ConfigValues.Entries(34)
-            _markTextBoldCheckBox.Text = ConfigValues.Entries(155)
-            _markTextItalicCheckBox.Text = ConfigValues.Entries(156)
-            _markTextUnderlineCheckBox.Text = ConfigValues.Entries(157)
+            _markTextFontLabel.Text = ResourceTable.Messages(151) & ""
+            _markTextSizeLabel.Text = ResourceTable.Messages(152) & ""
+            _markTextColorButton.Text = ResourceTable.Messages(34)
+            _markTextBoldCheckBox.Text = ResourceTable.Messages(155)
+            _markTextItalicCheckBox.Text = ResourceTable.Messages(156)
+            _markTextUnderlineCheckBox.Text = ResourceTable.Messages(157)
 
-            _markTextStrokeCheckBox.Text = ConfigValues.Entries(153)
-
-
-            _markTextTextLabel.Text = ConfigValues.Entries(312) & ""
-
-            HintTips.SetToolTip(_markSizeUpDown, ConfigValues.Entries(215))
-            _mark1RadioButton.Text = ConfigValues.Entries(310)
-            _mark2RadioButton.Text = ConfigValues.Entries(311)
-            _mark3RadioButton.Text = ConfigValues.Entries(312)
-            _addCharButton.Text = ConfigValues.Entries(313)
-            _addSpecButton.Text = ConfigValues.Entries(314)
+            _markTextStrokeCheckBox.Text = ResourceTable.Messages(153)
 
 
-            WidthLabel.Text = ConfigValues.Entries(316) & ""
-            Messages.PopulateFromTo(WidthUpDown, WidthLabel, 0, True)
-            Messages.PopulateFromTo(_markMarginPxLabel, WidthUpDown, 0, True)
+            _markTextTextLabel.Text = ResourceTable.Messages(312) & ""
 
-            HeightLabel.Text = ConfigValues.Entries(317) & ""
-            Messages.PopulateFromTo(_markAngleUpDown, HeightLabel, 0, True)
-            Messages.PopulateFromTo(_markAngleLabel, _markAngleUpDown, 0, True)
+            HintTips.SetToolTip(_markSizeUpDown, ResourceTable.Messages(215))
+            _mark1RadioButton.Text = ResourceTable.Messages(310)
+            _mark2RadioButton.Text = ResourceTable.Messages(311)
+            _mark3RadioButton.Text = ResourceTable.Messages(312)
+            _addCharButton.Text = ResourceTable.Messages(313)
+            _addSpecButton.Text = ResourceTable.Messages(314)
 
-            _maskColorLabel.Text = ConfigValues.Entries(34) & ""
-            Messages.PopulateFromTo(_maskColorComboBox, _maskColorLabel, 0, True)
+
+            WidthLabel.Text = ResourceTable.Messages(316) & ""
+            Helpers.PlaceBeside(WidthUpDown, WidthLabel, 0, True)
+            Helpers.PlaceBeside(_markMarginPxLabel, WidthUpDown, 0, True)
+
+            HeightLabel.Text = ResourceTable.Messages(317) & ""
+            Helpers.PlaceBeside(_markAngleUpDown, HeightLabel, 0, True)
+            Helpers.PlaceBeside(_markAngleLabel, _markAngleUpDown, 0, True)
+
+            _maskColorLabel.Text = ResourceTable.Messages(34) & ""
+            Helpers.PlaceBeside(_maskColorComboBox, _maskColorLabel, 0, True)
 
 
             ' Cleared before adding so a repeated call does not duplicate the three choices.
             ' Item 0 here is Entries(359), followed by the same two entries _borderColorComboBox uses.
             _maskColorComboBox.Items.Clear()
-            _maskColorComboBox.Items.Add(ConfigValues.Entries(359))
-            _maskColorComboBox.Items.Add(ConfigValues.Entries(206))
-            _maskColorComboBox.Items.Add(ConfigValues.Entries(207))
+            _maskColorComboBox.Items.Add(ResourceTable.Messages(359))
+            _maskColorComboBox.Items.Add(ResourceTable.Messages(206))
+            _maskColorComboBox.Items.Add(ResourceTable.Messages(207))
 
             _maskColorComboBox.SelectedIndex = 0
 
             _maskGradComboBox.Items.Clear()
-            _maskGradComboBox.Items.Add(ConfigValues.Entries(208))
-            _maskGradComboBox.Items.Add(ConfigValues.Entries(209))
-            _maskGradComboBox.Items.Add(ConfigValues.Entries(210))
+            _maskGradComboBox.Items.Add(ResourceTable.Messages(208))
+            _maskGradComboBox.Items.Add(ResourceTable.Messages(209))
+            _maskGradComboBox.Items.Add(ResourceTable.Messages(210))
 
             _maskGradComboBox.SelectedIndex = 0
 
-            _maskInvertCheckBox.Text = ConfigValues.Entries(361)
+            _maskInvertCheckBox.Text = ResourceTable.Messages(361)
 
-            _maskColor1Button.Text = ConfigValues.Entries(21)
-            _maskColor2Button.Text = ConfigValues.Entries(21)
+            _maskColor1Button.Text = ResourceTable.Messages(21)
+            _maskColor2Button.Text = ResourceTable.Messages(21)
 
-            _mask0RadioButton.Text = ConfigValues.Entries(350)
-            _mask1RadioButton.Text = ConfigValues.Entries(351)
-            _mask2RadioButton.Text = ConfigValues.Entries(352)
-            _maskCircleRadioButton.Text = ConfigValues.Entries(353)
-            _maskOvalRadioButton.Text = ConfigValues.Entries(354)
+            _mask0RadioButton.Text = ResourceTable.Messages(350)
+            _mask1RadioButton.Text = ResourceTable.Messages(351)
+            _mask2RadioButton.Text = ResourceTable.Messages(352)
+            _maskCircleRadioButton.Text = ResourceTable.Messages(353)
+            _maskOvalRadioButton.Text = ResourceTable.Messages(354)
 
-            _ellipseGroupBox.Text = ConfigValues.Entries(351)
-            _roundGroupBox.Text = ConfigValues.Entries(352)
-            _maskColor1Button.Text = ConfigValues.Entries(21)
-            _maskColor2Button.Text = ConfigValues.Entries(21)
+            _ellipseGroupBox.Text = ResourceTable.Messages(351)
+            _roundGroupBox.Text = ResourceTable.Messages(352)
+            _maskColor1Button.Text = ResourceTable.Messages(21)
+            _maskColor2Button.Text = ResourceTable.Messages(21)
 
-            _maskColorLabel.Text = ConfigValues.Entries(34) & ""
+            _maskColorLabel.Text = ResourceTable.Messages(34) & ""
 
-            Messages.PopulateFromTo(_maskColorComboBox, _maskColorLabel, 0, True)
+            Helpers.PlaceBeside(_maskColorComboBox, _maskColorLabel, 0, True)
 
-            _maskRoundRadiusLabel.Text = ConfigValues.Entries(356) & ""
-            Messages.PopulateFromTo(_maskRoundRadiusUpDown, _maskRoundRadiusLabel, 0, True)
-            Messages.PopulateFromTo(_maskRoundRadiusPxLabel, _maskRoundRadiusUpDown, 0, True)
+            _maskRoundRadiusLabel.Text = ResourceTable.Messages(356) & ""
+            Helpers.PlaceBeside(_maskRoundRadiusUpDown, _maskRoundRadiusLabel, 0, True)
+            Helpers.PlaceBeside(_maskRoundRadiusPxLabel, _maskRoundRadiusUpDown, 0, True)
 
-            HintTips.SetToolTip(_maskReverseColorCheckBox, ConfigValues.Entries(360))
-            HintTips.SetToolTip(_borderTransRevCheckBox, ConfigValues.Entries(360))
+            HintTips.SetToolTip(_maskReverseColorCheckBox, ResourceTable.Messages(360))
+            HintTips.SetToolTip(_borderTransRevCheckBox, ResourceTable.Messages(360))
 
             maska_polomery()
 
-            _maskColorGroupBox.Text = ConfigValues.Entries(34)
-            _maskTransGroupBox.Text = ConfigValues.Entries(154)
+            _maskColorGroupBox.Text = ResourceTable.Messages(34)
+            _maskTransGroupBox.Text = ResourceTable.Messages(154)
 
-            Messages.PopulateFromTo(_maskTransUpDown, _maskTransHScrollBar, 0, True)
-            Messages.PopulateFromTo(_maskTransProcLabel, _maskTransUpDown, 0, True)
+            Helpers.PlaceBeside(_maskTransUpDown, _maskTransHScrollBar, 0, True)
+            Helpers.PlaceBeside(_maskTransProcLabel, _maskTransUpDown, 0, True)
 
-            _maskRoundALabel.Text = ConfigValues.Entries(4) & ""
-            Messages.PopulateFromTo(_maskRoundAUpDown, _maskRoundALabel, 0, True)
-            Messages.PopulateFromTo(_maskRoundProcComboBox, _maskRoundAUpDown, 10, True)
+            _maskRoundALabel.Text = ResourceTable.Messages(4) & ""
+            Helpers.PlaceBeside(_maskRoundAUpDown, _maskRoundALabel, 0, True)
+            Helpers.PlaceBeside(_maskRoundProcComboBox, _maskRoundAUpDown, 10, True)
 
-            _maskRoundBLabel.Text = ConfigValues.Entries(5) & ""
-            Messages.PopulateFromTo(_maskRoundBUpDown, _maskRoundBLabel, 0, True)
+            _maskRoundBLabel.Text = ResourceTable.Messages(5) & ""
+            Helpers.PlaceBeside(_maskRoundBUpDown, _maskRoundBLabel, 0, True)
 
-            _maskPosGroupBox.Text = ConfigValues.Entries(357)
+            _maskPosGroupBox.Text = ResourceTable.Messages(357)
 
-            HintTips.SetToolTip(_maskPosCheckBox, ConfigValues.Entries(358))
+            HintTips.SetToolTip(_maskPosCheckBox, ResourceTable.Messages(358))
 
-            _fileNamePatternLabel.Text = ConfigValues.Entries(403) & ""
-            Messages.PopulateFromTo(_fileNamePatternTextBox, _fileNamePatternLabel, 0, True)
-            Messages.PopulateFromTo(_exportInsertButton, _fileNamePatternTextBox, 0, True)
-            Messages.PopulateFromTo(_exportSpecLinkLabel, _exportInsertButton, 0, True)
+            _fileNamePatternLabel.Text = ResourceTable.Messages(403) & ""
+            Helpers.PlaceBeside(_fileNamePatternTextBox, _fileNamePatternLabel, 0, True)
+            Helpers.PlaceBeside(_exportInsertButton, _fileNamePatternTextBox, 0, True)
+            Helpers.PlaceBeside(_exportSpecLinkLabel, _exportInsertButton, 0, True)
 
-            _exportShutCheckBox.Text = ConfigValues.Entries(407)
+            _exportShutCheckBox.Text = ResourceTable.Messages(407)
 
-            _exportBgColorLabel.Text = ConfigValues.Entries(408) & ""
-            Messages.PopulateFromTo(_exportColorButton, _exportBgColorLabel, 0, True)
-            _exportColorButton.Text = ConfigValues.Entries(21)
+            _exportBgColorLabel.Text = ResourceTable.Messages(408) & ""
+            Helpers.PlaceBeside(_exportColorButton, _exportBgColorLabel, 0, True)
+            _exportColorButton.Text = ResourceTable.Messages(21)
 
-            _exportFormatLabel.Text = ConfigValues.Entries(404) & ""
-            Messages.PopulateFromTo(_exportExtensionComboBox, _exportFormatLabel, 0, True)
+            _exportFormatLabel.Text = ResourceTable.Messages(404) & ""
+            Helpers.PlaceBeside(_exportExtensionComboBox, _exportFormatLabel, 0, True)
 
-            _exportExportLabel.Text = ConfigValues.Entries(406) & ""
+            _exportExportLabel.Text = ResourceTable.Messages(406) & ""
 
             _exportExtensionComboBox.Items.Clear()
             ' Item 0 is the combined entry listing every format, with Entries(405) between the
             ' GIF and WMF patterns. The per-format entries follow from index 1.
-            _exportExtensionComboBox.Items.Add("  *.BMP; *.JPG; *.GIF; " & ConfigValues.Entries(405) & "; *.WMF")
+            _exportExtensionComboBox.Items.Add("  *.BMP; *.JPG; *.GIF; " & ResourceTable.Messages(405) & "; *.WMF")
 
             ' Clearing the drop-down first keeps a repeated call from leaving a second
             ' combined item.
             _formatToolStripButton.DropDownItems.Clear()
             ' The combined menu item starts checked, and Tag 0 matches its position as item 0
             ' in _exportExtensionComboBox.
-            Dim ItalicMenuItem As ToolStripMenuItem = DirectCast(_formatToolStripButton.DropDownItems.Add("  *.BMP; *.JPG; *.GIF; " & ConfigValues.Entries(405) & "; *.WMF"), ToolStripMenuItem)
+            Dim ItalicMenuItem As ToolStripMenuItem = DirectCast(_formatToolStripButton.DropDownItems.Add("  *.BMP; *.JPG; *.GIF; " & ResourceTable.Messages(405) & "; *.WMF"), ToolStripMenuItem)
             ItalicMenuItem.Checked = True
             ItalicMenuItem.Tag = 0
             AddHandler ItalicMenuItem.Click, AddressOf OnFavoriteItemClicked
@@ -452,76 +452,76 @@ Partial Public Class Form1
             Next
 
 
-            _exportInsertButton.Text = ConfigValues.Entries(314)
+            _exportInsertButton.Text = ResourceTable.Messages(314)
             ' The link's left edge is set to the button's left edge after the button has
             ' received its text.
             _exportSpecLinkLabel.Left = _exportInsertButton.Left
-            _textInsertButton.Text = ConfigValues.Entries(314)
+            _textInsertButton.Text = ResourceTable.Messages(314)
 
-            _imageListView.Columns(0).Text = ConfigValues.Entries(10010)
-            _imageListView.Columns(1).Text = ConfigValues.Entries(10011)
-            _imageListView.Columns(2).Text = ConfigValues.Entries(10012)
-            _imageListView.Columns(3).Text = ConfigValues.Entries(10013)
+            _imageListView.Columns(0).Text = ResourceTable.Messages(10010)
+            _imageListView.Columns(1).Text = ResourceTable.Messages(10011)
+            _imageListView.Columns(2).Text = ResourceTable.Messages(10012)
+            _imageListView.Columns(3).Text = ResourceTable.Messages(10013)
 
-            ExitMenuItem.Text = ConfigValues.Entries(2000)
-            _programOptionsMenuItem.Text = ConfigValues.Entries(2001)
-            _languageMenuItem.Text = ConfigValues.Entries(2003)
-            _programEndMenuItem.Text = ConfigValues.Entries(2002)
-            ExportMenuItem.Text = ConfigValues.Entries(2004)
+            ExitMenuItem.Text = ResourceTable.Messages(2000)
+            _programOptionsMenuItem.Text = ResourceTable.Messages(2001)
+            _languageMenuItem.Text = ResourceTable.Messages(2003)
+            _programEndMenuItem.Text = ResourceTable.Messages(2002)
+            ExportMenuItem.Text = ResourceTable.Messages(2004)
 
-            PrintMenuItem.Text = ConfigValues.Entries(2005)
+            PrintMenuItem.Text = ResourceTable.Messages(2005)
 
-            _selectMenuItem.Text = ConfigValues.Entries(2050)
-            _selectAllFilesMenuItem.Text = ConfigValues.Entries(2051)
-            _deselectAllMenuItem.Text = ConfigValues.Entries(2052)
-            _selectInvertMenuItem.Text = ConfigValues.Entries(2053)
+            _selectMenuItem.Text = ResourceTable.Messages(2050)
+            _selectAllFilesMenuItem.Text = ResourceTable.Messages(2051)
+            _deselectAllMenuItem.Text = ResourceTable.Messages(2052)
+            _selectInvertMenuItem.Text = ResourceTable.Messages(2053)
 
-            UndoMenuItem.Text = ConfigValues.Entries(2153)
-            RedoMenuItem.Text = ConfigValues.Entries(2154)
-            CutMenuItem.Text = ConfigValues.Entries(2155)
-            CopyMenuItem.Text = ConfigValues.Entries(2156)
-            PasteMenuItem.Text = ConfigValues.Entries(2157)
+            UndoMenuItem.Text = ResourceTable.Messages(2153)
+            RedoMenuItem.Text = ResourceTable.Messages(2154)
+            CutMenuItem.Text = ResourceTable.Messages(2155)
+            CopyMenuItem.Text = ResourceTable.Messages(2156)
+            PasteMenuItem.Text = ResourceTable.Messages(2157)
 
-            FileMenu.Text = ConfigValues.Entries(2500)
-            OpenMenuItem2.Text = ConfigValues.Entries(2501)
-            _helpAboutMenuItem.Text = ConfigValues.Entries(2502)
-            _helpUpdateMenuItem.Text = ConfigValues.Entries(2503)
+            FileMenu.Text = ResourceTable.Messages(2500)
+            OpenMenuItem2.Text = ResourceTable.Messages(2501)
+            _helpAboutMenuItem.Text = ResourceTable.Messages(2502)
+            _helpUpdateMenuItem.Text = ResourceTable.Messages(2503)
 
-            _commandMenuItem.Text = ConfigValues.Entries(2100)
-            _fileOpenMenuItem.Text = ConfigValues.Entries(2101)
-            _fileDeleteSelectionMenuItem.Text = ConfigValues.Entries(2104)
-            _fileDeleteMenuItem.Text = ConfigValues.Entries(2103)
-            _fileRenameMenuItem.Text = ConfigValues.Entries(2102)
+            _commandMenuItem.Text = ResourceTable.Messages(2100)
+            _fileOpenMenuItem.Text = ResourceTable.Messages(2101)
+            _fileDeleteSelectionMenuItem.Text = ResourceTable.Messages(2104)
+            _fileDeleteMenuItem.Text = ResourceTable.Messages(2103)
+            _fileRenameMenuItem.Text = ResourceTable.Messages(2102)
 
-            _fileRotateCcwMenuItem.Text = ConfigValues.Entries(10)
-            _fileRotateCwMenuItem.Text = ConfigValues.Entries(11)
+            _fileRotateCcwMenuItem.Text = ResourceTable.Messages(10)
+            _fileRotateCwMenuItem.Text = ResourceTable.Messages(11)
 
-            _viewMenuItem.Text = ConfigValues.Entries(2150)
-            _viewAllMenuItem.Text = ConfigValues.Entries(2151)
-            _viewCustomMenuItem.Text = ConfigValues.Entries(2152)
+            _viewMenuItem.Text = ResourceTable.Messages(2150)
+            _viewAllMenuItem.Text = ResourceTable.Messages(2151)
+            _viewCustomMenuItem.Text = ResourceTable.Messages(2152)
 
-            _projectLoadMenuItem.Text = ConfigValues.Entries(2201)
-            _projectSaveAsMenuItem.Text = ConfigValues.Entries(2203)
-            _projectSaveMenuItem.Text = ConfigValues.Entries(2202)
-            OpenMenuItem.Text = ConfigValues.Entries(2204)
-            SaveMenuItem.Text = ConfigValues.Entries(2205)
-            _fileMenuItem.Text = ConfigValues.Entries(2250)
-            _commandStartMenuItem.Text = ConfigValues.Entries(1905)
-            _commandStopMenuItem.Text = ConfigValues.Entries(1904)
-            _commandRefreshMenuItem.Text = ConfigValues.Entries(1901)
-            RotateMenuItem.Text = ConfigValues.Entries(9807)
-            _folderToolStripSplitButton.Text = ConfigValues.Entries(803)
-            _localFolderToolStripButton.Text = ConfigValues.Entries(1902)
-            _folderSelectionToolStripButton.Text = ConfigValues.Entries(1903)
+            _projectLoadMenuItem.Text = ResourceTable.Messages(2201)
+            _projectSaveAsMenuItem.Text = ResourceTable.Messages(2203)
+            _projectSaveMenuItem.Text = ResourceTable.Messages(2202)
+            OpenMenuItem.Text = ResourceTable.Messages(2204)
+            SaveMenuItem.Text = ResourceTable.Messages(2205)
+            _fileMenuItem.Text = ResourceTable.Messages(2250)
+            _commandStartMenuItem.Text = ResourceTable.Messages(1905)
+            _commandStopMenuItem.Text = ResourceTable.Messages(1904)
+            _commandRefreshMenuItem.Text = ResourceTable.Messages(1901)
+            RotateMenuItem.Text = ResourceTable.Messages(9807)
+            _folderToolStripSplitButton.Text = ResourceTable.Messages(803)
+            _localFolderToolStripButton.Text = ResourceTable.Messages(1902)
+            _folderSelectionToolStripButton.Text = ResourceTable.Messages(1903)
 
-            _pathToolStripTextBox.ToolTipText = ConfigValues.Entries(1909)
-            _pathAddToolStripButton.Text = ConfigValues.Entries(1910)
+            _pathToolStripTextBox.ToolTipText = ResourceTable.Messages(1909)
+            _pathAddToolStripButton.Text = ResourceTable.Messages(1910)
 
-            _locateToolStripButton.Text = ConfigValues.Entries(1911)
+            _locateToolStripButton.Text = ResourceTable.Messages(1911)
 
-            _folderDocumentsMenuItem.Text = ConfigValues.Entries(800)
+            _folderDocumentsMenuItem.Text = ResourceTable.Messages(800)
 
-            _folderImagesMenuItem.Text = ConfigValues.Entries(801)
+            _folderImagesMenuItem.Text = ResourceTable.Messages(801)
 
             NactiOblibeneSlozky()
             ' Busy is cleared only after the folder list has been loaded, as the last step of
@@ -533,7 +533,7 @@ Partial Public Class Form1
             ' Busy is cleared before the language error is shown, so the form is not left busy
             ' behind the message.
             SetBusyState(False)
-            ConfigValues.ShowErrorOnStartingLanguageApp()
+            ResourceTable.ShowError()
 
         End Try
 

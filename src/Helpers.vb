@@ -1,7 +1,7 @@
 Imports Microsoft.Win32
 
 ''' <summary>
-''' General helpers the set-B files call (paths, placement, window restore, version, links). Each
+''' General helpers (paths, placement, window restore, version, links, dialog placement). Each
 ''' behaviour is written once; the other names the files use forward to it.
 ''' </summary>
 Public Module Helpers
@@ -275,78 +275,22 @@ Public Module Helpers
         Return "Unregistered version"
     End Function
 
-#End Region
-
-End Module
-
-''' <summary>
-''' The set-A names of the Helpers routines (loading, frmPrev, __language, Form1.Texts, Form1.Effects). A class of
-''' Shared members, not a Module: a Module's LinkAction would make the bare LinkAction of the
-''' set-B files ambiguous with Helpers.LinkAction.
-''' </summary>
-Public NotInheritable Class Messages
-
-    Public Enum LinkAction
-        Translator = 0
-        MoreLanguages = 1
-        Web = 2
-    End Enum
-
-    Public Enum HelpTopic
-        Manual = 0
-    End Enum
-
-    Public Enum Mode
-        Version = 0
-    End Enum
-
-    Private Sub New()
-    End Sub
-
-    Public Shared Sub PopulateFromTo(ByVal ctrl As Control, ByVal anchor As Control, ByVal gap As Integer, ByVal after As Boolean)
-        Helpers.PlaceBeside(ctrl, anchor, gap, after)
-    End Sub
-
-    Public Shared Sub ExpandControl(ByVal ctrl As Control, ByVal anchor As Control, ByVal gap As Integer, ByVal after As Boolean)
-        Helpers.PlaceBeside(ctrl, anchor, gap, after)
-    End Sub
-
-    ''' <summary>Translator and Web open the given address; MoreLanguages the home page.</summary>
-    Public Shared Sub OpenLink(ByVal action As LinkAction, ByVal target As String)
-        Helpers.OpenLink(If(action = LinkAction.MoreLanguages, Helpers.LinkAction.Homepage, Helpers.LinkAction.Open), target)
-    End Sub
-
-    Public Shared Function GetFolderPath(ByVal path As String) As String
-        Return Helpers.AddBackslash(path)
-    End Function
-
-    Public Shared Sub bz(ByVal topic As HelpTopic)
-        Helpers.bz(Helpers.TextAction.Help)
-    End Sub
-
-    Public Shared Function Status() As String
-        Return Helpers.GetLicenseNotice()
-    End Function
-
-    Public Shared Function GetVersion(ByVal kind As Mode) As String
-        Return Helpers.bz(Helpers.FolderKind.Program)
-    End Function
-
     ''' <summary>Centres the dialog over the main form.</summary>
-    Public Shared Sub SetOwner(ByVal dialog As Form, ByVal owner As Form)
+    Public Sub SetOwner(ByVal dialog As Form, ByVal owner As Form)
         If owner Is Nothing Then Return
         dialog.StartPosition = FormStartPosition.Manual
         dialog.Location = New Point(owner.Left + (owner.Width - dialog.Width) \ 2, owner.Top + (owner.Height - dialog.Height) \ 2)
     End Sub
 
     ''' <summary>
-    ''' Called when the splash closes: brings the main window forward if it is open. The unused
-    ''' optional parameter keeps it from counting as a second program entry point.
+    ''' Called when the splash closes: brings the main window forward if it is open.
     ''' </summary>
-    Public Shared Sub Main(Optional ByVal unused As Object = Nothing)
+    Public Sub ActivateMainWindow()
         For Each f As Form In Application.OpenForms
             If TypeOf f Is Form1 AndAlso f.Visible Then f.Activate()
         Next
     End Sub
 
-End Class
+#End Region
+
+End Module

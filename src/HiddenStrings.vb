@@ -1,4 +1,4 @@
-' Stand-in for the program's hidden string tables (StringTable, Localizer, s and Form1's _misc).
+' Stand-in for the program's hidden string tables (StringTable, s and Form1's _misc).
 ' Their texts are not in the sources and are not to be recovered, so this holds no strings: it
 ' answers each id with its decimal digits. Two look-ups of one id therefore always agree (keys,
 ' value names, separators written and read by one id), while whatever depends on a text itself
@@ -6,24 +6,6 @@
 Public Module StringTable
     Public Function GetString(ByVal id As Integer) As String
         Return id.ToString(Globalization.CultureInfo.InvariantCulture)
-    End Function
-
-    Public Function GetText(ByVal id As Integer) As String
-        Return GetString(id)
-    End Function
-
-    Public Function gz(ByVal id As Integer) As String
-        Return GetString(id)
-    End Function
-End Module
-
-Public Module Localizer
-    Public Function gz(ByVal id As Integer) As String
-        Return StringTable.GetString(id)
-    End Function
-
-    Public Function GetString(ByVal id As Integer) As String
-        Return StringTable.GetString(id)
     End Function
 End Module
 

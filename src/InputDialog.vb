@@ -10,8 +10,8 @@ Public Class InputDialog
         ' Caption must be set before the dialog loads.
         Me.TitleLabel.Text = Me.Caption & ":"
 
-        Me.CancelButton.Text = ConfigValues.Entries(47)
-        Me.OkButton.Text = ConfigValues.Entries(39)
+        Me.CancelButton.Text = ResourceTable.Messages(47)
+        Me.OkButton.Text = ResourceTable.Messages(39)
 
 
     End Sub

@@ -29,22 +29,22 @@ Public Class __language
     End Sub
 
     Private Sub Language_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
-        Me.Text = ConfigValues.GetText(14)
+        Me.Text = ResourceTable.cy(14)
 
         ' Setting SelectedIndex here raises SelectedIndexChanged, which fills the translator
         ' texts. If no entry's code matches LanguageCode, nothing is selected.
-        For i As Int16 = 0 To ConfigValues.Languages.Count - 1
-            Me.LanguageCombo.Items.Add(ConfigValues.Languages.Item(i)(1))
-            If ConfigValues.Languages.Item(i)(0) = ConfigValues.LanguageCode Then Me.LanguageCombo.SelectedIndex = i
+        For i As Int16 = 0 To ResourceTable.Languages.Count - 1
+            Me.LanguageCombo.Items.Add(ResourceTable.Languages.Item(i)(1))
+            If ResourceTable.Languages.Item(i)(0) = ResourceTable.LanguageCode Then Me.LanguageCombo.SelectedIndex = i
         Next
 
         ' Any failure below is swallowed, so the remaining texts keep what they already had.
         Try
-            Me.SaveButton.Text = ConfigValues.Languages.Item(Me.LanguageCombo.SelectedIndex)(7)
-            Me.LanguageLabel.Text = ConfigValues.Languages.Item(Me.LanguageCombo.SelectedIndex)(6) & _sep
+            Me.SaveButton.Text = ResourceTable.Languages.Item(Me.LanguageCombo.SelectedIndex)(7)
+            Me.LanguageLabel.Text = ResourceTable.Languages.Item(Me.LanguageCombo.SelectedIndex)(6) & _sep
             NaplnOdkazy()
-            Me.VersionLabel.Text = ConfigValues.GetText(12) & _vez & ConfigValues.Languages.Item(Me.LanguageCombo.SelectedIndex)(8)
-            Messages.ExpandControl(Me.LanguageCombo, Me.LanguageLabel, 0, True)
+            Me.VersionLabel.Text = ResourceTable.cy(12) & _vez & ResourceTable.Languages.Item(Me.LanguageCombo.SelectedIndex)(8)
+            Helpers.PlaceBeside(Me.LanguageCombo, Me.LanguageLabel, 0, True)
         Catch ex As Exception
         End Try
     End Sub
@@ -52,9 +52,9 @@ Public Class __language
     Private Sub SaveButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles SaveButton.Click
         ' The language is applied and the main window's texts reloaded only when a language is
         ' chosen and differs. Either way the dialog closes with OK.
-        If Me.LanguageCombo.SelectedIndex > -1 AndAlso (ConfigValues.LanguageCode <> ConfigValues.Languages.Item(Me.LanguageCombo.SelectedIndex)(0)) Then
-            ConfigValues.SetLanguage(Me.LanguageCombo.SelectedIndex, False)
-            ConfigValues.ApplyData()
+        If Me.LanguageCombo.SelectedIndex > -1 AndAlso (ResourceTable.LanguageCode <> ResourceTable.Languages.Item(Me.LanguageCombo.SelectedIndex)(0)) Then
+            ResourceTable._create_interface(Me.LanguageCombo.SelectedIndex, False)
+            ResourceTable._prepare_data()
             My.Forms.Form1.NactiTexty()
         End If
 
@@ -62,23 +62,23 @@ Public Class __language
     End Sub
 
     Private Sub NaplnOdkazy()
-        If ConfigValues.Languages.Count > 0 Then
+        If ResourceTable.Languages.Count > 0 Then
 
             Me.MoreLanguagesLink.Links.Clear()
-            Me.MoreLanguagesLink.Text = ConfigValues.Languages.Item(Me.LanguageCombo.SelectedIndex)(5)
+            Me.MoreLanguagesLink.Text = ResourceTable.Languages.Item(Me.LanguageCombo.SelectedIndex)(5)
             ' The whole text is made clickable.
-            Me.MoreLanguagesLink.Links.Add(0, ConfigValues.Languages.Item(Me.LanguageCombo.SelectedIndex)(5).ToString.Length)
+            Me.MoreLanguagesLink.Links.Add(0, ResourceTable.Languages.Item(Me.LanguageCombo.SelectedIndex)(5).ToString.Length)
 
-            If ConfigValues.Languages.Item(Me.LanguageCombo.SelectedIndex)(2) <> _http Then
+            If ResourceTable.Languages.Item(Me.LanguageCombo.SelectedIndex)(2) <> _http Then
                 Me.TranslateLink.Text = String.Empty : Me.TranslateLink.Visible = False
                 ' Without the translate link, the form shrinks so the Save button sits right below
                 ' the version line.
                 Me.Height = Me.TranslateLink.Top + 40 + Me.SaveButton.Height
             Else
-                Me.TranslateLink.Links.Clear() : Me.TranslateLink.Text = ConfigValues.TranslatePrompt & _oz & ConfigValues.TranslateAction
+                Me.TranslateLink.Links.Clear() : Me.TranslateLink.Text = ResourceTable.TranslatePrompt & _oz & ResourceTable.TranslateAction
                 ' The clickable part starts two characters past the end of the prompt and is as
                 ' long as the action text.
-                Me.TranslateLink.Links.Add(ConfigValues.TranslatePrompt.Length + 2, ConfigValues.TranslateAction.Length)
+                Me.TranslateLink.Links.Add(ResourceTable.TranslatePrompt.Length + 2, ResourceTable.TranslateAction.Length)
                 Me.TranslateLink.Visible = True
                 Me.Height = Me.TranslateLink.Top + Me.TranslateLink.Height + 50 + Me.SaveButton.Height
             End If
@@ -91,15 +91,15 @@ Public Class __language
         Dim po, ko As Int16
         Dim __link As String
 
-        If ConfigValues.Languages.Count > 0 Then
+        If ResourceTable.Languages.Count > 0 Then
             Try
-                __txtl = ConfigValues.Languages.Item(Me.LanguageCombo.SelectedIndex)(3)
-                __linkl = ConfigValues.Languages.Item(Me.LanguageCombo.SelectedIndex)(4)
+                __txtl = ResourceTable.Languages.Item(Me.LanguageCombo.SelectedIndex)(3)
+                __linkl = ResourceTable.Languages.Item(Me.LanguageCombo.SelectedIndex)(4)
                 NaplnOdkazy()
-                Me.LanguageLabel.Text = ConfigValues.Languages.Item(Me.LanguageCombo.SelectedIndex)(6) & _sep
-                Me.SaveButton.Text = ConfigValues.Languages.Item(Me.LanguageCombo.SelectedIndex)(7)
-                Me.VersionLabel.Text = ConfigValues.GetText(12) & _vez & ConfigValues.Languages.Item(Me.LanguageCombo.SelectedIndex)(8)
-                __link = ConfigValues.Languages.Item(Me.LanguageCombo.SelectedIndex)(4)
+                Me.LanguageLabel.Text = ResourceTable.Languages.Item(Me.LanguageCombo.SelectedIndex)(6) & _sep
+                Me.SaveButton.Text = ResourceTable.Languages.Item(Me.LanguageCombo.SelectedIndex)(7)
+                Me.VersionLabel.Text = ResourceTable.cy(12) & _vez & ResourceTable.Languages.Item(Me.LanguageCombo.SelectedIndex)(8)
+                __link = ResourceTable.Languages.Item(Me.LanguageCombo.SelectedIndex)(4)
                 po = __link.IndexOf(_zzo)
                 ko = __link.IndexOf(_ozz)
                 ' If both markers are found but the end comes first, the labels and lnk keep their
@@ -125,18 +125,18 @@ Public Class __language
             Me.TranslationLabel.Text = __txtl
             Me.TranslationLink.Text = __linkl
         End If
-        Messages.ExpandControl(Me.TranslationLink, Me.TranslationLabel, 0, True)
+        Helpers.PlaceBeside(Me.TranslationLink, Me.TranslationLabel, 0, True)
     End Sub
 
     Private Sub TranslationLink_LinkClicked(ByVal sender As Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles TranslationLink.LinkClicked
-        Messages.OpenLink(Messages.LinkAction.Translator, lnk)
+        Helpers.OpenLink(Helpers.LinkAction.Open, lnk)
     End Sub
 
     Private Sub MoreLanguagesLink_LinkClicked(ByVal sender As System.Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles MoreLanguagesLink.LinkClicked
-        Messages.OpenLink(Messages.LinkAction.MoreLanguages, String.Empty)
+        Helpers.OpenLink(Helpers.LinkAction.Homepage, String.Empty)
     End Sub
 
     Private Sub TranslateLink_LinkClicked(ByVal sender As System.Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles TranslateLink.LinkClicked
-        Messages.OpenLink(Messages.LinkAction.Web, _rez)
+        Helpers.OpenLink(Helpers.LinkAction.Open, _rez)
     End Sub
 End Class

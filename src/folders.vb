@@ -24,12 +24,12 @@ Public Class folders
     End Sub
 
     Private Sub folders_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
-        FolderList.Columns.Add(ConfigValues.Entries(9806), 120)
-        FolderList.Columns.Add(ConfigValues.Entries(9805), 250)
+        FolderList.Columns.Add(ResourceTable.Messages(9806), 120)
+        FolderList.Columns.Add(ResourceTable.Messages(9805), 250)
 
-        AddButton.Text = ConfigValues.Entries(9801) : RenameButton.Text = ConfigValues.Entries(9802) : LocateButton.Text = ConfigValues.Entries(9803) : DeleteButton.Text = ConfigValues.Entries(9804) : OkButton.Text = ConfigValues.Entries(39)
+        AddButton.Text = ResourceTable.Messages(9801) : RenameButton.Text = ResourceTable.Messages(9802) : LocateButton.Text = ResourceTable.Messages(9803) : DeleteButton.Text = ResourceTable.Messages(9804) : OkButton.Text = ResourceTable.Messages(39)
 
-        Text = ConfigValues.Entries(9807) : Me.Icon = My.Forms.Form1.Icon : Me.MinimumSize = Me.Size
+        Text = ResourceTable.Messages(9807) : Me.Icon = My.Forms.Form1.Icon : Me.MinimumSize = Me.Size
 
         ' Opened writable because every action writes straight to this key. It stays open until
         ' the form closes.
@@ -68,7 +68,7 @@ Public Class folders
     Private Sub tLocate_Click(ByVal sender As Object, ByVal e As EventArgs) Handles LocateButton.Click
         If FolderList.SelectedItems.Count > 0 Then
             FolderDialog.SelectedPath = FolderList.SelectedItems(0).SubItems.Item(1).Text
-            FolderDialog.Description = ConfigValues.Entries(9805) & ":"
+            FolderDialog.Description = ResourceTable.Messages(9805) & ":"
             FolderDialog.ShowNewFolderButton = True
             If FolderDialog.ShowDialog = Windows.Forms.DialogResult.OK Then
                 bZmeny_Pouzit_ihned = True  'poté prohledat novou složku
@@ -115,7 +115,7 @@ Public Class folders
     Private Sub lv_SelectedIndexChanged()
         If FolderList.Items.Count = 0 Then
             FolderList.View = View.List
-            FolderList.Items.Add(ConfigValues.Entries(9800))
+            FolderList.Items.Add(ResourceTable.Messages(9800))
             FolderList.Enabled = False
         Else
             FolderList.View = View.Details
@@ -139,7 +139,7 @@ Public Class folders
 
     Private Sub tAdd_Click(ByVal sender As Object, ByVal e As EventArgs) Handles AddButton.Click
         FolderDialog.SelectedPath = Environment.GetFolderPath(Environment.SpecialFolder.MyDocuments)
-        FolderDialog.Description = ConfigValues.Entries(9805) & ":"
+        FolderDialog.Description = ResourceTable.Messages(9805) & ":"
         FolderDialog.ShowNewFolderButton = True
         If FolderDialog.ShowDialog = Windows.Forms.DialogResult.OK Then
             bZmeny_Pouzit_ihned = True

@@ -49,7 +49,7 @@ Public Class frmPrev
     Private Sub frmPrev_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
 
         'Titulek okna
-        Me.Text = ConfigValues.Entries(7)
+        Me.Text = ResourceTable.Messages(7)
 
         'Ikona 
         Me.Icon = My.Forms.Form1.Icon
@@ -61,15 +61,15 @@ Public Class frmPrev
         PaintHandlers.Set_formDesign(ts)
 
         '/*** Pokud existuje docasny soubor, tak provedu nahled ***/
-        If File.Exists(Messages.GetFolderPath(Application.UserAppDataPath) & "tmp.bmp") Then
+        If File.Exists(Helpers.AddBackslash(Application.UserAppDataPath) & "tmp.bmp") Then
 
             ' The bitmap keeps tmp.bmp open until it is disposed in _close_.
-            _new_image = New Bitmap(Messages.GetFolderPath(Application.UserAppDataPath) & "tmp.bmp")
+            _new_image = New Bitmap(Helpers.AddBackslash(Application.UserAppDataPath) & "tmp.bmp")
             Dim _new_width As Int32 = Screen.PrimaryScreen.WorkingArea.Width
             Dim _new_height As Int32 = Screen.PrimaryScreen.WorkingArea.Height
 
             ' Both values must come back positive, otherwise _prev draws nothing.
-            Dim pom As Integer() = FormatLookup.Proportion(_new_image.Width, _new_image.Height, _new_width, _new_height, _new_image.HorizontalResolution, _new_image.VerticalResolution, False)
+            Dim pom As Integer() = Config.FitSize(_new_image.Width, _new_image.Height, _new_width, _new_height, _new_image.HorizontalResolution, _new_image.VerticalResolution, False)
             _pos_x = pom(0)
             _pos_y = pom(1)
 
@@ -78,9 +78,9 @@ Public Class frmPrev
             ' If the image fitted without scaling, _procent stays -1 and the title carries no
             ' percentage.
             If _procent <> -1 Then
-                Me.Text = ConfigValues.Entries(7) & ConfigValues.Entries(13) & _procent & ConfigValues.Entries(14)
+                Me.Text = ResourceTable.Messages(7) & ResourceTable.Messages(13) & _procent & ResourceTable.Messages(14)
             Else
-                Me.Text = ConfigValues.Entries(7) & ConfigValues.Entries(15)
+                Me.Text = ResourceTable.Messages(7) & ResourceTable.Messages(15)
             End If
 
             ' The client area gets the toolbar height on top of the image height.
@@ -88,17 +88,17 @@ Public Class frmPrev
 
             With Me
 
-                Messages.SetOwner(Me, My.Forms.Form1)
+                Helpers.SetOwner(Me, My.Forms.Form1)
 
-                tSave.Text = ConfigValues.Entries(19) & ConfigValues.Entries(89)
-                tClose.Text = ConfigValues.Entries(47) & ConfigValues.Entries(20)
+                tSave.Text = ResourceTable.Messages(19) & ResourceTable.Messages(89)
+                tClose.Text = ResourceTable.Messages(47) & ResourceTable.Messages(20)
 
             End With
 
         Else
 
             ' Without the temporary file there is nothing to show, so the dialog ends as Cancel.
-            MsgBox(ConfigValues.Entries(1038), MsgBoxStyle.Exclamation)
+            MsgBox(ResourceTable.Messages(1038), MsgBoxStyle.Exclamation)
             Me.DialogResult = Windows.Forms.DialogResult.Cancel
 
         End If
@@ -163,7 +163,7 @@ Public Class frmPrev
 
             If AppConfig.DaOrezyFotku = True Then
 
-                Dim message As String = String.Format(CStr(ConfigValues.Entries(20)), Environment.NewLine, _new_image.Width, _new_image.Height, ConfigValues.Entries(4), ConfigValues.Entries(5))
+                Dim message As String = String.Format(CStr(ResourceTable.Messages(20)), Environment.NewLine, _new_image.Width, _new_image.Height, ResourceTable.Messages(4), ResourceTable.Messages(5))
                 Dim messageFont As New Font(My.Forms.Form1.active_font, 10), boldFont As New Font(My.Forms.Form1.active_font, 10, FontStyle.Bold)
                 Dim messageSize As SizeF = g.MeasureString(message, messageFont)
                 g.FillRectangle(Brushes.Black, _img_left + 10, _menu_h + 10, messageSize.Width + 5, messageSize.Height)

@@ -32,18 +32,18 @@ Public Class loading
     End Sub
 
     Private Sub loading_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed
-        Messages.Main()
+        Helpers.ActivateMainWindow()
     End Sub
 
     Public Sub licence()
         If Not (LicenseState.IsLicensed) Then
-            Me.LicenseLabel.Text = Messages.Status()
+            Me.LicenseLabel.Text = Helpers.GetLicenseNotice()
             Me.LicenseLabel.Font = New Font("Tahoma", 13, FontStyle.Bold)
             Me.LicenseLabel.ForeColor = Color.Red
         Else
             If (My.Forms.Form1.reg IsNot Nothing) Then
-                Dim firstname As String = CStr(FormatLookup.Read(s.v(46), ConfigValues.Lookup(32)))
-                Dim lastname As String = CStr(FormatLookup.Read(s.v(159), String.Empty))
+                Dim firstname As String = CStr(Config.ReadSetting(s.v(46), ResourceTable.cy(32)))
+                Dim lastname As String = CStr(Config.ReadSetting(s.v(159), String.Empty))
                 Dim name As String
                 ' The separator is added only with a non-empty last name, so a lone first name
                 ' has no trailing gap.
@@ -70,7 +70,7 @@ Public Class loading
         Dim appText As Single = 20
         Dim versionText As Single = 27
         Dim fontText As New Font(s.v(71), 10, FontStyle.Bold)
-        gdi.DrawString(Application.ProductName & s.v(139) & Messages.GetVersion(Messages.Mode.Version), fontText, Brushes.White, appText, versionText)
+        gdi.DrawString(Application.ProductName & s.v(139) & Helpers.bz(Helpers.FolderKind.Program), fontText, Brushes.White, appText, versionText)
         fontText.Dispose()
         gdi.Dispose()
 

@@ -1,13 +1,13 @@
 Public Class nastaveni
     ' The names this dialog was written against, pointed at the helper, config and language
-    ' services (AppConfig, PaintHandlers, Helpers, Config, ConfigValues).
+    ' services (AppConfig, PaintHandlers, Helpers, Config, ResourceTable).
     Private MainForm As Form1 = My.Forms.Form1
     Private designToolsList As List(Of String()) = PaintHandlers.StyleList()
     Private styleDir As String = PaintHandlers.StyleFolder
     Private SavePazz As String = AppConfig.SubfolderValueName
     Private PrevDimen As String = ResourceTable.Messages(1154)
     Private StyleIma As String = ResourceTable.Messages(1099)
-    Private aLANG As Func(Of Integer, Object) = Function(i) ConfigValues.Languages.Item(i)
+    Private aLANG As Func(Of Integer, Object) = Function(i) ResourceTable.Languages.Item(i)
     Private resizeLabel As Action(Of Control, Control, Integer, Boolean) = Sub(c, reference, gap, right) Helpers.bz(c, reference, gap, right)
     Private regSave As Action(Of String, Object) = Sub(name, value) Config._Alter(name, value)
     Private regSet As Action(Of String, Object) = regSave
@@ -48,11 +48,11 @@ Public Class nastaveni
         End Set
     End Property
     ''' <summary>
-    ''' Index of the current language in ConfigValues.Languages.
+    ''' Index of the current language in ResourceTable.Languages.
     ''' </summary>
     Private Function actLangLisName() As Integer
-        For i As Integer = 0 To ConfigValues.Languages.Count - 1
-            If ConfigValues.Languages.Item(i)(0) = ConfigValues.LanguageCode Then Return i
+        For i As Integer = 0 To ResourceTable.Languages.Count - 1
+            If ResourceTable.Languages.Item(i)(0) = ResourceTable.LanguageCode Then Return i
         Next
         Return 0
     End Function

@@ -77,7 +77,7 @@ Public Class HelpersTests
     <Fact>
     Public Sub ControlsArePlacedBesideTheAnchor()
         Using anchor As New Label With {.Left = 100, .Width = 50}, ctrl As New Button With {.Left = 0, .Top = 7, .Width = 30}
-            Messages.PopulateFromTo(ctrl, anchor, 0, True)
+            Helpers.PlaceBeside(ctrl, anchor, 0, True)
             Assert.Equal(150, ctrl.Left)
             Helpers.PlaceBeside(ctrl, anchor, 5, False)
             Assert.Equal(65, ctrl.Left)

@@ -5,15 +5,15 @@ Public Class LanguageTests
     Public Sub ShippedLanguageLoads()
         Assert.Contains(ResourceTable.Languages, Function(row) row(0) = "en")
         ResourceTable._prepare_data()
-        Assert.True(ConfigValues.TextyNacteny)
-        Assert.False(String.IsNullOrEmpty(CStr(ConfigValues.Entries(8))))
+        Assert.True(ResourceTable.TextyNacteny)
+        Assert.False(String.IsNullOrEmpty(CStr(ResourceTable.Messages(8))))
         Assert.False(String.IsNullOrEmpty(ResourceTable.cy(12)))
     End Sub
 
     <Fact>
     Public Sub MissingIdGivesNothing()
         ResourceTable._prepare_data()
-        Assert.Null(ConfigValues.Entries(123456))
+        Assert.Null(ResourceTable.Messages(123456))
     End Sub
 
     <Fact>
@@ -76,12 +76,12 @@ Public Class LanguageTests
         Dim row As String() = {"zz", "Test", "", "", "", "", "", "", ""}
         ResourceTable.Languages.Add(row)
         Try
-            ConfigValues.SetLanguage(ResourceTable.Languages.Count - 1, False)
-            ConfigValues.ApplyData()
-            Assert.Equal("zz", ConfigValues.LanguageCode)
-            Assert.Equal("Go", ConfigValues.Entries(8))
-            Assert.Equal("Ver", ConfigValues.GetText(12))
-            Assert.Null(ConfigValues.Entries(9))
+            ResourceTable._create_interface(ResourceTable.Languages.Count - 1, False)
+            ResourceTable._prepare_data()
+            Assert.Equal("zz", ResourceTable.LanguageCode)
+            Assert.Equal("Go", ResourceTable.Messages(8))
+            Assert.Equal("Ver", ResourceTable.cy(12))
+            Assert.Null(ResourceTable.Messages(9))
             Using key As Microsoft.Win32.RegistryKey = Microsoft.Win32.Registry.CurrentUser.OpenSubKey("Software\PhotoLaboratory")
                 Assert.Equal("zz", key.GetValue("Language"))
             End Using
@@ -91,6 +91,6 @@ Public Class LanguageTests
             ResourceTable._create_interface(CShort(ResourceTable.Languages.FindIndex(Function(r) r(0) = "en")), False)
             ResourceTable._prepare_data()
         End Try
-        Assert.Equal("Start", ConfigValues.Entries(8))
+        Assert.Equal("Start", ResourceTable.Messages(8))
     End Sub
 End Class

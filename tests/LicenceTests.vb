@@ -19,7 +19,7 @@ Public Class LicenceTests
         dlg.PlayButton.PerformClick()
         Application.DoEvents() ' takes the end request Mono left, which would close the next message box
         Assert.True(dlg.IsDisposed)
-        Assert.Equal(Messages.Status(), notice.Text)
+        Assert.Equal(Helpers.GetLicenseNotice(), notice.Text)
         Assert.Equal(Color.Red, notice.ForeColor)
         Assert.False(LicenseState.IsLicensed)
     End Sub

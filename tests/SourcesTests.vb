@@ -338,8 +338,8 @@ Public Class SourcesTests
                 form.NactiTexty()
             End Using
             Assert.Equal({"Name", "Type", "Date", "File"}, form._imageListView.Columns.Cast(Of ColumnHeader).Select(Function(c) c.Text).Take(4).ToArray())
-            Assert.Equal(ConfigValues.Entries(1900), form._commandSortWhMenuItem.Text)
-            Assert.Equal(ConfigValues.Entries(2104), form._fileDeleteSelectionMenuItem.Text)
+            Assert.Equal(ResourceTable.Messages(1900), form._commandSortWhMenuItem.Text)
+            Assert.Equal(ResourceTable.Messages(2104), form._fileDeleteSelectionMenuItem.Text)
         Finally
             While form.MainMenu.Items.Count > tabs : form.MainMenu.Items.RemoveAt(tabs) : End While
             While form._imageListView.Columns.Count > columns : form._imageListView.Columns.RemoveAt(columns) : End While
