@@ -246,7 +246,7 @@ Public Module Config
         ProjectStorage.SelectRadioByTag(button.Parent, CStr(button.Tag))
         With My.Forms.Form1
             If button.Parent Is .AdjustmentsGroup Then
-                If .QueueList.Items.Count > 0 Then .Texty(.QueueList.SelectedIndex + 1)._Align = CType(CInt(button.Tag), Form1._text_align)
+                If ._textListBox.Items.Count > 0 Then .Texty(._textListBox.SelectedIndex + 1)._Align = CType(CInt(button.Tag), Form1._text_align)
                 ._texty()
             End If
         End With

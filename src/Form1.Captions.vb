@@ -20,11 +20,11 @@ Partial Public Class Form1
     Private Sub OnSelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles _textBox.TextChanged
         _texty()
 
-        If QueueList.Items.Count > 0 Then
+        If _textListBox.Items.Count > 0 Then
 
             ' Caption settings are indexed one above the list position, so queue item 0 uses
             ' Texty(1) and slot 0 holds no item.
-            Texty(QueueList.SelectedIndex + 1)._Text = CaptionBox.Text
+            Texty(_textListBox.SelectedIndex + 1)._Text = _textBox.Text
         End If
 
     End Sub
@@ -36,7 +36,7 @@ Partial Public Class Form1
     Public Sub _texty_prev(ByVal x As Short, ByVal y As Short,
                     Optional ByVal gr As Graphics = Nothing, Optional ByVal i As Short = 0)
 
-        Dim bmp As New Drawing.Bitmap(Me.ThumbnailPicture.Width, Me.ThumbnailPicture.Height)
+        Dim bmp As New Drawing.Bitmap(Me._textPreviewPictureBox.Width, Me._textPreviewPictureBox.Height)
         Dim ToDisplay As Boolean = True
 
 
@@ -61,19 +61,19 @@ Partial Public Class Form1
                 gr2.SmoothingMode = Drawing2D.SmoothingMode.AntiAlias
                 gr2.TextRenderingHint = Drawing.Text.TextRenderingHint.AntiAliasGridFit
 
-                R = Me.RotateButton.BackColor.R
-                G = Me.RotateButton.BackColor.G
-                b = Me.RotateButton.BackColor.B
+                R = Me._textColorButton.BackColor.R
+                G = Me._textColorButton.BackColor.G
+                b = Me._textColorButton.BackColor.B
 
                 _max = Math.Max(R, G)
                 _max = Math.Max(_max, b)
 
-                ' The background is a grey that mirrors the brightest channel of RotateButton's
+                ' The background is a grey that mirrors the brightest channel of _textColorButton's
                 ' colour. For example, (200, 100, 50) gives 255 - 200 = 55, so the fill is (55,
                 ' 55, 55).
                 Dim background As New SolidBrush(Color.FromArgb(255 - _max, 255 - _max, 255 - _max))
                 gr2.FillRectangle(background,
-                                  0, 0, Me.ThumbnailPicture.Width, Me.ThumbnailPicture.Height)
+                                  0, 0, Me._textPreviewPictureBox.Width, Me._textPreviewPictureBox.Height)
                 background.Dispose()
 
             Else
@@ -91,7 +91,7 @@ Partial Public Class Form1
                 Else
                     _FontStyle = FontStyle.Regular
                 End If
-                If Me.GrayscaleCheck.Checked = True Then
+                If Me._stringBoldCheckBox.Checked = True Then
                     _FontStyle = _FontStyle Or FontStyle.Bold
                 End If
                 If Me._stringItalicCheckBox.Checked = True Then
@@ -102,10 +102,10 @@ Partial Public Class Form1
 
 
             ' The font size is in pixels, not points.
-            tmf = New Font(Me.PresetBox.Text,
-                           Convert.ToSingle(Me.StrengthPicker.Value), _FontStyle, GraphicsUnit.Pixel)
+            tmf = New Font(Me._comboBox.Text,
+                           Convert.ToSingle(Me._stringSizeUpDown.Value), _FontStyle, GraphicsUnit.Pixel)
 
-            Dim _string_as_array As String = CaptionBox.Text
+            Dim _string_as_array As String = _textBox.Text
             Dim size_of_text As SizeF
             Dim index As Integer = 0
 
@@ -114,12 +114,12 @@ Partial Public Class Form1
             size_of_text = gr2.MeasureString(_string, tmf)
 
             bmp_txt = Nothing
-            Config.CreateText(bmp_txt, _string, tmf, _FontStyle, Me.SepiaCheck.Checked,
-                           Me.FormatComboBox.SelectedIndex, Me.SharpenCheck.Checked, Me._textBackTransHScrollBar.Value,
-                           Me._textBackgroundColorButton.BackColor, Me.RotateButton.BackColor,
-                           255 - Me.PositionScroll.Value, 0,
-                           Me.ShowPreviewCheckBox.Checked, Convert.ToInt16(Me._textStrokeUpDown.Value),
-                           Me.ApplyButton.BackColor, New RectangleF(x, y, size_of_text.Width, size_of_text.Height))
+            Config.CreateText(bmp_txt, _string, tmf, _FontStyle, Me._stringUnderlineCheckBox.Checked,
+                           Me._textTypeComboBox.SelectedIndex, Me._textBackgroundCheckBox.Checked, Me._textBackTransHScrollBar.Value,
+                           Me._textBackgroundColorButton.BackColor, Me._textColorButton.BackColor,
+                           255 - Me._textTransHScrollBar.Value, 0,
+                           Me._textStrokeCheckBox.Checked, Convert.ToInt16(Me._textStrokeUpDown.Value),
+                           Me._textStrokeColorButton.BackColor, New RectangleF(x, y, size_of_text.Width, size_of_text.Height))
 
             If Not bmp_txt Is Nothing Then
                 gr2.DrawImage(bmp_txt, New PointF(0, 0))
@@ -132,8 +132,8 @@ Partial Public Class Form1
         ' The picture the preview replaces is released, and so is the unused bitmap when the
         ' caption went into a supplied Graphics.
         If ToDisplay = True Then
-            Dim shown As Image = Me.ThumbnailPicture.BackgroundImage
-            Me.ThumbnailPicture.BackgroundImage = bmp
+            Dim shown As Image = Me._textPreviewPictureBox.BackgroundImage
+            Me._textPreviewPictureBox.BackgroundImage = bmp
             If shown IsNot Nothing Then shown.Dispose()
         Else
             bmp.Dispose()
@@ -144,11 +144,11 @@ Partial Public Class Form1
         ' Skips changes raised before the window handle exists.
         If Me.IsHandleCreated Then
             _texty()
-            If QueueList.Items.Count > 0 Then Texty(QueueList.SelectedIndex + 1)._FontSize = CByte(StrengthPicker.Value)
+            If _textListBox.Items.Count > 0 Then Texty(_textListBox.SelectedIndex + 1)._FontSize = CByte(_stringSizeUpDown.Value)
 
             ' _textStrokeUpDown is capped at a tenth of the font size, rounded down: size 45 allows at
             ' most 4.
-            Dim _max As Short = Math.Floor(StrengthPicker.Value / 10)
+            Dim _max As Short = Math.Floor(_stringSizeUpDown.Value / 10)
             ' The value is lowered before the maximum, so it never sits above the new limit.
             If _textStrokeUpDown.Value > _max Then _textStrokeUpDown.Value = _max
             _textStrokeUpDown.Maximum = _max
@@ -160,9 +160,9 @@ Partial Public Class Form1
         HighlightCheckedBoxes()
 
         _texty()
-        If QueueList.Items.Count > 0 Then
+        If _textListBox.Items.Count > 0 Then
 
-            Texty(QueueList.SelectedIndex + 1)._Italic = _stringItalicCheckBox.Checked
+            Texty(_textListBox.SelectedIndex + 1)._Italic = _stringItalicCheckBox.Checked
         End If
 
     End Sub
@@ -173,8 +173,8 @@ Partial Public Class Form1
 
     Private Sub SetRunState(ByVal e As Boolean)
         If e Then
-            AutoSaveTimer.Enabled = False
-            ToolbarSave.Enabled = False
+            _thumbTimer.Enabled = False
+            _stopToolStripButton.Enabled = False
             _startToolStripButton.Enabled = True
             _commandStartMenuItem.Enabled = True
             _commandStopMenuItem.Enabled = False
@@ -184,8 +184,8 @@ Partial Public Class Form1
             ' they are.
             If _imageListView.Items.Count > 0 Then
                 SetBusyState(True)
-                AutoSaveTimer.Enabled = True
-                ToolbarSave.Enabled = True
+                _thumbTimer.Enabled = True
+                _stopToolStripButton.Enabled = True
 
                 _startToolStripButton.Enabled = False
                 _commandStartMenuItem.Enabled = False

@@ -65,40 +65,40 @@ Partial Public Class Form1
 #Region "Text"
     Private Sub ShowSelectedFormat(ByVal sender As Object, ByVal e As System.EventArgs) Handles _textListBox.SelectedIndexChanged
 
-        If QueueList.Items.Count > 0 AndAlso QueueList.SelectedIndex >= 0 Then
+        If _textListBox.Items.Count > 0 AndAlso _textListBox.SelectedIndex >= 0 Then
 
 
-            ' Texty is 1-based: slot 0 is never listed, so row r of QueueList is Texty(r + 1).
-            Dim index As Int32 = QueueList.SelectedIndex + 1
+            ' Texty is 1-based: slot 0 is never listed, so row r of _textListBox is Texty(r + 1).
+            Dim index As Int32 = _textListBox.SelectedIndex + 1
             'Nastavení hodnot
             Try
                 ' A failure here is ignored, so the remaining fields still load.
-                PresetBox.Text = Texty(index)._FontFamily
+                _comboBox.Text = Texty(index)._FontFamily
             Catch ex As Exception
 
             End Try
 
-            StrengthPicker.Value = Texty(index)._FontSize
-            CaptionBox.Text = Texty(index)._Text
-            SharpenCheck.Checked = Texty(index)._Background
+            _stringSizeUpDown.Value = Texty(index)._FontSize
+            _textBox.Text = Texty(index)._Text
+            _textBackgroundCheckBox.Checked = Texty(index)._Background
             _textBackgroundColorButton.BackColor = Texty(index)._BackgroundColor
-            GrayscaleCheck.Checked = Texty(index)._Bold
+            _stringBoldCheckBox.Checked = Texty(index)._Bold
             _stringItalicCheckBox.Checked = Texty(index)._Italic
-            SepiaCheck.Checked = Texty(index)._Underline
+            _stringUnderlineCheckBox.Checked = Texty(index)._Underline
             HighlightCheckedBoxes()
-            RotateButton.BackColor = Texty(index)._Color
-            ShowPreviewCheckBox.Checked = Texty(index)._StrokeOnly
-            ApplyButton.BackColor = Texty(index)._StrokeColor
+            _textColorButton.BackColor = Texty(index)._Color
+            _textStrokeCheckBox.Checked = Texty(index)._StrokeOnly
+            _textStrokeColorButton.BackColor = Texty(index)._StrokeColor
             ' NumericUpDown.Value throws outside Minimum..Maximum, so Maximum is raised first for
             ' stored widths larger than the current limit.
             If Texty(index)._StrokeWidth > _textStrokeUpDown.Maximum Then _textStrokeUpDown.Maximum = Texty(index)._StrokeWidth
             _textStrokeUpDown.Value = Texty(index)._StrokeWidth
-            PositionScroll.Value = Texty(index)._Transparency
+            _textTransHScrollBar.Value = Texty(index)._Transparency
             _textBackTransHScrollBar.Value = Texty(index)._BackgroundTransparency
-            FormatComboBox.SelectedIndex = Texty(index)._Type
+            _textTypeComboBox.SelectedIndex = Texty(index)._Type
             ' Same as the stroke width: raise Maximum before assigning Value.
-            If Texty(index)._Offset > HeightUpDown.Maximum Then HeightUpDown.Maximum = Texty(index)._Offset
-            HeightUpDown.Value = Texty(index)._Offset
+            If Texty(index)._Offset > _textMarginUpDown.Maximum Then _textMarginUpDown.Maximum = Texty(index)._Offset
+            _textMarginUpDown.Value = Texty(index)._Offset
 
 
             ProjectStorage.SelectRadioByTag(AdjustmentsGroup, Texty(index)._Align)
@@ -109,7 +109,7 @@ Partial Public Class Form1
     End Sub
 
     Private Sub HighlightCheckedBoxes()
-        With GrayscaleCheck
+        With _stringBoldCheckBox
             If .Checked Then
 
                 .BackColor = design.colorActivated
@@ -126,7 +126,7 @@ Partial Public Class Form1
             End If
         End With
 
-        With SepiaCheck
+        With _stringUnderlineCheckBox
             If .Checked Then
                 .BackColor = design.colorActivated
             Else
@@ -143,32 +143,32 @@ Partial Public Class Form1
         Dim temp As Boolean
 
         temp = Not (nastav)
-        PresetBox.Enabled = temp
-        StrengthPicker.Enabled = temp
-        RotateButton.Enabled = temp
+        _comboBox.Enabled = temp
+        _stringSizeUpDown.Enabled = temp
+        _textColorButton.Enabled = temp
         AdjustmentsGroup.Enabled = temp
         For Each r As RadioButton In AdjustmentsGroup.Controls
             r.Enabled = temp
         Next
-        SharpenCheck.Enabled = temp
+        _textBackgroundCheckBox.Enabled = temp
         _textBackgroundColorButton.Enabled = temp
-        FormatComboBox.Enabled = temp
-        FormatComboBox.Enabled = temp
-        CaptionBox.Enabled = temp
-        TextCharComboBox.Enabled = temp
+        _textTypeComboBox.Enabled = temp
+        _textTypeComboBox.Enabled = temp
+        _textBox.Enabled = temp
+        _textCharComboBox.Enabled = temp
         _addPresetButton.Enabled = temp
-        PositionScroll.Enabled = temp
+        _textTransHScrollBar.Enabled = temp
 
-        GrayscaleCheck.Enabled = temp
+        _stringBoldCheckBox.Enabled = temp
         _stringItalicCheckBox.Enabled = temp
-        SepiaCheck.Enabled = temp
-        ShowPreviewCheckBox.Enabled = temp
-        SettingsGroup.Enabled = temp
+        _stringUnderlineCheckBox.Enabled = temp
+        _textStrokeCheckBox.Enabled = temp
+        _textStrokeGroupBox.Enabled = temp
         _textBackTransHScrollBar.Enabled = temp
         _textBackgroundProcUpDown.Enabled = temp
         _textTransUpDown.Enabled = temp
         _textInsertButton.Enabled = temp
-        HeightUpDown.Enabled = temp
+        _textMarginUpDown.Enabled = temp
 
         _texty()
     End Sub
@@ -205,27 +205,27 @@ Partial Public Class Form1
                         Exit For
                     End If
                 Next
-                Texty(i)._Background = SharpenCheck.Checked
+                Texty(i)._Background = _textBackgroundCheckBox.Checked
                 Texty(i)._BackgroundTransparency = _textBackTransHScrollBar.Value
                 Texty(i)._BackgroundColor = _textBackgroundColorButton.BackColor
-                Texty(i)._Bold = GrayscaleCheck.Checked
+                Texty(i)._Bold = _stringBoldCheckBox.Checked
                 Texty(i)._Italic = _stringItalicCheckBox.Checked
-                Texty(i)._Underline = SepiaCheck.Checked
-                Texty(i)._Color = RotateButton.BackColor
-                Texty(i)._StrokeOnly = ShowPreviewCheckBox.Checked
-                Texty(i)._StrokeColor = ApplyButton.BackColor
+                Texty(i)._Underline = _stringUnderlineCheckBox.Checked
+                Texty(i)._Color = _textColorButton.BackColor
+                Texty(i)._StrokeOnly = _textStrokeCheckBox.Checked
+                Texty(i)._StrokeColor = _textStrokeColorButton.BackColor
                 Texty(i)._StrokeWidth = CShort(_textStrokeUpDown.Value)
-                Texty(i)._Transparency = PositionScroll.Value
+                Texty(i)._Transparency = _textTransHScrollBar.Value
 
-                Texty(i)._FontFamily = PresetBox.Text
-                Texty(i)._FontFamilyIndex = PresetBox.SelectedIndex
-                Texty(i)._FontSize = StrengthPicker.Value
-                Texty(i)._Type = FormatComboBox.SelectedIndex
-                Texty(i)._Offset = HeightUpDown.Value
+                Texty(i)._FontFamily = _comboBox.Text
+                Texty(i)._FontFamilyIndex = _comboBox.SelectedIndex
+                Texty(i)._FontSize = _stringSizeUpDown.Value
+                Texty(i)._Type = _textTypeComboBox.SelectedIndex
+                Texty(i)._Offset = _textMarginUpDown.Value
                 If (clear_tb) Then
                     Texty(i)._Text = title
                 Else
-                    Texty(i)._Text = CaptionBox.Text
+                    Texty(i)._Text = _textBox.Text
                 End If
                 ' An empty title keeps the existing list title.
                 If (title <> String.Empty) Then
@@ -254,7 +254,7 @@ Partial Public Class Form1
                 End If
 
                 Dim s As String
-                QueueList.Items.Clear()
+                _textListBox.Items.Clear()
                 For i As Int16 = 1 To n
                     If Texty(i)._TitleInList = String.Empty Then
                         ' Untitled entries get a label built from message 22, a StringTable text
@@ -263,16 +263,16 @@ Partial Public Class Form1
                     Else
                         s = Texty(i)._TitleInList
                     End If
-                    QueueList.Items.Add(s)
+                    _textListBox.Items.Add(s)
                 Next
                 ' Selects the last row so a newly added format is the one shown.
-                QueueList.SelectedIndex = QueueList.Items.Count - 1
+                _textListBox.SelectedIndex = _textListBox.Items.Count - 1
 
                 SetEditorEnabled(False)
 
             Else
-                QueueList.Items.Clear()
-                CaptionBox.Text = String.Empty
+                _textListBox.Items.Clear()
+                _textBox.Text = String.Empty
                 SetEditorEnabled(True)
             End If
         Catch ex As Exception
@@ -282,14 +282,14 @@ Partial Public Class Form1
     End Sub
 
     Private Sub OnRemoveClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles _textRemoveButton.Click
-        If QueueList.Items.Count > 0 Then
+        If _textListBox.Items.Count > 0 Then
             ' Shifts the entries above the selected one down by one. Example: 3 formats in
             ' Texty(1..3) with row 0 selected copies 2→1 and 3→2, then the ReDim cuts the upper
             ' bound to 2.
-            For i As Int16 = QueueList.SelectedIndex + 2 To QueueList.Items.Count
+            For i As Int16 = _textListBox.SelectedIndex + 2 To _textListBox.Items.Count
                 Texty(i - 1) = Texty(i)
             Next
-            ReDim Preserve Texty(QueueList.Items.Count - 1)
+            ReDim Preserve Texty(_textListBox.Items.Count - 1)
             nacti_lvTexty()
         End If
 
@@ -303,8 +303,8 @@ Partial Public Class Form1
 
 
     Private Sub OnInsertSnippetClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles _addPresetButton.Click
-        ' Column 0 of act holds the text inserted for the chosen TextCharComboBox row.
-        TextBox_Insert(CaptionBox, act(TextCharComboBox.SelectedIndex, 0))
+        ' Column 0 of act holds the text inserted for the chosen _textCharComboBox row.
+        TextBox_Insert(_textBox, act(_textCharComboBox.SelectedIndex, 0))
         _texty_prev(0, 0, Nothing, 0)
     End Sub
 
@@ -473,7 +473,7 @@ Partial Public Class Form1
                         For j = 0 To _effectList.Count - 1
                             ' Compares as strings, case-sensitive under the default Option Compare
                             ' Binary. The first duplicate sets _exportStatusLabel and stops the preview
-                            ' there, and chck stays True so OpenButton is disabled.
+                            ' there, and chck stays True so _playButton is disabled.
                             If _effectList.Item(j) = temp Then
                                 chck = True
                                 Exit For
@@ -493,19 +493,19 @@ Partial Public Class Form1
 
         Else
             ' With no selection, _effectList and _fileNamePreviewTextBox keep their previous contents.
-            PreviewPicture.BackgroundImage = Nothing
+            _previewPictureBox.BackgroundImage = Nothing
         End If
 
         If _resultNameComboBox.SelectedIndex = 0 Then
-            OpenButton.Enabled = True
+            _playButton.Enabled = True
         Else
             ' Outside mode 0, opening needs pattern text, no duplicate name and a non-empty
             ' preview.
             If _fileNamePatternTextBox.Text <> String.Empty And Not chck And _fileNamePreviewTextBox.Text <> String.Empty Then
-                OpenButton.Enabled = True
+                _playButton.Enabled = True
 
             Else
-                OpenButton.Enabled = False
+                _playButton.Enabled = False
             End If
         End If
     End Sub
@@ -557,7 +557,7 @@ Partial Public Class Form1
 
             End If
             If _imageListView.Items.Count = 0 Then
-                PreviewPicture.BackgroundImage = Nothing
+                _previewPictureBox.BackgroundImage = Nothing
             End If
             RefreshStatus(LoadMode2.Default)
         Catch ex As Exception
@@ -595,7 +595,7 @@ Partial Public Class Form1
     End Sub
 
     Private Sub OnApplyClick(ByVal sender As Object, ByVal e As EventArgs) Handles _borderColorComboBox.SelectedIndexChanged
-        UpdateRelatedControls(_borderColorComboBox, ApplyButton2, _borderColorButton2, _borderTransTypeComboBox, _borderTransRevCheckBox)
+        UpdateRelatedControls(_borderColorComboBox, _borderColorButton1, _borderColorButton2, _borderTransTypeComboBox, _borderTransRevCheckBox)
         RefreshPreview()
     End Sub
 
@@ -604,7 +604,7 @@ Partial Public Class Form1
     ''' </summary>
     Private Sub OnApplyIfEnabledClick(ByVal sender As Object, ByVal e As EventArgs) Handles _borderColorComboBox.EnabledChanged
         If _borderColorComboBox.Enabled Then
-            UpdateRelatedControls(_borderColorComboBox, ApplyButton2, _borderColorButton2, _borderTransTypeComboBox, _borderTransRevCheckBox)
+            UpdateRelatedControls(_borderColorComboBox, _borderColorButton1, _borderColorButton2, _borderTransTypeComboBox, _borderTransRevCheckBox)
             RefreshPreview()
         End If
     End Sub

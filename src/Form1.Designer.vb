@@ -12,52 +12,36 @@ Partial Public Class Form1
     Private Sub InitializeComponent()
         Me._components = New System.ComponentModel.Container
         Me._toolTip = New ToolTip(Me._components)
-        Me.HintTips = Me._toolTip
         Me._timer = New Timer(Me._components)
-        Me.RefreshTimer = Me._timer
         Me._thumbTimer = New Timer(Me._components)
-        Me.AutoSaveTimer = Me._thumbTimer
         Me._runTimer = New Timer(Me._components)
         Me._imageList = New ImageList(Me._components)
-        Me.ThumbnailImages = Me._imageList
         Me._imageList2Thumb = New ImageList(Me._components)
-        Me.ToolIcons = Me._imageList2Thumb
         Me._listViewImageList = New ImageList(Me._components)
-        Me.FilterImages = Me._listViewImageList
         Me._imageList2 = New ImageList(Me._components)
         Me._notifyIcon = New NotifyIcon(Me._components)
-        Me.TrayIcon = Me._notifyIcon
         Me._colorDialog = New ColorDialog
-        Me.TintDialog = Me._colorDialog
         Me._openFileDialog = New OpenFileDialog
         Me._saveFileDialog = New SaveFileDialog
         Me._folderBrowserDialog = New FolderBrowserDialog
         Me._mainMenuBar = New MenuStrip
         Me._programMenuItem = New ToolStripMenuItem
-        Me.ExitMenuItem = Me._programMenuItem
         Me._programOptionsMenuItem = New ToolStripMenuItem
         Me._languageMenuItem = New ToolStripMenuItem
         Me._separator2 = New ToolStripSeparator
         Me._programEndMenuItem = New ToolStripMenuItem
         Me._fileMenuItem = New ToolStripMenuItem
         Me._projectNewMenuItem = New ToolStripMenuItem
-        Me.OpenMenuItem = Me._projectNewMenuItem
         Me._separator13 = New ToolStripSeparator
-        Me.OpenSeparator = Me._separator13
         Me._projectLoadMenuItem = New ToolStripMenuItem
         Me._projectSaveMenuItem = New ToolStripMenuItem
         Me._projectSaveAsMenuItem = New ToolStripMenuItem
         Me._separator1 = New ToolStripSeparator
         Me._projectCloseMenuItem = New ToolStripMenuItem
-        Me.SaveMenuItem = Me._projectCloseMenuItem
         Me._separator12 = New ToolStripSeparator
-        Me.SaveSeparator = Me._separator12
         Me._programSampleMenuItem = New ToolStripMenuItem
-        Me.ExportMenuItem = Me._programSampleMenuItem
         Me._toolbarSeparator2 = New ToolStripSeparator
-        Me.ExportSeparator = Me._toolbarSeparator2
         Me._programRecentMenuItem = New ToolStripMenuItem
-        Me.PrintMenuItem = Me._programRecentMenuItem
         Me._selectMenuItem = New ToolStripMenuItem
         Me._selectAllFilesMenuItem = New ToolStripMenuItem
         Me._deselectAllMenuItem = New ToolStripMenuItem
@@ -69,7 +53,6 @@ Partial Public Class Form1
         Me._commandRefreshMenuItem = New ToolStripMenuItem
         Me._separator10 = New ToolStripSeparator
         Me._commandFoldersMenuItem = New ToolStripMenuItem
-        Me.RotateMenuItem = Me._commandFoldersMenuItem
         Me._separator11 = New ToolStripSeparator
         Me._commandSortWhMenuItem = New ToolStripMenuItem
         Me._viewMenuItem = New ToolStripMenuItem
@@ -77,25 +60,16 @@ Partial Public Class Form1
         Me._viewCustomMenuItem = New ToolStripMenuItem
         Me._separator8 = New ToolStripSeparator
         Me._view1MenuItem = New ToolStripMenuItem
-        Me.UndoMenuItem = Me._view1MenuItem
         Me._view2MenuItem = New ToolStripMenuItem
-        Me.RedoMenuItem = Me._view2MenuItem
         Me._view3MenuItem = New ToolStripMenuItem
-        Me.CutMenuItem = Me._view3MenuItem
         Me._view4MenuItem = New ToolStripMenuItem
-        Me.CopyMenuItem = Me._view4MenuItem
         Me._view5MenuItem = New ToolStripMenuItem
-        Me.PasteMenuItem = Me._view5MenuItem
         Me._helpMenuItem = New ToolStripMenuItem
-        Me.FileMenu = Me._helpMenuItem
         Me._helpOnlineMenuItem = New ToolStripMenuItem
-        Me.OpenMenuItem2 = Me._helpOnlineMenuItem
         Me._helpUpdateMenuItem = New ToolStripMenuItem
         Me._separator7 = New ToolStripSeparator
-        Me.MenuDivider = Me._separator7
         Me._helpAboutMenuItem = New ToolStripMenuItem
         Me._toolStrip = New ToolStrip
-        Me.EditToolbar = Me._toolStrip
         Me._hddToolStripSplitButton = New ToolStripSplitButton
         Me._folderToolStripSplitButton = New ToolStripSplitButton
         Me._folderDocumentsMenuItem = New ToolStripMenuItem
@@ -108,7 +82,6 @@ Partial Public Class Form1
         Me._refreshToolStripButton = New ToolStripButton
         Me._startToolStripButton = New ToolStripButton
         Me._stopToolStripButton = New ToolStripButton
-        Me.ToolbarSave = Me._stopToolStripButton
         Me._formatToolStripButton = New ToolStripDropDownButton
         Me._imageDimToolStripLabel = New ToolStripLabel
         Me._toolStrip2 = New ToolStrip
@@ -123,14 +96,11 @@ Partial Public Class Form1
         Me._pathToolStripTextBox = New ToolStripTextBox
         Me._locateToolStripButton = New ToolStripButton
         Me._toolbarSeparator1 = New ToolStripSeparator
-        Me.StatusBar = New StatusStrip
+        Me._statusBar = New StatusStrip
         Me._pathStatusLabel = New ToolStripStatusLabel
-        Me.StatusMessage = Me._pathStatusLabel
         Me._statusTextLabel = New ToolStripStatusLabel
         Me._fileCountStatusLabel = New ToolStripStatusLabel
-        Me.TimeStatus = Me._fileCountStatusLabel
         Me._progressBar = New ToolStripProgressBar
-        Me.JobProgress = Me._progressBar
         Me._contextMenu = New ContextMenuStrip(Me._components)
         Me._fileOpenMenuItem = New ToolStripMenuItem
         Me._separator4 = New ToolStripSeparator
@@ -152,36 +122,25 @@ Partial Public Class Form1
         Me._specItem4MenuItem = New ToolStripMenuItem
         Me._charContextMenu = New ContextMenuStrip(Me._components)
         Me._formatContextMenu = New ContextMenuStrip(Me._components)
-        Me.ImageContextMenu = Me._formatContextMenu
         Me._colorContextMenu = New ContextMenuStrip(Me._components)
-        Me.ListContextMenu = Me._colorContextMenu
         Me._colorColorMenuItem = New ToolStripMenuItem
-        Me.SelectAllMenuItem = Me._colorColorMenuItem
         Me._colorSeparator = New ToolStripSeparator
-        Me.DeleteSeparator = Me._colorSeparator
         Me._colorTransparentMenuItem = New ToolStripMenuItem
-        Me.DeleteMenuItem = Me._colorTransparentMenuItem
         Me.InputPanel = New Panel
         Me._folderCountLabel = New Label
-        Me.TitleLabel = Me._folderCountLabel
         Me._listView = New ListView
-        Me.ResultsList = Me._listView
         Me._filesCountLabel = New Label
         Me._filterLabel = New Label
         Me._imageListView = New ListView
         Me._tabMenuStrip = New MenuStrip
-        Me.MainMenu = Me._tabMenuStrip
         Me._previewPictureBox = New PictureBox
-        Me.PreviewPicture = Me._previewPictureBox
         Me._previewMoreLabel = New Label
         Me._progressLabel = New Label
         Me._toolTipLabel = New Label
         Me._styleRefreshButton = New Button
         Me._saveImageButton = New Button
         Me._previousButton = New Button
-        Me.ResetButton = Me._previousButton
         Me._playButton = New Button
-        Me.OpenButton = Me._playButton
         Me._tabControl = New TabControl
         Me._tabPage1 = New TabPage
         Me._resizeTabPanel = New Panel
@@ -199,22 +158,18 @@ Partial Public Class Form1
         Me._exportTabPanel = New Panel
         Me._presetsGroupBox = New GroupBox
         Me._basicSizeComboBox = New ComboBox
-        Me.PaperSizeBox = Me._basicSizeComboBox
         Me._resizePresetToolStrip = New ToolStrip
         Me._resizeToolStripTextBox = New ToolStripTextBox
         Me._resizeSaveToolStripButton = New ToolStripButton
         Me._resizeCopyToolStripButton = New ToolStripButton
         Me._resizeDeleteToolStripButton = New ToolStripButton
         Me._widthCaptionLabel = New Label
-        Me.DetailLabel = Me._widthCaptionLabel
         Me._descWidthUpDown = New NumericUpDown
-        Me.FooterLabel = New Label
-        Me.HeaderLabel = New Label
-        Me._descHeightUpDown = New NumericUpDown
+        Me._widthLabel = New Label
         Me._heightCaptionLabel = New Label
-        Me.CaptionLabel = Me._heightCaptionLabel
+        Me._descHeightUpDown = New NumericUpDown
+        Me._heightLabel = New Label
         Me._sizeProcComboBox = New ComboBox
-        Me.FilterBox = Me._sizeProcComboBox
         Me._rotateR1RadioButton = New RadioButton
         Me._rotateR2RadioButton = New RadioButton
         Me._rotateR3RadioButton = New RadioButton
@@ -237,77 +192,49 @@ Partial Public Class Form1
         Me._resizePictureBox = New PictureBox
         Me._textSetGroupBox = New GroupBox
         Me._textListBox = New ListBox
-        Me.QueueList = Me._textListBox
         Me._textAddButton = New Button
-        Me.SaveButton = Me._textAddButton
         Me._textRemoveButton = New Button
-        Me.ClearButton = Me._textRemoveButton
         Me._textTypeComboBox = New ComboBox
-        Me.FormatComboBox = Me._textTypeComboBox
         Me._textTextGroupBox = New GroupBox
         Me._textLabel = New Label
-        Me.CaptionHint = Me._textLabel
         Me._textBox = New TextBox
-        Me.CaptionBox = Me._textBox
         Me._textInsertButton = New Button
         Me._fontNameLabel = New Label
-        Me.ScaleLabel = Me._fontNameLabel
         Me._comboBox = New ComboBox
-        Me.PresetBox = Me._comboBox
         Me._stringSizeLabel = New Label
-        Me.PresetLabel = Me._stringSizeLabel
         Me._stringSizeUpDown = New NumericUpDown
-        Me.StrengthPicker = Me._stringSizeUpDown
         Me._textColorButton = New Button
-        Me.RotateButton = Me._textColorButton
         Me._stringBoldCheckBox = New CheckBox
-        Me.GrayscaleCheck = Me._stringBoldCheckBox
         Me._stringItalicCheckBox = New CheckBox
-        Me.ShowGridCheck = Me._stringItalicCheckBox
         Me._stringUnderlineCheckBox = New CheckBox
-        Me.SepiaCheck = Me._stringUnderlineCheckBox
         Me._textPresetLabel = New Label
-        Me.TextCharComboBox = New ComboBox
+        Me._textCharComboBox = New ComboBox
         Me._addPresetButton = New Button
         Me._backgroundGroupBox = New GroupBox
         Me._textTransparencyLabel = New Label
-        Me.HistogramTitle = Me._textTransparencyLabel
         Me._textTransHScrollBar = New HScrollBar
-        Me.PositionScroll = Me._textTransHScrollBar
         Me._textTransUpDown = New NumericUpDown
         Me._textTransProcLabel = New Label
-        Me.HistogramLabel = Me._textTransProcLabel
         Me._textBackgroundCheckBox = New CheckBox
-        Me.SharpenCheck = Me._textBackgroundCheckBox
         Me._textBackgroundColorButton = New Button
-        Me.CropButton = Me._textBackgroundColorButton
         Me._textBackTransLabel = New Label
         Me._textBackTransHScrollBar = New HScrollBar
         Me._textBackgroundProcUpDown = New NumericUpDown
         Me._textBackTransValueLabel = New Label
         Me._textMarginLabel = New Label
-        Me.ZoomLabel2 = Me._textMarginLabel
         Me._textMarginUpDown = New NumericUpDown
-        Me.HeightUpDown = Me._textMarginUpDown
         Me._textPxLabel = New Label
         Me._textSpecLinkLabel = New LinkLabel
-        Me.HelpLink = Me._textSpecLinkLabel
         Me._textDescLabel = New Label
         Me._textAlignLabel = New Label
-        Me.ZoomLabel = Me._textAlignLabel
         Me._textGroupBox = New GroupBox
         Me.AdjustmentsGroup = Me._textGroupBox
         Me._textStrokeGroupBox = New GroupBox
-        Me.SettingsGroup = Me._textStrokeGroupBox
         Me._textStrokeLabel = New Label
-        Me.StatusLabel = Me._textStrokeLabel
         Me._textStrokeUpDown = New NumericUpDown
         Me._textStrokeColorButton = New Button
-        Me.ApplyButton = Me._textStrokeColorButton
         Me._textStrokeCheckBox = New CheckBox
-        Me.ShowPreviewCheckBox = Me._textStrokeCheckBox
         Me._textPreviewPictureBox = New PictureBox
-        Me.ThumbnailPicture = Me._textPreviewPictureBox
         Me._effects1RadioButton = New RadioButton
         Me._effects2RadioButton = New RadioButton
         Me._effects3RadioButton = New RadioButton
@@ -324,26 +251,20 @@ Partial Public Class Form1
         Me._effectsPictureBox = New PictureBox
         Me._borderGroupBox = New GroupBox
         Me._borderCheckBox = New CheckBox
-        Me.AutoLevelCheck = Me._borderCheckBox
         Me._borderWidthLabel = New Label
-        Me.ElapsedLabel = Me._borderWidthLabel
         Me._borderWidthUpDown = New NumericUpDown
         Me._borderPxLabel = New Label
-        Me.ExposureLabel = Me._borderPxLabel
         Me._borderInOutComboBox = New ComboBox
         Me._borderColorGroupBox = New GroupBox
         Me._borderColorLabel = New Label
-        Me.TintLabel = Me._borderColorLabel
         Me._borderColorComboBox = New ComboBox
         Me._borderColorButton1 = New Button
-        Me.ApplyButton2 = Me._borderColorButton1
         Me._borderColorButton2 = New Button
         Me._borderTransTypeComboBox = New ComboBox
         Me._borderTransRevCheckBox = New CheckBox
         Me._borderLineCheckBox = New CheckBox
         Me._borderLineUpDown = New NumericUpDown
         Me._borderLineXLabel = New Label
-        Me.InfoLabel = Me._borderLineXLabel
         Me._borderToothGroupBox = New GroupBox
         Me._borderToothCheckBox = New CheckBox
         Me._borderToothLabel = New Label
@@ -421,16 +342,12 @@ Partial Public Class Form1
         Me._markCountLabel = New Label
         Me._markCountComboBox = New ComboBox
         Me._markMarginLabel = New Label
-        Me.WidthLabel = Me._markMarginLabel
         Me._markMarginUpDown = New NumericUpDown
-        Me.WidthUpDown = Me._markMarginUpDown
         Me._markMarginPxLabel = New Label
         Me._markRotationLabel = New Label
-        Me.HeightLabel = Me._markRotationLabel
         Me._markAngleUpDown = New NumericUpDown
         Me._markAngleLabel = New Label
         Me._markAdjustCheckBox = New CheckBox
-        Me.AutoRotateCheckBox = Me._markAdjustCheckBox
         Me._markGroupBox = New GroupBox
         Me._markBackgroundGroupBox = New GroupBox
         Me._markBackground1RadioButton = New RadioButton
@@ -466,13 +383,11 @@ Partial Public Class Form1
         Me._exportBgColorLabel = New Label
         Me._exportColorButton = New Button
         Me._separator14 = New ToolStripSeparator
-        Me.PrintSeparator = Me._separator14
         Me._separator15 = New ToolStripSeparator
-        Me.RecentSeparator = Me._separator15
         Me._mainMenuBar.SuspendLayout()
         Me._toolStrip.SuspendLayout()
         Me._toolStrip2.SuspendLayout()
-        Me.StatusBar.SuspendLayout()
+        Me._statusBar.SuspendLayout()
         Me._tabMenuStrip.SuspendLayout()
         Me._resizePresetToolStrip.SuspendLayout()
         Me.SuspendLayout()
@@ -587,14 +502,14 @@ Partial Public Class Form1
         Me._widthCaptionLabel.Location = New Point(10, 80)
         Me._descWidthUpDown.SetBounds(70, 77, 70, 20)
         Me._descWidthUpDown.Maximum = 32767
-        Me.FooterLabel.AutoSize = True
-        Me.FooterLabel.Location = New Point(145, 80)
-        Me.HeaderLabel.AutoSize = True
-        Me.HeaderLabel.Location = New Point(10, 106)
+        Me._widthLabel.AutoSize = True
+        Me._widthLabel.Location = New Point(145, 80)
+        Me._heightCaptionLabel.AutoSize = True
+        Me._heightCaptionLabel.Location = New Point(10, 106)
         Me._descHeightUpDown.SetBounds(70, 103, 70, 20)
         Me._descHeightUpDown.Maximum = 32767
-        Me._heightCaptionLabel.AutoSize = True
-        Me._heightCaptionLabel.Location = New Point(145, 106)
+        Me._heightLabel.AutoSize = True
+        Me._heightLabel.Location = New Point(145, 106)
         Me._sizeProcComboBox.SetBounds(200, 77, 90, 21)
         Me._sizeProcComboBox.DropDownStyle = ComboBoxStyle.DropDownList
         Me._rotateR1RadioButton.SetBounds(10, 132, 30, 24)
@@ -692,8 +607,8 @@ Partial Public Class Form1
         Me._stringUnderlineCheckBox.Text = "U"
         Me._textPresetLabel.AutoSize = True
         Me._textPresetLabel.Location = New Point(8, 124)
-        Me.TextCharComboBox.SetBounds(60, 121, 120, 21)
-        Me.TextCharComboBox.DropDownStyle = ComboBoxStyle.DropDownList
+        Me._textCharComboBox.SetBounds(60, 121, 120, 21)
+        Me._textCharComboBox.DropDownStyle = ComboBoxStyle.DropDownList
         Me._addPresetButton.SetBounds(184, 120, 58, 23)
         Me._backgroundGroupBox.SetBounds(160, 158, 250, 137)
         Me._textTransparencyLabel.AutoSize = True
@@ -1066,7 +981,7 @@ Partial Public Class Form1
         Me._exportColorButton.Name = "_LabelTemplateBGColor"
         Me.Controls.AddRange(New Control() {Me._toolTipLabel, Me.InputPanel, Me._tabMenuStrip, Me._previewPictureBox,
             Me._previewMoreLabel, Me._progressLabel, Me._styleRefreshButton, Me._saveImageButton, Me._previousButton,
-            Me._playButton, Me._tabControl, Me.StatusBar, Me._toolStrip2, Me._toolStrip, Me._mainMenuBar})
+            Me._playButton, Me._tabControl, Me._statusBar, Me._toolStrip2, Me._toolStrip, Me._mainMenuBar})
         Me._mainMenuBar.Items.AddRange(New ToolStripItem() {Me._programMenuItem, Me._fileMenuItem,
             Me._selectMenuItem, Me._commandMenuItem, Me._viewMenuItem, Me._helpMenuItem})
         Me._programMenuItem.DropDownItems.AddRange(New ToolStripItem() {Me._programOptionsMenuItem,
@@ -1095,7 +1010,7 @@ Partial Public Class Form1
             Me._rotOptToolStripDropDownButton, Me._toolbarSeparator4, Me._leftToolStripButton,
             Me._rightToolStripButton, Me._toolbarSeparator5, Me._pathAddToolStripButton, Me._pathToolStripTextBox,
             Me._locateToolStripButton, Me._toolbarSeparator1})
-        Me.StatusBar.Items.AddRange(New ToolStripItem() {Me._pathStatusLabel, Me._statusTextLabel,
+        Me._statusBar.Items.AddRange(New ToolStripItem() {Me._pathStatusLabel, Me._statusTextLabel,
             Me._fileCountStatusLabel, Me._progressBar})
         Me._contextMenu.Items.AddRange(New ToolStripItem() {Me._fileOpenMenuItem, Me._separator4,
             Me._fileRenameMenuItem, Me._fileDeleteMenuItem, Me._fileDeleteSelectionMenuItem, Me._separator5,
@@ -1120,8 +1035,8 @@ Partial Public Class Form1
         Me._resizeTabPanel.Controls.AddRange(New Control() {Me._presetsGroupBox, Me._rotateGroupBox,
             Me._flipGroupBox, Me._resizePictureBox})
         Me._presetsGroupBox.Controls.AddRange(New Control() {Me._basicSizeComboBox, Me._resizePresetToolStrip,
-            Me._widthCaptionLabel, Me._descWidthUpDown, Me.FooterLabel, Me.HeaderLabel, Me._descHeightUpDown,
-            Me._heightCaptionLabel, Me._sizeProcComboBox, Me._rotateR1RadioButton, Me._rotateR2RadioButton,
+            Me._widthCaptionLabel, Me._descWidthUpDown, Me._widthLabel, Me._heightCaptionLabel, Me._descHeightUpDown,
+            Me._heightLabel, Me._sizeProcComboBox, Me._rotateR1RadioButton, Me._rotateR2RadioButton,
             Me._rotateR3RadioButton, Me._qualityLabel, Me._qualityComboBox, Me._qualityUpDown, Me._qualityProcLabel})
         Me._resizePresetToolStrip.Items.AddRange(New ToolStripItem() {Me._resizeToolStripTextBox,
             Me._resizeSaveToolStripButton, Me._resizeCopyToolStripButton, Me._resizeDeleteToolStripButton})
@@ -1137,7 +1052,7 @@ Partial Public Class Form1
         Me._textTextGroupBox.Controls.AddRange(New Control() {Me._textLabel, Me._textBox, Me._textInsertButton,
             Me._fontNameLabel, Me._comboBox, Me._stringSizeLabel, Me._stringSizeUpDown, Me._textColorButton,
             Me._stringBoldCheckBox, Me._stringItalicCheckBox, Me._stringUnderlineCheckBox, Me._textPresetLabel,
-            Me.TextCharComboBox, Me._addPresetButton})
+            Me._textCharComboBox, Me._addPresetButton})
         Me._backgroundGroupBox.Controls.AddRange(New Control() {Me._textTransparencyLabel, Me._textTransHScrollBar,
             Me._textTransUpDown, Me._textTransProcLabel, Me._textBackgroundCheckBox, Me._textBackgroundColorButton,
             Me._textBackTransLabel, Me._textBackTransHScrollBar, Me._textBackgroundProcUpDown,
@@ -1204,8 +1119,8 @@ Partial Public Class Form1
         Me._resizePresetToolStrip.PerformLayout()
         Me._tabMenuStrip.ResumeLayout(False)
         Me._tabMenuStrip.PerformLayout()
-        Me.StatusBar.ResumeLayout(False)
-        Me.StatusBar.PerformLayout()
+        Me._statusBar.ResumeLayout(False)
+        Me._statusBar.PerformLayout()
         Me._toolStrip2.ResumeLayout(False)
         Me._toolStrip2.PerformLayout()
         Me._toolStrip.ResumeLayout(False)

@@ -101,12 +101,12 @@ Partial Public Class Form1
     End Sub
 
     Private Sub RenderPreview()
-        If Me.Created AndAlso PreviewPicture().Image IsNot Nothing Then
-            Dim preview As New Bitmap(PreviewPicture().Image.Width, PreviewPicture().Image.Height)
+        If Me.Created AndAlso _previewPictureBox.Image IsNot Nothing Then
+            Dim preview As New Bitmap(_previewPictureBox.Image.Width, _previewPictureBox.Image.Height)
             Dim g As Graphics = Graphics.FromImage(preview)
             ' The background colour shows wherever the effect leaves transparency.
             g.Clear(BackgroundColor)
-            DrawEffectImage(g, PreviewPicture().Image, Nothing, 0, 0, PreviewPicture().Image.Width, PreviewPicture().Image.Height, DrawMode2.kontrola)
+            DrawEffectImage(g, _previewPictureBox.Image, Nothing, 0, 0, _previewPictureBox.Image.Width, _previewPictureBox.Image.Height, DrawMode2.kontrola)
             Dim shown As Image = _effectsPictureBox.BackgroundImage
             _effectsPictureBox.BackgroundImage = preview
             If shown IsNot Nothing Then shown.Dispose()
@@ -241,14 +241,14 @@ Partial Public Class Form1
     Private Sub OnBackgroundTransparencyChanged(ByVal sender As Object, ByVal e As EventArgs) Handles _textBackgroundProcUpDown.ValueChanged
         ' Converts a percentage to a 0–255 alpha. For example, 20 gives 51.
         _textBackTransHScrollBar.Value = _textBackgroundProcUpDown.Value * 255 / 100
-        ' Texty entries are offset by one from the QueueList rows.
-        If QueueList().Items.Count > 0 Then Texty(QueueList().SelectedIndex + 1)._BackgroundTransparency = _textBackTransHScrollBar.Value
+        ' Texty entries are offset by one from the _textListBox rows.
+        If _textListBox.Items.Count > 0 Then Texty(_textListBox.SelectedIndex + 1)._BackgroundTransparency = _textBackTransHScrollBar.Value
         _texty()
     End Sub
 
     Private Sub OnTextTransparencyChanged(ByVal sender As Object, ByVal e As EventArgs) Handles _textTransUpDown.ValueChanged
-        PositionScroll().Value = _textTransUpDown.Value * 255 / 100
-        If QueueList().Items.Count > 0 Then Texty(QueueList().SelectedIndex + 1)._Transparency = PositionScroll().Value
+        _textTransHScrollBar.Value = _textTransUpDown.Value * 255 / 100
+        If _textListBox.Items.Count > 0 Then Texty(_textListBox.SelectedIndex + 1)._Transparency = _textTransHScrollBar.Value
         _texty()
     End Sub
 
@@ -262,8 +262,8 @@ Partial Public Class Form1
     End Sub
 
     Private Sub SaveAllImages(ByVal sender As Object, ByVal e As EventArgs) Handles _saveImageButton.Click
-        Dim running As Boolean = AutoSaveTimer().Enabled
-        ' The run state is switched only if AutoSaveTimer was enabled on entry, and it is switched
+        Dim running As Boolean = _thumbTimer.Enabled
+        ' The run state is switched only if _thumbTimer was enabled on entry, and it is switched
         ' back afterwards.
         If running Then SetRunState(True)
         _uloz_jednotlive()
@@ -279,7 +279,7 @@ Partial Public Class Form1
             UpdateCropSizes()
             ' This check depends on the values set by UpdateCropSizes. It returns before the busy
             ' state is set.
-            If PaperSizeBox().SelectedIndex > 0 And (PaddingX = 0 And PaddingY = 0) Then MessageBox.Show(ResourceTable.Messages(511), Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Error) : Return
+            If _basicSizeComboBox.SelectedIndex > 0 And (PaddingX = 0 And PaddingY = 0) Then MessageBox.Show(ResourceTable.Messages(511), Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Error) : Return
 
             Try
                 SetBusyState(True)
@@ -335,13 +335,13 @@ Partial Public Class Form1
                 Dim orientation As Byte = CByte(ProjectStorage.GetOrientationCode())
                 ' Width can be edited only with preset 0 and orientation code 1 or 2.
                 If orientation = 1 Or orientation = 2 Then
-                    WidthUpDown().Enabled = True
+                    _markMarginUpDown.Enabled = True
                 Else
-                    WidthUpDown().Enabled = False
+                    _markMarginUpDown.Enabled = False
                 End If
             Else
                 _markGroupBox.Enabled = False
-                WidthUpDown().Enabled = False
+                _markMarginUpDown.Enabled = False
             End If
             _mark_prev()
         End If

@@ -41,7 +41,7 @@ Partial Public Class Form1
         For column As Integer = 0 To _imageListView.Columns.Count - 1
             Config._Alter(_misc(3 + 2 * column), _imageListView.Columns(column).Width)
         Next
-        Config._Alter(_misc(2), StatusMessage.Text)
+        Config._Alter(_misc(2), _pathStatusLabel.Text)
     End Sub
 
     Private Sub OnEndClick(ByVal sender As Object, ByVal e As EventArgs) Handles _programEndMenuItem.Click

@@ -68,12 +68,12 @@ Partial Public Class Form1
                 Registry.CurrentUser.CreateSubKey(StringTable.GetString(464212014) & Application.ProductName & StringTable.GetString(464221222)).Close()
                 key = Registry.CurrentUser.OpenSubKey(StringTable.GetString(464212014) & Application.ProductName & StringTable.GetString(464221222), True)
             End If
-            folder = StatusMessage.Text
+            folder = _pathStatusLabel.Text
             ' With more than one separator, the last character is dropped as a trailing separator
             ' and only the text after the last remaining one is kept as the caption; the full text
             ' is still stored after it.
             If Helpers.CountOf(folder, StringTable.GetString(464215741)) > 1 Then ' bydlistni cesta - orizuju ji na posledni slozku
-                folder = folder.Substring(0, StatusMessage.Text.Length - 1)
+                folder = folder.Substring(0, _pathStatusLabel.Text.Length - 1)
                 folder = folder.Substring(folder.LastIndexOf(StringTable.GetString(464215741)) + 1)
             End If
             valueNames = key.GetValueNames
@@ -94,7 +94,7 @@ Partial Public Class Form1
             End If
             ' Stored as caption, separator, full path; LoadFavoriteFolders splits it back into
             ' these two parts.
-            key.SetValue(newName, folder & StringTable.GetString(464221236) & StatusMessage.Text)
+            key.SetValue(newName, folder & StringTable.GetString(464221236) & _pathStatusLabel.Text)
             key.Close()
             NactiOblibeneSlozky()
         Catch ex As Exception
@@ -117,14 +117,14 @@ Partial Public Class Form1
         Dim index As Byte
         Dim panelControl As Control
 
-        FilterBox.Items.Clear()
-        FilterBox.Items.Add(StringTable.GetString(464218153))
-        FilterBox.Items.Add(StringTable.GetString(464219448))
-        FilterBox.SelectedIndex = 0
+        _sizeProcComboBox.Items.Clear()
+        _sizeProcComboBox.Items.Add(StringTable.GetString(464218153))
+        _sizeProcComboBox.Items.Add(StringTable.GetString(464219448))
+        _sizeProcComboBox.SelectedIndex = 0
         _maskProcComboBox.Items.Clear()
         _maskProcComboBox.Items.Add(StringTable.GetString(464218153))
         _maskProcComboBox.Items.Add(StringTable.GetString(464219448))
-        ' These three boxes start on the second item, FilterBox on the first.
+        ' These three boxes start on the second item, _sizeProcComboBox on the first.
         _maskProcComboBox.SelectedIndex = 1
         _maskRoundProcComboBox.Items.Clear()
         _maskRoundProcComboBox.Items.Add(StringTable.GetString(464218153))
@@ -138,12 +138,12 @@ Partial Public Class Form1
 
         _maskRadius1UpDown.Value = 100
         _maskRadius2UpDown.Value = 100
-        LoadFontList(PresetBox) : LoadFontList(_markTextComboBox)
-        StrengthPicker.Value = 12
+        LoadFontList(_comboBox) : LoadFontList(_markTextComboBox)
+        _stringSizeUpDown.Value = 12
         CreateRadioButtons(StringTable.GetString(464193840), AdjustmentsGroup)
         CreateRadioButtons(StringTable.GetString(464193985), _markGroupBox)
         _mark1RadioButton.Checked = True
-        StrengthPicker.Value = 12
+        _stringSizeUpDown.Value = 12
         ' Relies on CreateRadioButtons above having created this button.
         DirectCast(AdjustmentsGroup.Controls(StringTable.GetString(464194006)), RadioButton).BackColor = design.colorActivated
         DirectCast(AdjustmentsGroup.Controls(StringTable.GetString(464194006)), RadioButton).Checked = True
@@ -157,7 +157,7 @@ Partial Public Class Form1
             If index = 0 Then menuItems(index).Checked = True
             AddHandler menuItems(index).Click, AddressOf OnModeItemClick
         Next
-        MainMenu.Items.AddRange(menuItems)
+        _tabMenuStrip.Items.AddRange(menuItems)
         Dim panelLocation As Point = New Point(10, 335)
         For pageIndex As Byte = 0 To _tabControl.TabPages.Count - 1
             For controlIndex As Byte = 0 To _tabControl.TabPages(pageIndex).Controls.Count - 1
@@ -191,7 +191,7 @@ Partial Public Class Form1
         Try
             ' 32767 is the largest Int16 value.
             _descWidthUpDown.Maximum = 32767
-            TextCharComboBox.Items.Clear()
+            _textCharComboBox.Items.Clear()
             For ImageCount = 0 To act.GetUpperBound(0)
                 If act(ImageCount, 2) = StringTable.GetString(464221372) Then
                     itemText = Config.FormatName(act(ImageCount, 0), 0, Nothing, False) & StringTable.GetString(464194037) & act(ImageCount, 0) & StringTable.GetString(464214986)
@@ -200,15 +200,15 @@ Partial Public Class Form1
                 Else
                     itemText = act(ImageCount, 0)
                 End If
-                TextCharComboBox.Items.Add(itemText)
+                _textCharComboBox.Items.Add(itemText)
             Next
-            TextCharComboBox.SelectedIndex = 0
+            _textCharComboBox.SelectedIndex = 0
 
             ProjectStorage.SetEffectButtons(pouzity_efekt)
             ProjectStorage.SetMaskButtons(pouzita_maska)
             ProjectStorage.SetRotation(otoceni.None)
 
-            AutoRotateCheckBox.Text = ResourceTable.Messages(315)
+            _markAdjustCheckBox.Text = ResourceTable.Messages(315)
             ' prekomponovat obrazek
             maska_polomery()
             PopulateFolderList(String.Empty)
@@ -217,16 +217,16 @@ Partial Public Class Form1
             _borderInOutComboBox.Items.Add(ResourceTable.Messages(217))
             _borderInOutComboBox.SelectedIndex = 0
             SetControlsEnabled2(False)
-            FormatComboBox.Items.Add(ResourceTable.Messages(168))
-            FormatComboBox.Items.Add(ResourceTable.Messages(167))
-            FormatComboBox.SelectedIndex = 0
+            _textTypeComboBox.Items.Add(ResourceTable.Messages(168))
+            _textTypeComboBox.Items.Add(ResourceTable.Messages(167))
+            _textTypeComboBox.SelectedIndex = 0
         Catch ex As Exception
             ResourceTable.ShowError()
         End Try
     End Sub
 
     ''' <summary>
-    ''' Each branch below adds one PaperSizeBox row and one _itemList entry together; adding only
+    ''' Each branch below adds one _basicSizeComboBox row and one _itemList entry together; adding only
     ''' one side shifts every later index.
     ''' </summary>
     Private Sub PopulateFolderList(ByVal selection As String)
@@ -236,11 +236,11 @@ Partial Public Class Form1
         Dim valueNames() As String
         Dim index As Short
         Dim parts() As String
-        PaperSizeBox.Items.Clear()
+        _basicSizeComboBox.Items.Clear()
         ' cistit kolekci
         _itemList.Clear()
-        PaperSizeBox.Items.Add(StringTable.GetString(464193932) & ResourceTable.Messages(31) & StringTable.GetString(464193927))
-        PaperSizeBox.Items.Add(StringTable.GetString(464193932) & ResourceTable.Messages(32) & StringTable.GetString(464193927))
+        _basicSizeComboBox.Items.Add(StringTable.GetString(464193932) & ResourceTable.Messages(31) & StringTable.GetString(464193927))
+        _basicSizeComboBox.Items.Add(StringTable.GetString(464193932) & ResourceTable.Messages(32) & StringTable.GetString(464193927))
         _itemList.Add(New String() {StringTable.GetString(464193969), String.Empty, String.Empty, String.Empty, String.Empty, StringTable.GetString(464193601), String.Empty})
         _itemList.Add(New String() {StringTable.GetString(464193624), String.Empty, String.Empty, String.Empty, String.Empty, StringTable.GetString(464193601), String.Empty})
         ' Dalsi definovane vykresy
@@ -250,7 +250,7 @@ Partial Public Class Form1
             ' The placeholder row is added when any value exists, even if none of them parse
             ' below.
             If valueNames.Length > 0 Then
-                PaperSizeBox.Items.Add(placeholder)
+                _basicSizeComboBox.Items.Add(placeholder)
                 _itemList.Add(New String() {StringTable.GetString(464193654), String.Empty, String.Empty, String.Empty, String.Empty, StringTable.GetString(464193601), String.Empty})
             End If
             For index = 0 To valueNames.GetUpperBound(0)
@@ -261,7 +261,7 @@ Partial Public Class Form1
                     parts = key.GetValue(valueNames(index), String.Empty).ToString.Split("~")
                     If parts.Length = 4 Then
                         ' Vse probehlo v poradku
-                        PaperSizeBox.Items.Add(parts(0))
+                        _basicSizeComboBox.Items.Add(parts(0))
                         _itemList.Add(New String() {StringTable.GetString(464193544), parts(0), parts(1), parts(2), parts(3), valueNames(index), parts(0)})
                     End If
                 End If
@@ -299,10 +299,10 @@ Partial Public Class Form1
                     End Select
                     If isHeader = False Then
                         _itemList.Add(New String() {StringTable.GetString(464193779), _formatTable(ImageCount, 0) & StringTable.GetString(464193689) & _formatTable(ImageCount, 1) & IIf(_formatTable(ImageCount, 3) <> Nothing, StringTable.GetString(464194037) & caption & StringTable.GetString(464214986), String.Empty), _formatTable(ImageCount, 0), _formatTable(ImageCount, 1), 0, StringTable.GetString(464193601), String.Empty})
-                        PaperSizeBox.Items.Add(_formatTable(ImageCount, 0) & StringTable.GetString(464193689) & _formatTable(ImageCount, 1) & IIf(_formatTable(ImageCount, 3) <> Nothing, StringTable.GetString(464194037) & caption & StringTable.GetString(464214986), String.Empty))
+                        _basicSizeComboBox.Items.Add(_formatTable(ImageCount, 0) & StringTable.GetString(464193689) & _formatTable(ImageCount, 1) & IIf(_formatTable(ImageCount, 3) <> Nothing, StringTable.GetString(464194037) & caption & StringTable.GetString(464214986), String.Empty))
                     Else
                         _itemList.Add(New String() {StringTable.GetString(464193779), caption & StringTable.GetString(464213370) & _formatTable(ImageCount, 0) & StringTable.GetString(464193689) & _formatTable(ImageCount, 1) & StringTable.GetString(464193683), _formatTable(ImageCount, 0), _formatTable(ImageCount, 1), 2, StringTable.GetString(464193601), String.Empty})
-                        PaperSizeBox.Items.Add(caption & StringTable.GetString(464213370) & _formatTable(ImageCount, 0) & StringTable.GetString(464193689) & _formatTable(ImageCount, 1) & StringTable.GetString(464193683))
+                        _basicSizeComboBox.Items.Add(caption & StringTable.GetString(464213370) & _formatTable(ImageCount, 0) & StringTable.GetString(464193689) & _formatTable(ImageCount, 1) & StringTable.GetString(464193683))
                     End If
                 End If
             End If
@@ -314,23 +314,23 @@ Partial Public Class Form1
                     If _formatTable(ImageCount, 0) <> 0 Or _formatTable(ImageCount, 1) <> 0 Then
                         ' prazdny vykres
                         caption = _formatTable(ImageCount, 3)
-                        PaperSizeBox.Items.Add(_formatTable(ImageCount, 0) & StringTable.GetString(464193689) & _formatTable(ImageCount, 1) & IIf(_formatTable(ImageCount, 3) <> Nothing, StringTable.GetString(464194037) & caption & StringTable.GetString(464214986), String.Empty))
+                        _basicSizeComboBox.Items.Add(_formatTable(ImageCount, 0) & StringTable.GetString(464193689) & _formatTable(ImageCount, 1) & IIf(_formatTable(ImageCount, 3) <> Nothing, StringTable.GetString(464194037) & caption & StringTable.GetString(464214986), String.Empty))
                         _itemList.Add(New String() {StringTable.GetString(464193779), _formatTable(ImageCount, 0) & StringTable.GetString(464193689) & _formatTable(ImageCount, 1) & IIf(_formatTable(ImageCount, 3) <> Nothing, StringTable.GetString(464194037) & caption & StringTable.GetString(464214986), String.Empty), _formatTable(ImageCount, 0), _formatTable(ImageCount, 1), 0, StringTable.GetString(464193601), String.Empty})
                     Else
                         _itemList.Add(New String() {StringTable.GetString(464193654), 0, 0, 0, 0, -1, String.Empty})
-                        PaperSizeBox.Items.Add(placeholder)
+                        _basicSizeComboBox.Items.Add(placeholder)
                     End If
                 Else
                     _itemList.Add(New String() {StringTable.GetString(464193779), _formatTable(ImageCount, 2) & StringTable.GetString(464193706) & IIf(_formatTable(ImageCount, 3) <> Nothing, StringTable.GetString(464194037) & _formatTable(ImageCount, 3) & StringTable.GetString(464214986), String.Empty), _formatTable(ImageCount, 2), 0, 1, StringTable.GetString(464193601), String.Empty})
-                    PaperSizeBox.Items.Add(_formatTable(ImageCount, 2) & StringTable.GetString(464193706) & IIf(_formatTable(ImageCount, 3) <> Nothing, StringTable.GetString(464194037) & _formatTable(ImageCount, 3) & StringTable.GetString(464214986), String.Empty))
+                    _basicSizeComboBox.Items.Add(_formatTable(ImageCount, 2) & StringTable.GetString(464193706) & IIf(_formatTable(ImageCount, 3) <> Nothing, StringTable.GetString(464194037) & _formatTable(ImageCount, 3) & StringTable.GetString(464214986), String.Empty))
                 End If
             End If
         Next
         ' A non-empty selection is matched by text; otherwise the first row is chosen.
         If selection <> String.Empty Then
-            PaperSizeBox.Text = selection
+            _basicSizeComboBox.Text = selection
         Else
-            PaperSizeBox.SelectedIndex = 0
+            _basicSizeComboBox.SelectedIndex = 0
         End If
     End Sub
 
@@ -377,7 +377,7 @@ Partial Public Class Form1
     End Sub
 
     Private Sub OnItemActivated(ByVal sender As Object, ByVal e As EventArgs) Handles _listView.ItemActivate
-        Nacti(ResultsList.FocusedItem.Text, LoadMode3.None)
+        Nacti(_listView.FocusedItem.Text, LoadMode3.None)
     End Sub
 
 End Class

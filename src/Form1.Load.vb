@@ -1,44 +1,13 @@
 Partial Public Class Form1
     Inherits System.Windows.Forms.Form
 
-    Friend WithEvents InfoLabel As System.Windows.Forms.Label
-    Friend WithEvents OpenMenuItem As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents OpenSeparator As System.Windows.Forms.ToolStripSeparator
-    Friend WithEvents SaveSeparator As System.Windows.Forms.ToolStripSeparator
-    Friend WithEvents ExportMenuItem As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents ExportSeparator As System.Windows.Forms.ToolStripSeparator
-    Friend WithEvents PrintMenuItem As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents PrintSeparator As System.Windows.Forms.ToolStripSeparator
-    Friend WithEvents RecentSeparator As System.Windows.Forms.ToolStripSeparator
-    Friend WithEvents UndoMenuItem As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents RedoMenuItem As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents CutMenuItem As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents CopyMenuItem As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents PasteMenuItem As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents RotateMenuItem As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents ImageContextMenu As System.Windows.Forms.ContextMenuStrip
-    Friend WithEvents AutoRotateCheckBox As System.Windows.Forms.CheckBox
-    Friend WithEvents SettingsGroup As System.Windows.Forms.GroupBox
-    Friend WithEvents ApplyButton As System.Windows.Forms.Button
-    Friend WithEvents StatusLabel As System.Windows.Forms.Label
-    Friend WithEvents ShowPreviewCheckBox As System.Windows.Forms.CheckBox
-    Friend WithEvents FormatComboBox As System.Windows.Forms.ComboBox
-    Friend WithEvents WidthUpDown As System.Windows.Forms.NumericUpDown
-    Friend WithEvents WidthLabel As System.Windows.Forms.Label
-    Friend WithEvents HeightLabel As System.Windows.Forms.Label
-    Friend WithEvents HeightUpDown As System.Windows.Forms.NumericUpDown
-    Friend WithEvents ZoomLabel2 As System.Windows.Forms.Label
-    Friend WithEvents ListContextMenu As System.Windows.Forms.ContextMenuStrip
-    Friend WithEvents DeleteMenuItem As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents DeleteSeparator As System.Windows.Forms.ToolStripSeparator
-    Friend WithEvents SelectAllMenuItem As System.Windows.Forms.ToolStripMenuItem
 
 #Region " ---CORE--- "
 
 #Region " STYL- MES"
     ''' <summary>
     ''' Escape drops both the dirty and the locked flag and restores the working state, and it
-    ''' always stops RefreshTimer. F5 saves the paint option only in style mode.
+    ''' always stops _timer. F5 saves the paint option only in style mode.
     ''' </summary>
     Private Sub HandleKeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles Me.KeyDown
         If e.KeyCode = Keys.Escape Then
@@ -47,7 +16,7 @@ Partial Public Class Form1
                 _isLocked = False
                 SetWorkingState()
             End If
-            RefreshTimer.Enabled = False
+            _timer.Enabled = False
         End If
         If rezim = _rezim.styl Then
             If e.KeyCode = Keys.F5 Then AppConfig._Save(AppConfig.PaintOption, True)
@@ -140,7 +109,7 @@ Partial Public Class Form1
 
                     _filterLabel.Text = String.Empty
 
-                    TitleLabel.Text = String.Empty
+                    _folderCountLabel.Text = String.Empty
 
                     _filesCountLabel.Text = String.Empty
 

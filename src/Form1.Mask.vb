@@ -64,7 +64,7 @@ Partial Public Class Form1
     End Sub
     Private Sub OnDriveItemClick(ByVal sender As Object, ByVal e As System.EventArgs)
         Dim item As ToolStripItem = sender
-        AutoSaveTimer.Enabled = False
+        _thumbTimer.Enabled = False
         _hddToolStripSplitButton.Text = item.Tag
         _hddToolStripSplitButton.Tag = item.Tag
         ' Lets the new button text paint before the load blocks the UI thread.
@@ -74,7 +74,7 @@ Partial Public Class Form1
     Private Sub ReloadCurrentDrive(ByVal sender As Object, ByVal e As System.EventArgs) Handles _hddToolStripSplitButton.ButtonClick
         If _hddToolStripSplitButton.Tag <> String.Empty Then
             ' SetRunState is called around the load only when the timer was running at entry.
-            Dim wasRunning As Boolean = AutoSaveTimer.Enabled
+            Dim wasRunning As Boolean = _thumbTimer.Enabled
             If wasRunning = True Then SetRunState(True)
             Nacti(_hddToolStripSplitButton.Tag, LoadMode3.None)
             If wasRunning = True Then SetRunState(False)
@@ -82,7 +82,7 @@ Partial Public Class Form1
     End Sub
     Private Sub AdjustPanelWidth(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Resize
         ' The status message fills the width left after the other status items and a 20 px margin.
-        Me.StatusMessage.Width = Me.ClientSize.Width - 20 - (Me._statusTextLabel.Width + Me.TimeStatus.Width + Me.JobProgress.Width)
+        Me._pathStatusLabel.Width = Me.ClientSize.Width - 20 - (Me._statusTextLabel.Width + Me._fileCountStatusLabel.Width + Me._progressBar.Width)
         If Me.Created Then PaintHandlers.RefreshLayout(Me)
     End Sub
     Private Sub ShowLocalFolderPanel(ByVal sender As Object, ByVal e As System.EventArgs)
@@ -103,13 +103,13 @@ Partial Public Class Form1
 
         Dim target As TextBox
         ' The target box is chosen from the sender's name; any sender other than these two buttons
-        ' writes into CaptionBox.
+        ' writes into _textBox.
         If clicked.Name = "Button37" Then
             target = Me._fileNamePatternTextBox
         ElseIf clicked.Name = "Button34" Then
             target = Me._markTextValueBox
         Else
-            target = Me.CaptionBox
+            target = Me._textBox
         End If
 
         ' The dialog is disposed on both branches, after it has been read.
@@ -148,7 +148,7 @@ Partial Public Class Form1
     End Sub
     Private Sub ApplySourceFile(ByVal sender As Object, ByVal e As System.EventArgs) Handles _projectSaveAsMenuItem.Click
         ProjectStorage.SaveProject(String.Empty)
-        SaveMenuItem.Enabled = True
+        _projectCloseMenuItem.Enabled = True
         _projectSaveMenuItem.Enabled = True
         If ProjectStorage.CurrentFilePath <> String.Empty Then ProjectStorage.UpdateWindowTitle()
     End Sub
@@ -242,8 +242,8 @@ Partial Public Class Form1
     Public Sub _mask_prev()
         Dim preview As Bitmap, maskImage As Image
         If Me.Created Then
-            If Me.PreviewPicture.Image Is Nothing = False Then
-                preview = New Bitmap(Me.PreviewPicture.Image.Width, Me.PreviewPicture.Image.Height)
+            If Me._previewPictureBox.Image Is Nothing = False Then
+                preview = New Bitmap(Me._previewPictureBox.Image.Width, Me._previewPictureBox.Image.Height)
                 Dim gfx As Graphics = Graphics.FromImage(preview)
                 Dim shown As Image = Me._maskPictureBox.BackgroundImage
                 gfx.Clear(BackgroundColor)
@@ -261,8 +261,8 @@ Partial Public Class Form1
                 If Me._imageListView.SelectedItems.Count > 0 Then
                     ' Both output sizes must be positive, because the scale used by
                     ' PaintMaskedImage divides by a value derived from them.
-                    If Me.PreviewPicture.Image Is Nothing = False And (_currentState.RightEdges(0) > 0 And _currentState.RightEdges(1) > 0) Then
-                        PaintMaskedImage(gfx, Me.PreviewPicture.Image, New Integer() {Me.PreviewPicture.Image.Width, Me.PreviewPicture.Image.Height}, New Integer() {Me.PreviewPicture.Image.Width, Me.PreviewPicture.Image.Height}, True, _currentState.LeftEdges)
+                    If Me._previewPictureBox.Image Is Nothing = False And (_currentState.RightEdges(0) > 0 And _currentState.RightEdges(1) > 0) Then
+                        PaintMaskedImage(gfx, Me._previewPictureBox.Image, New Integer() {Me._previewPictureBox.Image.Width, Me._previewPictureBox.Image.Height}, New Integer() {Me._previewPictureBox.Image.Width, Me._previewPictureBox.Image.Height}, True, _currentState.LeftEdges)
                         Me._maskPictureBox.BackgroundImage = preview
                     Else
                         Me._maskPictureBox.BackgroundImage = Nothing
@@ -508,12 +508,12 @@ Partial Public Class Form1
     Private Sub UpdateScaleFactor(ByVal sender As Object, ByVal e As System.EventArgs) Handles _descWidthUpDown.ValueChanged, _descHeightUpDown.ValueChanged
         ' Marks initialisation only once the form exists.
         If Me.Created Then _isInitialized = True
-        If Me.PaperSizeBox.SelectedIndex = 0 Then
+        If Me._basicSizeComboBox.SelectedIndex = 0 Then
             ' No paper size means no scaling: factor 1 in percent mode.
             _zoomFactor = 1
             _zoomMode = ZoomMode.procenta
         Else
-            If Me.FilterBox.SelectedIndex = 0 Then 'resize
+            If Me._sizeProcComboBox.SelectedIndex = 0 Then 'resize
                 If _currentState.RightEdges(0) > 0 And _currentState.RightEdges(1) > 0 And (Me._descWidthUpDown.Value > 0 And Me._descHeightUpDown.Value > 0) Then
 
                     Dim fitted As Integer()
@@ -585,7 +585,7 @@ Partial Public Class Form1
     End Sub
     Public Sub nastaveni() 'nastaveni designu
         _mainMenuBar.RenderMode = ToolStripRenderMode.Professional
-        EditToolbar.RenderMode = ToolStripRenderMode.Professional
+        _toolStrip.RenderMode = ToolStripRenderMode.Professional
         _toolStrip2.RenderMode = ToolStripRenderMode.Professional
     End Sub
     Private Sub OnSecondShapeButtonClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles _maskColor2Button.Click

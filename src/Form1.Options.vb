@@ -7,23 +7,23 @@ Partial Public Class Form1
         Dim i As Byte, ir As Byte, pt As Point
         PaintHandlers.ApplyTheme(Me)
         PaintHandlers.ApplyTheme(_resizePresetToolStrip)
-        PaintHandlers.ApplyTheme(EditToolbar)
+        PaintHandlers.ApplyTheme(_toolStrip)
         PaintHandlers.ApplyTheme(_toolStrip2)
         PaintHandlers.ApplyTheme(_mainMenuBar)
         PaintHandlers.ApplyTheme(_specContextMenu)
         PaintHandlers.ApplyTheme(_specContextMenu)
-        PaintHandlers.ApplyTheme(ImageContextMenu)
+        PaintHandlers.ApplyTheme(_formatContextMenu)
         PaintHandlers.ApplyTheme(_afterRotateContextMenu)
         PaintHandlers.ApplyTheme(_contextMenu)
-        PaintHandlers.ApplyTheme(ListContextMenu)
+        PaintHandlers.ApplyTheme(_colorContextMenu)
         PaintHandlers.ApplyTheme(_folderToolStripSplitButton)
         PaintHandlers.ApplyTheme(_hddToolStripSplitButton)
         PaintHandlers.ApplyStyle(_mainMenuBar)
-        PaintHandlers.ApplyStyle(EditToolbar)
+        PaintHandlers.ApplyStyle(_toolStrip)
         PaintHandlers.ApplyStyle(_resizePresetToolStrip)
         PaintHandlers.ApplyStyle(_toolStrip2)
         PaintHandlers.ApplyStyle(_tabMenuStrip)
-        PaintHandlers.ApplyStyle(StatusBar)
+        PaintHandlers.ApplyStyle(_statusBar)
         ' Tag holds the menu position, and OnModeItemClick passes it to ShowModePanel as a
         ' MainTab. Menu order must therefore follow the MainTab values, and each preview panel
         ' must be named after its MainTab.
@@ -76,8 +76,8 @@ Partial Public Class Form1
     Private Sub EnableFirstOption(ByVal e As System.Object, ByVal i As System.EventArgs) Handles _borderWidthUpDown.Enter, _borderInOutComboBox.Enter, _borderColorComboBox.Enter, _borderTransTypeComboBox.Enter
         ' Changing a dependent control switches its option on. Setting Checked only when it is off
         ' avoids raising CheckedChanged again.
-        If AutoLevelCheck.Checked = False Then _
-            AutoLevelCheck.Checked = True
+        If _borderCheckBox.Checked = False Then _
+            _borderCheckBox.Checked = True
     End Sub
     Private Sub EnableSecondOption(ByVal e As System.Object, ByVal i As System.EventArgs) Handles _borderStrokeUpDown.Enter, _borderStrokeColorButton.Click
         If _borderStrokeCheckBox.Checked = False Then _
@@ -122,7 +122,7 @@ Partial Public Class Form1
             ' The focused index is the value name, so saving replaces the selected preset in
             ' place.
             key.SetValue(_focusedIndex, _resizeToolStripTextBox.Text & "~" & _
-                         _descWidthUpDown.Value & "~" & _descHeightUpDown.Value & "~" & FilterBox.SelectedIndex)
+                         _descWidthUpDown.Value & "~" & _descHeightUpDown.Value & "~" & _sizeProcComboBox.SelectedIndex)
             MsgBox(ResourceTable.Messages(514), MsgBoxStyle.Information)
             PopulateFolderList(_resizeToolStripTextBox.Text)
         Catch ex As Exception
@@ -165,7 +165,7 @@ Partial Public Class Form1
         Next
         Try
             key.SetValue(index, aShellName & "~" & _descWidthUpDown.Value & "~" & _descHeightUpDown.Value & _
-                         "~" & FilterBox.SelectedIndex)
+                         "~" & _sizeProcComboBox.SelectedIndex)
             MsgBox(ResourceTable.Messages(514), MsgBoxStyle.Information)
             PopulateFolderList(aShellName)
         Catch i1
@@ -214,7 +214,7 @@ c:      MsgBox(ResourceTable.Messages(1034), MsgBoxStyle.Exclamation)
     Private Sub SyncFirstPercent(ByVal e As System.Object, ByVal i As System.EventArgs) Handles _textTransHScrollBar.Scroll
         ' The scroll range 0–255 is shown as a percentage. For example, 128 gives 12800 / 255 =
         ' 50.2, which rounds to 50.
-        _textTransUpDown.Value = Round((PositionScroll.Value * 100) / 255)
+        _textTransUpDown.Value = Round((_textTransHScrollBar.Value * 100) / 255)
         _texty()
     End Sub
     Private Sub SyncSecondPercent(ByVal e As System.Object, ByVal i As System.EventArgs) Handles _textBackTransHScrollBar.Scroll
@@ -230,7 +230,7 @@ c:      MsgBox(ResourceTable.Messages(1034), MsgBoxStyle.Exclamation)
                                MessageBoxButtons.OKCancel, MessageBoxIcon.Question) = _
                                DialogResult.Cancel Then
                 _isDirty = False : Exit Sub
-            Else : _pathToolStripTextBox.Text = Helpers.Resolve(StatusMessage.Text)
+            Else : _pathToolStripTextBox.Text = Helpers.Resolve(_pathStatusLabel.Text)
             End If
         End If
         SetRunState(True)
@@ -260,11 +260,11 @@ c:      MsgBox(ResourceTable.Messages(1034), MsgBoxStyle.Exclamation)
                         _overwriteAll = True
                     End If
                 End If
-                ' Processing restarts from the first list item and is driven by RefreshTimer,
+                ' Processing restarts from the first list item and is driven by _timer,
                 ' which is disabled again on stop.
-                FileIndex = 0 : _isLocked = True : SetWorkingState() : RefreshTimer.Enabled = True
+                FileIndex = 0 : _isLocked = True : SetWorkingState() : _timer.Enabled = True
             End If
-        Else : _isLocked = False : SetWorkingState() : RefreshTimer.Enabled = False
+        Else : _isLocked = False : SetWorkingState() : _timer.Enabled = False
         End If
 
     End Sub
@@ -279,8 +279,8 @@ c:      MsgBox(ResourceTable.Messages(1034), MsgBoxStyle.Exclamation)
         SetRunState(True)
     End Sub
     Private Sub EnableAutoOption(ByVal e As System.Object, ByVal i As System.EventArgs) Handles _borderColorButton1.Click, _borderColorButton2.Click, _borderTransRevCheckBox.Click
-        If AutoLevelCheck.Checked = False Then _
-            AutoLevelCheck.Checked = True
+        If _borderCheckBox.Checked = False Then _
+            _borderCheckBox.Checked = True
     End Sub
     Private Sub EnableOtherOption(ByVal e As System.Object, ByVal i As System.EventArgs) Handles _markTextValueBox.Enter, _markTextComboBox.Enter, _markTextUpDown.Enter
         If _mark3RadioButton.Checked = False Then
@@ -289,7 +289,7 @@ c:      MsgBox(ResourceTable.Messages(1034), MsgBoxStyle.Exclamation)
     End Sub
     Private Sub RefreshIfEmpty(ByVal e As System.Object, ByVal i As System.EventArgs) Handles _textBox.Enter
         ' When the queue is empty, a text format is added first.
-        If QueueList.Items.Count = 0 Then
+        If _textListBox.Items.Count = 0 Then
             AddTextFormat()
         End If
     End Sub
@@ -323,31 +323,31 @@ c:      MsgBox(ResourceTable.Messages(1034), MsgBoxStyle.Exclamation)
         ResetAllControls()
     End Sub
     Private Sub ResetAllControls()
-        PaperSizeBox.SelectedIndex = 0
+        _basicSizeComboBox.SelectedIndex = 0
         _rotateR1RadioButton.Checked = True
-        FilterBox.SelectedIndex = 0
+        _sizeProcComboBox.SelectedIndex = 0
         _rotateCheckBox.Checked = False
         _flipCheckBox.Checked = False
-        QueueList.Items.Clear()
-        GrayscaleCheck.Checked = False
+        _textListBox.Items.Clear()
+        _stringBoldCheckBox.Checked = False
         _stringItalicCheckBox.Checked = False
-        SepiaCheck.Checked = False
-        ShowPreviewCheckBox.Checked = False
+        _stringUnderlineCheckBox.Checked = False
+        _textStrokeCheckBox.Checked = False
         ' Assigning a value outside Minimum–Maximum throws. These controls must allow 0, and
         ' _effectsGUpDown to 6 must allow 100. The others are set to their Minimum.
         _textStrokeUpDown.Value = 0
-        FormatComboBox.SelectedIndex = 0
+        _textTypeComboBox.SelectedIndex = 0
         _textBackgroundProcUpDown.Value = _textBackgroundProcUpDown.Minimum
         _textTransUpDown.Value = _textTransUpDown.Minimum
-        SharpenCheck.Checked = False
-        CaptionBox.Text = String.Empty
+        _textBackgroundCheckBox.Checked = False
+        _textBox.Text = String.Empty
         _borderWidthUpDown.Value = 0
         _mask0RadioButton.Checked = True
         _maskPosCheckBox.Checked = False
         _maskCircleRadioButton.Checked = True
         _maskColorComboBox.SelectedIndex = 0
         _maskReverseColorCheckBox.Checked = False
-        AutoLevelCheck.Checked = False
+        _borderCheckBox.Checked = False
         _borderStretchCheckBox.Checked = False
         _borderToothCheckBox.Checked = False
         _borderToothUpDown.Value = _borderToothUpDown.Minimum
@@ -385,12 +385,12 @@ c:      MsgBox(ResourceTable.Messages(1034), MsgBoxStyle.Exclamation)
         _markTextColorButton.BackColor = Color.Black
         _borderStrokeColorButton.BackColor = Color.Black
         _borderBorderColorButton.BackColor = Color.Black
-        RotateButton.BackColor = Color.Black
-        ApplyButton.BackColor = Color.Black
-        ApplyButton2.BackColor = Color.Black
+        _textColorButton.BackColor = Color.Black
+        _textStrokeColorButton.BackColor = Color.Black
+        _borderColorButton1.BackColor = Color.Black
     End Sub
     Private Sub LoadFileMenu()
-        ExportMenuItem.DropDownItems.Clear()
+        _programSampleMenuItem.DropDownItems.Clear()
         Dim folder As String = Helpers.Resolve(Application.StartupPath) & StringTable.GetString(464194893)
         ' Demand throws a SecurityException when read access is not granted. This happens before
         ' the folder is even checked.
@@ -414,12 +414,12 @@ c:      MsgBox(ResourceTable.Messages(1034), MsgBoxStyle.Exclamation)
                     items(index).Tag = files(index).FullName
                     AddHandler items(index).Click, AddressOf OnFileMenuItemClick
                 Next
-                ExportMenuItem.DropDownItems.AddRange(items)
+                _programSampleMenuItem.DropDownItems.AddRange(items)
             Else
                 emptyItem = New ToolStripMenuItem
                 emptyItem.Text = ResourceTable.Messages(88)
                 emptyItem.Enabled = False
-                ExportMenuItem.DropDownItems.Add(emptyItem)
+                _programSampleMenuItem.DropDownItems.Add(emptyItem)
             End If
         End If
     End Sub
@@ -459,18 +459,18 @@ c:      MsgBox(ResourceTable.Messages(1034), MsgBoxStyle.Exclamation)
         _mark_prev()
     End Sub
     Private Sub OnPreviewClick3(ByVal e As System.Object, ByVal i As System.EventArgs) Handles _textStrokeColorButton.Click
-        ShowColorMenu(ApplyButton)
+        ShowColorMenu(_textStrokeColorButton)
     End Sub
 
     Private Sub OnStrokeWidthChanged(ByVal e As System.Object, ByVal i As System.EventArgs) Handles _textStrokeUpDown.ValueChanged
         ' Texty is indexed one above the list position. With items but no selection, SelectedIndex
         ' is -1, so the write goes to slot 0.
-        If QueueList.Items.Count > 0 Then Texty(QueueList.SelectedIndex + 1)._StrokeWidth = Convert.ToInt16(_textStrokeUpDown.Value)
+        If _textListBox.Items.Count > 0 Then Texty(_textListBox.SelectedIndex + 1)._StrokeWidth = Convert.ToInt16(_textStrokeUpDown.Value)
         _texty()
     End Sub
     Private Sub OnStrokeOnlyChanged(ByVal e As System.Object, ByVal i As System.EventArgs) Handles _textStrokeCheckBox.CheckedChanged
         _texty()
-        If QueueList.Items.Count > 0 Then Texty(QueueList.SelectedIndex + 1)._StrokeOnly = _
-            ShowPreviewCheckBox.Checked
+        If _textListBox.Items.Count > 0 Then Texty(_textListBox.SelectedIndex + 1)._StrokeOnly = _
+            _textStrokeCheckBox.Checked
     End Sub
 End Class

@@ -23,7 +23,7 @@ Partial Public Class Form1
 
                     ' Offsets are computed only when the preset index is 0. Otherwise the image is
                     ' drawn at 0,0.
-                    If _markCountComboBox.SelectedIndex = 0 Then _mark_align(offsetX, offsetY, targetWidth, targetHeight, canvasSize, WidthUpDown.Value)
+                    If _markCountComboBox.SelectedIndex = 0 Then _mark_align(offsetX, offsetY, targetWidth, targetHeight, canvasSize, _markMarginUpDown.Value)
 
                     DrawEffectImage(g, BackupImage, canvasSize, offsetX, offsetY, targetWidth, targetHeight, DrawMode2.conv_Aux)
 
@@ -63,7 +63,7 @@ Partial Public Class Form1
                 'Change 'new canvas' size according rotation angle
                 angle = 0
                 If _markCountComboBox.SelectedIndex = 0 Then 'If the image is not overlay
-                    If AutoRotateCheckBox.Checked = False Then
+                    If _markAdjustCheckBox.Checked = False Then
                         ' Without auto-rotate the canvas is a square with the text width plus
                         ' border on each side, even though the rotation is still applied below.
                         canvasWidth = textSize.Width + (border * 2)
@@ -134,7 +134,7 @@ Partial Public Class Form1
                     textGraphics.TranslateTransform(CSng(canvasWidth / 2.0#), CSng(canvasHeight / 2.0#))
                     textGraphics.RotateTransform(_markAngleUpDown.Value) 'Rotate
                     textGraphics.TranslateTransform(CSng(-(canvasWidth / 2.0#)), CSng(-(canvasHeight / 2.0#))) 'move to canvas
-                    _mark_align(offsetX, offsetY, canvasWidth, canvasHeight, {targetWidth, targetHeight}, WidthUpDown.Value)
+                    _mark_align(offsetX, offsetY, canvasWidth, canvasHeight, {targetWidth, targetHeight}, _markMarginUpDown.Value)
                     ' The alpha value comes from the scrollbar. At 40 it is 255 - 102 = 153.
                     textGraphics.DrawString(textValue, textFont, New SolidBrush(Color.FromArgb(alpha, _markTextColorButton.BackColor)), CSng((canvasWidth - textSize.Width) / 2.0#), CSng((canvasHeight - textSize.Height) / 2.0#))
                     g.DrawImage(textBitmap, New Rectangle(CInt(offsetX), CInt(offsetY), CInt(canvasWidth), CInt(canvasHeight)), New Rectangle(0, 0, CInt(canvasWidth), CInt(canvasHeight)), GraphicsUnit.Pixel)
@@ -259,12 +259,12 @@ Partial Public Class Form1
         If _imageListView.Items.Count > 0 Then
             ' The timer state is saved first, so the same state is restored at 243 after the
             ' preview.
-            Dim timerWasEnabled As Boolean = AutoSaveTimer.Enabled
+            Dim timerWasEnabled As Boolean = _thumbTimer.Enabled
             If timerWasEnabled = True Then SetRunState(True)
             UpdateCropSizes()
             ' A preview runs with the first paper size, or with any other paper size only when
             ' some padding is set.
-            If PaperSizeBox.SelectedIndex = 0 Or (PaperSizeBox.SelectedIndex > 0 And (PaddingX > 0 Or PaddingY > 0)) Then
+            If _basicSizeComboBox.SelectedIndex = 0 Or (_basicSizeComboBox.SelectedIndex > 0 And (PaddingX > 0 Or PaddingY > 0)) Then
                 If _imageListView.SelectedItems.Count > 0 Then
                     SetBusyState(True)
                     ' Only the proved_befng result opens the preview window. Any other result
@@ -288,14 +288,14 @@ Partial Public Class Form1
     End Sub
     Private Sub OnEnableOptionsChanged(ByVal sender As Object, ByVal e As EventArgs) Handles _borderCheckBox.CheckedChanged
         If Created Then
-            ' Every dependent control follows AutoLevelCheck.
-            _borderWidthUpDown.Enabled = AutoLevelCheck.Checked
-            ApplyButton2.Enabled = AutoLevelCheck.Checked
-            _borderColorButton2.Enabled = AutoLevelCheck.Checked
-            _borderColorComboBox.Enabled = AutoLevelCheck.Checked
-            _borderTransTypeComboBox.Enabled = AutoLevelCheck.Checked
-            _borderTransRevCheckBox.Enabled = AutoLevelCheck.Checked
-            _borderInOutComboBox.Enabled = AutoLevelCheck.Checked
+            ' Every dependent control follows _borderCheckBox.
+            _borderWidthUpDown.Enabled = _borderCheckBox.Checked
+            _borderColorButton1.Enabled = _borderCheckBox.Checked
+            _borderColorButton2.Enabled = _borderCheckBox.Checked
+            _borderColorComboBox.Enabled = _borderCheckBox.Checked
+            _borderTransTypeComboBox.Enabled = _borderCheckBox.Checked
+            _borderTransRevCheckBox.Enabled = _borderCheckBox.Checked
+            _borderInOutComboBox.Enabled = _borderCheckBox.Checked
             RefreshPreview()
         End If
     End Sub
@@ -330,35 +330,35 @@ Partial Public Class Form1
         End If
     End Sub
     Private Sub OnModeChanged(ByVal sender As Object, ByVal e As EventArgs) Handles _sizeProcComboBox.SelectedIndexChanged
-        Dim unit As Helpers.SizeUnit = Config.ec(FilterBox, False, _descWidthUpDown, _descHeightUpDown, Nothing)
+        Dim unit As Helpers.SizeUnit = Config.ec(_sizeProcComboBox, False, _descWidthUpDown, _descHeightUpDown, Nothing)
         If Created Then _isInitialized = True
         ' The px unit shows the second numeric and the DPI label. The procenta unit hides them.
         If unit = Helpers.SizeUnit.px Then
-            DetailLabel.Text = ResourceTable.Messages(4) & StringTable.GetString(464214173)
-            Helpers.bz(_descWidthUpDown, DetailLabel, 0, True)
+            _widthCaptionLabel.Text = ResourceTable.Messages(4) & StringTable.GetString(464214173)
+            Helpers.bz(_descWidthUpDown, _widthCaptionLabel, 0, True)
             _descHeightUpDown.Visible = True
-            HeaderLabel.Visible = True
             _heightCaptionLabel.Visible = True
+            _heightLabel.Visible = True
         ElseIf unit = Helpers.SizeUnit.procenta Then
-            DetailLabel.Text = ResourceTable.Messages(30) & StringTable.GetString(464214173)
-            Helpers.bz(_descWidthUpDown, DetailLabel, 0, True)
+            _widthCaptionLabel.Text = ResourceTable.Messages(30) & StringTable.GetString(464214173)
+            Helpers.bz(_descWidthUpDown, _widthCaptionLabel, 0, True)
             _descHeightUpDown.Visible = False
-            HeaderLabel.Visible = False
             _heightCaptionLabel.Visible = False
+            _heightLabel.Visible = False
         End If
-        FooterLabel.Text = FilterBox.Items.Item(FilterBox.SelectedIndex)
+        _widthLabel.Text = _sizeProcComboBox.Items.Item(_sizeProcComboBox.SelectedIndex)
     End Sub
     Private Sub OnPrimaryActionClick(ByVal sender As Object, ByVal e As EventArgs) Handles _textColorButton.Click
-        ShowColorMenu(RotateButton)
+        ShowColorMenu(_textColorButton)
     End Sub
 
     Private Sub OnSecondaryActionClick(ByVal sender As Object, ByVal e As EventArgs) Handles _textBackgroundColorButton.Click
         ShowColorMenu(_textBackgroundColorButton)
     End Sub
     Private Sub OnBackgroundToggled(ByVal sender As Object, ByVal e As EventArgs) Handles _textBackgroundCheckBox.CheckedChanged
-        _textBackgroundColorButton.Enabled = SharpenCheck.Checked
-        ' Texty is offset by one from QueueList. The flag is stored before _texty redraws.
-        If QueueList.Items.Count > 0 Then Texty(QueueList.SelectedIndex + 1)._Background = SharpenCheck.Checked
+        _textBackgroundColorButton.Enabled = _textBackgroundCheckBox.Checked
+        ' Texty is offset by one from _textListBox. The flag is stored before _texty redraws.
+        If _textListBox.Items.Count > 0 Then Texty(_textListBox.SelectedIndex + 1)._Background = _textBackgroundCheckBox.Checked
         _texty()
 
     End Sub
@@ -402,7 +402,7 @@ Partial Public Class Form1
 
             If fontCombo.Name = StringTable.GetString(464218720) Then
                 _stringItalicCheckBox.Enabled = True
-                GrayscaleCheck.Enabled = True
+                _stringBoldCheckBox.Enabled = True
             Else
                 _markTextItalicCheckBox.Enabled = True
                 _markTextBoldCheckBox.Enabled = True
@@ -413,8 +413,8 @@ Partial Public Class Form1
                 If Not family.IsStyleAvailable(FontStyle.Italic) Then
                     If family.IsStyleAvailable(FontStyle.Bold) Then
                         If fontCombo.Name = StringTable.GetString(464218720) Then
-                            GrayscaleCheck.Checked = True
-                            GrayscaleCheck.Enabled = False
+                            _stringBoldCheckBox.Checked = True
+                            _stringBoldCheckBox.Enabled = False
                         Else
                             _markTextBoldCheckBox.Checked = True
                             _markTextBoldCheckBox.Enabled = False
@@ -442,11 +442,11 @@ Partial Public Class Form1
 
 
             If fontCombo.Name = StringTable.GetString(464218720) Then
-                If QueueList.Items.Count > 0 AndAlso PresetBox.Items.Count > 0 Then
-                    ' Texty is indexed one above QueueList, so entry SelectedIndex + 1 belongs to
+                If _textListBox.Items.Count > 0 AndAlso _comboBox.Items.Count > 0 Then
+                    ' Texty is indexed one above _textListBox, so entry SelectedIndex + 1 belongs to
                     ' the selected queue item.
-                    Texty(QueueList.SelectedIndex + 1)._FontFamily = PresetBox.Items.Item(PresetBox.SelectedIndex)
-                    Texty(QueueList.SelectedIndex + 1)._FontFamilyIndex = PresetBox.SelectedIndex
+                    Texty(_textListBox.SelectedIndex + 1)._FontFamily = _comboBox.Items.Item(_comboBox.SelectedIndex)
+                    Texty(_textListBox.SelectedIndex + 1)._FontFamilyIndex = _comboBox.SelectedIndex
                 End If
                 _texty()
             Else
@@ -459,13 +459,13 @@ Partial Public Class Form1
     Private Sub OnBoldChanged(ByVal sender As Object, ByVal e As EventArgs) Handles _stringBoldCheckBox.CheckedChanged
         HighlightCheckedBoxes()
         _texty()
-        If QueueList.Items.Count > 0 Then Texty(QueueList.SelectedIndex + 1)._Bold = GrayscaleCheck.Checked
+        If _textListBox.Items.Count > 0 Then Texty(_textListBox.SelectedIndex + 1)._Bold = _stringBoldCheckBox.Checked
     End Sub
 
     Private Sub OnUnderlineChanged(ByVal sender As Object, ByVal e As EventArgs) Handles _stringUnderlineCheckBox.CheckedChanged
         HighlightCheckedBoxes()
         _texty()
-        If QueueList.Items.Count > 0 Then Texty(QueueList.SelectedIndex + 1)._Underline = SepiaCheck.Checked
+        If _textListBox.Items.Count > 0 Then Texty(_textListBox.SelectedIndex + 1)._Underline = _stringUnderlineCheckBox.Checked
     End Sub
     Private Sub OnThumbnailTimerTick(ByVal sender As Object, ByVal e As EventArgs) Handles _thumbTimer.Tick
         If _hddToolStripSplitButton.DropDownButtonPressed = False Then
@@ -476,7 +476,7 @@ Partial Public Class Form1
             If PageIndex >= _imageListView.Items.Count Then
                 PageIndex = 0
                 SetRunState(True)
-                AutoSaveTimer.Enabled = False
+                _thumbTimer.Enabled = False
             End If
         End If
     End Sub
@@ -500,11 +500,11 @@ Partial Public Class Form1
                 ' at (0, 8), because 24 - 32/2 = 8.
                 gra.DrawImage(original_image, CSng(24.0# - (ne_rozmer(0) / 2.0#)), CSng(24.0# - (ne_rozmer(1) / 2.0#)), ne_rozmer(0), ne_rozmer(1)) 'Draw original image to new small image canvas
                 ' The same key is used in both image lists and as the item's ImageKey.
-                ToolIcons.Images.Add(StringTable.GetString(464194517) & index.ToString, new_image)
-                ThumbnailImages.Images.Add(StringTable.GetString(464194517) & index.ToString, new_image)
+                _imageList2Thumb.Images.Add(StringTable.GetString(464194517) & index.ToString, new_image)
+                _imageList.Images.Add(StringTable.GetString(464194517) & index.ToString, new_image)
                 ' The tag is set on the last entry, which relies on the Add above having appended
                 ' the image at the end.
-                ToolIcons.Images.Item(ToolIcons.Images.Count - 1).Tag = ne_rozmer(0) & StringTable.GetString(464221236) & ne_rozmer(1)
+                _imageList2Thumb.Images.Item(_imageList2Thumb.Images.Count - 1).Tag = ne_rozmer(0) & StringTable.GetString(464221236) & ne_rozmer(1)
                 _imageListView.Items.Item(index).ImageKey = StringTable.GetString(464194517) & index.ToString
                 original_image.Dispose() 'Immediately free resource (garbage collector)
                 gra.Dispose() 'Immediately free resource (garbage collector)
@@ -517,7 +517,7 @@ Partial Public Class Form1
                 End If
             End Try
         Else
-            AutoSaveTimer.Enabled = False
+            _thumbTimer.Enabled = False
         End If
 
     End Sub
@@ -553,9 +553,9 @@ Partial Public Class Form1
                 If _imageListView.SelectedItems.Count > 0 Then
                     ' The timer is paused while the preview loads, so thumbnail ticks do not
                     ' interleave with it. It restarts only when the toolbar tag matches.
-                    AutoSaveTimer.Enabled = False
+                    _thumbTimer.Enabled = False
                     SHOWimgPrev()
-                    If ToolbarSave.Tag = StringTable.GetString(464194486) Then AutoSaveTimer.Enabled = True
+                    If _stopToolStripButton.Tag = StringTable.GetString(464194486) Then _thumbTimer.Enabled = True
                 End If
             End If
         End If

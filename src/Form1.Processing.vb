@@ -34,7 +34,7 @@ Partial Public Class Form1
 
             ' An outside frame widens the canvas by the frame on every side.
             Dim total() As Integer = {size(0), size(1)}
-            If AutoLevelCheck.Checked AndAlso _borderInOutComboBox.SelectedIndex = 1 Then
+            If _borderCheckBox.Checked AndAlso _borderInOutComboBox.SelectedIndex = 1 Then
                 total = New Integer() {size(0) + CInt(_borderWidthUpDown.Value) * 2, size(1) + CInt(_borderWidthUpDown.Value) * 2}
             End If
             Dim framed As Bitmap = NewCanvas(total(0), total(1), g)
@@ -124,8 +124,8 @@ Partial Public Class Form1
     ''' </summary>
     Private Function OutputSize(ByVal width As Integer, ByVal height As Integer) As Integer()
         If Not (_isDirty Or _isLocked) Then UpdateCropSizes()
-        If PaperSizeBox.SelectedIndex <= 0 Then Return New Integer() {width, height}
-        If FilterBox.SelectedIndex = 1 Then
+        If _basicSizeComboBox.SelectedIndex <= 0 Then Return New Integer() {width, height}
+        If _sizeProcComboBox.SelectedIndex = 1 Then
             Dim percent As Double = _descWidthUpDown.Value
             Return New Integer() {Math.Max(1, CInt(width * percent / 100)), Math.Max(1, CInt(height * percent / 100))}
         End If
@@ -205,7 +205,7 @@ Partial Public Class Form1
     Private Sub zobrazDetaily(ByVal box As PictureBox, ByVal size() As Integer, ByRef g As Graphics, ByVal img As Image, ByVal preview As Boolean, ByVal drawImage As Boolean)
         Dim area As RectangleF = g.VisibleClipBounds
         Dim frame As Single = 0
-        If AutoLevelCheck.Checked Then frame = CSng(_borderWidthUpDown.Value)
+        If _borderCheckBox.Checked Then frame = CSng(_borderWidthUpDown.Value)
         Dim outside As Boolean = _borderInOutComboBox.SelectedIndex = 1
         Dim totalW As Single = size(0), totalH As Single = size(1)
         If outside Then totalW += frame * 2 : totalH += frame * 2
@@ -225,8 +225,8 @@ Partial Public Class Form1
             Dim direction As LinearGradientMode = LinearGradientMode.Horizontal
             If _borderTransTypeComboBox.SelectedIndex = 1 Then direction = LinearGradientMode.Vertical
             If _borderTransTypeComboBox.SelectedIndex = 2 Then direction = LinearGradientMode.BackwardDiagonal
-            Dim first As Color = ApplyButton2.BackColor, second As Color = _borderColorButton2.BackColor
-            If _borderTransRevCheckBox.Checked Then first = _borderColorButton2.BackColor : second = ApplyButton2.BackColor
+            Dim first As Color = _borderColorButton1.BackColor, second As Color = _borderColorButton2.BackColor
+            If _borderTransRevCheckBox.Checked Then first = _borderColorButton2.BackColor : second = _borderColorButton1.BackColor
             ' With the line option the gradient repeats that many times across the frame.
             Dim bands As Single = 1
             If _borderLineCheckBox.Checked AndAlso _borderLineUpDown.Value > 1 Then bands = CSng(_borderLineUpDown.Value)
@@ -234,7 +234,7 @@ Partial Public Class Form1
             gradient.WrapMode = WrapMode.TileFlipXY
             brush = gradient
         Else
-            brush = New SolidBrush(ApplyButton2.BackColor)
+            brush = New SolidBrush(_borderColorButton1.BackColor)
         End If
         Using band As New Region(outer)
             band.Exclude(inner)
@@ -311,7 +311,7 @@ Partial Public Class Form1
         If Not Created Then Exit Sub
         Select Case _activeTab
             Case MainTab.tabZmensit
-                If PreviewPicture.Image IsNot Nothing Then RenderOutputImage()
+                If _previewPictureBox.Image IsNot Nothing Then RenderOutputImage()
             Case MainTab.tabText
                 _texty()
             Case MainTab.tabEfekty
@@ -357,13 +357,13 @@ Partial Public Class Form1
     ''' at full size and into PreviewFolder resized. Names the user chose not to overwrite are
     ''' skipped; failures go to FailedConversions and _fileNamePreviewTextBox. After the last file: idle.
     ''' </summary>
-    Private Sub OnRunTimerTick(ByVal sender As Object, ByVal e As EventArgs) Handles RefreshTimer.Tick
-        RefreshTimer.Enabled = False
+    Private Sub OnRunTimerTick(ByVal sender As Object, ByVal e As EventArgs) Handles _timer.Tick
+        _timer.Enabled = False
         If Not (_isDirty Or _isLocked) Then Exit Sub
         Dim count As Integer
         If _isDirty Then count = _imageListView.SelectedItems.Count Else count = _imageListView.Items.Count
         If FileIndex < count Then
-            If JobProgress.Maximum <> count Then JobProgress.Maximum = count
+            If _progressBar.Maximum <> count Then _progressBar.Maximum = count
             Dim item As ListViewItem, ok As Boolean = True
             If _isDirty Then
                 item = _imageListView.SelectedItems(FileIndex)
@@ -387,15 +387,15 @@ Partial Public Class Form1
                 _fileNamePreviewTextBox.AppendText(item.Name & Environment.NewLine)
             End If
             FileIndex += 1
-            JobProgress.Value = FileIndex
-            TimeStatus.Text = FileIndex & " / " & count
+            _progressBar.Value = FileIndex
+            _fileCountStatusLabel.Text = FileIndex & " / " & count
         End If
         If FileIndex >= count Then
             _isDirty = False
             _isLocked = False
             SetWorkingState()
         ElseIf _isDirty Or _isLocked Then
-            RefreshTimer.Enabled = True
+            _timer.Enabled = True
         End If
     End Sub
 

@@ -8,18 +8,18 @@ Partial Public Class Form1
         ' Each _itemList entry is read by position: field 0 picks the branch below, fields 2 and 3
         ' hold the size and field 4 its unit. Field 5 goes to _focusedIndex and field 6 to the
         ' search box.
-        _focusedIndex = CShort(_itemList.Item(PaperSizeBox.SelectedIndex)(5))
-        If _itemList.Item(PaperSizeBox.SelectedIndex)(6) <> String.Empty Then
-            _resizeToolStripTextBox.Text = CStr(_itemList.Item(PaperSizeBox.SelectedIndex)(6))
+        _focusedIndex = CShort(_itemList.Item(_basicSizeComboBox.SelectedIndex)(5))
+        If _itemList.Item(_basicSizeComboBox.SelectedIndex)(6) <> String.Empty Then
+            _resizeToolStripTextBox.Text = CStr(_itemList.Item(_basicSizeComboBox.SelectedIndex)(6))
         Else
             _resizeToolStripTextBox.Text = String.Empty
         End If
-        Select Case _itemList.Item(PaperSizeBox.SelectedIndex)(0)
+        Select Case _itemList.Item(_basicSizeComboBox.SelectedIndex)(0)
             Case StringTable.GetString(464193969)
                 _descWidthUpDown.Enabled = False
                 _descHeightUpDown.Enabled = False
-                FilterBox.Enabled = False
-                FilterBox.SelectedIndex = 0
+                _sizeProcComboBox.Enabled = False
+                _sizeProcComboBox.SelectedIndex = 0
                 ProjectStorage.SetPanelEnabled(False)
                 _resizeToolStripTextBox.Enabled = False
                 _resizeSaveToolStripButton.Enabled = False
@@ -29,13 +29,13 @@ Partial Public Class Form1
                 ' Sub skips the zoom calculation and resizeVelikosti.
                 _zoomFactor = 1.0F
                 _zoomMode = ZoomMode.Pixels
-                PreviousIndex = CShort(PaperSizeBox.SelectedIndex)
+                PreviousIndex = CShort(_basicSizeComboBox.SelectedIndex)
                 Exit Sub
             Case StringTable.GetString(464193624)
                 _descWidthUpDown.Enabled = True
                 _descHeightUpDown.Enabled = True
-                FilterBox.Enabled = True
-                FilterBox.SelectedIndex = 0
+                _sizeProcComboBox.Enabled = True
+                _sizeProcComboBox.SelectedIndex = 0
                 ProjectStorage.SetPanelEnabled(True)
                 _resizeToolStripTextBox.Enabled = False
                 _resizeSaveToolStripButton.Enabled = False
@@ -46,18 +46,18 @@ Partial Public Class Form1
             ' again. PreviousIndex is left unchanged so the second pass still sees the same
             ' direction.
             Case StringTable.GetString(464193654)
-                If PaperSizeBox.SelectedIndex > PreviousIndex Then
-                    PaperSizeBox.SelectedIndex = PaperSizeBox.SelectedIndex + 1
+                If _basicSizeComboBox.SelectedIndex > PreviousIndex Then
+                    _basicSizeComboBox.SelectedIndex = _basicSizeComboBox.SelectedIndex + 1
                 End If
-                If PaperSizeBox.SelectedIndex < PreviousIndex Then
-                    PaperSizeBox.SelectedIndex = PaperSizeBox.SelectedIndex - 1
+                If _basicSizeComboBox.SelectedIndex < PreviousIndex Then
+                    _basicSizeComboBox.SelectedIndex = _basicSizeComboBox.SelectedIndex - 1
                 End If
                 Exit Sub
             Case Else
-                Dim mAddSizeIndex As Short = CShort(PaperSizeBox.SelectedIndex)
+                Dim mAddSizeIndex As Short = CShort(_basicSizeComboBox.SelectedIndex)
                 _descWidthUpDown.Enabled = True
                 _descHeightUpDown.Enabled = True
-                FilterBox.Enabled = True
+                _sizeProcComboBox.Enabled = True
                 If _itemList.Item(mAddSizeIndex)(0) = StringTable.GetString(464193544) Then
                     _resizeToolStripTextBox.Enabled = True
                     _resizeSaveToolStripButton.Enabled = True
@@ -72,7 +72,7 @@ Partial Public Class Form1
                     ProjectStorage.SetPanelEnabled(False)
                 End If
                 If _itemList.Item(mAddSizeIndex)(4) = SizeUnit.px Then
-                    FilterBox.SelectedIndex = 0
+                    _sizeProcComboBox.SelectedIndex = 0
                     ' Width and height are copied only when both are positive. Otherwise the spin
                     ' boxes keep their previous values.
                     If _itemList.Item(mAddSizeIndex)(2) > 0 And _itemList.Item(mAddSizeIndex)(3) > 0 Then
@@ -81,11 +81,11 @@ Partial Public Class Form1
                     End If
                 Else
                     ' Any unit other than px switches to percent and copies only field 2.
-                    FilterBox.SelectedIndex = 1
+                    _sizeProcComboBox.SelectedIndex = 1
                     _descWidthUpDown.Value = CDec(_itemList.Item(mAddSizeIndex)(2))
                 End If
         End Select
-        If FilterBox.SelectedIndex = 0 Then
+        If _sizeProcComboBox.SelectedIndex = 0 Then
             _zoomMode = ZoomMode.Pixels
             Dim mGcd() As Integer
             If _currentState.RightEdges(0) > 0 And _currentState.RightEdges(1) > 0 Then
@@ -106,7 +106,7 @@ Partial Public Class Form1
             _zoomFactor = CSng(_descWidthUpDown.Value)
             _zoomMode = ZoomMode.Percent
         End If
-        PreviousIndex = CShort(PaperSizeBox.SelectedIndex)
+        PreviousIndex = CShort(_basicSizeComboBox.SelectedIndex)
         resizeVelikosti()
     End Sub
     ''' <summary>
@@ -115,20 +115,20 @@ Partial Public Class Form1
     ''' and other values change nothing.
     ''' </summary>
     Public Sub resizeVelikosti()
-        If _itemList.Item(PaperSizeBox.SelectedIndex)(0) = StringTable.GetString(464193624) _
-            Or _itemList.Item(PaperSizeBox.SelectedIndex)(0) = StringTable.GetString(464193544) _
+        If _itemList.Item(_basicSizeComboBox.SelectedIndex)(0) = StringTable.GetString(464193624) _
+            Or _itemList.Item(_basicSizeComboBox.SelectedIndex)(0) = StringTable.GetString(464193544) _
             Then
             Select Case ProjectStorage.ViewMode
                 Case 0
                     _descWidthUpDown.Enabled = True
                     _descHeightUpDown.Enabled = True
                 Case 1
-                    FilterBox.SelectedIndex = 0
+                    _sizeProcComboBox.SelectedIndex = 0
                     _descWidthUpDown.Enabled = True
                     _descHeightUpDown.Enabled = False
 
                 Case 2
-                    FilterBox.SelectedIndex = 0
+                    _sizeProcComboBox.SelectedIndex = 0
                     _descWidthUpDown.Enabled = False
                     _descHeightUpDown.Enabled = True
 
@@ -153,19 +153,19 @@ Partial Public Class Form1
         End If
     End Sub
     Private Sub OnStartClick(ByVal e As Object, ByVal i As System.EventArgs) Handles _playButton.Click
-        ' If no output folder is given, OK falls back to StatusMessage.Text with a trailing
+        ' If no output folder is given, OK falls back to _pathStatusLabel.Text with a trailing
         ' backslash. Cancel ends the start here.
         If _pathToolStripTextBox.Text = String.Empty Then
             If MessageBox.Show(ResourceTable.Messages.Item(1039).ToString.Replace(StringTable.GetString(464214256), StringTable.GetString(464214434)), Application.ProductName, MessageBoxButtons.OKCancel, MessageBoxIcon.Question) = Windows.Forms.DialogResult.Cancel Then
                 _isDirty = False
                 Exit Sub
             Else
-                _pathToolStripTextBox.Text = CStr(Helpers.AddBackslash(StatusMessage.Text))
+                _pathToolStripTextBox.Text = CStr(Helpers.AddBackslash(_pathStatusLabel.Text))
             End If
         End If
         ' The paths are compared without regard to case, and the job is refused when both folders
         ' match.
-        If CStr(Helpers.AddBackslash(_pathToolStripTextBox.Text) & AppConfig.SubfolderName).TrimEnd("/"c, "\"c).ToLower = StatusMessage.Text.TrimEnd("/"c, "\"c).ToLower Then
+        If CStr(Helpers.AddBackslash(_pathToolStripTextBox.Text) & AppConfig.SubfolderName).TrimEnd("/"c, "\"c).ToLower = _pathStatusLabel.Text.TrimEnd("/"c, "\"c).ToLower Then
             MessageBox.Show(CStr(ResourceTable.Messages(1012)), Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Warning)
             _isDirty = False
             Exit Sub
@@ -174,7 +174,7 @@ Partial Public Class Form1
             Config.WriteValue(StringTable.GetString(464194530), _pathToolStripTextBox.Text)
             ' This is read once, so the SetRunState(False) near the end, and the one before each
             ' early exit, pairs with the SetRunState(True) here.
-            Dim mOptionChecked As Boolean = AutoSaveTimer.Enabled
+            Dim mOptionChecked As Boolean = _thumbTimer.Enabled
             If mOptionChecked Then
                 SetRunState(True)
             End If
@@ -205,7 +205,7 @@ Partial Public Class Form1
 
                         UpdateCropSizes()
                         'kontrola jestli jsou rozmery vetsi nez 0x0
-                        If ((PaperSizeBox.SelectedIndex = 0) Or ((PaperSizeBox.SelectedIndex > 0) And ((PaddingX > 0) Or (PaddingY > 0)))) Then
+                        If ((_basicSizeComboBox.SelectedIndex = 0) Or ((_basicSizeComboBox.SelectedIndex > 0) And ((PaddingX > 0) Or (PaddingY > 0)))) Then
                             ' This collects the target names that already exist, so the user
                             ' answers once for the whole batch.
                             _existingFiles.Clear()
@@ -235,9 +235,9 @@ Partial Public Class Form1
                             End If
                             ' And binds tighter than Or here, so pixel mode (index 0) always
                             ' passes. Percent mode (index 1) passes only with a nonzero value.
-                            If FilterBox.SelectedIndex = 0 Or FilterBox.SelectedIndex = 1 And _descWidthUpDown.Value <> 0 Then
+                            If _sizeProcComboBox.SelectedIndex = 0 Or _sizeProcComboBox.SelectedIndex = 1 And _descWidthUpDown.Value <> 0 Then
                                 _fileNamePreviewTextBox.Clear()
-                                If FilterBox.SelectedIndex = 1 Then
+                                If _sizeProcComboBox.SelectedIndex = 1 Then
                                     ' A percent value above 100 starts nothing and shows no
                                     ' message.
                                     If _descWidthUpDown.Value <= 100 Then
@@ -247,13 +247,13 @@ Partial Public Class Form1
                                         ' The timer then runs the job from FileIndex 0.
                                         _isDirty = True
                                         SetWorkingState()
-                                        RefreshTimer.Enabled = True
+                                        _timer.Enabled = True
                                     End If
                                 Else
                                     FileIndex = 0
                                     _isDirty = True
                                     SetWorkingState()
-                                    RefreshTimer.Enabled = True
+                                    _timer.Enabled = True
                                 End If
                             Else
                                 MessageBox.Show(CStr(ResourceTable.Messages.Item(1004)), Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Warning)
@@ -269,7 +269,7 @@ Partial Public Class Form1
                 _isDirty = False
                 _isLocked = False
                 SetWorkingState()
-                RefreshTimer.Enabled = False
+                _timer.Enabled = False
             End If
             If mOptionChecked Then
                 SetRunState(False)
@@ -287,11 +287,11 @@ Partial Public Class Form1
         _rightToolStripButton.Enabled = e
     End Sub
     Private Sub LayoutButtons()
-        ' OpenButton sits 10 px from the right edge, and the other buttons follow it with a 5 px
+        ' _playButton sits 10 px from the right edge, and the other buttons follow it with a 5 px
         ' gap. The fourth button is placed only in styl mode.
-        OpenButton.Left = ClientSize.Width - OpenButton.Width - 10
-        Helpers.PlaceBeside(ResetButton, OpenButton, 5, False)
-        Helpers.PlaceBeside(_saveImageButton, ResetButton, 5, False)
+        _playButton.Left = ClientSize.Width - _playButton.Width - 10
+        Helpers.PlaceBeside(_previousButton, _playButton, 5, False)
+        Helpers.PlaceBeside(_saveImageButton, _previousButton, 5, False)
         If rezim = _rezim.styl Then
             Helpers.PlaceBeside(_styleRefreshButton, _saveImageButton, 5, False)
         End If
@@ -307,8 +307,8 @@ Partial Public Class Form1
                 _statusTextLabel.Text = CStr(ResourceTable.Messages(503))
             End If
             SetControlsEnabled(False)
-            OpenButton.Text = CStr(ResourceTable.Messages(29) & StringTable.GetString(464194444))
-            ResetButton.Enabled = False
+            _playButton.Text = CStr(ResourceTable.Messages(29) & StringTable.GetString(464194444))
+            _previousButton.Enabled = False
             SetToolsEnabled(False)
             SetNavigationEnabled(False)
             If _isDirty Then
@@ -317,7 +317,7 @@ Partial Public Class Form1
                 End If
             End If
             ' Progress runs from 0 up to the number of selected files.
-            JobProgress.Maximum = _imageListView.SelectedItems.Count
+            _progressBar.Maximum = _imageListView.SelectedItems.Count
         Else
             SetBusyState(False)
             SetControlsEnabled(True)
@@ -329,10 +329,10 @@ Partial Public Class Form1
             _statusTextLabel.Text = Nothing
             SetToolsEnabled(True)
             SetNavigationEnabled(True)
-            ResetButton.Enabled = True
-            OpenButton.Text = CStr(ResourceTable.Messages(8))
-            TimeStatus.Text = StringTable.GetString(464194432) & CStr(_imageListView.Items.Count)
-            JobProgress.Value = 0
+            _previousButton.Enabled = True
+            _playButton.Text = CStr(ResourceTable.Messages(8))
+            _fileCountStatusLabel.Text = StringTable.GetString(464194432) & CStr(_imageListView.Items.Count)
+            _progressBar.Value = 0
             ' In this branch both flags are False, so both loads always run.
             If _isDirty = False Then
                 Nacti(String.Empty, LoadMode3.vyfiltrovane)
@@ -346,12 +346,12 @@ Partial Public Class Form1
         Application.DoEvents()
     End Sub
     Private Sub SetControlsEnabled(ByVal e As Boolean)
-        ResultsList.Enabled = e
+        _listView.Enabled = e
         _imageListView.Enabled = e
-        ResultsList.Enabled = e
+        _listView.Enabled = e
         _pathToolStripTextBox.Enabled = e
         _tabMenuStrip.Enabled = e
-        EditToolbar.Enabled = e
+        _toolStrip.Enabled = e
         _toolStrip2.Enabled = e
         InputPanel.Enabled = e
         Dim mIndexStat As Byte
@@ -383,8 +383,8 @@ Partial Public Class Form1
     Private Sub RenderOutputImage()
         If _imageListView.SelectedItems.Count = 1 Then
             ' This works on a copy, so the turns and flips below never change
-            ' PreviewPicture.Image.
-            Dim mSource As Drawing.Bitmap = New Drawing.Bitmap(PreviewPicture.Image)
+            ' _previewPictureBox.Image.
+            Dim mSource As Drawing.Bitmap = New Drawing.Bitmap(_previewPictureBox.Image)
             If Not mSource Is Nothing Then
                 If _rotateCheckBox.Checked Then
                     Select Case pouzite_otoceni
@@ -453,7 +453,7 @@ Partial Public Class Form1
             Else
                 _borderLineCheckBox.Enabled = False
             End If
-            If PreviewPicture.Image IsNot Nothing Then
+            If _previewPictureBox.Image IsNot Nothing Then
                 Dim mNewWH(1) As Integer
                 mNewWH(0) = _currentState.RightEdges(0)
                 mNewWH(1) = _currentState.RightEdges(1)
@@ -473,8 +473,8 @@ Partial Public Class Form1
                 If _imageListView.SelectedItems.Count > 0 Then
                     ' The detail view is drawn only when both edges are positive. Otherwise the
                     ' background image is cleared.
-                    If Not PreviewPicture.Image Is Nothing And (_currentState.RightEdges(0) > 0 And _currentState.RightEdges(1) > 0) Then
-                        zobrazDetaily(_borderPreviewPictureBox, New Integer() {mNewWH(0), mNewWH(1)}, mGr, PreviewPicture.Image, True, True)
+                    If Not _previewPictureBox.Image Is Nothing And (_currentState.RightEdges(0) > 0 And _currentState.RightEdges(1) > 0) Then
+                        zobrazDetaily(_borderPreviewPictureBox, New Integer() {mNewWH(0), mNewWH(1)}, mGr, _previewPictureBox.Image, True, True)
                         _borderPreviewPictureBox.BackgroundImage = CType(mTemp, Image)
                     Else
                         _borderPreviewPictureBox.BackgroundImage = Nothing

@@ -3,7 +3,7 @@ Partial Public Class Form1
 
 #Region "Zdroje - nacteni slozky"
     ''' <summary>
-    ''' Lists a folder: its sub-folders go into ResultsList ("..", the way up, first) and its files
+    ''' Lists a folder: its sub-folders go into _listView ("..", the way up, first) and its files
     ''' of the program's formats (ImageFormats column 2) that the filter lets through into the file
     ''' list, with the columns the list shows (name, type, date, path) and the full path as the
     ''' item's Name. An empty folder means the folder listed now; a name from the folder list is
@@ -47,13 +47,13 @@ Partial Public Class Form1
             If mode <> LoadMode3.Texty Then
                 Dim folders() As IO.DirectoryInfo = dir.GetDirectories()
                 Array.Sort(folders, Function(a As IO.DirectoryInfo, b As IO.DirectoryInfo) String.Compare(a.Name, b.Name, StringComparison.CurrentCultureIgnoreCase))
-                ResultsList.BeginUpdate()
-                ResultsList.Items.Clear()
-                ResultsList.Items.Add("..")
+                _listView.BeginUpdate()
+                _listView.Items.Clear()
+                _listView.Items.Add("..")
                 For Each d As IO.DirectoryInfo In folders
-                    If (d.Attributes And IO.FileAttributes.Hidden) = 0 Then ResultsList.Items.Add(d.Name).Name = d.FullName
+                    If (d.Attributes And IO.FileAttributes.Hidden) = 0 Then _listView.Items.Add(d.Name).Name = d.FullName
                 Next
-                ResultsList.EndUpdate()
+                _listView.EndUpdate()
             End If
 
             ' The formats the filter lets through: FilterDialog writes "файлы" & ext joined by "|",
@@ -68,7 +68,7 @@ Partial Public Class Form1
             Dim files() As IO.FileInfo = dir.GetFiles()
             CurrentFolder = folder
             Array.Sort(files, Function(a As IO.FileInfo, b As IO.FileInfo) String.Compare(a.Name, b.Name, StringComparison.CurrentCultureIgnoreCase))
-            AutoSaveTimer.Enabled = False
+            _thumbTimer.Enabled = False
             _imageListView.BeginUpdate()
             _imageListView.Items.Clear()
             f_dat.Clear()
@@ -86,7 +86,7 @@ Partial Public Class Form1
             Next
             _imageListView.EndUpdate()
 
-            StatusMessage.Text = CurrentFolder
+            _pathStatusLabel.Text = CurrentFolder
             ShowListCounts()
             SetBusyState(False)
             If _imageListView.Items.Count > 0 Then createThumbs()
@@ -102,8 +102,8 @@ Partial Public Class Form1
     ' The folder count (the ".." row is not counted), the file count in the status bar and the
     ' "n of m" selection label.
     Private Sub ShowListCounts()
-        If ResultsList.Enabled AndAlso ResultsList.Items.Count > 0 Then TitleLabel.Text = Config.FormatCount(ResultsList.Items.Count - 1, String.Empty)
-        TimeStatus.Text = StringTable.GetString(464194432) & CStr(_imageListView.Items.Count)
+        If _listView.Enabled AndAlso _listView.Items.Count > 0 Then _folderCountLabel.Text = Config.FormatCount(_listView.Items.Count - 1, String.Empty)
+        _fileCountStatusLabel.Text = StringTable.GetString(464194432) & CStr(_imageListView.Items.Count)
         RefreshStatus(LoadMode2.Normal)
     End Sub
 
@@ -116,15 +116,15 @@ Partial Public Class Form1
 #Region "Nahledy"
     ''' <summary>
     ''' Starts the background thumbnails from the first item: the image lists are emptied, every
-    ''' item shows the default picture, and AutoSaveTimer builds one thumbnail per tick.
+    ''' item shows the default picture, and _thumbTimer builds one thumbnail per tick.
     ''' </summary>
     Private Sub createThumbs()
-        AutoSaveTimer.Enabled = False
+        _thumbTimer.Enabled = False
         PageIndex = 0
-        ToolIcons.Images.Clear()
-        ThumbnailImages.Images.Clear()
-        ToolIcons.Images.Add(StringTable.GetString(464194492), Icons.DefaultThumbnail)
-        ThumbnailImages.Images.Add(StringTable.GetString(464194492), Icons.DefaultThumbnail)
+        _imageList2Thumb.Images.Clear()
+        _imageList.Images.Clear()
+        _imageList2Thumb.Images.Add(StringTable.GetString(464194492), Icons.DefaultThumbnail)
+        _imageList.Images.Add(StringTable.GetString(464194492), Icons.DefaultThumbnail)
         For Each itm As ListViewItem In _imageListView.Items
             itm.ImageKey = StringTable.GetString(464194492)
         Next
@@ -140,7 +140,7 @@ Partial Public Class Form1
     Private _previewShown As String
 
     ''' <summary>
-    ''' Shows the focused file in PreviewPicture, fitted to the box, keeps its size in RightEdges
+    ''' Shows the focused file in _previewPictureBox, fitted to the box, keeps its size in RightEdges
     ''' and the preview's in LeftEdges, and redraws the preview of the active tab.
     ''' </summary>
     Public Sub SHOWimgPrev()
@@ -149,27 +149,27 @@ Partial Public Class Form1
         If itm Is Nothing Then Exit Sub
         ' Drawn again only for another picture, a changed file or a resized box (the selection
         ' timer asks on every tick).
-        Dim shown As String = itm.Name & "|" & IO.File.GetLastWriteTimeUtc(itm.Name).Ticks & "|" & PreviewPicture.Size.ToString()
+        Dim shown As String = itm.Name & "|" & IO.File.GetLastWriteTimeUtc(itm.Name).Ticks & "|" & _previewPictureBox.Size.ToString()
         If shown = _previewShown Then Exit Sub
         _previewShown = shown
         Try
             ' Read through a stream, so the file stays free for rotating, renaming and deleting.
             Using stream As New IO.FileStream(itm.Name, IO.FileMode.Open, IO.FileAccess.Read, IO.FileShare.ReadWrite), source As Image = Image.FromStream(stream)
-                Dim size() As Integer = Config.ec(source.Width, source.Height, PreviewPicture.Width, PreviewPicture.Height, source.HorizontalResolution, source.VerticalResolution, False)
+                Dim size() As Integer = Config.ec(source.Width, source.Height, _previewPictureBox.Width, _previewPictureBox.Height, source.HorizontalResolution, source.VerticalResolution, False)
                 Dim preview As New Bitmap(size(0), size(1))
                 Using g As Graphics = Graphics.FromImage(preview)
                     g.InterpolationMode = Drawing2D.InterpolationMode.HighQualityBicubic
                     g.DrawImage(source, 0, 0, size(0), size(1))
                 End Using
-                Dim old As Image = PreviewPicture.Image
-                PreviewPicture.Image = preview
+                Dim old As Image = _previewPictureBox.Image
+                _previewPictureBox.Image = preview
                 If old IsNot Nothing Then old.Dispose()
                 _currentState.RightEdges = New Integer() {source.Width, source.Height}
                 _currentState.LeftEdges = New Integer() {size(0), size(1)}
                 _currentState.Scale = CSng(size(0) / source.Width)
             End Using
         Catch ex As Exception
-            PreviewPicture.Image = Nothing
+            _previewPictureBox.Image = Nothing
             _currentState.RightEdges = New Integer() {0, 0}
             _currentState.LeftEdges = New Integer() {0, 0}
         End Try

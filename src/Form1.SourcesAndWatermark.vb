@@ -34,8 +34,8 @@ Partial Public Class Form1
                 _markTextColorButton.Enabled = False
                 _markBackgroundGroupBox.Enabled = False
                 _markAngleUpDown.Enabled = False
-                AutoRotateCheckBox.Enabled = False
-                WidthUpDown.Enabled = False
+                _markAdjustCheckBox.Enabled = False
+                _markMarginUpDown.Enabled = False
             Case 2
                 _markTextBox.Enabled = True
                 _markLoadButton.Enabled = True
@@ -51,8 +51,8 @@ Partial Public Class Form1
                 _markTextColorButton.Enabled = False
                 _markBackgroundGroupBox.Enabled = True
                 _markAngleUpDown.Enabled = False
-                AutoRotateCheckBox.Enabled = False
-                WidthUpDown.Enabled = True
+                _markAdjustCheckBox.Enabled = False
+                _markMarginUpDown.Enabled = True
             ' _markTextBox and _markLoadButton are not touched here and keep the state left by the previous
             ' mode.
             Case 3
@@ -68,8 +68,8 @@ Partial Public Class Form1
                 _markTextColorButton.Enabled = True
                 _markBackgroundGroupBox.Enabled = True
                 _markAngleUpDown.Enabled = True
-                AutoRotateCheckBox.Enabled = True
-                WidthUpDown.Enabled = True
+                _markAdjustCheckBox.Enabled = True
+                _markMarginUpDown.Enabled = True
         End Select
         ' The preview is redrawn after every mode switch so it reflects the enabled options.
         _mark_prev()
@@ -214,31 +214,31 @@ Partial Public Class Form1
     End Sub
     Sub _slozka_mistni_vlastni(ByVal mistni As Boolean)
         ' True reloads the local folder. False shows the custom file list and disables
-        ' ResultsList.
+        ' _listView.
         If mistni Then
-            AutoSaveTimer.Enabled = False
+            _thumbTimer.Enabled = False
             _runTimer.Enabled = False
-            ToolIcons.Images.Clear()
-            ThumbnailImages.Images.Clear()
+            _imageList2Thumb.Images.Clear()
+            _imageList.Images.Clear()
             thumbCounter = 0
             _localFolderToolStripButton.Checked = True
             _folderSelectionToolStripButton.Checked = False
-            ResultsList.Enabled = True
+            _listView.Enabled = True
             _refreshToolStripButton.Enabled = True
             Nacti(String.Empty, LoadMode3._k_analyze)
         Else
-            AutoSaveTimer.Enabled = False
-            ToolIcons.Images.Clear()
-            ThumbnailImages.Images.Clear()
+            _thumbTimer.Enabled = False
+            _imageList2Thumb.Images.Clear()
+            _imageList.Images.Clear()
             _localFolderToolStripButton.Checked = False
             _folderSelectionToolStripButton.Checked = True
-            TitleLabel.Text = String.Empty
+            _folderCountLabel.Text = String.Empty
 
             thumbCounter = 0
 
-            ResultsList.Items.Clear()
-            ResultsList.Items.Add(ResourceTable.Messages(1903))
-            ResultsList.Enabled = False
+            _listView.Items.Clear()
+            _listView.Items.Add(ResourceTable.Messages(1903))
+            _listView.Enabled = False
             _refreshToolStripButton.Enabled = False
             _imageListView.Items.Clear()
             f_dat.Clear()
@@ -268,7 +268,7 @@ Partial Public Class Form1
                 If _imageListView.Items.Count > 0 Then
                     createThumbs()
                 End If
-                ResultsList.Focus()
+                _listView.Focus()
             End If
         End If
     End Sub
@@ -289,10 +289,10 @@ Partial Public Class Form1
             ' files simply append.
             If My.Application.SourceMode = 0 Then
                 _slozka_mistni_vlastni(False)
-                ToolIcons.Images.Clear()
-                ThumbnailImages.Images.Clear()
-                ToolIcons.Images.Add(StringTable.GetString(464194492), Icons.DefaultThumbnail)
-                ThumbnailImages.Images.Add(StringTable.GetString(464194492), Icons.DefaultThumbnail)
+                _imageList2Thumb.Images.Clear()
+                _imageList.Images.Clear()
+                _imageList2Thumb.Images.Add(StringTable.GetString(464194492), Icons.DefaultThumbnail)
+                _imageList.Images.Add(StringTable.GetString(464194492), Icons.DefaultThumbnail)
                 My.Application.SourceMode = -1
             End If
             Dim jose As Boolean = False
@@ -424,8 +424,8 @@ Partial Public Class Form1
 
                     ' Both image lists share the item's ImageKey, so the thumbnail and the icon
                     ' are dropped together.
-                    ToolIcons.Images.RemoveByKey(_imageListView.SelectedItems.Item(yi).ImageKey)
-                    ThumbnailImages.Images.RemoveByKey(_imageListView.SelectedItems.Item(yi).ImageKey)
+                    _imageList2Thumb.Images.RemoveByKey(_imageListView.SelectedItems.Item(yi).ImageKey)
+                    _imageList.Images.RemoveByKey(_imageListView.SelectedItems.Item(yi).ImageKey)
                     ' The custom selection is rebuilt from customFiles, so the file leaves it too.
                     For Each entry As Object In customFiles.ToArray()
                         If _folderSelectionToolStripButton.Checked AndAlso entry(0) = _imageListView.SelectedItems.Item(yi).Name Then customFiles.Remove(entry)
@@ -436,7 +436,7 @@ Partial Public Class Form1
             End If
             ' With the list empty, the preview must not keep showing a removed picture.
             If _imageListView.Items.Count = 0 Then
-                PreviewPicture.BackgroundImage = Nothing
+                _previewPictureBox.BackgroundImage = Nothing
             End If
             RefreshStatus(LoadMode2._aktual)
         End If
@@ -511,7 +511,7 @@ Partial Public Class Form1
         Return hs
     End Function
     Private Sub OnPathClick(ByVal sender As Object, ByVal e As EventArgs) Handles _pathAddToolStripButton.Click
-        _pathToolStripTextBox.Text = CStr(Helpers.NormalizePath(StatusMessage.Text))
+        _pathToolStripTextBox.Text = CStr(Helpers.NormalizePath(_pathStatusLabel.Text))
 
     End Sub
 End Class

@@ -23,26 +23,26 @@ Partial Public Class Form1
 
             LoadDefaults()
 
-            DeleteMenuItem.Text = ResourceTable.Messages(89)
-            SelectAllMenuItem.Text = ResourceTable.Messages(34)
-            ToolbarSave.Text = ResourceTable.Messages(1904)
+            _colorTransparentMenuItem.Text = ResourceTable.Messages(89)
+            _colorColorMenuItem.Text = ResourceTable.Messages(34)
+            _stopToolStripButton.Text = ResourceTable.Messages(1904)
             _startToolStripButton.Text = ResourceTable.Messages(1905)
 
             SetRunState(True)
 
-            HelpLink.Text = ResourceTable.Messages(163)
+            _textSpecLinkLabel.Text = ResourceTable.Messages(163)
             _exportSpecLinkLabel.Text = ResourceTable.Messages(163)
 
-            MainMenu.Items(0).Text = ResourceTable.Messages(50)
-            MainMenu.Items(1).Text = ResourceTable.Messages(51)
-            MainMenu.Items(2).Text = ResourceTable.Messages(54)
-            MainMenu.Items(3).Text = ResourceTable.Messages(53)
-            MainMenu.Items(4).Text = ResourceTable.Messages(57)
-            MainMenu.Items(5).Text = ResourceTable.Messages(55)
-            MainMenu.Items(6).Text = ResourceTable.Messages(56)
+            _tabMenuStrip.Items(0).Text = ResourceTable.Messages(50)
+            _tabMenuStrip.Items(1).Text = ResourceTable.Messages(51)
+            _tabMenuStrip.Items(2).Text = ResourceTable.Messages(54)
+            _tabMenuStrip.Items(3).Text = ResourceTable.Messages(53)
+            _tabMenuStrip.Items(4).Text = ResourceTable.Messages(57)
+            _tabMenuStrip.Items(5).Text = ResourceTable.Messages(55)
+            _tabMenuStrip.Items(6).Text = ResourceTable.Messages(56)
 
-            OpenButton.Text = ResourceTable.Messages(8)
-            ResetButton.Text = ResourceTable.Messages(7)
+            _playButton.Text = ResourceTable.Messages(8)
+            _previousButton.Text = ResourceTable.Messages(7)
             _saveImageButton.Text = ResourceTable.Messages(19)
             ' Concatenating "" turns a Nothing entry into an empty string before it reaches
             ' Text.
@@ -54,41 +54,41 @@ Partial Public Class Form1
 
             ' The label text is set before the placement calls, so the controls are lined up
             ' against the label's new text.
-            DetailLabel.Text = ResourceTable.Messages(4) & ""
+            _widthCaptionLabel.Text = ResourceTable.Messages(4) & ""
             ' Each call lines the first control up against the second. A chain runs label,
             ' field, trailing label, and must keep that order so each anchor is already
             ' placed.
-            Helpers.PlaceBeside(_descWidthUpDown, DetailLabel, 0, True)
-            Helpers.PlaceBeside(FooterLabel, _descWidthUpDown, 0, True)
+            Helpers.PlaceBeside(_descWidthUpDown, _widthCaptionLabel, 0, True)
+            Helpers.PlaceBeside(_widthLabel, _descWidthUpDown, 0, True)
 
-            HeaderLabel.Text = ResourceTable.Messages(5) & ""
-            Helpers.PlaceBeside(_descHeightUpDown, HeaderLabel, 0, True)
-            Helpers.PlaceBeside(CaptionLabel, _descHeightUpDown, 0, True)
+            _heightCaptionLabel.Text = ResourceTable.Messages(5) & ""
+            Helpers.PlaceBeside(_descHeightUpDown, _heightCaptionLabel, 0, True)
+            Helpers.PlaceBeside(_heightLabel, _descHeightUpDown, 0, True)
             _qualityLabel.Text = ResourceTable.Messages(6) & ""
-            HintTips.SetToolTip(_rotateR1RadioButton, ResourceTable.Messages(109))
-            HintTips.SetToolTip(_rotateR2RadioButton, ResourceTable.Messages(110))
-            HintTips.SetToolTip(_rotateR3RadioButton, ResourceTable.Messages(111))
+            _toolTip.SetToolTip(_rotateR1RadioButton, ResourceTable.Messages(109))
+            _toolTip.SetToolTip(_rotateR2RadioButton, ResourceTable.Messages(110))
+            _toolTip.SetToolTip(_rotateR3RadioButton, ResourceTable.Messages(111))
 
-            ScaleLabel.Text = ResourceTable.Messages(151) & ""
-            Helpers.PlaceBeside(PresetBox, ScaleLabel, 0, True)
+            _fontNameLabel.Text = ResourceTable.Messages(151) & ""
+            Helpers.PlaceBeside(_comboBox, _fontNameLabel, 0, True)
 
-            PresetLabel.Text = ResourceTable.Messages(152) & ""
-            Helpers.PlaceBeside(StrengthPicker, PresetLabel, 0, True)
-            Helpers.PlaceBeside(RotateButton, StrengthPicker, 0, True)
+            _stringSizeLabel.Text = ResourceTable.Messages(152) & ""
+            Helpers.PlaceBeside(_stringSizeUpDown, _stringSizeLabel, 0, True)
+            Helpers.PlaceBeside(_textColorButton, _stringSizeUpDown, 0, True)
 
-            RotateButton.Text = ResourceTable.Messages(34)
+            _textColorButton.Text = ResourceTable.Messages(34)
 
-            HistogramTitle.Text = ResourceTable.Messages(154) & ""
-            Helpers.PlaceBeside(PositionScroll, HistogramTitle, 0, True)
-            Helpers.PlaceBeside(_textTransUpDown, PositionScroll, 0, True)
-            Helpers.PlaceBeside(HistogramLabel, _textTransUpDown, 0, True)
+            _textTransparencyLabel.Text = ResourceTable.Messages(154) & ""
+            Helpers.PlaceBeside(_textTransHScrollBar, _textTransparencyLabel, 0, True)
+            Helpers.PlaceBeside(_textTransUpDown, _textTransHScrollBar, 0, True)
+            Helpers.PlaceBeside(_textTransProcLabel, _textTransUpDown, 0, True)
 
-            HintTips.SetToolTip(GrayscaleCheck, ResourceTable.Messages(155))
-            HintTips.SetToolTip(_stringItalicCheckBox, ResourceTable.Messages(156))
-            HintTips.SetToolTip(SepiaCheck, ResourceTable.Messages(157))
+            _toolTip.SetToolTip(_stringBoldCheckBox, ResourceTable.Messages(155))
+            _toolTip.SetToolTip(_stringItalicCheckBox, ResourceTable.Messages(156))
+            _toolTip.SetToolTip(_stringUnderlineCheckBox, ResourceTable.Messages(157))
 
-            SaveButton.Text = ResourceTable.Messages(164)
-            ClearButton.Text = ResourceTable.Messages(165)
+            _textAddButton.Text = ResourceTable.Messages(164)
+            _textRemoveButton.Text = ResourceTable.Messages(165)
             _backgroundGroupBox.Text = ResourceTable.Messages(162)
             _textTextGroupBox.Text = ResourceTable.Messages(158)
             _textSetGroupBox.Text = ResourceTable.Messages(160)
@@ -96,24 +96,24 @@ Partial Public Class Form1
             _textBackTransLabel.Text = ResourceTable.Messages(154)
             Helpers.PlaceBeside(_textBackgroundProcUpDown, _textBackTransHScrollBar, 0, True)
             Helpers.PlaceBeside(_textBackTransValueLabel, _textBackgroundProcUpDown, 0, True)
-            ZoomLabel.Text = ResourceTable.Messages(159)
+            _textAlignLabel.Text = ResourceTable.Messages(159)
 
-            SharpenCheck.Text = ResourceTable.Messages(35)
+            _textBackgroundCheckBox.Text = ResourceTable.Messages(35)
             _textBackgroundColorButton.Text = ResourceTable.Messages(34)
 
-            CaptionHint.Text = ResourceTable.Messages(158) & ""
-            Helpers.PlaceBeside(CaptionBox, CaptionHint, 0, True)
+            _textLabel.Text = ResourceTable.Messages(158) & ""
+            Helpers.PlaceBeside(_textBox, _textLabel, 0, True)
 
-            SettingsGroup.Text = ResourceTable.Messages(153)
+            _textStrokeGroupBox.Text = ResourceTable.Messages(153)
 
-            StatusLabel.Text = ResourceTable.Messages(169) & ""
-            Helpers.PlaceBeside(_textStrokeUpDown, StatusLabel, 0, True)
-            Helpers.PlaceBeside(ApplyButton, _textStrokeUpDown, 0, True)
+            _textStrokeLabel.Text = ResourceTable.Messages(169) & ""
+            Helpers.PlaceBeside(_textStrokeUpDown, _textStrokeLabel, 0, True)
+            Helpers.PlaceBeside(_textStrokeColorButton, _textStrokeUpDown, 0, True)
 
-            ApplyButton.Text = ResourceTable.Messages(21)
+            _textStrokeColorButton.Text = ResourceTable.Messages(21)
 
-            ZoomLabel2.Text = ResourceTable.Messages(316) & ""
-            Helpers.PlaceBeside(ZoomLabel2, HeightUpDown, 0, False)
+            _textMarginLabel.Text = ResourceTable.Messages(316) & ""
+            Helpers.PlaceBeside(_textMarginLabel, _textMarginUpDown, 0, False)
 
             _commandSortWhMenuItem.Text = ResourceTable.Messages(1900)
             _refreshToolStripButton.Text = ResourceTable.Messages(1901)
@@ -143,8 +143,8 @@ Partial Public Class Form1
             _addPresetButton.Text = ResourceTable.Messages(36)
 
             _textPresetLabel.Text = ResourceTable.Messages(161) & ""
-            Helpers.PlaceBeside(TextCharComboBox, _textPresetLabel, 0, True)
-            Helpers.PlaceBeside(_addPresetButton, TextCharComboBox, 0, True)
+            Helpers.PlaceBeside(_textCharComboBox, _textPresetLabel, 0, True)
+            Helpers.PlaceBeside(_addPresetButton, _textCharComboBox, 0, True)
 
             _qualityComboBox.Items.Clear()
             _qualityComboBox.Items.Add(ResourceTable.Messages(32))
@@ -170,8 +170,8 @@ Partial Public Class Form1
             ' The guard keeps Count - 1 from reaching -1. CUShort still throws
             ' OverflowException once Count - 1 exceeds 65535, and the Catch block handles it.
             ' Example: 12 items pass 11.
-            If ResultsList.Items.Count > 0 Then
-                TitleLabel.Text = Config.FormatCount(CUShort(ResultsList.Items.Count - 1), "")
+            If _listView.Items.Count > 0 Then
+                _folderCountLabel.Text = Config.FormatCount(CUShort(_listView.Items.Count - 1), "")
             End If
             If _imageListView.Items.Count > 0 Then
                 _filesCountLabel.Text = Config.FormatCount(CUShort(_imageListView.Items.Count - 1), "")
@@ -179,12 +179,12 @@ Partial Public Class Form1
 
             _borderColorGroupBox.Text = ResourceTable.Messages(34)
 
-            ElapsedLabel.Text = ResourceTable.Messages(4) & ""
-            Helpers.PlaceBeside(_borderWidthUpDown, ElapsedLabel, 0, True)
-            Helpers.PlaceBeside(ExposureLabel, _borderWidthUpDown, 0, True)
+            _borderWidthLabel.Text = ResourceTable.Messages(4) & ""
+            Helpers.PlaceBeside(_borderWidthUpDown, _borderWidthLabel, 0, True)
+            Helpers.PlaceBeside(_borderPxLabel, _borderWidthUpDown, 0, True)
 
-            TintLabel.Text = ResourceTable.Messages(34) & ""
-            Helpers.PlaceBeside(_borderColorComboBox, TintLabel, 0, True)
+            _borderColorLabel.Text = ResourceTable.Messages(34) & ""
+            Helpers.PlaceBeside(_borderColorComboBox, _borderColorLabel, 0, True)
 
             _borderColorComboBox.Items.Clear()
             _borderColorComboBox.Items.Add(ResourceTable.Messages(206))
@@ -205,7 +205,7 @@ Partial Public Class Form1
             _borderToothLabel.Text = ResourceTable.Messages(211)
             Helpers.PlaceBeside(_borderToothUpDown, _borderToothLabel, 0, True)
 
-            ApplyButton2.Text = ResourceTable.Messages(21)
+            _borderColorButton1.Text = ResourceTable.Messages(21)
             _borderColorButton2.Text = ResourceTable.Messages(21)
             _borderStrokeColorButton.Text = ResourceTable.Messages(21)
             _borderBorderColorButton.Text = ResourceTable.Messages(21)
@@ -221,7 +221,7 @@ Partial Public Class Form1
             _borderStretchCheckBox.Text = ResourceTable.Messages(218)
 
 
-            UpdateRelatedControls(_borderColorComboBox, ApplyButton2, _borderColorButton2, _borderTransTypeComboBox, _borderTransRevCheckBox)
+            UpdateRelatedControls(_borderColorComboBox, _borderColorButton1, _borderColorButton2, _borderTransTypeComboBox, _borderTransRevCheckBox)
 
             _effects1RadioButton.Text = ResourceTable.Messages(250)
             _effects2RadioButton.Text = ResourceTable.Messages(255)
@@ -307,7 +307,7 @@ Partial Public Class Form1
 
             _markTextTextLabel.Text = ResourceTable.Messages(312) & ""
 
-            HintTips.SetToolTip(_markSizeUpDown, ResourceTable.Messages(215))
+            _toolTip.SetToolTip(_markSizeUpDown, ResourceTable.Messages(215))
             _mark1RadioButton.Text = ResourceTable.Messages(310)
             _mark2RadioButton.Text = ResourceTable.Messages(311)
             _mark3RadioButton.Text = ResourceTable.Messages(312)
@@ -315,12 +315,12 @@ Partial Public Class Form1
             _addSpecButton.Text = ResourceTable.Messages(314)
 
 
-            WidthLabel.Text = ResourceTable.Messages(316) & ""
-            Helpers.PlaceBeside(WidthUpDown, WidthLabel, 0, True)
-            Helpers.PlaceBeside(_markMarginPxLabel, WidthUpDown, 0, True)
+            _markMarginLabel.Text = ResourceTable.Messages(316) & ""
+            Helpers.PlaceBeside(_markMarginUpDown, _markMarginLabel, 0, True)
+            Helpers.PlaceBeside(_markMarginPxLabel, _markMarginUpDown, 0, True)
 
-            HeightLabel.Text = ResourceTable.Messages(317) & ""
-            Helpers.PlaceBeside(_markAngleUpDown, HeightLabel, 0, True)
+            _markRotationLabel.Text = ResourceTable.Messages(317) & ""
+            Helpers.PlaceBeside(_markAngleUpDown, _markRotationLabel, 0, True)
             Helpers.PlaceBeside(_markAngleLabel, _markAngleUpDown, 0, True)
 
             _maskColorLabel.Text = ResourceTable.Messages(34) & ""
@@ -367,8 +367,8 @@ Partial Public Class Form1
             Helpers.PlaceBeside(_maskRoundRadiusUpDown, _maskRoundRadiusLabel, 0, True)
             Helpers.PlaceBeside(_maskRoundRadiusPxLabel, _maskRoundRadiusUpDown, 0, True)
 
-            HintTips.SetToolTip(_maskReverseColorCheckBox, ResourceTable.Messages(360))
-            HintTips.SetToolTip(_borderTransRevCheckBox, ResourceTable.Messages(360))
+            _toolTip.SetToolTip(_maskReverseColorCheckBox, ResourceTable.Messages(360))
+            _toolTip.SetToolTip(_borderTransRevCheckBox, ResourceTable.Messages(360))
 
             maska_polomery()
 
@@ -387,7 +387,7 @@ Partial Public Class Form1
 
             _maskPosGroupBox.Text = ResourceTable.Messages(357)
 
-            HintTips.SetToolTip(_maskPosCheckBox, ResourceTable.Messages(358))
+            _toolTip.SetToolTip(_maskPosCheckBox, ResourceTable.Messages(358))
 
             _fileNamePatternLabel.Text = ResourceTable.Messages(403) & ""
             Helpers.PlaceBeside(_fileNamePatternTextBox, _fileNamePatternLabel, 0, True)
@@ -436,7 +436,7 @@ Partial Public Class Form1
                 ' ImageFormats.
                 _exportExtensionComboBox.Items.Add(ImageFormats(i, 0))
 
-                ItalicMenuItem = DirectCast(ImageContextMenu.Items.Add(ImageFormats(i, 0)), ToolStripMenuItem)
+                ItalicMenuItem = DirectCast(_formatContextMenu.Items.Add(ImageFormats(i, 0)), ToolStripMenuItem)
 
                 ' Tag i + 1 matches the row's index in _exportExtensionComboBox, because item 0 there is the
                 ' combined entry. Example: the first row, i = 0, gets Tag 1, which is its
@@ -463,27 +463,27 @@ Partial Public Class Form1
             _imageListView.Columns(2).Text = ResourceTable.Messages(10012)
             _imageListView.Columns(3).Text = ResourceTable.Messages(10013)
 
-            ExitMenuItem.Text = ResourceTable.Messages(2000)
+            _programMenuItem.Text = ResourceTable.Messages(2000)
             _programOptionsMenuItem.Text = ResourceTable.Messages(2001)
             _languageMenuItem.Text = ResourceTable.Messages(2003)
             _programEndMenuItem.Text = ResourceTable.Messages(2002)
-            ExportMenuItem.Text = ResourceTable.Messages(2004)
+            _programSampleMenuItem.Text = ResourceTable.Messages(2004)
 
-            PrintMenuItem.Text = ResourceTable.Messages(2005)
+            _programRecentMenuItem.Text = ResourceTable.Messages(2005)
 
             _selectMenuItem.Text = ResourceTable.Messages(2050)
             _selectAllFilesMenuItem.Text = ResourceTable.Messages(2051)
             _deselectAllMenuItem.Text = ResourceTable.Messages(2052)
             _selectInvertMenuItem.Text = ResourceTable.Messages(2053)
 
-            UndoMenuItem.Text = ResourceTable.Messages(2153)
-            RedoMenuItem.Text = ResourceTable.Messages(2154)
-            CutMenuItem.Text = ResourceTable.Messages(2155)
-            CopyMenuItem.Text = ResourceTable.Messages(2156)
-            PasteMenuItem.Text = ResourceTable.Messages(2157)
+            _view1MenuItem.Text = ResourceTable.Messages(2153)
+            _view2MenuItem.Text = ResourceTable.Messages(2154)
+            _view3MenuItem.Text = ResourceTable.Messages(2155)
+            _view4MenuItem.Text = ResourceTable.Messages(2156)
+            _view5MenuItem.Text = ResourceTable.Messages(2157)
 
-            FileMenu.Text = ResourceTable.Messages(2500)
-            OpenMenuItem2.Text = ResourceTable.Messages(2501)
+            _helpMenuItem.Text = ResourceTable.Messages(2500)
+            _helpOnlineMenuItem.Text = ResourceTable.Messages(2501)
             _helpAboutMenuItem.Text = ResourceTable.Messages(2502)
             _helpUpdateMenuItem.Text = ResourceTable.Messages(2503)
 
@@ -503,13 +503,13 @@ Partial Public Class Form1
             _projectLoadMenuItem.Text = ResourceTable.Messages(2201)
             _projectSaveAsMenuItem.Text = ResourceTable.Messages(2203)
             _projectSaveMenuItem.Text = ResourceTable.Messages(2202)
-            OpenMenuItem.Text = ResourceTable.Messages(2204)
-            SaveMenuItem.Text = ResourceTable.Messages(2205)
+            _projectNewMenuItem.Text = ResourceTable.Messages(2204)
+            _projectCloseMenuItem.Text = ResourceTable.Messages(2205)
             _fileMenuItem.Text = ResourceTable.Messages(2250)
             _commandStartMenuItem.Text = ResourceTable.Messages(1905)
             _commandStopMenuItem.Text = ResourceTable.Messages(1904)
             _commandRefreshMenuItem.Text = ResourceTable.Messages(1901)
-            RotateMenuItem.Text = ResourceTable.Messages(9807)
+            _commandFoldersMenuItem.Text = ResourceTable.Messages(9807)
             _folderToolStripSplitButton.Text = ResourceTable.Messages(803)
             _localFolderToolStripButton.Text = ResourceTable.Messages(1902)
             _folderSelectionToolStripButton.Text = ResourceTable.Messages(1903)

@@ -197,10 +197,10 @@ Partial Public Class Form1
         _texty()
         ' The count check only guards an empty list; with items but no selection the write goes to
         ' slot SelectedIndex + 1.
-        If (QueueList.Items.Count > 0) Then
-            ' _Type is a Byte, so FormatComboBox must have a selection; an index of -1 does not
+        If (_textListBox.Items.Count > 0) Then
+            ' _Type is a Byte, so _textTypeComboBox must have a selection; an index of -1 does not
             ' fit the field.
-            Texty(QueueList.SelectedIndex + 1)._Type = FormatComboBox.SelectedIndex
+            Texty(_textListBox.SelectedIndex + 1)._Type = _textTypeComboBox.SelectedIndex
         End If
     End Sub
 
@@ -216,10 +216,10 @@ Partial Public Class Form1
 
     Private Sub OnOffsetValueChanged(ByVal e As System.Object, ByVal i As System.EventArgs) Handles _textMarginUpDown.ValueChanged
         _texty()
-        If (QueueList.Items.Count > 0) Then
-            ' CShort rounds a fractional value half to even, so 2.5 gives 2, and HeightUpDown must
+        If (_textListBox.Items.Count > 0) Then
+            ' CShort rounds a fractional value half to even, so 2.5 gives 2, and _textMarginUpDown must
             ' stay within the Int16 range.
-            Texty(QueueList.SelectedIndex + 1)._Offset = CShort(HeightUpDown.Value)
+            Texty(_textListBox.SelectedIndex + 1)._Offset = CShort(_textMarginUpDown.Value)
         End If
     End Sub
 
@@ -238,11 +238,11 @@ Partial Public Class Form1
 
         ' Seeds the dialog with the button's current colour; cancelling leaves everything
         ' unchanged.
-        TintDialog.Color = _activeButton.BackColor
+        _colorDialog.Color = _activeButton.BackColor
 
-        If (TintDialog.ShowDialog() = Windows.Forms.DialogResult.OK) Then
+        If (_colorDialog.ShowDialog() = Windows.Forms.DialogResult.OK) Then
 
-            colorDialogFinnaly(TintDialog.Color)
+            colorDialogFinnaly(_colorDialog.Color)
 
         End If
 
@@ -252,7 +252,7 @@ Partial Public Class Form1
 
         _activeButton = e
         ' Opens the menu at the bottom-left corner of the button.
-        ListContextMenu.Show(_activeButton, 0, _activeButton.Height)
+        _colorContextMenu.Show(_activeButton, 0, _activeButton.Height)
 
     End Sub
 
@@ -268,29 +268,29 @@ Partial Public Class Form1
 
             Case "_LabelTextColor"
 
-                If (QueueList.Items.Count > 0) Then
+                If (_textListBox.Items.Count > 0) Then
 
                     ' The setting lands in the selected text entry before _texty runs; with an
                     ' empty queue only the button changes.
-                    Texty(QueueList.SelectedIndex + 1)._Color = colr
+                    Texty(_textListBox.SelectedIndex + 1)._Color = colr
                     _texty()
 
                 End If
 
             Case "_LabelBorderColor"
 
-                If (QueueList.Items.Count > 0) Then
+                If (_textListBox.Items.Count > 0) Then
 
-                    Texty(QueueList.SelectedIndex + 1)._StrokeColor = colr
+                    Texty(_textListBox.SelectedIndex + 1)._StrokeColor = colr
                     _texty()
 
                 End If
 
             Case "_LabelBackgroundColor"
 
-                If (QueueList.Items.Count > 0) Then
+                If (_textListBox.Items.Count > 0) Then
 
-                    Texty(QueueList.SelectedIndex + 1)._BackgroundColor = colr
+                    Texty(_textListBox.SelectedIndex + 1)._BackgroundColor = colr
                     _texty()
 
                 End If

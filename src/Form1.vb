@@ -26,6 +26,10 @@ Partial Public Class Form1
     ''' ArgumentException. The default ColorDepth is 8-bit, so photo thumbnails look banded unless
     ''' ColorDepth is raised.
     ''' </summary>
+    ''' <summary>
+    ''' _imageList, _listViewImageList and _imageList2Thumb are separate ImageList instances, so an
+    ''' image index only has meaning within the list it came from.
+    ''' </summary>
     Friend WithEvents _imageList As System.Windows.Forms.ImageList
     Friend WithEvents _listViewImageList As System.Windows.Forms.ImageList
     ''' <summary>
@@ -42,7 +46,7 @@ Partial Public Class Form1
     ''' cleared. Indexing a list with it unchecked throws.
     ''' </summary>
     Friend WithEvents _basicSizeComboBox As System.Windows.Forms.ComboBox
-    Friend WithEvents _heightCaptionLabel As System.Windows.Forms.Label
+    Friend WithEvents _heightLabel As System.Windows.Forms.Label
     Friend WithEvents _widthCaptionLabel As System.Windows.Forms.Label
     ''' <summary>
     ''' Setting Value outside Minimum..Maximum throws ArgumentOutOfRangeException. With Minimum and

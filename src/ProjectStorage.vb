@@ -168,7 +168,7 @@ Module ProjectStorage
         End If
         ReDim My.Forms.Form1.Texty(0) ' the captions go with the other settings
         Helpers.RefreshForm(My.Forms.Form1)
-        My.Forms.Form1.SaveMenuItem().Enabled = False
+        My.Forms.Form1._projectCloseMenuItem.Enabled = False
         My.Forms.Form1._projectSaveMenuItem.Enabled = False
     End Sub
 
@@ -177,7 +177,7 @@ Module ProjectStorage
         Dim vnorenyKlic As Microsoft.Win32.RegistryKey = Microsoft.Win32.Registry.CurrentUser.OpenSubKey(StringTable.GetString(464212014) & Application.ProductName & StringTable.GetString(464206602), True)
 
         ' The menu is emptied first so that repeated rebuilds do not stack entries.
-        My.Forms.Form1.PrintMenuItem().DropDownItems.Clear()
+        My.Forms.Form1._programRecentMenuItem.DropDownItems.Clear()
         If vnorenyKlic Is Nothing Then
             'Vytvorime klic do reestru, pokud neexistuje
             Microsoft.Win32.Registry.CurrentUser.CreateSubKey(StringTable.GetString(464212014) & Application.ProductName & StringTable.GetString(464206602), Microsoft.Win32.RegistryKeyPermissionCheck.ReadWriteSubTree).Close()
@@ -208,7 +208,7 @@ Module ProjectStorage
                     RemoveHandler nove_tlacitko.Paint, AddressOf PaintHandlers.MenuItemPaint
                     If AppConfig.PaintOption <> String.Empty Then AddHandler nove_tlacitko.Paint, AddressOf PaintHandlers.MenuItemPaint
 
-                    My.Forms.Form1.PrintMenuItem().DropDownItems.Add(nove_tlacitko)
+                    My.Forms.Form1._programRecentMenuItem.DropDownItems.Add(nove_tlacitko)
 
                     _Count += 1
                 End If
@@ -229,7 +229,7 @@ Module ProjectStorage
             RemoveHandler nove_tlacitko.Paint, AddressOf PaintHandlers.MenuItemPaint
             If AppConfig.PaintOption <> String.Empty Then AddHandler nove_tlacitko.Paint, AddressOf PaintHandlers.MenuItemPaint
 
-            My.Forms.Form1.PrintMenuItem().DropDownItems.Add(nove_tlacitko)
+            My.Forms.Form1._programRecentMenuItem.DropDownItems.Add(nove_tlacitko)
         End If
 
     End Sub
@@ -337,7 +337,7 @@ Module ProjectStorage
                 Exit Sub
             End If
 
-            My.Forms.Form1.SaveMenuItem().Enabled = True
+            My.Forms.Form1._projectCloseMenuItem.Enabled = True
             My.Forms.Form1._projectSaveMenuItem.Enabled = True
 
             UpdateWindowTitle()
@@ -358,16 +358,16 @@ Module ProjectStorage
             ' count or a Value outside a NumericUpDown's Minimum to Maximum.
             Try
                 With My.Forms.Form1
-                    .PaperSizeBox().SelectedIndex = CInt(SettingsDataSet.Tables(StringTable.GetString(464192384)).Rows(0).Item(StringTable.GetString(464192438)))
+                    ._basicSizeComboBox.SelectedIndex = CInt(SettingsDataSet.Tables(StringTable.GetString(464192384)).Rows(0).Item(StringTable.GetString(464192438)))
                     ._descWidthUpDown.Value = CDec(SettingsDataSet.Tables(StringTable.GetString(464192384)).Rows(0).Item(StringTable.GetString(464192087)))
                     ._descHeightUpDown.Value = CDec(SettingsDataSet.Tables(StringTable.GetString(464192384)).Rows(0).Item(StringTable.GetString(464192103)))
-                    .FilterBox().SelectedIndex = CInt(SettingsDataSet.Tables(StringTable.GetString(464192384)).Rows(0).Item(StringTable.GetString(464192118)))
+                    ._sizeProcComboBox.SelectedIndex = CInt(SettingsDataSet.Tables(StringTable.GetString(464192384)).Rows(0).Item(StringTable.GetString(464192118)))
                     ._qualityComboBox.SelectedIndex = CInt(SettingsDataSet.Tables(StringTable.GetString(464192384)).Rows(0).Item(StringTable.GetString(464192007)))
                     ._qualityUpDown.Value = CInt(SettingsDataSet.Tables(StringTable.GetString(464192384)).Rows(0).Item(StringTable.GetString(464192017)))
                     ' A checkbox is checked only when the stored text equals the entry SaveProject
                     ' writes for a checked box. Any other value, including an empty one, unchecks
                     ' it.
-                    .AutoLevelCheck().Checked = IIf(SettingsDataSet.Tables(StringTable.GetString(464192384)).Rows(0).Item(StringTable.GetString(464192547)) = StringTable.GetString(464216013), True, False)
+                    ._borderCheckBox.Checked = IIf(SettingsDataSet.Tables(StringTable.GetString(464192384)).Rows(0).Item(StringTable.GetString(464192547)) = StringTable.GetString(464216013), True, False)
                     ._rotateCheckBox.Checked = IIf(SettingsDataSet.Tables(StringTable.GetString(464192384)).Rows(0).Item(StringTable.GetString(464192062)) = StringTable.GetString(464216013), True, False)
                     SetRotation(CType(CInt(SettingsDataSet.Tables(StringTable.GetString(464192384)).Rows(0).Item(StringTable.GetString(464192201))), Form1.otoceni))
                     ._flipCheckBox.Checked = IIf(SettingsDataSet.Tables(StringTable.GetString(464192384)).Rows(0).Item(StringTable.GetString(464192215)) = StringTable.GetString(464216013), True, False)
@@ -377,7 +377,7 @@ Module ProjectStorage
                     ._borderColorComboBox.SelectedIndex = CInt(SettingsDataSet.Tables(StringTable.GetString(464192384)).Rows(0).Item(StringTable.GetString(464192766)))
                     ' Colors are stored as the signed Int32 from ToArgb and restored with
                     ' FromArgb, alpha included; opaque white, for example, is stored as -1.
-                    .ApplyButton2().BackColor = Color.FromArgb(CInt(SettingsDataSet.Tables(StringTable.GetString(464192384)).Rows(0).Item(StringTable.GetString(464192649))))
+                    ._borderColorButton1.BackColor = Color.FromArgb(CInt(SettingsDataSet.Tables(StringTable.GetString(464192384)).Rows(0).Item(StringTable.GetString(464192649))))
                     ._borderColorButton2.BackColor = Color.FromArgb(CInt(SettingsDataSet.Tables(StringTable.GetString(464192384)).Rows(0).Item(StringTable.GetString(464192666))))
                     ._borderTransTypeComboBox.SelectedIndex = CInt(SettingsDataSet.Tables(StringTable.GetString(464192384)).Rows(0).Item(StringTable.GetString(464193358)))
                     ._borderLineCheckBox.Checked = IIf(SettingsDataSet.Tables(StringTable.GetString(464192384)).Rows(0).Item(StringTable.GetString(464193375)) = StringTable.GetString(464216013), True, False)
@@ -449,16 +449,16 @@ Module ProjectStorage
                     ._markTextItalicCheckBox.Checked = IIf(SettingsDataSet.Tables(StringTable.GetString(464192384)).Rows(0).Item(StringTable.GetString(464193178)) = StringTable.GetString(464216013), True, False)
                     ._markTextUnderlineCheckBox.Checked = IIf(SettingsDataSet.Tables(StringTable.GetString(464192384)).Rows(0).Item(StringTable.GetString(464193189)) = StringTable.GetString(464216013), True, False)
                     ._markHScrollBar.Value = CInt(SettingsDataSet.Tables(StringTable.GetString(464192384)).Rows(0).Item(StringTable.GetString(464193201)))
-                    .AutoRotateCheckBox().Checked = IIf(SettingsDataSet.Tables(StringTable.GetString(464192384)).Rows(0).Item(StringTable.GetString(464206200)) = StringTable.GetString(464216013), True, False)
+                    ._markAdjustCheckBox.Checked = IIf(SettingsDataSet.Tables(StringTable.GetString(464192384)).Rows(0).Item(StringTable.GetString(464206200)) = StringTable.GetString(464216013), True, False)
 
                     ' The stored width may exceed the control's current Maximum, so Maximum is
                     ' raised first; assigning a Value beyond Maximum would throw and abort the
                     ' whole load.
                     sirka = CInt(SettingsDataSet.Tables(StringTable.GetString(464192384)).Rows(0).Item(StringTable.GetString(464206084)))
-                    If sirka > .WidthUpDown().Maximum Then
-                        .WidthUpDown().Maximum = sirka
+                    If sirka > ._markMarginUpDown.Maximum Then
+                        ._markMarginUpDown.Maximum = sirka
                     End If
-                    .WidthUpDown().Value = sirka
+                    ._markMarginUpDown.Value = sirka
 
                     ' 1 selects C, 2 selects B, and any other number selects A. SaveProject fills
                     ' this slot, polozka(75), from three StringTable entries rather than from
@@ -615,11 +615,11 @@ Module ProjectStorage
                 polozka(1) = String.Format(StringTable.GetString(464206616), Date.Now.Day, Date.Now.Month, Date.Now.Year)
                 polozka(2) = String.Empty
                 polozka(3) = Helpers.GetAppValue(FolderKind.Application)
-                polozka(4) = .PaperSizeBox().SelectedIndex
+                polozka(4) = ._basicSizeComboBox.SelectedIndex
                 polozka(5) = ViewMode
                 polozka(6) = ._descWidthUpDown.Value
                 polozka(7) = ._descHeightUpDown.Value
-                polozka(8) = .FilterBox().SelectedIndex
+                polozka(8) = ._sizeProcComboBox.SelectedIndex
                 polozka(9) = ._qualityComboBox.SelectedIndex
                 polozka(10) = ._qualityUpDown.Value
                 polozka(11) = IIf(._rotateCheckBox.Checked, StringTable.GetString(464216013), StringTable.GetString(464215837))
@@ -651,12 +651,12 @@ Module ProjectStorage
                 polozka(36) = seznam(19)
                 polozka(37) = seznam(20)
                 polozka(38) = seznam(21)
-                polozka(39) = IIf(.AutoLevelCheck().Checked, StringTable.GetString(464216013), StringTable.GetString(464215837))
+                polozka(39) = IIf(._borderCheckBox.Checked, StringTable.GetString(464216013), StringTable.GetString(464215837))
                 polozka(40) = ._borderWidthUpDown.Value
                 polozka(41) = ._borderInOutComboBox.SelectedIndex
                 polozka(42) = IIf(._borderStretchCheckBox.Checked, StringTable.GetString(464216013), StringTable.GetString(464215837))
                 polozka(43) = ._borderColorComboBox.SelectedIndex
-                polozka(44) = .ApplyButton2().BackColor.ToArgb
+                polozka(44) = ._borderColorButton1.BackColor.ToArgb
                 polozka(45) = ._borderColorButton2.BackColor.ToArgb
                 polozka(46) = IIf(._borderTransRevCheckBox.Checked, StringTable.GetString(464216013), StringTable.GetString(464215837))
                 polozka(47) = ._borderTransTypeComboBox.SelectedIndex
@@ -689,8 +689,8 @@ Module ProjectStorage
                 polozka(74) = IIf(._markTransparencyUpDown.Value >= 0, ._markTransparencyUpDown.Value, StringTable.GetString(464215837))
                 polozka(75) = IIf(._markBackground2RadioButton.Checked, StringTable.GetString(464215829), IIf(._markBackground1RadioButton.Checked, StringTable.GetString(464215853), StringTable.GetString(464216013)))
                 polozka(76) = ._markAngleUpDown.Value
-                polozka(77) = IIf(.AutoRotateCheckBox().Checked, StringTable.GetString(464216013), StringTable.GetString(464215837))
-                polozka(78) = .WidthUpDown().Value
+                polozka(77) = IIf(._markAdjustCheckBox.Checked, StringTable.GetString(464216013), StringTable.GetString(464215837))
+                polozka(78) = ._markMarginUpDown.Value
                 polozka(79) = ._resultNameComboBox.SelectedIndex
                 polozka(80) = ._fileNamePatternTextBox.Text
                 polozka(81) = ._exportExtensionComboBox.SelectedIndex

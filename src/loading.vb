@@ -80,7 +80,7 @@ Public Class loading
     End Sub
 
     Private Sub RefreshTimer_Tick(ByVal sender As Object, ByVal e As System.EventArgs) Handles RefreshTimer.Tick
-        ' RefreshTimer checks this every 1000 ms.
+        ' _timer checks this every 1000 ms.
         If (Not (My.Forms.Form1.Created)) Then
             Me.Close()
         End If

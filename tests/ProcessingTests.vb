@@ -21,14 +21,14 @@ Public Class ProcessingTests
         state.GetType().GetField("LeftEdges").SetValue(state, New Integer() {0, 0})
         state.GetType().GetField("RightEdges").SetValue(state, New Integer() {0, 0})
         stateField.SetValue(form, state)
-        Fill(form.PaperSizeBox, 2) : Fill(form.FilterBox, 2)
+        Fill(form._basicSizeComboBox, 2) : Fill(form._sizeProcComboBox, 2)
         Fill(form._borderInOutComboBox, 2) : Fill(form._borderColorComboBox, 2) : Fill(form._maskProcComboBox, 2) : Fill(form._maskColorComboBox, 3) : Fill(form._markCountComboBox, 2)
         ChooseSize(0, 0, 1, 1)
         form._rotateCheckBox.Checked = False
         form._flipCheckBox.Checked = False
         form._effects1RadioButton.Checked = True
         form._mask0RadioButton.Checked = True
-        form.AutoLevelCheck.Checked = False
+        form._borderCheckBox.Checked = False
         form.Texty = New Form1.Text_Format(0) {}
         form._mark1RadioButton.Checked = True
     End Sub
@@ -55,11 +55,11 @@ Public Class ProcessingTests
     ''' are set as the handler leaves them for the row (row 0 locks both boxes).
     ''' </summary>
     Private Sub ChooseSize(ByVal row As Integer, ByVal unit As Integer, ByVal width As Decimal, ByVal height As Decimal)
-        Dim box As ComboBox = form.PaperSizeBox
+        Dim box As ComboBox = form._basicSizeComboBox
         form._basicSizeComboBox = Nothing
         box.SelectedIndex = row
         form._basicSizeComboBox = box
-        form.FilterBox.SelectedIndex = unit
+        form._sizeProcComboBox.SelectedIndex = unit
         form._descWidthUpDown.Enabled = row > 0
         form._descHeightUpDown.Enabled = row > 0
         SetValue(form._descWidthUpDown, width)
@@ -158,11 +158,11 @@ Public Class ProcessingTests
 
     <Fact>
     Public Sub OutsideBorderWidensTheCanvasAndFramesThePicture()
-        form.AutoLevelCheck.Checked = True
+        form._borderCheckBox.Checked = True
         SetValue(form._borderWidthUpDown, 10)
         form._borderInOutComboBox.SelectedIndex = 1
         form._borderColorComboBox.SelectedIndex = 0
-        form.ApplyButton2.BackColor = Color.Lime
+        form._borderColorButton1.BackColor = Color.Lime
         Using result As Bitmap = Run()
             Assert.Equal(New Size(420, 320), result.Size)
             Assert.Equal(Color.Lime.ToArgb(), result.GetPixel(3, 160).ToArgb())
@@ -204,7 +204,7 @@ Public Class ProcessingTests
         form._markTextColorButton.BackColor = Color.Yellow
         form._markHScrollBar.Value = 0
         form._markCountComboBox.SelectedIndex = 0
-        form.AutoRotateCheckBox.Checked = False
+        form._markAdjustCheckBox.Checked = False
         form.mark_align = Form1._text_align.BottomRight
         Using result As Bitmap = Run()
             Assert.True(CountPixels(result, New Rectangle(200, 150, 200, 150), Yellow) > 50)
@@ -248,9 +248,9 @@ Public Class ProcessingTests
         ChooseSize(1, 0, 200, 200)
         Caption("WWWW", Form1._text_align.TopLeft)
         form._pathToolStripTextBox.Text = Path.Combine(folder, "out")
-        Press(form.OpenButton)
-        Assert.True(form.RefreshTimer.Enabled)
-        TestProgram.Pump(Function() Not form.RefreshTimer.Enabled, 20)
+        Press(form._playButton)
+        Assert.True(form._timer.Enabled)
+        TestProgram.Pump(Function() Not form._timer.Enabled, 20)
 
         Dim written As String = Path.Combine(folder, "out", AppConfig.SubfolderName)
         Using landscape As Bitmap = Load(Path.Combine(written, names(0))), portrait As Bitmap = Load(Path.Combine(written, names(1)))
@@ -258,7 +258,7 @@ Public Class ProcessingTests
             Assert.Equal(New Size(150, 200), portrait.Size)
             Assert.True(CountPixels(portrait, New Rectangle(0, 0, 150, 60), Yellow) > 50)
         End Using
-        Assert.Equal(CStr(ResourceTable.Messages(8)), form.OpenButton.Text)
+        Assert.Equal(CStr(ResourceTable.Messages(8)), form._playButton.Text)
     End Sub
 
     ' Start refuses the listed folder as the output folder, and a folder it cannot make; the
@@ -273,18 +273,18 @@ Public Class ProcessingTests
         Try
             AppConfig.SubfolderName = String.Empty
             form._pathToolStripTextBox.Text = folder
-            Answering(Nothing, Sub() Press(form.OpenButton))
-            Assert.False(form.RefreshTimer.Enabled)
+            Answering(Nothing, Sub() Press(form._playButton))
+            Assert.False(form._timer.Enabled)
 
             AppConfig.SubfolderName = subfolder
             form._pathToolStripTextBox.Text = Picture("taken.png", 4, 4)
-            form.AutoSaveTimer.Enabled = True
-            Answering(Nothing, Sub() Press(form.OpenButton))
-            Assert.False(form.RefreshTimer.Enabled)
-            Assert.True(form.AutoSaveTimer.Enabled)
+            form._thumbTimer.Enabled = True
+            Answering(Nothing, Sub() Press(form._playButton))
+            Assert.False(form._timer.Enabled)
+            Assert.True(form._thumbTimer.Enabled)
         Finally
             AppConfig.SubfolderName = subfolder
-            form.AutoSaveTimer.Enabled = False
+            form._thumbTimer.Enabled = False
             form._imageListView.SelectedItems.Clear()
         End Try
     End Sub
@@ -294,7 +294,7 @@ Public Class ProcessingTests
     <Fact>
     Public Sub FailedSaveLeavesTheFormIdle()
         List(40, 30)
-        form.AutoSaveTimer.Enabled = False
+        form._thumbTimer.Enabled = False
         form._imageListView.Items(0).Focused = True
         Answering(Nothing, Sub() Press(form._saveImageButton))
         Assert.Equal(Cursors.Default, form.Cursor)
@@ -439,9 +439,9 @@ Public Class ProcessingTests
     ''' message box LoadDefaults shows on a hidden string is closed.
     ''' </summary>
     Private Sub ApplyTexts()
-        form.MainMenu.Items.Clear()
+        form._tabMenuStrip.Items.Clear()
         For index As Integer = 0 To 6
-            form.MainMenu.Items.Add(New ToolStripMenuItem With {.Tag = index})
+            form._tabMenuStrip.Items.Add(New ToolStripMenuItem With {.Tag = index})
         Next
         Answering(Nothing, AddressOf form.NactiTexty)
     End Sub
@@ -449,7 +449,7 @@ Public Class ProcessingTests
     <Fact>
     Public Sub TabItemsAreCaptionedAsThePanelTheyShow()
         ApplyTexts()
-        Dim shows As Func(Of String, Form1.MainTab) = Function(caption) CType(form.MainMenu.Items.Cast(Of ToolStripItem)().Single(Function(i) i.Text = caption).Tag, Form1.MainTab)
+        Dim shows As Func(Of String, Form1.MainTab) = Function(caption) CType(form._tabMenuStrip.Items.Cast(Of ToolStripItem)().Single(Function(i) i.Text = caption).Tag, Form1.MainTab)
         Assert.Equal(Form1.MainTab.tabEfekty, shows("Effects"))
         Assert.Equal(Form1.MainTab.tabOkraj, shows("Border"))
     End Sub
@@ -485,10 +485,10 @@ Public Class ProcessingTests
     <Fact>
     Public Sub AddAsksTheCaptionsNameAndListsIt()
         ' The caption kinds LoadDefaults lists past the hidden string it stops on (Form1.Initialization).
-        Fill(form.FormatComboBox, 2) : form.FormatComboBox.SelectedIndex = 0
+        Fill(form._textTypeComboBox, 2) : form._textTypeComboBox.SelectedIndex = 0
         Try
             Answering("Title", Sub() Press(form._textAddButton))
-            Assert.Equal(New Object() {"Title"}, form.QueueList.Items.Cast(Of Object)().ToArray())
+            Assert.Equal(New Object() {"Title"}, form._textListBox.Items.Cast(Of Object)().ToArray())
         Finally
             ClearCaptions()
         End Try
@@ -502,7 +502,7 @@ Public Class ProcessingTests
         form.Texty(2) = form.Texty(1)
         Try
             Answering("Third", Sub() Press(form._textAddButton))
-            Assert.Equal(2, form.QueueList.Items.Count)
+            Assert.Equal(2, form._textListBox.Items.Count)
             Assert.Equal(2, form.Texty.GetUpperBound(0))
         Finally
             ClearCaptions()

@@ -45,20 +45,20 @@ Public Class ProjectTests
             files.Add(SaveAs())
         Next
 
-        Dim listed As IEnumerable(Of String) = f.PrintMenuItem.DropDownItems.Cast(Of ToolStripItem)().Select(Function(item) CStr(item.Tag))
+        Dim listed As IEnumerable(Of String) = f._programRecentMenuItem.DropDownItems.Cast(Of ToolStripItem)().Select(Function(item) CStr(item.Tag))
         Assert.Equal(Enumerable.Reverse(files.Skip(1)), listed)
     End Sub
 
     ''' <summary>
     ''' The lists the load fills after its stop: the size rows and their table (PopulateFolderList,
-    ''' with the row handler let go as ProcessingTests does) and the pickers New selects in.
+    ''' with the row handler removed while it runs) and the pickers New selects in.
     ''' </summary>
     Private Shared Sub FillLists(ByVal f As Form1)
-        Dim box As ComboBox = f.PaperSizeBox
-        f._basicSizeComboBox = Nothing
+        Dim rowHandler As EventHandler = CType([Delegate].CreateDelegate(GetType(EventHandler), f, "OnSelectedItemChanged"), EventHandler)
+        RemoveHandler f._basicSizeComboBox.SelectedIndexChanged, rowHandler
         GetType(Form1).GetMethod("PopulateFolderList", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(f, New Object() {String.Empty})
-        f._basicSizeComboBox = box
-        For Each combo As ComboBox In New ComboBox() {f.FilterBox, f.FormatComboBox, f._maskColorComboBox, f._borderColorComboBox, f._markCountComboBox, f._resultNameComboBox, f._exportExtensionComboBox}
+        AddHandler f._basicSizeComboBox.SelectedIndexChanged, rowHandler
+        For Each combo As ComboBox In New ComboBox() {f._sizeProcComboBox, f._textTypeComboBox, f._maskColorComboBox, f._borderColorComboBox, f._markCountComboBox, f._resultNameComboBox, f._exportExtensionComboBox}
             If combo.Items.Count = 0 Then combo.Items.Add("item")
         Next
     End Sub
@@ -102,7 +102,7 @@ Public Class ProjectTests
         f._effects3RadioButton.Checked = True
         SaveAs()
         f._effects1RadioButton.Checked = True
-        CType(f.PrintMenuItem.DropDownItems(0), ToolStripMenuItem).PerformClick()
+        CType(f._programRecentMenuItem.DropDownItems(0), ToolStripMenuItem).PerformClick()
         Assert.True(f._effects3RadioButton.Checked)
         f._projectNewMenuItem.PerformClick()
         Assert.Equal(Form1.EffectType.None, f.pouzity_efekt)

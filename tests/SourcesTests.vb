@@ -15,7 +15,7 @@ Public Class SourcesTests
 
     Public Sub New()
         ' Selection works on created lists; the form itself is not shown (see TestProgram).
-        Dim handle As IntPtr = form._imageListView.Handle : handle = form.ResultsList.Handle
+        Dim handle As IntPtr = form._imageListView.Handle : handle = form._listView.Handle
         Directory.CreateDirectory(Path.Combine(folder, "sub"))
         first = Picture("a", 0, 40, 30)
         second = Picture("b", 1, 30, 40)
@@ -56,7 +56,7 @@ Public Class SourcesTests
     End Function
 
     Private Function Folders() As List(Of String)
-        Return form.ResultsList.Items.Cast(Of ListViewItem).Select(Function(i) i.Text).ToList()
+        Return form._listView.Items.Cast(Of ListViewItem).Select(Function(i) i.Text).ToList()
     End Function
 
     Private Sub Focus(ByVal file As String)
@@ -83,7 +83,7 @@ Public Class SourcesTests
         form._pridej_soubor(first)
         form._pridej_soubor(text)
         Assert.True(form._folderSelectionToolStripButton.Checked)
-        Assert.False(form.ResultsList.Enabled)
+        Assert.False(form._listView.Enabled)
         Assert.Equal(New String() {CStr(ResourceTable.Messages(1903))}, Folders().ToArray())
         Assert.DoesNotContain(text, Listed())
         form._localFolderToolStripButton.PerformClick()
@@ -95,7 +95,7 @@ Public Class SourcesTests
         GetType(Form1).GetMethod("RefreshDriveMenu", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(form, New Object() {True})
         Dim root As String = Path.GetPathRoot(folder)
         form._hddToolStripSplitButton.DropDownItems.Cast(Of ToolStripItem).First(Function(i) CStr(i.Tag) = root).PerformClick()
-        Assert.Equal(root, form.StatusMessage.Text)
+        Assert.Equal(root, form._pathStatusLabel.Text)
         Assert.Contains(folder.Substring(root.Length).Split(Path.DirectorySeparatorChar)(0), Folders())
         Assert.Empty(Listed().Where(Function(n) n.StartsWith(folder)))
     End Sub
@@ -104,12 +104,12 @@ Public Class SourcesTests
     Public Sub DocumentsListsTheHomeFolderAndTheFolderButtonReloadsIt()
         Dim home As String = Environment.GetFolderPath(Environment.SpecialFolder.MyDocuments).TrimEnd(Path.DirectorySeparatorChar) & Path.DirectorySeparatorChar
         form._folderDocumentsMenuItem.PerformClick()
-        Assert.Equal(home, form.StatusMessage.Text)
+        Assert.Equal(home, form._pathStatusLabel.Text)
         Assert.Equal(form._folderDocumentsMenuItem.Text, form._folderToolStripSplitButton.Text)
 
         form.Nacti(folder, LoadMode3.None)
         form._folderToolStripSplitButton.PerformButtonClick()
-        Assert.Equal(home, form.StatusMessage.Text)
+        Assert.Equal(home, form._pathStatusLabel.Text)
     End Sub
 
     ' Opening a stored favourite stops on the hidden strings: the menu takes an entry only when it
@@ -158,12 +158,12 @@ Public Class SourcesTests
     <Fact>
     Public Sub SubFolderOpensTheWayUpReturnsAndRefreshShowsNewFiles()
         Dim inner As String = Picture("d", 0, 10, 10, Path.Combine(folder, "sub"))
-        form.ResultsList.Items(Folders().IndexOf("sub")).Focused = True
-        TestProgram.Raise(form.ResultsList, "OnItemActivate", EventArgs.Empty)
+        form._listView.Items(Folders().IndexOf("sub")).Focused = True
+        TestProgram.Raise(form._listView, "OnItemActivate", EventArgs.Empty)
         Assert.Equal(New String() {inner}, Listed().ToArray())
 
-        form.ResultsList.Items(0).Focused = True
-        TestProgram.Raise(form.ResultsList, "OnItemActivate", EventArgs.Empty)
+        form._listView.Items(0).Focused = True
+        TestProgram.Raise(form._listView, "OnItemActivate", EventArgs.Empty)
         Dim added As String = Picture("e", 1, 10, 10)
         form._refreshToolStripButton.PerformClick()
         Assert.Equal(New String() {first, second, added}, Listed().ToArray())
@@ -171,11 +171,11 @@ Public Class SourcesTests
 
     <Fact>
     Public Sub AFolderThatCannotBeReadLeavesTheListedOne()
-        form.ResultsList.Items(Folders().IndexOf("sub")).Focused = True
+        form._listView.Items(Folders().IndexOf("sub")).Focused = True
         Directory.Delete(Path.Combine(folder, "sub"))
         Dim added As String = Picture("e", 1, 10, 10)
         Using t As Timer = Modal(Sub(box) box.Close())
-            TestProgram.Raise(form.ResultsList, "OnItemActivate", EventArgs.Empty)
+            TestProgram.Raise(form._listView, "OnItemActivate", EventArgs.Empty)
             form._refreshToolStripButton.PerformClick()
         End Using
         Assert.Equal(New String() {first, second, added}, Listed().ToArray())
@@ -203,7 +203,7 @@ Public Class SourcesTests
             custom.Add(New String() {file, Path.GetFileName(file), "20240102030405", Path.GetExtension(file).Substring(1).ToUpper})
         Next
         form._folderSelectionToolStripButton.PerformClick()
-        Assert.False(form.ResultsList.Enabled)
+        Assert.False(form._listView.Enabled)
         Assert.Equal(New String() {first, second}, Listed().ToArray())
         ' Each listed file keeps its time stamp beside it.
         Assert.Equal(Listed().Count, form.f_dat.Count)
@@ -218,7 +218,7 @@ Public Class SourcesTests
         Assert.Equal(Listed().Count, form.f_dat.Count)
 
         form._localFolderToolStripButton.PerformClick()
-        Assert.True(form.ResultsList.Enabled)
+        Assert.True(form._listView.Enabled)
         Assert.Equal(New String() {first, second}, Listed().ToArray())
         form._folderSelectionToolStripButton.PerformClick()
         Assert.Equal(New String() {second}, Listed().ToArray())
@@ -256,7 +256,7 @@ Public Class SourcesTests
     Public Sub ThumbnailsBuildInTheBackgroundAndTheButtonsStartAndStopThem()
         TestProgram.Pump(Function() Not form._thumbTimer.Enabled, 10)
         Dim keys As String() = form._imageListView.Items.Cast(Of ListViewItem).Select(Function(i) i.ImageKey).ToArray()
-        Assert.All(keys, Sub(k) Assert.True(form.ThumbnailImages.Images.ContainsKey(k)))
+        Assert.All(keys, Sub(k) Assert.True(form._imageList.Images.ContainsKey(k)))
         Assert.NotEqual(keys(0), keys(1))
 
         form._startToolStripButton.PerformClick()
@@ -301,12 +301,12 @@ Public Class SourcesTests
     Public Sub PreviewShowsTheFocusedFileAndStepsWithoutWrapping()
         Focus(first)
         form.SHOWimgPrev()
-        Assert.Equal(New Size(40, 30), form.PreviewPicture.Image.Size)
+        Assert.Equal(New Size(40, 30), form._previewPictureBox.Image.Size)
 
         form._rightToolStripButton.PerformClick()
         form._rightToolStripButton.PerformClick()
         Assert.Equal(second, form._imageListView.FocusedItem.Name)
-        Assert.Equal(New Size(30, 40), form.PreviewPicture.Image.Size)
+        Assert.Equal(New Size(30, 40), form._previewPictureBox.Image.Size)
         form._leftToolStripButton.PerformClick()
         Assert.Equal(first, form._imageListView.FocusedItem.Name)
     End Sub
@@ -317,21 +317,21 @@ Public Class SourcesTests
     Public Sub PreviewIsDrawnAgainOnlyForAChangedFile()
         Focus(first)
         form.SHOWimgPrev()
-        Dim shown As Image = form.PreviewPicture.Image
+        Dim shown As Image = form._previewPictureBox.Image
         form.SHOWimgPrev()
-        Assert.Same(shown, form.PreviewPicture.Image)
+        Assert.Same(shown, form._previewPictureBox.Image)
         Picture("a", 0, 20, 30)
         File.SetLastWriteTimeUtc(first, Date.UtcNow.AddMinutes(1))
         form.SHOWimgPrev()
-        Assert.Equal(New Size(20, 30), form.PreviewPicture.Image.Size)
+        Assert.Equal(New Size(20, 30), form._previewPictureBox.Image.Size)
     End Sub
 
     ' The texts as the load gives them. The tab items inicializace adds and the list's columns are
     ' made after the load's stop (Form1.Initialization, Form1.Load), so they are made here first.
     <Fact>
     Public Sub TextsNameTheListColumnsAndTheMenuItems()
-        Dim tabs As Integer = form.MainMenu.Items.Count, columns As Integer = form._imageListView.Columns.Count
-        While form.MainMenu.Items.Count < 7 : form.MainMenu.Items.Add(New ToolStripMenuItem) : End While
+        Dim tabs As Integer = form._tabMenuStrip.Items.Count, columns As Integer = form._imageListView.Columns.Count
+        While form._tabMenuStrip.Items.Count < 7 : form._tabMenuStrip.Items.Add(New ToolStripMenuItem) : End While
         While form._imageListView.Columns.Count < 4 : form._imageListView.Columns.Add(String.Empty) : End While
         Try
             Using t As Timer = Modal(Sub(box) box.Close())
@@ -341,7 +341,7 @@ Public Class SourcesTests
             Assert.Equal(ResourceTable.Messages(1900), form._commandSortWhMenuItem.Text)
             Assert.Equal(ResourceTable.Messages(2104), form._fileDeleteSelectionMenuItem.Text)
         Finally
-            While form.MainMenu.Items.Count > tabs : form.MainMenu.Items.RemoveAt(tabs) : End While
+            While form._tabMenuStrip.Items.Count > tabs : form._tabMenuStrip.Items.RemoveAt(tabs) : End While
             While form._imageListView.Columns.Count > columns : form._imageListView.Columns.RemoveAt(columns) : End While
         End Try
     End Sub
