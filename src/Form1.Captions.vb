@@ -17,7 +17,7 @@ Partial Public Class Form1
         End If
     End Sub
 
-    Private Sub OnSelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles _textBox.TextChanged
+    Private Sub OnCaptionTextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles _textBox.TextChanged
         _texty()
 
         If _textListBox.Items.Count > 0 Then
@@ -167,7 +167,7 @@ Partial Public Class Form1
 
     End Sub
 
-    Private Sub OnStartClick2(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles _stopToolStripButton.Click
+    Private Sub OnStopThumbnailsClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles _stopToolStripButton.Click
         SetRunState(True)
     End Sub
 

@@ -310,11 +310,11 @@ Partial Public Class Form1
 
 #End Region
 
-    Private Sub OnInfoClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles _helpAboutMenuItem.Click
+    Private Sub OnAboutClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles _helpAboutMenuItem.Click
         Helpers.ShowInformation()
     End Sub
 
-    Private Sub OnNewListClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles _refreshToolStripButton.Click
+    Private Sub OnRefreshClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles _refreshToolStripButton.Click
         SetRunState(True)
         Nacti(String.Empty, LoadMode3.Default)
     End Sub
@@ -370,7 +370,7 @@ Partial Public Class Form1
         f.Dispose()
     End Sub
 
-    Private Sub OnModeChanged2(ByVal sender As Object, ByVal e As System.EventArgs) Handles _resultNameComboBox.SelectedIndexChanged
+    Private Sub OnResultNameModeChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles _resultNameComboBox.SelectedIndexChanged
         Dim i As Int32 = _resultNameComboBox.SelectedIndex
         ' Only mode 1 uses _fileNamePatternTextBox; every other mode disables it together with _exportInsertButton.
         If i = 1 Then
@@ -383,7 +383,7 @@ Partial Public Class Form1
         RefreshFileSelection()
     End Sub
 
-    Private Sub ValidateSelectedFiles(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles _fileNamePatternTextBox.Leave
+    Private Sub OnNamePatternLeave(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles _fileNamePatternTextBox.Leave
 
         ' Runs only in mode 1. Each name must contain "." plus an extension from column 2 of
         ' ImageFormats. The name is lowercased, so only lowercase entries can match, and the
@@ -414,7 +414,7 @@ Partial Public Class Form1
 
                 If Not done Then
 
-                    ' Warns only when OnRetryClick set _isBusy, then clears it, so each retry
+                    ' Warns only when OnNamePatternChanged set _isBusy, then clears it, so each retry
                     ' gives at most one message. The first bad name stops the check.
                     If _isBusy Then
 
@@ -433,7 +433,7 @@ Partial Public Class Form1
 
     End Sub
 
-    Private Sub OnRetryClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles _fileNamePatternTextBox.TextChanged
+    Private Sub OnNamePatternChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles _fileNamePatternTextBox.TextChanged
         _isBusy = True
         RefreshFileSelection()
     End Sub
@@ -510,22 +510,22 @@ Partial Public Class Form1
         End If
     End Sub
 
-    Private Sub OnFavoriteIndexChanged(ByVal sender As Object, ByVal e As EventArgs) Handles _exportExtensionComboBox.SelectedIndexChanged
+    Private Sub OnExportFormatChanged(ByVal sender As Object, ByVal e As EventArgs) Handles _exportExtensionComboBox.SelectedIndexChanged
         If _exportExtensionComboBox.Items.Count > 0 Then
             CheckFavoriteItem(_exportExtensionComboBox.SelectedIndex)
         End If
         RefreshFileSelection()
     End Sub
 
-    Private Sub OnRefreshClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles _fileOpenMenuItem.Click
+    Private Sub OnOpenFileClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles _fileOpenMenuItem.Click
         OpenFocusedFile()
     End Sub
 
-    Private Sub OnOrderAscClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles _rotLeftToolStripButton.Click, _fileRotateCcwMenuItem.Click
+    Private Sub OnRotateLeftClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles _rotLeftToolStripButton.Click, _fileRotateCcwMenuItem.Click
         RotateImage(RotateDirection.Left)
     End Sub
 
-    Private Sub OnOrderDescClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles _rotRightToolStripButton.Click, _fileRotateCwMenuItem.Click
+    Private Sub OnRotateRightClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles _rotRightToolStripButton.Click, _fileRotateCwMenuItem.Click
         RotateImage(RotateDirection.Right)
     End Sub
 
@@ -594,7 +594,7 @@ Partial Public Class Form1
         BeginRenameSelected()
     End Sub
 
-    Private Sub OnApplyClick(ByVal sender As Object, ByVal e As EventArgs) Handles _borderColorComboBox.SelectedIndexChanged
+    Private Sub OnBorderColorModeChanged(ByVal sender As Object, ByVal e As EventArgs) Handles _borderColorComboBox.SelectedIndexChanged
         UpdateRelatedControls(_borderColorComboBox, _borderColorButton1, _borderColorButton2, _borderTransTypeComboBox, _borderTransRevCheckBox)
         RefreshPreview()
     End Sub
@@ -602,7 +602,7 @@ Partial Public Class Form1
     ''' <summary>
     ''' Ignored while _borderColorComboBox is disabled.
     ''' </summary>
-    Private Sub OnApplyIfEnabledClick(ByVal sender As Object, ByVal e As EventArgs) Handles _borderColorComboBox.EnabledChanged
+    Private Sub OnBorderColorModeEnabledChanged(ByVal sender As Object, ByVal e As EventArgs) Handles _borderColorComboBox.EnabledChanged
         If _borderColorComboBox.Enabled Then
             UpdateRelatedControls(_borderColorComboBox, _borderColorButton1, _borderColorButton2, _borderTransTypeComboBox, _borderTransRevCheckBox)
             RefreshPreview()
@@ -649,7 +649,7 @@ Partial Public Class Form1
         End Select
     End Sub
 
-    Private Sub OnSelectionRefresh(ByVal sender As Object, ByVal e As EventArgs) Handles _borderTransTypeComboBox.SelectedIndexChanged
+    Private Sub OnBorderTransparencyTypeChanged(ByVal sender As Object, ByVal e As EventArgs) Handles _borderTransTypeComboBox.SelectedIndexChanged
         RefreshPreview()
     End Sub
 End Class

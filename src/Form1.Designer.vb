@@ -139,7 +139,7 @@ Partial Public Class Form1
         Me._toolTipLabel = New Label
         Me._styleRefreshButton = New Button
         Me._saveImageButton = New Button
-        Me._previousButton = New Button
+        Me._previewButton = New Button
         Me._playButton = New Button
         Me._tabControl = New TabControl
         Me._tabPage1 = New TabPage
@@ -466,8 +466,8 @@ Partial Public Class Form1
         Me._styleRefreshButton.Visible = False
         Me._saveImageButton.SetBounds(660, 645, 100, 25)
         Me._saveImageButton.Anchor = AnchorStyles.Bottom Or AnchorStyles.Right
-        Me._previousButton.SetBounds(765, 645, 100, 25)
-        Me._previousButton.Anchor = AnchorStyles.Bottom Or AnchorStyles.Right
+        Me._previewButton.SetBounds(765, 645, 100, 25)
+        Me._previewButton.Anchor = AnchorStyles.Bottom Or AnchorStyles.Right
         Me._playButton.SetBounds(870, 645, 100, 25)
         Me._playButton.Anchor = AnchorStyles.Bottom Or AnchorStyles.Right
         Me._tabControl.SetBounds(10, 335, 560, 300)
@@ -980,7 +980,7 @@ Partial Public Class Form1
         Me._exportColorButton.SetBounds(120, 269, 60, 23)
         Me._exportColorButton.Name = "_LabelTemplateBGColor"
         Me.Controls.AddRange(New Control() {Me._toolTipLabel, Me.InputPanel, Me._tabMenuStrip, Me._previewPictureBox,
-            Me._previewMoreLabel, Me._progressLabel, Me._styleRefreshButton, Me._saveImageButton, Me._previousButton,
+            Me._previewMoreLabel, Me._progressLabel, Me._styleRefreshButton, Me._saveImageButton, Me._previewButton,
             Me._playButton, Me._tabControl, Me._statusBar, Me._toolStrip2, Me._toolStrip, Me._mainMenuBar})
         Me._mainMenuBar.Items.AddRange(New ToolStripItem() {Me._programMenuItem, Me._fileMenuItem,
             Me._selectMenuItem, Me._commandMenuItem, Me._viewMenuItem, Me._helpMenuItem})

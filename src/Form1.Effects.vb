@@ -88,15 +88,15 @@ Partial Public Class Form1
         If tiled = False Then g.DrawImage(source, New Drawing.Rectangle(CInt(destX), CInt(destY), CInt(destWidth), CInt(destHeight)), 0, 0, source.Width, source.Height, Drawing.GraphicsUnit.Pixel, attributes)
     End Sub
 
-    Private Sub OnEffectChanged(ByVal sender As Object, ByVal e As EventArgs) Handles _borderToothUpDown.ValueChanged
+    Private Sub OnBorderToothChanged(ByVal sender As Object, ByVal e As EventArgs) Handles _borderToothUpDown.ValueChanged
         RefreshPreview()
     End Sub
 
-    Private Sub OnOptionChanged(ByVal sender As Object, ByVal e As EventArgs) Handles _borderStretchCheckBox.CheckedChanged
+    Private Sub OnBorderStretchChanged(ByVal sender As Object, ByVal e As EventArgs) Handles _borderStretchCheckBox.CheckedChanged
         RefreshPreview()
     End Sub
 
-    Private Sub OnSizeChanged(ByVal sender As Object, ByVal e As EventArgs) Handles _borderWidthUpDown.ValueChanged
+    Private Sub OnBorderWidthChanged(ByVal sender As Object, ByVal e As EventArgs) Handles _borderWidthUpDown.ValueChanged
         RefreshPreview()
     End Sub
 
@@ -116,7 +116,7 @@ Partial Public Class Form1
         End If
     End Sub
 
-    Private Sub SaveSettings(ByVal sender As Object, ByVal e As EventArgs) Handles _effectsRUpDown.ValueChanged, _effectsGUpDown.ValueChanged, _effectsBUpDown.ValueChanged
+    Private Sub OnEffectChannelChanged(ByVal sender As Object, ByVal e As EventArgs) Handles _effectsRUpDown.ValueChanged, _effectsGUpDown.ValueChanged, _effectsBUpDown.ValueChanged
         ' A scroll bar throws when given a value outside Minimum to Maximum, so its range must
         ' cover the range of the matching up-down control.
         _effectsRHScrollBar.Value = _effectsRUpDown.Value
@@ -132,7 +132,7 @@ Partial Public Class Form1
         End If
     End Sub
 
-    Private Sub ApplyFilter(ByVal sender As Object, ByVal e As EventArgs) Handles _viewAllMenuItem.Click
+    Private Sub OnViewAllClick(ByVal sender As Object, ByVal e As EventArgs) Handles _viewAllMenuItem.Click
         _filtr(filtr_vse)
     End Sub
 
@@ -234,7 +234,7 @@ Partial Public Class Form1
         _markCountComboBox.Enabled = enable
     End Sub
 
-    Private Sub OnPreviewRequested(ByVal sender As Object, ByVal e As EventArgs) Handles _markTextValueBox.TextChanged
+    Private Sub OnMarkTextChanged(ByVal sender As Object, ByVal e As EventArgs) Handles _markTextValueBox.TextChanged
         _mark_prev()
     End Sub
 
@@ -256,12 +256,12 @@ Partial Public Class Form1
         Helpers.bz(Helpers.TextAction.Help)
     End Sub
 
-    Private Sub SyncPreviewValue(ByVal sender As Object, ByVal e As EventArgs) Handles _markTransparencyUpDown.ValueChanged
+    Private Sub OnMarkTransparencyChanged(ByVal sender As Object, ByVal e As EventArgs) Handles _markTransparencyUpDown.ValueChanged
         _markHScrollBar.Value = _markTransparencyUpDown.Value
         _mark_prev()
     End Sub
 
-    Private Sub SaveAllImages(ByVal sender As Object, ByVal e As EventArgs) Handles _saveImageButton.Click
+    Private Sub OnSaveAsClick(ByVal sender As Object, ByVal e As EventArgs) Handles _saveImageButton.Click
         Dim running As Boolean = _thumbTimer.Enabled
         ' The run state is switched only if _thumbTimer was enabled on entry, and it is switched
         ' back afterwards.
@@ -328,7 +328,7 @@ Partial Public Class Form1
         End If
     End Sub
 
-    Private Sub UpdateModeControls(ByVal sender As Object, ByVal e As EventArgs) Handles _markCountComboBox.SelectedIndexChanged
+    Private Sub OnMarkCountChanged(ByVal sender As Object, ByVal e As EventArgs) Handles _markCountComboBox.SelectedIndexChanged
         If Me.Created Then
             If _markCountComboBox.SelectedIndex = 0 Then
                 _markGroupBox.Enabled = True
@@ -347,15 +347,15 @@ Partial Public Class Form1
         End If
     End Sub
 
-    Private Sub OnFileDragEnter(ByVal sender As Object, ByVal e As DragEventArgs) Handles _markPictureBox.DragDrop
+    Private Sub OnMarkPictureDragDrop(ByVal sender As Object, ByVal e As DragEventArgs) Handles _markPictureBox.DragDrop
         HandleDrag(sender, e, DragStage.poradiTextu)
     End Sub
 
-    Private Sub OnFileDrop(ByVal sender As Object, ByVal e As DragEventArgs) Handles _markTextBox.DragDrop
+    Private Sub OnMarkPathDragDrop(ByVal sender As Object, ByVal e As DragEventArgs) Handles _markTextBox.DragDrop
         HandleDrag(sender, e, DragStage.poradiTextu)
     End Sub
 
-    Private Sub OnFileDragOver(ByVal sender As Object, ByVal e As DragEventArgs) Handles _markTextBox.DragOver
+    Private Sub OnMarkPathDragOver(ByVal sender As Object, ByVal e As DragEventArgs) Handles _markTextBox.DragOver
         HandleDrag(sender, e, DragStage.tbTexty)
     End Sub
 
@@ -446,45 +446,45 @@ Partial Public Class Form1
         End If
     End Sub
 
-    Private Sub OnTextDragOver(ByVal sender As Object, ByVal e As DragEventArgs) Handles _markPictureBox.DragOver
+    Private Sub OnMarkPictureDragOver(ByVal sender As Object, ByVal e As DragEventArgs) Handles _markPictureBox.DragOver
         HandleDrag(sender, e, DragStage.tbTexty)
     End Sub
 
-    Private Sub OnDragLeave(ByVal sender As Object, ByVal e As EventArgs) Handles _markTextBox.DragLeave
+    Private Sub OnMarkPathDragLeave(ByVal sender As Object, ByVal e As EventArgs) Handles _markTextBox.DragLeave
         ' The leave stage never reads e, so a Nothing from TryCast does no harm.
         HandleDrag(sender, TryCast(e, DragEventArgs), DragStage.is_leave)
     End Sub
 
-    Private Sub OnDragLeaveText(ByVal sender As Object, ByVal e As EventArgs) Handles _markPictureBox.DragLeave
+    Private Sub OnMarkPictureDragLeave(ByVal sender As Object, ByVal e As EventArgs) Handles _markPictureBox.DragLeave
         HandleDrag(sender, TryCast(e, DragEventArgs), DragStage.is_leave)
     End Sub
 
-    Private Sub OnButtonClick(ByVal sender As Object, ByVal e As EventArgs) Handles _borderStrokeColorButton.Click
+    Private Sub OnBorderStrokeColorClick(ByVal sender As Object, ByVal e As EventArgs) Handles _borderStrokeColorButton.Click
         ShowColorMenu(CType(sender, Button))
     End Sub
 
-    Private Sub OnButtonClickAlt(ByVal sender As Object, ByVal e As EventArgs) Handles _borderBorderColorButton.Click
+    Private Sub OnBorderBorderColorClick(ByVal sender As Object, ByVal e As EventArgs) Handles _borderBorderColorButton.Click
         ShowColorMenu(CType(sender, Button))
     End Sub
 
-    Private Sub OnFirstCheckChanged(ByVal sender As Object, ByVal e As EventArgs) Handles _borderStrokeCheckBox.CheckedChanged
+    Private Sub OnBorderStrokeToggled(ByVal sender As Object, ByVal e As EventArgs) Handles _borderStrokeCheckBox.CheckedChanged
         ' Both dependent controls follow the checkbox state.
         _borderStrokeUpDown.Enabled = _borderStrokeCheckBox.Checked
         _borderStrokeColorButton.Enabled = _borderStrokeCheckBox.Checked
         RefreshPreview()
     End Sub
 
-    Private Sub OnSecondCheckChanged(ByVal sender As Object, ByVal e As EventArgs) Handles _borderBorderCheckBox.CheckedChanged
+    Private Sub OnBorderBorderToggled(ByVal sender As Object, ByVal e As EventArgs) Handles _borderBorderCheckBox.CheckedChanged
         _borderBorderUpDown.Enabled = _borderBorderCheckBox.Checked
         _borderBorderColorButton.Enabled = _borderBorderCheckBox.Checked
         RefreshPreview()
     End Sub
 
-    Private Sub OnSettingsChanged(ByVal sender As Object, ByVal e As EventArgs) Handles _borderStrokeUpDown.ValueChanged
+    Private Sub OnBorderStrokeWidthChanged(ByVal sender As Object, ByVal e As EventArgs) Handles _borderStrokeUpDown.ValueChanged
         RefreshPreview()
     End Sub
 
-    Private Sub OnSettingsChangedAlt(ByVal sender As Object, ByVal e As EventArgs) Handles _borderBorderUpDown.ValueChanged
+    Private Sub OnBorderBorderWidthChanged(ByVal sender As Object, ByVal e As EventArgs) Handles _borderBorderUpDown.ValueChanged
         RefreshPreview()
     End Sub
 

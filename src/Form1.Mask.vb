@@ -139,23 +139,23 @@ Partial Public Class Form1
     Private Sub RefreshDriveLabelsIfNeeded(ByVal sender As Object, ByVal e As System.EventArgs) Handles _hddToolStripSplitButton.DropDownOpening
         If _drivesLoaded = False Then RefreshDriveMenu(False)
     End Sub
-    Private Sub BrowseImageFile(ByVal sender As Object, ByVal e As System.EventArgs) Handles _projectLoadMenuItem.Click
+    Private Sub OnProjectOpenClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles _projectLoadMenuItem.Click
         _openFileDialog.Filter = ResourceTable.Messages(2200).ToString.Replace("...", String.Empty) & ResourceTable.Messages(1155)
         If _openFileDialog.ShowDialog = DialogResult.OK Then
             ProjectStorage.CurrentFilePath = _openFileDialog.FileName
             ProjectStorage.LoadProject(String.Empty)
         End If
     End Sub
-    Private Sub ApplySourceFile(ByVal sender As Object, ByVal e As System.EventArgs) Handles _projectSaveAsMenuItem.Click
+    Private Sub OnProjectSaveAsClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles _projectSaveAsMenuItem.Click
         ProjectStorage.SaveProject(String.Empty)
         _projectCloseMenuItem.Enabled = True
         _projectSaveMenuItem.Enabled = True
         If ProjectStorage.CurrentFilePath <> String.Empty Then ProjectStorage.UpdateWindowTitle()
     End Sub
-    Private Sub ReloadSourceFile(ByVal sender As Object, ByVal e As System.EventArgs) Handles _projectSaveMenuItem.Click
+    Private Sub OnProjectSaveClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles _projectSaveMenuItem.Click
         ProjectStorage.SaveProject(ProjectStorage.CurrentFilePath)
     End Sub
-    Private Sub BrowseFolder(ByVal sender As Object, ByVal e As System.EventArgs) Handles _locateToolStripButton.Click
+    Private Sub OnLocateOutputFolderClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles _locateToolStripButton.Click
         Me._folderBrowserDialog.ShowNewFolderButton = True
         Me._folderBrowserDialog.Description = ResourceTable.Messages(513)
         If Me._pathToolStripTextBox.Text <> String.Empty Then
@@ -192,7 +192,7 @@ Partial Public Class Form1
         ' An unknown language name falls back to the default after loading.
         If Config.LanguageExists(AppConfig.LanguageName) = False Then AppConfig.LanguageName = ResourceTable.Messages(49)
     End Sub
-    Private Sub OnModeSelectionChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles _borderInOutComboBox.SelectedIndexChanged
+    Private Sub OnBorderInOutChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles _borderInOutComboBox.SelectedIndexChanged
         ' _borderStretchCheckBox is only available in the first mode.
         If Me._borderInOutComboBox.SelectedIndex = 0 Then
             Me._borderStretchCheckBox.Enabled = True
@@ -207,7 +207,7 @@ Partial Public Class Form1
     Private Sub HandleExtraButtonClick(ByVal sender As Object, ByVal e As System.EventArgs)
         Helpers.ShowInfo()
     End Sub
-    Private Sub OnEffectChanged2(ByVal sender As Object, ByVal e As System.EventArgs) Handles _effects1RadioButton.CheckedChanged, _effects2RadioButton.CheckedChanged, _effects3RadioButton.CheckedChanged, _effects4RadioButton.CheckedChanged
+    Private Sub OnEffectChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles _effects1RadioButton.CheckedChanged, _effects2RadioButton.CheckedChanged, _effects3RadioButton.CheckedChanged, _effects4RadioButton.CheckedChanged
         Dim radio As RadioButton
         radio = sender
         ' The radio's Tag holds the EffectType; only RGB enables the channel controls.
@@ -230,7 +230,7 @@ Partial Public Class Form1
         End If
         RenderPreview()
     End Sub
-    Private Sub OnQualityChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles _mask0RadioButton.CheckedChanged, _mask1RadioButton.CheckedChanged, _mask2RadioButton.CheckedChanged
+    Private Sub OnMaskTypeChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles _mask0RadioButton.CheckedChanged, _mask1RadioButton.CheckedChanged, _mask2RadioButton.CheckedChanged
         Dim radio As RadioButton
         radio = sender
         ProjectStorage.SetMaskType(CShort(radio.Tag))
@@ -490,13 +490,13 @@ Partial Public Class Form1
             offsetY = (canvasSize(1) - maskHeight) / 2
         End If
     End Sub
-    Private Sub OnFirstShapeButtonClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles _maskColor1Button.Click
+    Private Sub OnMaskColor1Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles _maskColor1Button.Click
         ShowColorMenu(sender)
     End Sub
-    Private Sub OnPreviewUpdate(ByVal sender As Object, ByVal e As System.EventArgs) Handles _maskInvertCheckBox.CheckedChanged
+    Private Sub OnMaskInvertChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles _maskInvertCheckBox.CheckedChanged
         _mask_prev()
     End Sub
-    Private Sub ApplyMaskSettings(ByVal sender As Object, ByVal e As System.EventArgs) Handles _maskColorComboBox.SelectedIndexChanged
+    Private Sub OnMaskColorModeChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles _maskColorComboBox.SelectedIndexChanged
         UpdateRelatedControls(Me._maskColorComboBox, Me._maskColor1Button, Me._maskColor2Button, Me._maskGradComboBox, Me._maskReverseColorCheckBox)
 
 
@@ -534,45 +534,45 @@ Partial Public Class Form1
         End If
 
     End Sub
-    Private Sub ResetOvalMask(ByVal sender As Object, ByVal e As System.EventArgs) Handles _maskProcComboBox.SelectedIndexChanged
+    Private Sub OnMaskUnitChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles _maskProcComboBox.SelectedIndexChanged
         Config.ResetUnitValues(Me._maskProcComboBox, False, Me._maskRadius1UpDown, Me._maskRadius2UpDown, Nothing)
         _mask_prev()
     End Sub
     Private Sub OnMaskSizeChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles _maskRadius1UpDown.ValueChanged, _maskRadius2UpDown.ValueChanged
         _mask_prev()
     End Sub
-    Private Sub OnOutlineToggled(ByVal sender As Object, ByVal e As System.EventArgs) Handles _maskReverseColorCheckBox.CheckedChanged
+    Private Sub OnMaskReverseColorChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles _maskReverseColorCheckBox.CheckedChanged
         SetCheckBoxHighlight(Me._maskReverseColorCheckBox)
         _mask_prev()
     End Sub
 
-    Private Sub OnShadowChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles _maskGradComboBox.SelectedIndexChanged
+    Private Sub OnMaskGradientChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles _maskGradComboBox.SelectedIndexChanged
         _mask_prev()
     End Sub
-    Private Sub OnOpacityPercentChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles _maskTransUpDown.ValueChanged
+    Private Sub OnMaskTransparencyChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles _maskTransUpDown.ValueChanged
         ' Turns a 0 to 100 percentage into the 0 to 255 scroll range. For example, 40 gives 102,
         ' so the fill alpha becomes 153.
         Me._maskTransHScrollBar.Value = (Me._maskTransUpDown.Value * 255) / 100
         _mask_prev()
     End Sub
-    Private Sub ResetRoundMask(ByVal sender As Object, ByVal e As System.EventArgs) Handles _maskRoundProcComboBox.SelectedIndexChanged
+    Private Sub OnMaskRoundUnitChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles _maskRoundProcComboBox.SelectedIndexChanged
         Config.ResetUnitValues(Me._maskRoundProcComboBox, False, Me._maskRoundAUpDown, Me._maskRoundBUpDown, Nothing)
         _mask_prev()
     End Sub
-    Private Sub ResetGradientSize(ByVal sender As Object, ByVal e As System.EventArgs) Handles _maskPosProcComboBox.SelectedIndexChanged
+    Private Sub OnMaskPositionUnitChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles _maskPosProcComboBox.SelectedIndexChanged
         Config.ResetUnitValues(Me._maskPosProcComboBox, True, Me._maskPosXUpDown, Me._maskPosYUpDown, Nothing)
         _mask_prev()
     End Sub
-    Private Sub OnGradientEnabledChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles _maskPosCheckBox.CheckedChanged
+    Private Sub OnMaskPositionToggled(ByVal sender As Object, ByVal e As System.EventArgs) Handles _maskPosCheckBox.CheckedChanged
         Me._maskPosProcComboBox.Enabled = Me._maskPosCheckBox.Checked
         Me._maskPosXUpDown.Enabled = Me._maskPosCheckBox.Checked
         Me._maskPosYUpDown.Enabled = Me._maskPosCheckBox.Checked
         _mask_prev()
     End Sub
-    Private Sub OnGradientStopChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles _maskPosXUpDown.ValueChanged, _maskPosYUpDown.ValueChanged
+    Private Sub OnMaskPositionChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles _maskPosXUpDown.ValueChanged, _maskPosYUpDown.ValueChanged
         _mask_prev()
     End Sub
-    Private Sub OnFrameToggled(ByVal sender As Object, ByVal e As System.EventArgs) Handles _borderTransRevCheckBox.CheckedChanged
+    Private Sub OnBorderTransparencyReverseChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles _borderTransRevCheckBox.CheckedChanged
         SetCheckBoxHighlight(Me._borderTransRevCheckBox)
         RefreshPreview()
     End Sub
@@ -588,7 +588,7 @@ Partial Public Class Form1
         _toolStrip.RenderMode = ToolStripRenderMode.Professional
         _toolStrip2.RenderMode = ToolStripRenderMode.Professional
     End Sub
-    Private Sub OnSecondShapeButtonClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles _maskColor2Button.Click
+    Private Sub OnMaskColor2Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles _maskColor2Button.Click
         ShowColorMenu(sender)
     End Sub
 End Class

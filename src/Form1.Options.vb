@@ -49,8 +49,8 @@ Partial Public Class Form1
             End With
         Next ir
     End Sub
-    Private Sub OnModeItemClick(ByVal e As Object, ByVal i As EventArgs)
-        Dim g As ToolStripMenuItem = e, x As ToolStripMenuItem
+    Private Sub OnModeItemClick(ByVal sender As Object, ByVal e As EventArgs)
+        Dim g As ToolStripMenuItem = sender, x As ToolStripMenuItem
         ' Every item of _tabMenuStrip must be a ToolStripMenuItem, or this loop's cast fails. Items
         ' are matched by the Name set in DesignStart.
         For Each x In _tabMenuStrip.Items
@@ -73,37 +73,37 @@ Partial Public Class Form1
         _activeTab = e
         RefreshActiveTab()
     End Sub
-    Private Sub EnableFirstOption(ByVal e As System.Object, ByVal i As System.EventArgs) Handles _borderWidthUpDown.Enter, _borderInOutComboBox.Enter, _borderColorComboBox.Enter, _borderTransTypeComboBox.Enter
+    Private Sub CheckBorderOnEnter(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles _borderWidthUpDown.Enter, _borderInOutComboBox.Enter, _borderColorComboBox.Enter, _borderTransTypeComboBox.Enter
         ' Changing a dependent control switches its option on. Setting Checked only when it is off
         ' avoids raising CheckedChanged again.
         If _borderCheckBox.Checked = False Then _
             _borderCheckBox.Checked = True
     End Sub
-    Private Sub EnableSecondOption(ByVal e As System.Object, ByVal i As System.EventArgs) Handles _borderStrokeUpDown.Enter, _borderStrokeColorButton.Click
+    Private Sub CheckBorderStrokeOnEnter(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles _borderStrokeUpDown.Enter, _borderStrokeColorButton.Click
         If _borderStrokeCheckBox.Checked = False Then _
             _borderStrokeCheckBox.Checked = True
     End Sub
-    Private Sub EnableThirdOption(ByVal e As System.Object, ByVal i As System.EventArgs) Handles _borderBorderUpDown.Enter, _borderBorderColorButton.Click
+    Private Sub CheckBorderBorderOnEnter(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles _borderBorderUpDown.Enter, _borderBorderColorButton.Click
         If _borderBorderCheckBox.Checked = False Then _
             _borderBorderCheckBox.Checked = True
     End Sub
-    Private Sub EnableFourthOption(ByVal e As System.Object, ByVal i As System.EventArgs) Handles _rotate90LRadioButton.Click, _rotate180LRadioButton.Click, _rotate270LRadioButton.Click, _rotate90RRadioButton.Click, _rotate180RRadioButton.Click, _rotate270RRadioButton.Click
+    Private Sub CheckRotateOnClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles _rotate90LRadioButton.Click, _rotate180LRadioButton.Click, _rotate270LRadioButton.Click, _rotate90RRadioButton.Click, _rotate180RRadioButton.Click, _rotate270RRadioButton.Click
         If _rotateCheckBox.Checked = False Then _
             _rotateCheckBox.Checked = True
     End Sub
-    Private Sub EnableFifthOption(ByVal e As System.Object, ByVal i As System.EventArgs) Handles _flipHCheckBox.Click, _flipVCheckBox.Click
+    Private Sub CheckFlipOnClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles _flipHCheckBox.Click, _flipVCheckBox.Click
         If _flipCheckBox.Checked = False Then _
             _flipCheckBox.Checked = True
     End Sub
-    Private Sub EnableSixthOption(ByVal e As System.Object, ByVal i As System.EventArgs) Handles _maskPosXUpDown.Enter, _maskPosYUpDown.Enter, _maskPosProcComboBox.Enter
+    Private Sub CheckMaskPositionOnEnter(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles _maskPosXUpDown.Enter, _maskPosYUpDown.Enter, _maskPosProcComboBox.Enter
         If _maskPosCheckBox.Checked = False Then _
             _maskPosCheckBox.Checked = True
     End Sub
 
-    Private Sub OnPrevClick(ByVal e As System.Object, ByVal i As System.EventArgs) Handles _markBackground1RadioButton.CheckedChanged, _markBackground2RadioButton.CheckedChanged, _markBackground3RadioButton.CheckedChanged
+    Private Sub OnMarkBackgroundChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles _markBackground1RadioButton.CheckedChanged, _markBackground2RadioButton.CheckedChanged, _markBackground3RadioButton.CheckedChanged
         _mark_prev()
     End Sub
-    Private Sub SaveRecord(ByVal e As System.Object, ByVal i As System.EventArgs) Handles _resizeSaveToolStripButton.Click
+    Private Sub OnSizePresetSaveClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles _resizeSaveToolStripButton.Click
         If _focusedIndex = -1 OrElse _resizeToolStripTextBox.Text = String.Empty Then Exit Sub
 
         Dim key As Microsoft.Win32.RegistryKey
@@ -130,7 +130,7 @@ Partial Public Class Form1
         End Try
         key.Close()
     End Sub
-    Private Sub AddRecord(ByVal e As System.Object, ByVal i As System.EventArgs) Handles _resizeCopyToolStripButton.Click
+    Private Sub OnSizePresetAddClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles _resizeCopyToolStripButton.Click
         Dim aShellName As String = Config.AskText(ResourceTable.Messages(105), _resizeToolStripTextBox.Text)
         If aShellName = String.Empty Then GoTo c
         Dim index As Short = 1
@@ -177,7 +177,7 @@ Partial Public Class Form1
         Exit Sub
 c:      MsgBox(ResourceTable.Messages(1034), MsgBoxStyle.Exclamation)
     End Sub
-    Private Sub DeleteRecord(ByVal e As System.Object, ByVal i As System.EventArgs) Handles _resizeDeleteToolStripButton.Click
+    Private Sub OnSizePresetDeleteClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles _resizeDeleteToolStripButton.Click
         ' -1 means no preset is selected. The check is repeated after the confirmation dialog.
         If _focusedIndex = -1 Then Exit Sub
         Dim i1 As Exception
@@ -202,26 +202,26 @@ c:      MsgBox(ResourceTable.Messages(1034), MsgBoxStyle.Exclamation)
         End If
     End Sub
 
-    Private Sub ApplySetting(ByVal e As System.Object, ByVal i As System.EventArgs) Handles _styleRefreshButton.Click
+    Private Sub OnStyleRefreshClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles _styleRefreshButton.Click
         AppConfig.SaveOption(AppConfig.PaintOption, True)
     End Sub
-    Private Sub OnRadioChanged(ByVal e As System.Object, ByVal i As System.EventArgs) Handles _rotateR1RadioButton.CheckedChanged, _rotateR2RadioButton.CheckedChanged, _rotateR3RadioButton.CheckedChanged
-        Dim b As RadioButton = e
+    Private Sub OnRadioChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles _rotateR1RadioButton.CheckedChanged, _rotateR2RadioButton.CheckedChanged, _rotateR3RadioButton.CheckedChanged
+        Dim b As RadioButton = sender
         ' Each radio button's Tag must hold a number convertible to Short.
         ProjectStorage.SetViewMode(CShort(b.Tag))
     End Sub
 
-    Private Sub SyncFirstPercent(ByVal e As System.Object, ByVal i As System.EventArgs) Handles _textTransHScrollBar.Scroll
+    Private Sub OnTextTransparencyScroll(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles _textTransHScrollBar.Scroll
         ' The scroll range 0–255 is shown as a percentage. For example, 128 gives 12800 / 255 =
         ' 50.2, which rounds to 50.
         _textTransUpDown.Value = Round((_textTransHScrollBar.Value * 100) / 255)
         _texty()
     End Sub
-    Private Sub SyncSecondPercent(ByVal e As System.Object, ByVal i As System.EventArgs) Handles _textBackTransHScrollBar.Scroll
+    Private Sub OnTextBackTransparencyScroll(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles _textBackTransHScrollBar.Scroll
         _textBackgroundProcUpDown.Value = Round((_textBackTransHScrollBar.Value * 100) / 255)
         _texty()
     End Sub
-    Private Sub ProcessPhotos(ByVal e As System.Object, ByVal i As System.EventArgs)
+    Private Sub ProcessPhotos(ByVal sender As System.Object, ByVal e As System.EventArgs)
         Dim j As ListViewItem
         ' With no output folder, the user may cancel. On OK the folder is taken from the status
         ' text.
@@ -268,57 +268,57 @@ c:      MsgBox(ResourceTable.Messages(1034), MsgBoxStyle.Exclamation)
         End If
 
     End Sub
-    Private Sub OnLoadSettings(ByVal e As System.Object, ByVal i As System.EventArgs) Handles _commandRefreshMenuItem.Click
+    Private Sub OnCommandRefreshClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles _commandRefreshMenuItem.Click
         SetRunState(True)
         Nacti(String.Empty, LoadMode3.None)
     End Sub
-    Private Sub OnDisableOptions(ByVal e As System.Object, ByVal i As System.EventArgs) Handles _commandStartMenuItem.Click
+    Private Sub OnCommandStartClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles _commandStartMenuItem.Click
         SetRunState(False)
     End Sub
-    Private Sub OnEnableOptions(ByVal e As System.Object, ByVal i As System.EventArgs) Handles _commandStopMenuItem.Click
+    Private Sub OnCommandStopClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles _commandStopMenuItem.Click
         SetRunState(True)
     End Sub
-    Private Sub EnableAutoOption(ByVal e As System.Object, ByVal i As System.EventArgs) Handles _borderColorButton1.Click, _borderColorButton2.Click, _borderTransRevCheckBox.Click
+    Private Sub CheckBorderOnClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles _borderColorButton1.Click, _borderColorButton2.Click, _borderTransRevCheckBox.Click
         If _borderCheckBox.Checked = False Then _
             _borderCheckBox.Checked = True
     End Sub
-    Private Sub EnableOtherOption(ByVal e As System.Object, ByVal i As System.EventArgs) Handles _markTextValueBox.Enter, _markTextComboBox.Enter, _markTextUpDown.Enter
+    Private Sub CheckMarkTextOnEnter(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles _markTextValueBox.Enter, _markTextComboBox.Enter, _markTextUpDown.Enter
         If _mark3RadioButton.Checked = False Then
             _mark3RadioButton.Checked = True
         End If
     End Sub
-    Private Sub RefreshIfEmpty(ByVal e As System.Object, ByVal i As System.EventArgs) Handles _textBox.Enter
+    Private Sub RefreshIfEmpty(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles _textBox.Enter
         ' When the queue is empty, a text format is added first.
         If _textListBox.Items.Count = 0 Then
             AddTextFormat()
         End If
     End Sub
-    Private Sub OnDisableClick(ByVal e As System.Object, ByVal i As System.EventArgs) Handles _startToolStripButton.Click
+    Private Sub OnMakeThumbnailsClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles _startToolStripButton.Click
         SetRunState(False)
     End Sub
-    Private Sub OnEnableToggled(ByVal e As System.Object, ByVal i As System.EventArgs) Handles _borderLineCheckBox.CheckedChanged
+    Private Sub OnBorderLineToggled(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles _borderLineCheckBox.CheckedChanged
         ' The gamma value can be edited only while the mirror option is checked.
         _borderLineUpDown.Enabled = _borderLineCheckBox.Checked
         RefreshPreview()
     End Sub
-    Private Sub OnValueChanged(ByVal e As System.Object, ByVal i As System.EventArgs) Handles _borderLineUpDown.ValueChanged
+    Private Sub OnBorderLineWidthChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles _borderLineUpDown.ValueChanged
         RefreshPreview()
     End Sub
-    Private Sub OnCheckedEnableOther(ByVal e As System.Object, ByVal i As System.EventArgs) Handles _borderToothUpDown.Enter
+    Private Sub CheckBorderToothOnEnter(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles _borderToothUpDown.Enter
         If _borderToothCheckBox.Checked = False Then _
             _borderToothCheckBox.Checked = True
         RefreshPreview()
     End Sub
-    Private Sub OnSecondaryToggle(ByVal e As System.Object, ByVal i As System.EventArgs) Handles _borderToothCheckBox.CheckedChanged
+    Private Sub OnBorderToothToggled(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles _borderToothCheckBox.CheckedChanged
         ' _borderToothUpDown can be edited only while _borderToothCheckBox is checked.
         _borderToothUpDown.Enabled = _borderToothCheckBox.Checked
         RefreshPreview()
     End Sub
-    Private Sub OnResetClick(ByVal e As System.Object, ByVal i As System.EventArgs) Handles _projectNewMenuItem.Click
+    Private Sub OnProjectNewClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles _projectNewMenuItem.Click
         ProjectStorage.NewProject()
         ResetAllControls()
     End Sub
-    Private Sub OnResetAllClick(ByVal e As System.Object, ByVal i As System.EventArgs) Handles _projectCloseMenuItem.Click
+    Private Sub OnProjectCloseClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles _projectCloseMenuItem.Click
         ProjectStorage.NewProject()
         ResetAllControls()
     End Sub
@@ -423,10 +423,10 @@ c:      MsgBox(ResourceTable.Messages(1034), MsgBoxStyle.Exclamation)
             End If
         End If
     End Sub
-    Private Sub OnFileMenuItemClick(ByVal e As System.Object, ByVal i As System.EventArgs)
+    Private Sub OnFileMenuItemClick(ByVal sender As System.Object, ByVal e As System.EventArgs)
         Dim item As ToolStripMenuItem
         Dim path As String = Helpers.Resolve(Application.StartupPath) & StringTable.GetString(464194896)
-        item = e
+        item = sender
         ' The file at the fixed path is added and thumbnails rebuilt before the chosen project is
         ' loaded.
         If IO.File.Exists(path) Then
@@ -439,36 +439,36 @@ c:      MsgBox(ResourceTable.Messages(1034), MsgBoxStyle.Exclamation)
             MsgBox(ResourceTable.Messages(1037), MsgBoxStyle.Exclamation)
         End If
     End Sub
-    Private Sub OnRecentItemClick(ByVal e As System.Object, ByVal i As System.EventArgs) Handles _view1MenuItem.Click, _view2MenuItem.Click, _view3MenuItem.Click, _view4MenuItem.Click, _view5MenuItem.Click
-        Dim item As ToolStripMenuItem = e
+    Private Sub OnViewClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles _view1MenuItem.Click, _view2MenuItem.Click, _view3MenuItem.Click, _view4MenuItem.Click, _view5MenuItem.Click
+        Dim item As ToolStripMenuItem = sender
         ' Tag must hold a number convertible to Short. It is stored as text and then passed on as
         ' a number.
         Config.SaveSetting(StringTable.GetString(464194216), CStr(item.Tag))
         Config.FormatText(CShort(item.Tag))
     End Sub
-    Private Sub OnShowFoldersClick(ByVal e As System.Object, ByVal i As System.EventArgs) Handles _commandFoldersMenuItem.Click
+    Private Sub OnShowFoldersClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles _commandFoldersMenuItem.Click
         Dim dialog As New folders
         ' A form shown with ShowDialog is not disposed on close, so it is disposed here.
         dialog.ShowDialog()
         dialog.Dispose()
     End Sub
-    Private Sub OnLinkClicked2(ByVal e As System.Object, ByVal i As LinkLabelLinkClickedEventArgs) Handles _exportSpecLinkLabel.LinkClicked
+    Private Sub OnExportSpecLinkClicked(ByVal sender As System.Object, ByVal e As LinkLabelLinkClickedEventArgs) Handles _exportSpecLinkLabel.LinkClicked
         Helpers.Resolve(LinkAction.Open, StringTable.GetString(464194939))
     End Sub
-    Private Sub OnMarkPreviousClick(ByVal e As System.Object, ByVal i As System.EventArgs) Handles _markTextUpDown.ValueChanged
+    Private Sub OnMarkTextSizeChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles _markTextUpDown.ValueChanged
         _mark_prev()
     End Sub
-    Private Sub OnPreviewClick3(ByVal e As System.Object, ByVal i As System.EventArgs) Handles _textStrokeColorButton.Click
+    Private Sub OnTextStrokeColorClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles _textStrokeColorButton.Click
         ShowColorMenu(_textStrokeColorButton)
     End Sub
 
-    Private Sub OnStrokeWidthChanged(ByVal e As System.Object, ByVal i As System.EventArgs) Handles _textStrokeUpDown.ValueChanged
+    Private Sub OnStrokeWidthChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles _textStrokeUpDown.ValueChanged
         ' Texty is indexed one above the list position. With items but no selection, SelectedIndex
         ' is -1, so the write goes to slot 0.
         If _textListBox.Items.Count > 0 Then Texty(_textListBox.SelectedIndex + 1)._StrokeWidth = Convert.ToInt16(_textStrokeUpDown.Value)
         _texty()
     End Sub
-    Private Sub OnStrokeOnlyChanged(ByVal e As System.Object, ByVal i As System.EventArgs) Handles _textStrokeCheckBox.CheckedChanged
+    Private Sub OnStrokeOnlyChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles _textStrokeCheckBox.CheckedChanged
         _texty()
         If _textListBox.Items.Count > 0 Then Texty(_textListBox.SelectedIndex + 1)._StrokeOnly = _
             _textStrokeCheckBox.Checked

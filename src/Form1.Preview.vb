@@ -255,7 +255,7 @@ Partial Public Class Form1
         End Try
     End Sub
 
-    Private Sub OnPreviewClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles _previousButton.Click
+    Private Sub OnPreviewClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles _previewButton.Click
         If _imageListView.Items.Count > 0 Then
             ' The timer state is saved first, so the same state is restored at 243 after the
             ' preview.
@@ -286,7 +286,7 @@ Partial Public Class Form1
             End If
         End If
     End Sub
-    Private Sub OnEnableOptionsChanged(ByVal sender As Object, ByVal e As EventArgs) Handles _borderCheckBox.CheckedChanged
+    Private Sub OnBorderToggled(ByVal sender As Object, ByVal e As EventArgs) Handles _borderCheckBox.CheckedChanged
         If Created Then
             ' Every dependent control follows _borderCheckBox.
             _borderWidthUpDown.Enabled = _borderCheckBox.Checked
@@ -300,11 +300,11 @@ Partial Public Class Form1
         End If
     End Sub
 
-    Private Sub OnSetTextClick(ByVal sender As Object, ByVal e As EventArgs) Handles _helpUpdateMenuItem.Click
+    Private Sub OnHelpUpdateClick(ByVal sender As Object, ByVal e As EventArgs) Handles _helpUpdateMenuItem.Click
         Helpers.bz(Helpers.LinkAction.Homepage, String.Empty)
     End Sub
 
-    Private Sub OnClearTextClick(ByVal sender As Object, ByVal e As EventArgs) Handles _helpOnlineMenuItem.Click
+    Private Sub OnHelpOnlineClick(ByVal sender As Object, ByVal e As EventArgs) Handles _helpOnlineMenuItem.Click
         Helpers.bz(Helpers.TextAction.Help)
     End Sub
     Private Sub SelectPreviousItem()
@@ -329,7 +329,7 @@ Partial Public Class Form1
             End If
         End If
     End Sub
-    Private Sub OnModeChanged(ByVal sender As Object, ByVal e As EventArgs) Handles _sizeProcComboBox.SelectedIndexChanged
+    Private Sub OnSizeUnitChanged(ByVal sender As Object, ByVal e As EventArgs) Handles _sizeProcComboBox.SelectedIndexChanged
         Dim unit As Helpers.SizeUnit = Config.ec(_sizeProcComboBox, False, _descWidthUpDown, _descHeightUpDown, Nothing)
         If Created Then _isInitialized = True
         ' The px unit shows the second numeric and the DPI label. The procenta unit hides them.
@@ -348,14 +348,14 @@ Partial Public Class Form1
         End If
         _widthLabel.Text = _sizeProcComboBox.Items.Item(_sizeProcComboBox.SelectedIndex)
     End Sub
-    Private Sub OnPrimaryActionClick(ByVal sender As Object, ByVal e As EventArgs) Handles _textColorButton.Click
+    Private Sub OnTextColorClick(ByVal sender As Object, ByVal e As EventArgs) Handles _textColorButton.Click
         ShowColorMenu(_textColorButton)
     End Sub
 
-    Private Sub OnSecondaryActionClick(ByVal sender As Object, ByVal e As EventArgs) Handles _textBackgroundColorButton.Click
+    Private Sub OnTextBackgroundColorClick(ByVal sender As Object, ByVal e As EventArgs) Handles _textBackgroundColorButton.Click
         ShowColorMenu(_textBackgroundColorButton)
     End Sub
-    Private Sub OnBackgroundToggled(ByVal sender As Object, ByVal e As EventArgs) Handles _textBackgroundCheckBox.CheckedChanged
+    Private Sub OnTextBackgroundToggled(ByVal sender As Object, ByVal e As EventArgs) Handles _textBackgroundCheckBox.CheckedChanged
         _textBackgroundColorButton.Enabled = _textBackgroundCheckBox.Checked
         ' Texty is offset by one from _textListBox. The flag is stored before _texty redraws.
         If _textListBox.Items.Count > 0 Then Texty(_textListBox.SelectedIndex + 1)._Background = _textBackgroundCheckBox.Checked
@@ -521,7 +521,7 @@ Partial Public Class Form1
         End If
 
     End Sub
-    Private Sub ClearItemHover(ByVal sender As Object, ByVal e As MouseEventArgs) Handles _imageListView.MouseMove
+    Private Sub OnFileListMouseMove(ByVal sender As Object, ByVal e As MouseEventArgs) Handles _imageListView.MouseMove
         Try
             If _imageListView.GetItemAt(e.X, e.Y) Is Nothing Then
                 _previewEnabled = False

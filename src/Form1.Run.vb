@@ -4,7 +4,7 @@ Imports Microsoft.VisualBasic.CompilerServices
 Partial Public Class Form1
     Inherits Form
 
-    Private Sub OnSelectedItemChanged(ByVal e As Object, ByVal i As System.EventArgs) Handles _basicSizeComboBox.SelectedIndexChanged
+    Private Sub OnSizePresetChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles _basicSizeComboBox.SelectedIndexChanged
         ' Each _itemList entry is read by position: field 0 picks the branch below, fields 2 and 3
         ' hold the size and field 4 its unit. Field 5 goes to _focusedIndex and field 6 to the
         ' search box.
@@ -152,7 +152,7 @@ Partial Public Class Form1
             PaddingY = 0
         End If
     End Sub
-    Private Sub OnStartClick(ByVal e As Object, ByVal i As System.EventArgs) Handles _playButton.Click
+    Private Sub OnStartClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles _playButton.Click
         ' If no output folder is given, OK falls back to _pathStatusLabel.Text with a trailing
         ' backslash. Cancel ends the start here.
         If _pathToolStripTextBox.Text = String.Empty Then
@@ -290,8 +290,8 @@ Partial Public Class Form1
         ' _playButton sits 10 px from the right edge, and the other buttons follow it with a 5 px
         ' gap. The fourth button is placed only in styl mode.
         _playButton.Left = ClientSize.Width - _playButton.Width - 10
-        Helpers.PlaceBeside(_previousButton, _playButton, 5, False)
-        Helpers.PlaceBeside(_saveImageButton, _previousButton, 5, False)
+        Helpers.PlaceBeside(_previewButton, _playButton, 5, False)
+        Helpers.PlaceBeside(_saveImageButton, _previewButton, 5, False)
         If rezim = _rezim.styl Then
             Helpers.PlaceBeside(_styleRefreshButton, _saveImageButton, 5, False)
         End If
@@ -308,7 +308,7 @@ Partial Public Class Form1
             End If
             SetControlsEnabled(False)
             _playButton.Text = CStr(ResourceTable.Messages(29) & StringTable.GetString(464194444))
-            _previousButton.Enabled = False
+            _previewButton.Enabled = False
             SetToolsEnabled(False)
             SetNavigationEnabled(False)
             If _isDirty Then
@@ -329,7 +329,7 @@ Partial Public Class Form1
             _statusTextLabel.Text = Nothing
             SetToolsEnabled(True)
             SetNavigationEnabled(True)
-            _previousButton.Enabled = True
+            _previewButton.Enabled = True
             _playButton.Text = CStr(ResourceTable.Messages(8))
             _fileCountStatusLabel.Text = StringTable.GetString(464194432) & CStr(_imageListView.Items.Count)
             _progressBar.Value = 0
@@ -361,7 +361,7 @@ Partial Public Class Form1
             _previewPanels(mIndexStat).Enabled = e
         Next
     End Sub
-    Private Sub OnSizePresetChanged(ByVal e As Object, ByVal i As System.EventArgs) Handles _qualityComboBox.SelectedIndexChanged
+    Private Sub OnQualityPresetChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles _qualityComboBox.SelectedIndexChanged
         ' Index 0 leaves the value editable. Indexes 1 to 3 set 50, 75 or 100 and lock the value.
         Select Case _qualityComboBox.SelectedIndex
             Case Is = 0
@@ -377,8 +377,8 @@ Partial Public Class Form1
             _qualityUpDown.Enabled = False
         End If
     End Sub
-    Private Sub OnPresetButtonClick(ByVal e As Object, ByVal i As System.EventArgs) Handles _borderColorButton1.Click, _borderColorButton2.Click, _exportColorButton.Click
-        ShowColorMenu(CType(e, Button))
+    Private Sub OnColorButtonClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles _borderColorButton1.Click, _borderColorButton2.Click, _exportColorButton.Click
+        ShowColorMenu(CType(sender, Button))
     End Sub
     Private Sub RenderOutputImage()
         If _imageListView.SelectedItems.Count = 1 Then

@@ -101,15 +101,15 @@ Partial Public Class Form1
         _mark_prev()
     End Sub
 
-    Private Sub OnColorButtonClick(ByVal sender As Object, ByVal e As EventArgs) Handles _markTextColorButton.Click
+    Private Sub OnMarkTextColorClick(ByVal sender As Object, ByVal e As EventArgs) Handles _markTextColorButton.Click
         ShowColorMenu(CType(sender, Button))
     End Sub
 
-    Private Sub OnMarkValueChanged(ByVal sender As Object, ByVal e As EventArgs) Handles _markMarginUpDown.ValueChanged
+    Private Sub OnMarkMarginChanged(ByVal sender As Object, ByVal e As EventArgs) Handles _markMarginUpDown.ValueChanged
         _mark_prev()
     End Sub
 
-    Private Sub OnHelpLinkClicked(ByVal sender As Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles _textSpecLinkLabel.LinkClicked
+    Private Sub OnTextSpecLinkClicked(ByVal sender As Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles _textSpecLinkLabel.LinkClicked
         Helpers.OpenLink(LinkAction.Open, StringTable.GetString(464194168))
     End Sub
 #Region "Nacte obrazky"
@@ -132,7 +132,7 @@ Partial Public Class Form1
         Nacti(folder, LoadMode3._k_analyze)
     End Sub
 
-    Private Sub OnExportButtonClick(ByVal sender As Object, ByVal e As EventArgs) Handles _folderToolStripSplitButton.ButtonClick
+    Private Sub OnFolderButtonClick(ByVal sender As Object, ByVal e As EventArgs) Handles _folderToolStripSplitButton.ButtonClick
         ' An unset Tag compares equal to String.Empty, so nothing loads until a folder has been
         ' chosen.
         If Not (_folderToolStripSplitButton.Tag = String.Empty) Then
@@ -172,7 +172,7 @@ Partial Public Class Form1
 
 
 #Region "Zmeni velikost obrazku - zmena velikosti nahledu"
-    Private Sub OnScaleChanged(ByVal sender As Object, ByVal e As EventArgs) Handles _markSizeUpDown.ValueChanged
+    Private Sub OnMarkSizeChanged(ByVal sender As Object, ByVal e As EventArgs) Handles _markSizeUpDown.ValueChanged
         If Not (markImage Is Nothing) Then
             SetBusyState(True)
 
@@ -357,7 +357,7 @@ Partial Public Class Form1
         RenderOutputImage()
     End Sub
 #End Region
-    Private Sub OnRotateOptionsChanged(ByVal sender As Object, ByVal e As EventArgs) Handles _rotateCheckBox.CheckedChanged
+    Private Sub OnRotateToggled(ByVal sender As Object, ByVal e As EventArgs) Handles _rotateCheckBox.CheckedChanged
         _rotate90LRadioButton.Enabled = _rotateCheckBox.Checked
         _rotate90RRadioButton.Enabled = _rotateCheckBox.Checked
         _rotate180LRadioButton.Enabled = _rotateCheckBox.Checked
@@ -377,7 +377,7 @@ Partial Public Class Form1
     End Sub
 
 
-    Private Sub OnMirrorOptionsChanged(ByVal sender As Object, ByVal e As EventArgs) Handles _flipCheckBox.CheckedChanged
+    Private Sub OnFlipToggled(ByVal sender As Object, ByVal e As EventArgs) Handles _flipCheckBox.CheckedChanged
         _flipHCheckBox.Enabled = _flipCheckBox.Checked
         _flipVCheckBox.Enabled = _flipCheckBox.Checked
         ' Unchecking mirroring also clears both sub-options and their highlight.
@@ -395,7 +395,7 @@ Partial Public Class Form1
     End Sub
 
 
-    Private Sub OnEffectCheckChanged(ByVal sender As Object, ByVal e As EventArgs) Handles _flipHCheckBox.CheckedChanged, _flipVCheckBox.CheckedChanged
+    Private Sub OnFlipDirectionChanged(ByVal sender As Object, ByVal e As EventArgs) Handles _flipHCheckBox.CheckedChanged, _flipVCheckBox.CheckedChanged
         Dim box As CheckBox = CType(sender, CheckBox)
         If box.Checked Then
             box.BackColor = design.colorActivated
@@ -467,7 +467,7 @@ Partial Public Class Form1
     End Sub
 
 
-    Private Sub OnFirstOptionClick(ByVal sender As Object, ByVal e As EventArgs) Handles _rotNotToolStripMenuItem.Click
+    Private Sub OnAfterRotateNoneClick(ByVal sender As Object, ByVal e As EventArgs) Handles _rotNotToolStripMenuItem.Click
         ' These three menu items behave as one choice. Each handler checks its own item and clears
         ' the other two.
         _rotNotToolStripMenuItem.Checked = True
@@ -476,14 +476,14 @@ Partial Public Class Form1
     End Sub
 
 
-    Private Sub OnSecondOptionClick(ByVal sender As Object, ByVal e As EventArgs) Handles _rotPrevMenuItem.Click
+    Private Sub OnAfterRotatePreviousClick(ByVal sender As Object, ByVal e As EventArgs) Handles _rotPrevMenuItem.Click
         _rotNotToolStripMenuItem.Checked = False
         _rotPrevMenuItem.Checked = True
         _rotNextMenuItem.Checked = False
     End Sub
 
 
-    Private Sub OnThirdOptionClick(ByVal sender As Object, ByVal e As EventArgs) Handles _rotNextMenuItem.Click
+    Private Sub OnAfterRotateNextClick(ByVal sender As Object, ByVal e As EventArgs) Handles _rotNextMenuItem.Click
         _rotNotToolStripMenuItem.Checked = False
         _rotPrevMenuItem.Checked = False
         _rotNextMenuItem.Checked = True
@@ -510,7 +510,7 @@ Partial Public Class Form1
         End Try
         Return hs
     End Function
-    Private Sub OnPathClick(ByVal sender As Object, ByVal e As EventArgs) Handles _pathAddToolStripButton.Click
+    Private Sub OnUseCurrentFolderClick(ByVal sender As Object, ByVal e As EventArgs) Handles _pathAddToolStripButton.Click
         _pathToolStripTextBox.Text = CStr(Helpers.NormalizePath(_pathStatusLabel.Text))
 
     End Sub

@@ -42,7 +42,7 @@ Partial Public Class Form1
             _tabMenuStrip.Items(6).Text = ResourceTable.Messages(56)
 
             _playButton.Text = ResourceTable.Messages(8)
-            _previousButton.Text = ResourceTable.Messages(7)
+            _previewButton.Text = ResourceTable.Messages(7)
             _saveImageButton.Text = ResourceTable.Messages(19)
             ' Concatenating "" turns a Nothing entry into an empty string before it reaches
             ' Text.

@@ -193,7 +193,7 @@ Partial Public Class Form1
         Public _Offset As Int16
     End Structure
 
-    Private Sub OnTypeIndexChanged(ByVal e As System.Object, ByVal i As System.EventArgs) Handles _textTypeComboBox.SelectedIndexChanged
+    Private Sub OnCaptionTypeChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles _textTypeComboBox.SelectedIndexChanged
         _texty()
         ' The count check only guards an empty list; with items but no selection the write goes to
         ' slot SelectedIndex + 1.
@@ -204,17 +204,17 @@ Partial Public Class Form1
         End If
     End Sub
 
-    Private Sub OnPlaceholderClick(ByVal e As System.Object, ByVal i As System.EventArgs)
+    Private Sub OnPlaceholderClick(ByVal sender As System.Object, ByVal e As System.EventArgs)
 
     End Sub
 
-    Private Sub OnMarkPreviousClick2(ByVal e As System.Object, ByVal i As System.EventArgs) Handles _markAngleUpDown.ValueChanged
+    Private Sub OnMarkAngleChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles _markAngleUpDown.ValueChanged
 
         _mark_prev()
 
     End Sub
 
-    Private Sub OnOffsetValueChanged(ByVal e As System.Object, ByVal i As System.EventArgs) Handles _textMarginUpDown.ValueChanged
+    Private Sub OnTextMarginChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles _textMarginUpDown.ValueChanged
         _texty()
         If (_textListBox.Items.Count > 0) Then
             ' CShort rounds a fractional value half to even, so 2.5 gives 2, and _textMarginUpDown must
@@ -225,7 +225,7 @@ Partial Public Class Form1
 
 #Region "/*** Color dialog ***/"
 
-    Private Sub OnTransparentColorClick(ByVal e As System.Object, ByVal i As System.EventArgs) Handles _colorTransparentMenuItem.Click
+    Private Sub OnTransparentColorClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles _colorTransparentMenuItem.Click
 
         ' Passes Color.Transparent through the same path as a picked colour, so the button and the
         ' matching setting both become transparent.
@@ -234,7 +234,7 @@ Partial Public Class Form1
     End Sub
 
     'Show color dialog
-    Private Sub OnPickColorClick(ByVal e As System.Object, ByVal i As System.EventArgs) Handles _colorColorMenuItem.Click
+    Private Sub OnPickColorClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles _colorColorMenuItem.Click
 
         ' Seeds the dialog with the button's current colour; cancelling leaves everything
         ' unchanged.
@@ -322,7 +322,7 @@ Partial Public Class Form1
 
     End Sub
 
-    Private Sub OnOpacitySpinSync(ByVal e As System.Object, ByVal i As System.EventArgs) Handles _markHScrollBar.Scroll
+    Private Sub OnMarkTransparencyScroll(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles _markHScrollBar.Scroll
 
         ' The scroll bar's range must fit inside the up-down's Minimum and Maximum, or setting
         ' Value throws.
@@ -331,7 +331,7 @@ Partial Public Class Form1
 
     End Sub
 
-    Private Sub SyncNumericBoxes(ByVal e As System.Object, ByVal i As System.EventArgs) Handles _effectsRHScrollBar.Scroll, _effectsGHScrollBar.Scroll, _effectsBHScrollBar.Scroll
+    Private Sub SyncNumericBoxes(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles _effectsRHScrollBar.Scroll, _effectsGHScrollBar.Scroll, _effectsBHScrollBar.Scroll
 
         ' All three pairs are copied whichever scroll bar fired.
         _effectsRUpDown.Value = _effectsRHScrollBar.Value
@@ -340,7 +340,7 @@ Partial Public Class Form1
 
     End Sub
 
-    Private Sub OnAlphaPercentChanged(ByVal e As System.Object, ByVal i As System.EventArgs) Handles _maskTransHScrollBar.Scroll
+    Private Sub OnMaskTransparencyScroll(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles _maskTransHScrollBar.Scroll
 
         ' Maps alpha 0-255 to percent: 255 gives 100, 128 gives about 50.2.
         _maskTransUpDown.Value = _maskTransHScrollBar.Value / 255 * 100

@@ -70,7 +70,7 @@ Partial Public Class Form1
     Friend WithEvents _borderColorButton1 As System.Windows.Forms.Button
     Friend WithEvents _borderPxLabel As System.Windows.Forms.Label
     Friend WithEvents _borderCheckBox As System.Windows.Forms.CheckBox
-    Friend WithEvents _previousButton As System.Windows.Forms.Button
+    Friend WithEvents _previewButton As System.Windows.Forms.Button
     ''' <summary>
     ''' A single ToolTip component serves all controls. Each control's text is set through
     ''' SetToolTip on this instance.

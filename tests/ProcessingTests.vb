@@ -49,7 +49,7 @@ Public Class ProcessingTests
     End Sub
 
     ''' <summary>
-    ''' The size row, unit and boxes. Choosing a row stops on a hidden string (OnSelectedItemChanged:
+    ''' The size row, unit and boxes. Choosing a row stops on a hidden string (OnSizePresetChanged:
     ''' CShort of the row's field 5, the digits 464193601, overflows), so the row is selected with
     ''' that handler let go (the WithEvents field released and set again) and the unit and boxes
     ''' are set as the handler leaves them for the row (row 0 locks both boxes).

@@ -54,7 +54,7 @@ Public Class ProjectTests
     ''' with the row handler removed while it runs) and the pickers New selects in.
     ''' </summary>
     Private Shared Sub FillLists(ByVal f As Form1)
-        Dim rowHandler As EventHandler = CType([Delegate].CreateDelegate(GetType(EventHandler), f, "OnSelectedItemChanged"), EventHandler)
+        Dim rowHandler As EventHandler = CType([Delegate].CreateDelegate(GetType(EventHandler), f, "OnSizePresetChanged"), EventHandler)
         RemoveHandler f._basicSizeComboBox.SelectedIndexChanged, rowHandler
         GetType(Form1).GetMethod("PopulateFolderList", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(f, New Object() {String.Empty})
         AddHandler f._basicSizeComboBox.SelectedIndexChanged, rowHandler
