@@ -1,18 +1,13 @@
-' The kinds the Form1 files name but nobody declared. Where two members must be one value for a
-' branch of the code to be reachable, they share it.
+' The kinds the Form1 files name but nobody declared.
 Public Enum LoadMode
     oblibene = 0
-    [Default] = 0
 End Enum
 
-Public Enum LoadMode2
+Public Enum StatusMode
     Normal = 0
-    [Default] = 0
-    start_upd = 0
-    _aktual = 0
 End Enum
 
-Public Enum LoadMode3
+Public Enum ListingMode
     None = 0
     _k_analyze = 1
     [Default] = 2
@@ -21,9 +16,8 @@ Public Enum LoadMode3
     Texty = 5
 End Enum
 
-Public Enum DrawMode2
+Public Enum EffectDrawMode
     draw2 = 0
-    conv_Aux = 1
     oriznout = 1
     kontrola = 2
     nic = 3
@@ -37,7 +31,6 @@ Public Enum DragStage
 End Enum
 
 Public Enum RotateDirection
-    rrot = 0
     Left = 0
     Right = 1
     _posun_dol = 2
@@ -45,11 +38,9 @@ Public Enum RotateDirection
 End Enum
 
 Public Enum ZoomMode
-    _bila = 0
+    None = 0
     Pixels = 1
-    procenta = 1
     Percent = 2
-    pixely = 2
 End Enum
 
 Public Enum CaseMode

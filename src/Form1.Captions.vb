@@ -2,8 +2,8 @@ Partial Public Class Form1
     Inherits System.Windows.Forms.Form
 
 
-    Private Sub RefreshStatus(ByVal e As LoadMode2)
-        If e = LoadMode2.Normal Then
+    Private Sub RefreshStatus(ByVal e As StatusMode)
+        If e = StatusMode.Normal Then
             Dim AllSeq As String = String.Empty
             If _imageListView.SelectedItems.Count > 0 Then
                 AllSeq = CStr(Config.FormatCount(CUShort(_imageListView.SelectedItems.Count), StringTable.GetString(464194123)) & StringTable.GetString(464213370) & ResourceTable.Messages(79) & StringTable.GetString(464213370))

@@ -17,7 +17,7 @@ Partial Public Class Form1
             Next
         End If
 
-        LoadFavoriteFolders(LoadMode.Default, -1)
+        LoadFavoriteFolders(LoadMode.oblibene, -1)
 
         'Vytvoreni položky Vice..
         Dim itm As ToolStripItem = _folderToolStripSplitButton.DropDownItems.Add(CStr(ResourceTable.Messages(802)), Icons.FolderImage())
@@ -316,7 +316,7 @@ Partial Public Class Form1
 
     Private Sub OnRefreshClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles _refreshToolStripButton.Click
         SetRunState(True)
-        Nacti(String.Empty, LoadMode3.Default)
+        Nacti(String.Empty, ListingMode.Default)
     End Sub
 
     Private Sub OnSelectAllClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles _selectAllFilesMenuItem.Click
@@ -328,7 +328,7 @@ Partial Public Class Form1
             For x As Int16 = 0 To _imageListView.Items.Count - 1
                 _imageListView.Items(x).Selected = True
             Next
-            RefreshStatus(LoadMode2.Default)
+            RefreshStatus(StatusMode.Normal)
             SetBusyState(False)
             _autoRefresh = True
         End If
@@ -341,7 +341,7 @@ Partial Public Class Form1
             For x As Int16 = 0 To _imageListView.Items.Count - 1
                 _imageListView.Items(x).Selected = False
             Next
-            RefreshStatus(LoadMode2.Default)
+            RefreshStatus(StatusMode.Normal)
             SetBusyState(False)
             _autoRefresh = True
         End If
@@ -354,7 +354,7 @@ Partial Public Class Form1
             For x As Int16 = 0 To _imageListView.Items.Count - 1
                 _imageListView.Items(x).Selected = Not _imageListView.Items(x).Selected
             Next
-            RefreshStatus(LoadMode2.Default)
+            RefreshStatus(StatusMode.Normal)
             SetBusyState(False)
             _autoRefresh = True
         End If
@@ -552,14 +552,14 @@ Partial Public Class Form1
 
                     Next
 
-                    Nacti(String.Empty, LoadMode3.Default)
+                    Nacti(String.Empty, ListingMode.Default)
                 End If
 
             End If
             If _imageListView.Items.Count = 0 Then
                 _previewPictureBox.BackgroundImage = Nothing
             End If
-            RefreshStatus(LoadMode2.Default)
+            RefreshStatus(StatusMode.Normal)
         Catch ex As Exception
             MessageBox.Show(CStr(ResourceTable.Messages(1027)), Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
         End Try

@@ -10,7 +10,7 @@ Partial Public Class Form1
     ''' effect preview for kontrola, transparency and optional tiling for oriznout, and no matrix
     ''' for nic.
     ''' </summary>
-    Private Sub DrawEffectImage(ByRef g As Drawing.Graphics, ByVal source As Drawing.Bitmap, ByVal area() As Integer, ByVal destX As Single, ByVal destY As Single, ByVal destWidth As Single, ByVal destHeight As Single, ByVal mode As DrawMode2)
+    Private Sub DrawEffectImage(ByRef g As Drawing.Graphics, ByVal source As Drawing.Bitmap, ByVal area() As Integer, ByVal destX As Single, ByVal destY As Single, ByVal destWidth As Single, ByVal destHeight As Single, ByVal mode As EffectDrawMode)
         Dim attributes As Drawing.Imaging.ImageAttributes = New Imaging.ImageAttributes()
         Dim matrix As Drawing.Imaging.ColorMatrix = Nothing
 
@@ -24,7 +24,7 @@ Partial Public Class Form1
         End If
         Dim rows, columns, row, column As Short
         Dim matrixRows()() As Single
-        If mode = DrawMode2.kontrola Then
+        If mode = EffectDrawMode.kontrola Then
             Select Case pouzity_efekt
                 Case EffectType.RGB
                     ' Each channel is scaled by its control's percentage, so 150 gives 1.5 times
@@ -57,7 +57,7 @@ Partial Public Class Form1
                     matrix = New Imaging.ColorMatrix(matrixRows)
             End Select
         End If
-        If mode = DrawMode2.oriznout Then
+        If mode = EffectDrawMode.oriznout Then
             matrixRows = New Single()() {
                 New Single() {1.0F, 0, 0, 0, 0},
                 New Single() {0, 1.0F, 0, 0, 0},
@@ -67,8 +67,8 @@ Partial Public Class Form1
             matrix = New Imaging.ColorMatrix(matrixRows)
         End If
         ' Without a matrix the attributes stay empty and the image is drawn unchanged.
-        If mode <> DrawMode2.nic AndAlso matrix IsNot Nothing Then attributes.SetColorMatrix(matrix)
-        If mode = DrawMode2.oriznout AndAlso _markCountComboBox.SelectedIndex = 1 Then
+        If mode <> EffectDrawMode.nic AndAlso matrix IsNot Nothing Then attributes.SetColorMatrix(matrix)
+        If mode = EffectDrawMode.oriznout AndAlso _markCountComboBox.SelectedIndex = 1 Then
             If area IsNot Nothing Then
                 tiled = True
                 ' Tile counts round up so the whole area is covered. For example, an area 1000
@@ -106,7 +106,7 @@ Partial Public Class Form1
             Dim g As Graphics = Graphics.FromImage(preview)
             ' The background colour shows wherever the effect leaves transparency.
             g.Clear(BackgroundColor)
-            DrawEffectImage(g, _previewPictureBox.Image, Nothing, 0, 0, _previewPictureBox.Image.Width, _previewPictureBox.Image.Height, DrawMode2.kontrola)
+            DrawEffectImage(g, _previewPictureBox.Image, Nothing, 0, 0, _previewPictureBox.Image.Width, _previewPictureBox.Image.Height, EffectDrawMode.kontrola)
             Dim shown As Image = _effectsPictureBox.BackgroundImage
             _effectsPictureBox.BackgroundImage = preview
             If shown IsNot Nothing Then shown.Dispose()
@@ -139,7 +139,7 @@ Partial Public Class Form1
     Public Sub _filtr(ByVal fltr As String)
         Me.filtr = fltr
         ' The text list is reloaded before the menu check marks change.
-        Nacti(String.Empty, LoadMode3.Texty)
+        Nacti(String.Empty, ListingMode.Texty)
         ' Menu item 9 is checked only for the show-all filter. Item 10 is checked for any other
         ' filter.
         If fltr = filtr_vse Then

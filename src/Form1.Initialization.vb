@@ -377,7 +377,7 @@ Partial Public Class Form1
     End Sub
 
     Private Sub OnItemActivated(ByVal sender As Object, ByVal e As EventArgs) Handles _listView.ItemActivate
-        Nacti(_listView.FocusedItem.Text, LoadMode3.None)
+        Nacti(_listView.FocusedItem.Text, ListingMode.None)
     End Sub
 
 End Class

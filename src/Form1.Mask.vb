@@ -69,14 +69,14 @@ Partial Public Class Form1
         _hddToolStripSplitButton.Tag = item.Tag
         ' Lets the new button text paint before the load blocks the UI thread.
         Application.DoEvents()
-        Nacti(item.Tag, LoadMode3.None)
+        Nacti(item.Tag, ListingMode.None)
     End Sub
     Private Sub ReloadCurrentDrive(ByVal sender As Object, ByVal e As System.EventArgs) Handles _hddToolStripSplitButton.ButtonClick
         If _hddToolStripSplitButton.Tag <> String.Empty Then
             ' SetRunState is called around the load only when the timer was running at entry.
             Dim wasRunning As Boolean = _thumbTimer.Enabled
             If wasRunning = True Then SetRunState(True)
-            Nacti(_hddToolStripSplitButton.Tag, LoadMode3.None)
+            Nacti(_hddToolStripSplitButton.Tag, ListingMode.None)
             If wasRunning = True Then SetRunState(False)
         End If
     End Sub
@@ -290,7 +290,7 @@ Partial Public Class Form1
         Dim pp As Single = 1
         If resized = True Then
             Dim nw As Single
-            If _zoomMode = ZoomMode.pixely Then
+            If _zoomMode = ZoomMode.Percent Then
                 nw = _currentState.RightEdges(0) * _zoomFactor / 100
             Else
                 nw = _currentState.RightEdges(0) / _zoomFactor
@@ -386,7 +386,7 @@ Partial Public Class Form1
                     DrawSourceImage(Nothing, drawSize, target, source, False, False)
                     Exit Sub
                 End If
-                DrawEffectImage(target, source, drawSize, 0, 0, drawSize(0), drawSize(1), DrawMode2.stred)
+                DrawEffectImage(target, source, drawSize, 0, 0, drawSize(0), drawSize(1), EffectDrawMode.stred)
                 Exit Sub
         End Select
         ' Mode 0 only clips the image itself. Modes 1 and 2 draw the whole image and then lay a
@@ -402,14 +402,14 @@ Partial Public Class Form1
                 If resized = False Then
                     DrawSourceImage(Nothing, drawSize, target, source, False, False)
                 Else
-                    DrawEffectImage(target, source, drawSize, 0, 0, drawSize(0), drawSize(1), DrawMode2.stred)
+                    DrawEffectImage(target, source, drawSize, 0, 0, drawSize(0), drawSize(1), EffectDrawMode.stred)
                 End If
 
             Case 1
                 If resized = False Then
                     DrawSourceImage(Nothing, drawSize, target, source, False, False)
                 Else
-                    DrawEffectImage(target, source, drawSize, 0, 0, drawSize(0), drawSize(1), DrawMode2.stred)
+                    DrawEffectImage(target, source, drawSize, 0, 0, drawSize(0), drawSize(1), EffectDrawMode.stred)
                 End If
 
                 If Me._maskInvertCheckBox.Checked = True Then
@@ -430,7 +430,7 @@ Partial Public Class Form1
                 If resized = False Then
                     DrawSourceImage(Nothing, drawSize, target, source, False, False)
                 Else
-                    DrawEffectImage(target, source, drawSize, 0, 0, drawSize(0), drawSize(1), DrawMode2.stred)
+                    DrawEffectImage(target, source, drawSize, 0, 0, drawSize(0), drawSize(1), EffectDrawMode.stred)
                 End If
 
                 Dim rezim As Drawing2D.LinearGradientMode
@@ -509,9 +509,9 @@ Partial Public Class Form1
         ' Marks initialisation only once the form exists.
         If Me.Created Then _isInitialized = True
         If Me._basicSizeComboBox.SelectedIndex = 0 Then
-            ' No paper size means no scaling: factor 1 in percent mode.
+            ' No paper size means no scaling: factor 1 in pixel mode.
             _zoomFactor = 1
-            _zoomMode = ZoomMode.procenta
+            _zoomMode = ZoomMode.Pixels
         Else
             If Me._sizeProcComboBox.SelectedIndex = 0 Then 'resize
                 If _currentState.RightEdges(0) > 0 And _currentState.RightEdges(1) > 0 And (Me._descWidthUpDown.Value > 0 And Me._descHeightUpDown.Value > 0) Then
@@ -521,15 +521,15 @@ Partial Public Class Form1
                     ' The factor is the original width divided by the fitted width. For example,
                     ' 4000 fitted into 1000 gives 4, and the preview scale then divides by it.
                     _zoomFactor = _currentState.RightEdges(0) / fitted(0)
-                    _zoomMode = ZoomMode.procenta
+                    _zoomMode = ZoomMode.Pixels
                 Else
                     _zoomFactor = 1
-                    _zoomMode = ZoomMode.procenta
+                    _zoomMode = ZoomMode.Pixels
                 End If
             Else
-                'pixely
+                ' percent
                 _zoomFactor = Me._descWidthUpDown.Value
-                _zoomMode = ZoomMode.pixely
+                _zoomMode = ZoomMode.Percent
             End If
         End If
 

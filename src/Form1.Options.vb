@@ -270,7 +270,7 @@ c:      MsgBox(ResourceTable.Messages(1034), MsgBoxStyle.Exclamation)
     End Sub
     Private Sub OnCommandRefreshClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles _commandRefreshMenuItem.Click
         SetRunState(True)
-        Nacti(String.Empty, LoadMode3.None)
+        Nacti(String.Empty, ListingMode.None)
     End Sub
     Private Sub OnCommandStartClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles _commandStartMenuItem.Click
         SetRunState(False)

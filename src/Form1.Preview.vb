@@ -25,7 +25,7 @@ Partial Public Class Form1
                     ' drawn at 0,0.
                     If _markCountComboBox.SelectedIndex = 0 Then _mark_align(offsetX, offsetY, targetWidth, targetHeight, canvasSize, _markMarginUpDown.Value)
 
-                    DrawEffectImage(g, BackupImage, canvasSize, offsetX, offsetY, targetWidth, targetHeight, DrawMode2.conv_Aux)
+                    DrawEffectImage(g, BackupImage, canvasSize, offsetX, offsetY, targetWidth, targetHeight, EffectDrawMode.oriznout)
 
                 End If
             Case 3
@@ -216,9 +216,9 @@ Partial Public Class Form1
                 rotated = New Bitmap(_imageListView.FocusedItem.Name)
                 Dim parameters As Imaging.EncoderParameters
                 Dim codec As Imaging.ImageCodecInfo
-                ' rrot turns 270° clockwise, which is a quarter turn counterclockwise. The other
+                ' Left turns 270° clockwise, which is a quarter turn counterclockwise. The other
                 ' direction turns 90° clockwise.
-                If direction = RotateDirection.rrot Then
+                If direction = RotateDirection.Left Then
                     rotated.RotateFlip(RotateFlipType.Rotate270FlipNone)
                 Else
                     rotated.RotateFlip(RotateFlipType.Rotate90FlipNone)
@@ -548,7 +548,7 @@ Partial Public Class Form1
             ' The status and the target names are rebuilt only for a changed selection: with many
             ' files selected that takes longer than a tick.
             Dim selection As String = String.Join("|", _imageListView.SelectedItems.Cast(Of ListViewItem).Select(Function(i) i.Name)) & "|" & _imageListView.Items.Count
-            If selection <> _tickSelection Then _tickSelection = selection : RefreshStatus(LoadMode2.start_upd)
+            If selection <> _tickSelection Then _tickSelection = selection : RefreshStatus(StatusMode.Normal)
             If _imageListView.Items.Count > 0 Then
                 If _imageListView.SelectedItems.Count > 0 Then
                     ' The timer is paused while the preview loads, so thumbnail ticks do not

@@ -29,7 +29,7 @@ Partial Public Class Form1
             Dim size() As Integer = {work.Width, work.Height}
             If Not originalSize Then size = OutputSize(work.Width, work.Height)
             work = Redraw(work, size, Sub(gr, img) DrawSourceImage(Nothing, size, gr, img, False, False))
-            work = Redraw(work, size, Sub(gr, img) DrawEffectImage(gr, img, Nothing, 0, 0, size(0), size(1), DrawMode2.kontrola))
+            work = Redraw(work, size, Sub(gr, img) DrawEffectImage(gr, img, Nothing, 0, 0, size(0), size(1), EffectDrawMode.kontrola))
             work = Redraw(work, size, Sub(gr, img) PaintMaskedImage(gr, img, size, size, False, Nothing))
 
             ' An outside frame widens the canvas by the frame on every side.

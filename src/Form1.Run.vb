@@ -335,10 +335,10 @@ Partial Public Class Form1
             _progressBar.Value = 0
             ' In this branch both flags are False, so both loads always run.
             If _isDirty = False Then
-                Nacti(String.Empty, LoadMode3.vyfiltrovane)
+                Nacti(String.Empty, ListingMode.vyfiltrovane)
             End If
             If _isLocked = False Then
-                Nacti(String.Empty, LoadMode3.help)
+                Nacti(String.Empty, ListingMode.help)
             End If
         End If
         LayoutButtons()
@@ -426,7 +426,7 @@ Partial Public Class Form1
                 Dim xbitmap11 As Single = CSng(((_resizePictureBox.Width - mHH(0)) / 2))
                 Dim ybitmap11 As Single = CSng(((_resizePictureBox.Height - mHH(1)) / 2))
                 mGr.Clear(BackgroundColor)
-                DrawEffectImage(mGr, mSource, mHH, xbitmap11, ybitmap11, mHH(0), mHH(1), DrawMode2.draw2)
+                DrawEffectImage(mGr, mSource, mHH, xbitmap11, ybitmap11, mHH(0), mHH(1), EffectDrawMode.draw2)
                 Dim shown As Image = _resizePictureBox.Image
                 _resizePictureBox.Image = CType(mTemp, Image)
                 If shown IsNot Nothing Then shown.Dispose()

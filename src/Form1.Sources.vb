@@ -10,7 +10,7 @@ Partial Public Class Form1
     ''' taken inside it. Texty (a new filter) reads the files only. In a custom selection an empty
     ''' folder only drops the files gone from disk, and a folder given returns to the local folder.
     ''' </summary>
-    Friend Sub Nacti(ByVal folder As String, ByVal mode As LoadMode3)
+    Friend Sub Nacti(ByVal folder As String, ByVal mode As ListingMode)
         Try
             If folder Is Nothing Then folder = String.Empty
             If folder <> String.Empty Then
@@ -44,7 +44,7 @@ Partial Public Class Form1
             If folder = String.Empty Then folder = CurrentFolder Else folder = Helpers.AddBackslash(IO.Path.GetFullPath(folder))
             Dim dir As New IO.DirectoryInfo(folder)
 
-            If mode <> LoadMode3.Texty Then
+            If mode <> ListingMode.Texty Then
                 Dim folders() As IO.DirectoryInfo = dir.GetDirectories()
                 Array.Sort(folders, Function(a As IO.DirectoryInfo, b As IO.DirectoryInfo) String.Compare(a.Name, b.Name, StringComparison.CurrentCultureIgnoreCase))
                 _listView.BeginUpdate()
@@ -104,7 +104,7 @@ Partial Public Class Form1
     Private Sub ShowListCounts()
         If _listView.Enabled AndAlso _listView.Items.Count > 0 Then _folderCountLabel.Text = Config.FormatCount(_listView.Items.Count - 1, String.Empty)
         _fileCountStatusLabel.Text = StringTable.GetString(464194432) & CStr(_imageListView.Items.Count)
-        RefreshStatus(LoadMode2.Normal)
+        RefreshStatus(StatusMode.Normal)
     End Sub
 
     ''' <summary>The file's last write time as stored with the list (Config.FormatDate shows it).</summary>

@@ -129,14 +129,14 @@ Partial Public Class Form1
         _folderToolStripSplitButton.Image = icon
         ' Lets the button repaint with its new caption and icon before the load blocks the UI.
         Application.DoEvents()
-        Nacti(folder, LoadMode3._k_analyze)
+        Nacti(folder, ListingMode._k_analyze)
     End Sub
 
     Private Sub OnFolderButtonClick(ByVal sender As Object, ByVal e As EventArgs) Handles _folderToolStripSplitButton.ButtonClick
         ' An unset Tag compares equal to String.Empty, so nothing loads until a folder has been
         ' chosen.
         If Not (_folderToolStripSplitButton.Tag = String.Empty) Then
-            Nacti(CType(_folderToolStripSplitButton.Tag, String), LoadMode3._k_analyze)
+            Nacti(CType(_folderToolStripSplitButton.Tag, String), ListingMode._k_analyze)
         End If
     End Sub
 #End Region
@@ -225,7 +225,7 @@ Partial Public Class Form1
             _folderSelectionToolStripButton.Checked = False
             _listView.Enabled = True
             _refreshToolStripButton.Enabled = True
-            Nacti(String.Empty, LoadMode3._k_analyze)
+            Nacti(String.Empty, ListingMode._k_analyze)
         Else
             _thumbTimer.Enabled = False
             _imageList2Thumb.Images.Clear()
@@ -438,7 +438,7 @@ Partial Public Class Form1
             If _imageListView.Items.Count = 0 Then
                 _previewPictureBox.BackgroundImage = Nothing
             End If
-            RefreshStatus(LoadMode2._aktual)
+            RefreshStatus(StatusMode.Normal)
         End If
     End Sub
 #End Region

@@ -50,7 +50,7 @@ Partial Public Class Form1
     Public pouzity_efekt As EffectType = EffectType.None
     Public pouzita_maska As _maska = _maska._nic
     Private _zoomFactor As Single = 1
-    Private _zoomMode As ZoomMode = ZoomMode._bila
+    Private _zoomMode As ZoomMode = ZoomMode.None
     Public pouzite_otoceni As otoceni = otoceni.None
     Public mark_align As _text_align = _text_align.MiddleCenter       'stred
 

@@ -232,7 +232,7 @@ Public Class ProcessingTests
             names(i) = "p" & i & "." & form.ImageFormats(0, 2)
             Picture(names(i), edges(2 * i), edges(2 * i + 1))
         Next
-        form.Nacti(folder, LoadMode3.None)
+        form.Nacti(folder, ListingMode.None)
         Return names
     End Function
 

@@ -21,7 +21,7 @@ Public Class SourcesTests
         second = Picture("b", 1, 30, 40)
         text = Path.Combine(folder, "c.txt")
         File.WriteAllText(text, "text")
-        form.Nacti(folder, LoadMode3.None)
+        form.Nacti(folder, ListingMode.None)
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose
@@ -107,7 +107,7 @@ Public Class SourcesTests
         Assert.Equal(home, form._pathStatusLabel.Text)
         Assert.Equal(form._folderDocumentsMenuItem.Text, form._folderToolStripSplitButton.Text)
 
-        form.Nacti(folder, LoadMode3.None)
+        form.Nacti(folder, ListingMode.None)
         form._folderToolStripSplitButton.PerformButtonClick()
         Assert.Equal(home, form._pathStatusLabel.Text)
     End Sub

@@ -96,7 +96,7 @@ Public Class WiringTests
                 bmp.Save(Path.Combine(folder, picture.Key & "." & f.ImageFormats(0, 2)), Imaging.ImageFormat.Png)
             End Using
         Next
-        f.Nacti(folder, LoadMode3.None)
+        f.Nacti(folder, ListingMode.None)
         f._commandSortWhMenuItem.PerformClick()
         Assert.Equal(New String() {"b", "a"}, f._imageListView.Items.Cast(Of ListViewItem).Select(Function(i) i.Text).ToArray())
         Directory.Delete(folder, True)
