@@ -28,7 +28,7 @@ Module AppConfig
     ''' </summary>
     Public Property SubfolderName() As String
         Get
-            If _subfolder Is Nothing Then _subfolder = CStr(Config._Global(SubfolderValueName, ResourceTable.Messages(49)))
+            If _subfolder Is Nothing Then _subfolder = CStr(Config.ReadSetting(SubfolderValueName, ResourceTable.Messages(49)))
             Return _subfolder
         End Get
         Set(ByVal value As String)
@@ -52,17 +52,14 @@ Module AppConfig
     ''' Activates style id ("" = none): loads its file into Form1.design, applies it through
     ''' DesignStart and, with store, keeps the choice for the next start.
     ''' </summary>
-    Public Sub SaveOption(ByVal id As String, ByVal store As Boolean)
+    Public Sub ActivateStyle(ByVal id As String, ByVal store As Boolean)
         Dim f As Form1 = My.Forms.Form1
         PaintOption = id
         f.design = PaintHandlers.LoadDesign(id)
         f.DesignStart()
         If PaintOption = String.Empty Then f.nastaveni()
         PaintHandlers.RefreshLayout(f)
-        If store Then Config._Alter(f.StyleValueName, PaintOption)
+        If store Then Config.WriteValue(f.StyleValueName, PaintOption)
     End Sub
 
-    Public Sub _Save(ByVal id As String, ByVal store As Boolean)
-        SaveOption(id, store)
-    End Sub
 End Module

@@ -26,30 +26,14 @@ Public Module Config
         End Using
     End Function
 
-    Public Function _Global(ByVal name As String, ByVal defaultValue As Object) As Object
-        Return ReadSetting(name, defaultValue)
-    End Function
-
-    Public Function GetValue(ByVal name As String, ByVal defaultValue As Object) As Object
-        Return ReadSetting(name, defaultValue)
-    End Function
-
     Public Sub WriteValue(ByVal name As String, ByVal value As Object)
         Using key As Microsoft.Win32.RegistryKey = Helpers.OpenProgramKey()
             key.SetValue(name, If(value, String.Empty))
         End Using
     End Sub
 
-    Public Sub _Alter(ByVal name As String, ByVal value As Object)
-        WriteValue(name, value)
-    End Sub
-
-    Public Sub SaveSetting(ByVal name As String, ByVal value As Object)
-        WriteValue(name, value)
-    End Sub
-
     ''' <summary>Splash progress: shows the text on the loading form.</summary>
-    Public Sub _Global(ByVal splash As loading, ByVal text As Object)
+    Public Sub ShowSplashMessage(ByVal splash As loading, ByVal text As Object)
         splash.MessageLabel.Text = CStr(text)
         splash.Refresh()
     End Sub
@@ -71,14 +55,6 @@ Public Module Config
         Return New Integer() {Math.Max(1, CInt(Math.Round(w * scale))), Math.Max(1, CInt(Math.Round(height * scale)))}
     End Function
 
-    Public Function ec(ByVal w As Integer, ByVal h As Integer, ByVal maxW As Integer, ByVal maxH As Integer, ByVal hRes As Single, ByVal vRes As Single, ByVal enlarge As Boolean) As Integer()
-        Return FitSize(w, h, maxW, maxH, hRes, vRes, enlarge)
-    End Function
-
-    Public Function ScaleToFit(ByVal w As Integer, ByVal h As Integer, ByVal maxW As Integer, ByVal maxH As Integer, ByVal hRes As Single, ByVal vRes As Single, ByVal enlarge As Boolean) As Integer()
-        Return FitSize(w, h, maxW, maxH, hRes, vRes, enlarge)
-    End Function
-
     ''' <summary>
     ''' The unit chosen in the combo (index 0 pixels, 1 percent) sets the range of both fields:
     ''' pixels up to 32767, percent up to 100 with both fields reset to 100.
@@ -95,10 +71,6 @@ Public Module Config
             End If
         Next
         Return unit
-    End Function
-
-    Public Function ec(ByVal unitBox As ComboBox, ByVal linked As Boolean, ByVal first As NumericUpDown, ByVal second As NumericUpDown, ByVal source As Object) As Helpers.SizeUnit
-        Return ResetUnitValues(unitBox, linked, first, second, source)
     End Function
 
 #End Region
@@ -130,14 +102,6 @@ Public Module Config
         Return result
     End Function
 
-    Public Function ec(ByVal pattern As String, ByVal index As Integer, ByVal source As Object, ByVal fromList As Boolean) As String
-        Return Compose(pattern, index, source, fromList)
-    End Function
-
-    Public Function FormatName(ByVal pattern As String, ByVal index As Integer, ByVal source As Object, ByVal fromList As Boolean) As String
-        Return Compose(pattern, index, source, fromList)
-    End Function
-
     ' The path of the index-th selected file of the open main form; Nothing when there is none.
     Private Function SelectedFile(ByVal index As Integer) As String
         For Each f As Form In Application.OpenForms
@@ -155,14 +119,6 @@ Public Module Config
     Public Function FormatCount(ByVal count As Integer, ByVal word As String) As String
         If String.IsNullOrEmpty(word) Then Return count.ToString()
         Return count & " " & word
-    End Function
-
-    Public Function FormatText(ByVal count As UShort, ByVal word As String) As String
-        Return FormatCount(count, word)
-    End Function
-
-    Public Function Compose(ByVal count As Integer, ByVal word As String) As String
-        Return FormatCount(count, word)
     End Function
 
     ''' <summary>
@@ -202,10 +158,6 @@ Public Module Config
         Return IO.Path.GetFileName(path)
     End Function
 
-    Public Function ReadEntry(ByVal prompt As String, ByVal defaultText As String) As String
-        Return AskText(prompt, defaultText)
-    End Function
-
     ''' <summary>Asks for a text in InputDialog; "" when cancelled.</summary>
     Public Function AskText(ByVal prompt As String, ByVal defaultText As String) As String
         Using dialog As New InputDialog
@@ -226,10 +178,6 @@ Public Module Config
     ''' </summary>
     Public Sub ApplyLevel(ByVal level As Short)
         My.Forms.Form1._imageListView.View = {View.LargeIcon, View.SmallIcon, View.List, View.Details, View.Tile}(level - 1)
-    End Sub
-
-    Public Sub FormatText(ByVal level As Short)
-        ApplyLevel(level)
     End Sub
 
     ''' <summary>The stored name is usable: not empty and free of characters a folder name refuses.</summary>

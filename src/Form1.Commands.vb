@@ -176,7 +176,7 @@ Partial Public Class Form1
     Private Sub AddTextFormat()
         ' Appends after the last slot; with only slot 0 present the first format lands at index 1.
         Dim n As Short = Texty.GetUpperBound(0) + 1
-        Dim title As String = Config.ReadEntry(CStr(ResourceTable.Messages(166)), String.Empty)
+        Dim title As String = Config.AskText(CStr(ResourceTable.Messages(166)), String.Empty)
 
         ' Nothing is added when the returned title is empty.
         If title <> String.Empty Then
@@ -246,7 +246,7 @@ Partial Public Class Form1
                 Dim n As Int16 = Texty.GetUpperBound(0)
                 ' Outside debug mode at most two formats are listed. ReDim Preserve keeps upper
                 ' bound 2, the two listed, and drops every entry above it.
-                If Not AppFlags.IsDebugMode AndAlso Texty.GetUpperBound(0) > 2 Then
+                If Not AppFlags.IsLicensed AndAlso Texty.GetUpperBound(0) > 2 Then
                     n = 2
                     ReDim Preserve Texty(2)
 
@@ -311,7 +311,7 @@ Partial Public Class Form1
 #End Region
 
     Private Sub OnAboutClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles _helpAboutMenuItem.Click
-        Helpers.ShowInformation()
+        Helpers.ShowInfo()
     End Sub
 
     Private Sub OnRefreshClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles _refreshToolStripButton.Click
@@ -536,7 +536,7 @@ Partial Public Class Form1
         Try
 
             ' The confirmation is asked before the selection count is checked.
-            If MessageBox.Show(CStr(String.Format(ResourceTable.Messages(507), Config.Compose(_imageListView.SelectedItems.Count, StringTable.GetString(464194413)))), Application.ProductName, MessageBoxButtons.YesNo, MessageBoxIcon.Question) = System.Windows.Forms.DialogResult.No Then
+            If MessageBox.Show(CStr(String.Format(ResourceTable.Messages(507), Config.FormatCount(_imageListView.SelectedItems.Count, StringTable.GetString(464194413)))), Application.ProductName, MessageBoxButtons.YesNo, MessageBoxIcon.Question) = System.Windows.Forms.DialogResult.No Then
                 smaz = False
             End If
 

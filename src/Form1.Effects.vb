@@ -253,7 +253,7 @@ Partial Public Class Form1
     End Sub
 
     Private Sub OnHelpClicked(ByVal sender As Object, ByVal e As EventArgs) Handles Me.HelpRequested
-        Helpers.bz(Helpers.TextAction.Help)
+        Helpers.ShowHelp(Helpers.TextAction.Help)
     End Sub
 
     Private Sub OnMarkTransparencyChanged(ByVal sender As Object, ByVal e As EventArgs) Handles _markTransparencyUpDown.ValueChanged

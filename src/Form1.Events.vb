@@ -39,9 +39,9 @@ Partial Public Class Form1
     Private Sub OnMainFormClosing(ByVal sender As Object, ByVal e As FormClosingEventArgs) Handles Me.FormClosing
         If Helpers.IsClosing Then Exit Sub
         For column As Integer = 0 To _imageListView.Columns.Count - 1
-            Config._Alter(_misc(3 + 2 * column), _imageListView.Columns(column).Width)
+            Config.WriteValue(_misc(3 + 2 * column), _imageListView.Columns(column).Width)
         Next
-        Config._Alter(_misc(2), _pathStatusLabel.Text)
+        Config.WriteValue(_misc(2), _pathStatusLabel.Text)
     End Sub
 
     Private Sub OnEndClick(ByVal sender As Object, ByVal e As EventArgs) Handles _programEndMenuItem.Click

@@ -31,9 +31,9 @@ Partial Public Class Form1
                                 ' parts(0) becomes the menu text and parts(1) the path kept in
                                 ' Tag.
                                 parts = entry.Split("|")
-                                menuItem = _folderToolStripSplitButton.DropDownItems.Add(parts(0), Icons.FolderIcon())
+                                menuItem = _folderToolStripSplitButton.DropDownItems.Add(parts(0), Icons.FolderImage())
                                 menuItem.ImageScaling = ToolStripItemImageScaling.None
-                                menuItem.Tag = Helpers.ConvertPath(parts(1))
+                                menuItem.Tag = Helpers.AddBackslash(parts(1))
                                 AddHandler menuItem.Click, AddressOf OnFavoriteMenuClick
                                 ' Removing a handler that is not attached does nothing; Paint is
                                 ' hooked only while AppConfig.PaintOption is non-empty.
@@ -109,7 +109,7 @@ Partial Public Class Form1
     Private Sub OnFavoriteMenuClick(ByVal sender As Object, ByVal e As EventArgs)
         Dim menuItem As ToolStripItem
         menuItem = DirectCast(sender, ToolStripItem)
-        LoadFolder(menuItem.Text, menuItem.Image, Helpers.ConvertPath(menuItem.Tag))
+        LoadFolder(menuItem.Text, menuItem.Image, Helpers.AddBackslash(menuItem.Tag))
     End Sub
 
     Public Sub inicializace()
@@ -194,7 +194,7 @@ Partial Public Class Form1
             _textCharComboBox.Items.Clear()
             For ImageCount = 0 To act.GetUpperBound(0)
                 If act(ImageCount, 2) = StringTable.GetString(464221372) Then
-                    itemText = Config.FormatName(act(ImageCount, 0), 0, Nothing, False) & StringTable.GetString(464194037) & act(ImageCount, 0) & StringTable.GetString(464214986)
+                    itemText = Config.Compose(act(ImageCount, 0), 0, Nothing, False) & StringTable.GetString(464194037) & act(ImageCount, 0) & StringTable.GetString(464214986)
                 ElseIf act(ImageCount, 2) = StringTable.GetString(464215709) Then
                     itemText = StringTable.GetString(464193932) & ResourceTable.Messages(CInt(act(ImageCount, 1))) & StringTable.GetString(464193927)
                 Else

@@ -19,7 +19,7 @@ Partial Public Class Form1
             _timer.Enabled = False
         End If
         If rezim = _rezim.styl Then
-            If e.KeyCode = Keys.F5 Then AppConfig._Save(AppConfig.PaintOption, True)
+            If e.KeyCode = Keys.F5 Then AppConfig.ActivateStyle(AppConfig.PaintOption, True)
         End If
     End Sub
 
@@ -85,7 +85,7 @@ Partial Public Class Form1
         SetBusyState(True)
         ' The saved folder is read only when the window state was actually restored. Otherwise
         ' CurrentFolder stays as it is and is replaced by the default drive further down.
-        If Helpers._restoreWindow(Me, reg, Helpers.DialogMode.Normal, True, Helpers.FolderKind.None) = Helpers.RestoreResult.Restored Then CurrentFolder = Config._Global(_misc(2), String.Empty)
+        If Helpers._restoreWindow(Me, reg, Helpers.DialogMode.Normal, True, Helpers.FolderKind.None) = Helpers.RestoreResult.Restored Then CurrentFolder = Config.ReadSetting(_misc(2), String.Empty)
 
 
         _load.licence()
@@ -100,7 +100,7 @@ Partial Public Class Form1
                 ' Blocks the UI thread for two seconds while the loading form is shown.
                 System.Threading.Thread.Sleep(2000)
 
-                Config._Global(_load, ResourceTable.Messages.Item(9990))
+                Config.ShowSplashMessage(_load, ResourceTable.Messages.Item(9990))
                 If Not Helpers.IsClosing Then
 
                     _statusTextLabel.Text = String.Empty
@@ -116,25 +116,25 @@ Partial Public Class Form1
                     ' A stored width of 0 means no width was saved, so the defaults 200, 60, 120
                     ' and 200 are used. CShort throws for stored values outside -32768..32767.
                     Dim cs As Short = 0
-                    cs = CShort(Config._Global(_misc(3), 0))
+                    cs = CShort(Config.ReadSetting(_misc(3), 0))
                     If cs <> 0 Then
                         _imageListView.Columns.Add(_misc(4), cs)
                     Else
                         _imageListView.Columns.Add(_misc(4), 200)
                     End If
-                    cs = CShort(Config._Global(_misc(5), 0))
+                    cs = CShort(Config.ReadSetting(_misc(5), 0))
                     If cs <> 0 Then
                         _imageListView.Columns.Add(_misc(6), cs)
                     Else
                         _imageListView.Columns.Add(_misc(6), 60)
                     End If
-                    cs = CShort(Config._Global(_misc(7), 0))
+                    cs = CShort(Config.ReadSetting(_misc(7), 0))
                     If cs <> 0 Then
                         _imageListView.Columns.Add(_misc(8), cs)
                     Else
                         _imageListView.Columns.Add(_misc(8), 120)
                     End If
-                    cs = CShort(Config._Global(_misc(9), 0))
+                    cs = CShort(Config.ReadSetting(_misc(9), 0))
                     If cs <> 0 Then
                         _imageListView.Columns.Add(_misc(10), cs)
                     Else
@@ -157,10 +157,10 @@ Partial Public Class Form1
                             .RightEdges = New Integer() {0, 0}
                         End With
 
-                        Config._Global(_load, ResourceTable.Messages.Item(9991))
+                        Config.ShowSplashMessage(_load, ResourceTable.Messages.Item(9991))
 
                         Dim _int_date As String
-                        _int_date = Config._Global(_misc(12), String.Empty)
+                        _int_date = Config.ReadSetting(_misc(12), String.Empty)
 
 
                         ' If the saved font name cannot be turned into a FontFamily, a message is
@@ -175,7 +175,7 @@ Partial Public Class Form1
                             ' With no saved font, the current active_font name is stored so the
                             ' next start has a value.
                             Helpers._message(active_font, 0, ResourceTable.Messages.Item(17), Helpers.MessageStyle.Normal, 0)
-                            Config._Alter(_misc(12), active_font.Name)
+                            Config.WriteValue(_misc(12), active_font.Name)
                         End If
 
                         filtr = filtr_vse
@@ -185,22 +185,22 @@ Partial Public Class Form1
                         inicializace()
                         If Not Helpers.IsClosing Then
 
-                            Config._Global(_load, ResourceTable.Messages.Item(9996))
+                            Config.ShowSplashMessage(_load, ResourceTable.Messages.Item(9996))
                             LoadFileMenu()
 
                             If Not Helpers.IsClosing Then
 
-                                Config._Global(_load, ResourceTable.Messages.Item(9992))
+                                Config.ShowSplashMessage(_load, ResourceTable.Messages.Item(9992))
 
-                                Dim fFa As String = Config._Global(_misc(13), String.Empty)
+                                Dim fFa As String = Config.ReadSetting(_misc(13), String.Empty)
 
                                 PaintHandlers.FixPath(fFa)
 
-                                AppConfig._Save(fFa, True)
+                                AppConfig.ActivateStyle(fFa, True)
 
                                 If Not Helpers.IsClosing Then
 
-                                    Config._Global(_load, ResourceTable.Messages.Item(9993))
+                                    Config.ShowSplashMessage(_load, ResourceTable.Messages.Item(9993))
 
                                     NactiTexty()
 
@@ -221,14 +221,14 @@ Partial Public Class Form1
 
                                         ResetColorsToBlack()
 
-                                        Config._Global(_load, ResourceTable.Messages.Item(9994))
+                                        Config.ShowSplashMessage(_load, ResourceTable.Messages.Item(9994))
                                         ' The schema is ensured before the recent-projects menu is
                                         ' rebuilt from storage.
                                         ProjectStorage.EnsureSchema()
                                         ProjectStorage.RebuildRecentMenu()
 
                                         _saveFileDialog.AddExtension = True
-                                        Config._Global(_load, ResourceTable.Messages.Item(9995))
+                                        Config.ShowSplashMessage(_load, ResourceTable.Messages.Item(9995))
 
                                         ' The loading form is disposed, the busy state cleared and
                                         ' the timer started only on this successful path.

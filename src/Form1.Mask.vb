@@ -31,10 +31,10 @@ Partial Public Class Form1
                                 item.Image = My.Resources.plocha_floppy
                         End Select
                         AddHandler item.Click, AddressOf OnDriveItemClick
-                        RemoveHandler item.Paint, AddressOf PaintHandlers.DrawItemBackground
+                        RemoveHandler item.Paint, AddressOf PaintHandlers.PaintItem
                         ' The paint handler is attached only when a paint option is configured.
                         If AppConfig.PaintOption <> String.Empty Then
-                            AddHandler item.Paint, AddressOf PaintHandlers.DrawItemBackground
+                            AddHandler item.Paint, AddressOf PaintHandlers.PaintItem
                         End If
                     End If
                 Next

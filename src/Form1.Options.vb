@@ -203,7 +203,7 @@ c:      MsgBox(ResourceTable.Messages(1034), MsgBoxStyle.Exclamation)
     End Sub
 
     Private Sub OnStyleRefreshClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles _styleRefreshButton.Click
-        AppConfig.SaveOption(AppConfig.PaintOption, True)
+        AppConfig.ActivateStyle(AppConfig.PaintOption, True)
     End Sub
     Private Sub OnRadioChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles _rotateR1RadioButton.CheckedChanged, _rotateR2RadioButton.CheckedChanged, _rotateR3RadioButton.CheckedChanged
         Dim b As RadioButton = sender
@@ -230,7 +230,7 @@ c:      MsgBox(ResourceTable.Messages(1034), MsgBoxStyle.Exclamation)
                                MessageBoxButtons.OKCancel, MessageBoxIcon.Question) = _
                                DialogResult.Cancel Then
                 _isDirty = False : Exit Sub
-            Else : _pathToolStripTextBox.Text = Helpers.Resolve(_pathStatusLabel.Text)
+            Else : _pathToolStripTextBox.Text = Helpers.AddBackslash(_pathStatusLabel.Text)
             End If
         End If
         SetRunState(True)
@@ -238,8 +238,8 @@ c:      MsgBox(ResourceTable.Messages(1034), MsgBoxStyle.Exclamation)
         ' stops it and disables the timer.
         If Not _isLocked Then
             If _imageListView.Items.Count > 0 Then
-                FailedConversions.Clear() : _pathToolStripTextBox.Text = Helpers.Resolve(_pathToolStripTextBox.Text)
-                OriginalsFolder = _pathToolStripTextBox.Text & Helpers.Resolve(ResourceTable.Messages(27)) : PreviewFolder = _pathToolStripTextBox.Text & Helpers.Resolve(ResourceTable.Messages(26))
+                FailedConversions.Clear() : _pathToolStripTextBox.Text = Helpers.AddBackslash(_pathToolStripTextBox.Text)
+                OriginalsFolder = _pathToolStripTextBox.Text & Helpers.AddBackslash(ResourceTable.Messages(27)) : PreviewFolder = _pathToolStripTextBox.Text & Helpers.AddBackslash(ResourceTable.Messages(26))
                 ' A file counts as existing if it is already in either the originals or the
                 ' preview folder.
                 For Each j In _imageListView.Items
@@ -249,7 +249,7 @@ c:      MsgBox(ResourceTable.Messages(1034), MsgBoxStyle.Exclamation)
                 Next
                 If _existingFiles.Count > 0 Then
                     Dim l As DialogResult = _
-                        MessageBox.Show(String.Format(ResourceTable.Messages(504), Environment.NewLine, Config.FormatText(CUShort(_existingFiles.Count), "souborů"), _
+                        MessageBox.Show(String.Format(ResourceTable.Messages(504), Environment.NewLine, Config.FormatCount(CUShort(_existingFiles.Count), "souborů"), _
                                         ResourceTable.Messages(27) & StringTable.GetString(464194504) & ResourceTable.Messages(26)), Application.ProductName, _
                                         MessageBoxButtons.YesNoCancel, MessageBoxIcon.Question)
                     ' Cancel clears the collected names and leaves _isLocked unset, so no batch
@@ -391,7 +391,7 @@ c:      MsgBox(ResourceTable.Messages(1034), MsgBoxStyle.Exclamation)
     End Sub
     Private Sub LoadFileMenu()
         _programSampleMenuItem.DropDownItems.Clear()
-        Dim folder As String = Helpers.Resolve(Application.StartupPath) & StringTable.GetString(464194893)
+        Dim folder As String = Helpers.AddBackslash(Application.StartupPath) & StringTable.GetString(464194893)
         ' Demand throws a SecurityException when read access is not granted. This happens before
         ' the folder is even checked.
         Dim permission As New System.Security.Permissions.FileIOPermission(System.Security.Permissions.FileIOPermissionAccess.Read, folder)
@@ -425,7 +425,7 @@ c:      MsgBox(ResourceTable.Messages(1034), MsgBoxStyle.Exclamation)
     End Sub
     Private Sub OnFileMenuItemClick(ByVal sender As System.Object, ByVal e As System.EventArgs)
         Dim item As ToolStripMenuItem
-        Dim path As String = Helpers.Resolve(Application.StartupPath) & StringTable.GetString(464194896)
+        Dim path As String = Helpers.AddBackslash(Application.StartupPath) & StringTable.GetString(464194896)
         item = sender
         ' The file at the fixed path is added and thumbnails rebuilt before the chosen project is
         ' loaded.
@@ -443,8 +443,8 @@ c:      MsgBox(ResourceTable.Messages(1034), MsgBoxStyle.Exclamation)
         Dim item As ToolStripMenuItem = sender
         ' Tag must hold a number convertible to Short. It is stored as text and then passed on as
         ' a number.
-        Config.SaveSetting(StringTable.GetString(464194216), CStr(item.Tag))
-        Config.FormatText(CShort(item.Tag))
+        Config.WriteValue(StringTable.GetString(464194216), CStr(item.Tag))
+        Config.ApplyLevel(CShort(item.Tag))
     End Sub
     Private Sub OnShowFoldersClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles _commandFoldersMenuItem.Click
         Dim dialog As New folders
@@ -453,7 +453,7 @@ c:      MsgBox(ResourceTable.Messages(1034), MsgBoxStyle.Exclamation)
         dialog.Dispose()
     End Sub
     Private Sub OnExportSpecLinkClicked(ByVal sender As System.Object, ByVal e As LinkLabelLinkClickedEventArgs) Handles _exportSpecLinkLabel.LinkClicked
-        Helpers.Resolve(LinkAction.Open, StringTable.GetString(464194939))
+        Helpers.OpenLink(LinkAction.Open, StringTable.GetString(464194939))
     End Sub
     Private Sub OnMarkTextSizeChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles _markTextUpDown.ValueChanged
         _mark_prev()

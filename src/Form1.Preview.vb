@@ -53,7 +53,7 @@ Partial Public Class Form1
                 End If
                 'Create font and measure text
                 textFont = New Font(_markTextComboBox.Text, _markTextUpDown.Value, textStyle)
-                textValue = Config.ec(_markTextValueBox.Text, 0, Nothing, True)
+                textValue = Config.Compose(_markTextValueBox.Text, 0, Nothing, True)
                 textSize = g.MeasureString(textValue, textFont)
 
                 'Transparency
@@ -85,7 +85,7 @@ Partial Public Class Form1
                             ' The bounding box repeats every 180°, so 180-270° uses the same
                             ' formula as 0-90°.
                             If angle > 180 And angle < 270 Then angle = angle - 180
-                            radA = Helpers.ca(angle)
+                            radA = Helpers.ToRadians(angle)
                             ' For angles strictly inside 0-90° (and 180-270° after the shift), the
                             ' canvas is the bounding box of the rotated text rectangle: height =
                             ' sin·W + cos·H and width = cos·W + sin·H, where W and H include the
@@ -100,7 +100,7 @@ Partial Public Class Form1
                             ' + cos b·H, which equals |cos 120°|·W + |sin 120°|·H.
                             If angle > 90 And angle < 180 Then angle = angle - 90
                             If angle > 270 And angle < 360 Then angle = angle - 270
-                            radB = Helpers.ca(angle)
+                            radB = Helpers.ToRadians(angle)
                             canvasWidth = Math.Sin(radB) * (textSize.Width + (border * 2)) + Math.Sin((Math.PI / 2) - radB) * (textSize.Height + (border * 2))
                             canvasHeight = Math.Cos(radB) * (textSize.Width + (border * 2)) + Math.Cos((Math.PI / 2) - radB) * (textSize.Height + (border * 2))
                         End If
@@ -171,7 +171,7 @@ Partial Public Class Form1
             Dim game_dimension_canvas() As Integer = {_markPictureBox.Width, _markPictureBox.Height}
             Dim aux_img_new_size() As Integer = {0, 0}
             Dim choosed As Int16 = ProjectStorage.GetOrientationCode()
-            If choosed = 2 AndAlso LoadedImage IsNot Nothing Then aux_img_new_size = Config.ec(BackupImage.Width, BackupImage.Height, _markPictureBox.Width, _markPictureBox.Height, BackupImage.HorizontalResolution, BackupImage.VerticalResolution, False)
+            If choosed = 2 AndAlso LoadedImage IsNot Nothing Then aux_img_new_size = Config.FitSize(BackupImage.Width, BackupImage.Height, _markPictureBox.Width, _markPictureBox.Height, BackupImage.HorizontalResolution, BackupImage.VerticalResolution, False)
             If choosed = 2 Or choosed = 3 Then 'If conversion is aux image or text
 
                 ' Image mode without a loaded image clears the box instead of drawing.
@@ -269,7 +269,7 @@ Partial Public Class Form1
                     SetBusyState(True)
                     ' Only the proved_befng result opens the preview window. Any other result
                     ' shows a message instead.
-                    If proved_upravu(_imageListView.FocusedItem.Name, Helpers.bz(Application.UserAppDataPath) & StringTable.GetString(464194451), ProcessingMode.Preview, Nothing, False, -1) = ProcessResult.proved_befng Then
+                    If proved_upravu(_imageListView.FocusedItem.Name, Helpers.AddBackslash(Application.UserAppDataPath) & StringTable.GetString(464194451), ProcessingMode.Preview, Nothing, False, -1) = ProcessResult.proved_befng Then
                         Dim previewForm As New frmPrev
                         previewForm.ShowDialog()
                         SetBusyState(False)
@@ -301,11 +301,11 @@ Partial Public Class Form1
     End Sub
 
     Private Sub OnHelpUpdateClick(ByVal sender As Object, ByVal e As EventArgs) Handles _helpUpdateMenuItem.Click
-        Helpers.bz(Helpers.LinkAction.Homepage, String.Empty)
+        Helpers.OpenLink(Helpers.LinkAction.Homepage, String.Empty)
     End Sub
 
     Private Sub OnHelpOnlineClick(ByVal sender As Object, ByVal e As EventArgs) Handles _helpOnlineMenuItem.Click
-        Helpers.bz(Helpers.TextAction.Help)
+        Helpers.ShowHelp(Helpers.TextAction.Help)
     End Sub
     Private Sub SelectPreviousItem()
         If _imageListView.Items.Count > 0 Then
@@ -330,18 +330,18 @@ Partial Public Class Form1
         End If
     End Sub
     Private Sub OnSizeUnitChanged(ByVal sender As Object, ByVal e As EventArgs) Handles _sizeProcComboBox.SelectedIndexChanged
-        Dim unit As Helpers.SizeUnit = Config.ec(_sizeProcComboBox, False, _descWidthUpDown, _descHeightUpDown, Nothing)
+        Dim unit As Helpers.SizeUnit = Config.ResetUnitValues(_sizeProcComboBox, False, _descWidthUpDown, _descHeightUpDown, Nothing)
         If Created Then _isInitialized = True
         ' The px unit shows the second numeric and the DPI label. The procenta unit hides them.
         If unit = Helpers.SizeUnit.px Then
             _widthCaptionLabel.Text = ResourceTable.Messages(4) & StringTable.GetString(464214173)
-            Helpers.bz(_descWidthUpDown, _widthCaptionLabel, 0, True)
+            Helpers.PlaceBeside(_descWidthUpDown, _widthCaptionLabel, 0, True)
             _descHeightUpDown.Visible = True
             _heightCaptionLabel.Visible = True
             _heightLabel.Visible = True
         ElseIf unit = Helpers.SizeUnit.procenta Then
             _widthCaptionLabel.Text = ResourceTable.Messages(30) & StringTable.GetString(464214173)
-            Helpers.bz(_descWidthUpDown, _widthCaptionLabel, 0, True)
+            Helpers.PlaceBeside(_descWidthUpDown, _widthCaptionLabel, 0, True)
             _descHeightUpDown.Visible = False
             _heightCaptionLabel.Visible = False
             _heightLabel.Visible = False
@@ -494,7 +494,7 @@ Partial Public Class Form1
                 Dim original_image As Bitmap = New Bitmap(s) 'Original image
                 Dim new_image As Bitmap = New Bitmap(48, 48) 'New, small image
                 Dim gra As Graphics = Graphics.FromImage(new_image)
-                Dim ne_rozmer() As Integer = Config.ec(original_image.Width, original_image.Height, 48, 48, original_image.HorizontalResolution, original_image.VerticalResolution, False)
+                Dim ne_rozmer() As Integer = Config.FitSize(original_image.Width, original_image.Height, 48, 48, original_image.HorizontalResolution, original_image.VerticalResolution, False)
                 gra.InterpolationMode = Drawing2D.InterpolationMode.High
                 ' The thumbnail is centered in the 48x48 tile. With ne_rozmer at 48x32 it is drawn
                 ' at (0, 8), because 24 - 32/2 = 8.

@@ -90,7 +90,7 @@ Partial Public Class Form1
             Dim mGcd() As Integer
             If _currentState.RightEdges(0) > 0 And _currentState.RightEdges(1) > 0 Then
                 If _descWidthUpDown.Value > 0 And _descHeightUpDown.Value > 0 Then
-                    mGcd = CType(Config.ScaleToFit(_currentState.RightEdges(0), _currentState.RightEdges(1), CInt(_descWidthUpDown.Value), CInt(_descHeightUpDown.Value), CSng(0), CSng(0), False), Integer())
+                    mGcd = CType(Config.FitSize(_currentState.RightEdges(0), _currentState.RightEdges(1), CInt(_descWidthUpDown.Value), CInt(_descHeightUpDown.Value), CSng(0), CSng(0), False), Integer())
                     ' The factor is the source width divided by the first fitted value, so a 4000
                     ' px source with a fitted width of 800 gives 5.0. A zero edge or a zero spin
                     ' box gives 1.0 instead.
@@ -418,7 +418,7 @@ Partial Public Class Form1
                         End If
                     End If
                 End If
-                Dim mHH() As Integer = CType(Config.ScaleToFit(mSource.Width, mSource.Height, _resizePictureBox.Width, _resizePictureBox.Height, mSource.HorizontalResolution, mSource.VerticalResolution, False), Integer())
+                Dim mHH() As Integer = CType(Config.FitSize(mSource.Width, mSource.Height, _resizePictureBox.Width, _resizePictureBox.Height, mSource.HorizontalResolution, mSource.VerticalResolution, False), Integer())
                 Dim mTemp As New Drawing.Bitmap(_resizePictureBox.Width, _resizePictureBox.Height)
                 Dim mGr As Drawing.Graphics = Drawing.Graphics.FromImage(mTemp)
                 ' This centres the fitted image in the box. A 400 px wide box with a fitted width

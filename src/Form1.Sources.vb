@@ -155,7 +155,7 @@ Partial Public Class Form1
         Try
             ' Read through a stream, so the file stays free for rotating, renaming and deleting.
             Using stream As New IO.FileStream(itm.Name, IO.FileMode.Open, IO.FileAccess.Read, IO.FileShare.ReadWrite), source As Image = Image.FromStream(stream)
-                Dim size() As Integer = Config.ec(source.Width, source.Height, _previewPictureBox.Width, _previewPictureBox.Height, source.HorizontalResolution, source.VerticalResolution, False)
+                Dim size() As Integer = Config.FitSize(source.Width, source.Height, _previewPictureBox.Width, _previewPictureBox.Height, source.HorizontalResolution, source.VerticalResolution, False)
                 Dim preview As New Bitmap(size(0), size(1))
                 Using g As Graphics = Graphics.FromImage(preview)
                     g.InterpolationMode = Drawing2D.InterpolationMode.HighQualityBicubic

@@ -117,9 +117,9 @@ Partial Public Class Form1
         Dim item As ToolStripItem = CType(sender, ToolStripItem)
         Select Case item.Tag
             Case StringTable.GetString(464199368)
-                LoadFolder(item.Text, item.Image, CStr(Helpers.NormalizePath(My.Computer.FileSystem.SpecialDirectories.MyDocuments)))
+                LoadFolder(item.Text, item.Image, Helpers.AddBackslash(My.Computer.FileSystem.SpecialDirectories.MyDocuments))
             Case StringTable.GetString(464199413)
-                LoadFolder(item.Text, item.Image, CStr(Helpers.NormalizePath(My.Computer.FileSystem.SpecialDirectories.MyPictures)))
+                LoadFolder(item.Text, item.Image, Helpers.AddBackslash(My.Computer.FileSystem.SpecialDirectories.MyPictures))
         End Select
     End Sub
     Private Sub LoadFolder(ByVal caption As String, ByVal icon As System.Drawing.Image, ByVal folder As String)
@@ -413,7 +413,7 @@ Partial Public Class Form1
         If _imageListView.SelectedItems.Count > 0 Then
 
             Dim odeb As Boolean = True
-            If MessageBox.Show(String.Concat(ResourceTable.Messages(CInt(&H200)), Config.FormatText(CUShort(_imageListView.SelectedItems.Count), StringTable.GetString(464194413))).ToString, Application.ProductName, MessageBoxButtons.YesNo, MessageBoxIcon.Question) = Windows.Forms.DialogResult.No Then
+            If MessageBox.Show(String.Concat(ResourceTable.Messages(CInt(&H200)), Config.FormatCount(CUShort(_imageListView.SelectedItems.Count), StringTable.GetString(464194413))).ToString, Application.ProductName, MessageBoxButtons.YesNo, MessageBoxIcon.Question) = Windows.Forms.DialogResult.No Then
                 odeb = False
             End If
             If odeb Then
@@ -496,13 +496,13 @@ Partial Public Class Form1
         Dim hs As String = _pathToolStripTextBox.Text
         Try
             If _pathToolStripTextBox.Text <> String.Empty AndAlso stary_nazev <> String.Empty Then
-                Dim path As String = Helpers.NormalizePath(_pathToolStripTextBox.Text).ToString
-                ' Drops the trailing separator left by NormalizePath so the last folder name can
+                Dim path As String = Helpers.AddBackslash(_pathToolStripTextBox.Text)
+                ' Drops the trailing separator left by AddBackslash so the last folder name can
                 ' be cut out.
                 path = path.Substring(0, path.Length - 1)
                 Dim ii As String = path.Substring(path.LastIndexOf(StringTable.GetString(464215741)) + 1)
                 If ii.ToLower = stary_nazev.ToLower Then
-                    hs = CStr(Helpers.NormalizePath(path.Substring(0, path.LastIndexOf(StringTable.GetString(464215741)) + 1) & AppConfig._up_folder))
+                    hs = Helpers.AddBackslash(path.Substring(0, path.LastIndexOf(StringTable.GetString(464215741)) + 1) & AppConfig._up_folder)
                 End If
             End If
         Catch exp As Exception
@@ -511,7 +511,7 @@ Partial Public Class Form1
         Return hs
     End Function
     Private Sub OnUseCurrentFolderClick(ByVal sender As Object, ByVal e As EventArgs) Handles _pathAddToolStripButton.Click
-        _pathToolStripTextBox.Text = CStr(Helpers.NormalizePath(_pathStatusLabel.Text))
+        _pathToolStripTextBox.Text = Helpers.AddBackslash(_pathStatusLabel.Text)
 
     End Sub
 End Class

@@ -421,8 +421,8 @@ Partial Public Class Form1
             AddHandler ItalicMenuItem.Click, AddressOf OnFavoriteItemClicked
             ' Removing before adding leaves at most one Paint subscription. The custom paint
             ' handler is attached only when PaintOption is not empty.
-            RemoveHandler ItalicMenuItem.Paint, AddressOf PaintHandlers.PaintMenuItem
-            If AppConfig.PaintOption <> String.Empty Then AddHandler ItalicMenuItem.Paint, AddressOf PaintHandlers.PaintMenuItem
+            RemoveHandler ItalicMenuItem.Paint, AddressOf PaintHandlers.PaintItem
+            If AppConfig.PaintOption <> String.Empty Then AddHandler ItalicMenuItem.Paint, AddressOf PaintHandlers.PaintItem
             ' The click handler is called directly to apply the checked combined entry as the
             ' starting choice. Its event argument is Nothing, so the handler must not read it
             ' on this path.
@@ -445,9 +445,9 @@ Partial Public Class Form1
 
                 AddHandler ItalicMenuItem.Click, AddressOf OnFavoriteItemClicked
 
-                RemoveHandler ItalicMenuItem.Paint, AddressOf PaintHandlers.PaintMenuItem
+                RemoveHandler ItalicMenuItem.Paint, AddressOf PaintHandlers.PaintItem
                 ' Same single-subscription rule as for the combined item above.
-                If AppConfig.PaintOption <> String.Empty Then AddHandler ItalicMenuItem.Paint, AddressOf PaintHandlers.PaintMenuItem
+                If AppConfig.PaintOption <> String.Empty Then AddHandler ItalicMenuItem.Paint, AddressOf PaintHandlers.PaintItem
 
             Next
 

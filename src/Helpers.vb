@@ -59,26 +59,6 @@ Public Module Helpers
         Return path & IO.Path.DirectorySeparatorChar
     End Function
 
-    Public Function ca(ByVal path As String) As String
-        Return AddBackslash(path)
-    End Function
-
-    Public Function bz(ByVal path As String) As String
-        Return AddBackslash(path)
-    End Function
-
-    Public Function Resolve(ByVal path As String) As String
-        Return AddBackslash(path)
-    End Function
-
-    Public Function NormalizePath(ByVal path As String) As Object
-        Return AddBackslash(path)
-    End Function
-
-    Public Function ConvertPath(ByVal path As String) As String
-        Return AddBackslash(path)
-    End Function
-
     ''' <summary>Creates the folder when missing and returns it with a trailing separator.</summary>
     Public Function EnsureFolder(ByVal path As String) As String
         If Not String.IsNullOrEmpty(path) Then IO.Directory.CreateDirectory(path)
@@ -99,7 +79,7 @@ Public Module Helpers
 #End Region
 
     ''' <summary>Degrees to radians.</summary>
-    Public Function ca(ByVal degrees As Single) As Single
+    Public Function ToRadians(ByVal degrees As Single) As Single
         Return CSng(degrees * Math.PI / 180)
     End Function
 
@@ -128,14 +108,6 @@ Public Module Helpers
         Else
             ctrl.Top = anchor.Top - ctrl.Height - gap
         End If
-    End Sub
-
-    Public Sub BindControl(ByRef ctrl As Control, ByVal anchor As Control, ByVal gap As Integer, ByVal after As Boolean)
-        PlaceBeside(ctrl, anchor, gap, after)
-    End Sub
-
-    Public Sub bz(ByVal ctrl As Control, ByVal anchor As Control, ByVal gap As Integer, ByVal after As Boolean)
-        PlaceBeside(ctrl, anchor, gap, after)
     End Sub
 
 #End Region
@@ -169,10 +141,6 @@ Public Module Helpers
         Return result
     End Function
 
-    Public Function bz(ByVal form As Form, ByRef reg As RegistryKey, ByVal mode As DialogMode, ByVal saveOnClose As Boolean, ByVal kind As FolderKind) As RestoreResult
-        Return _restoreWindow(form, reg, mode, saveOnClose, kind)
-    End Function
-
     Private Sub SavePlacement(ByVal sender As Object, ByVal e As FormClosingEventArgs)
         Dim form As Form = CType(sender, Form)
         Dim bounds As Rectangle = If(form.WindowState = FormWindowState.Normal, form.Bounds, form.RestoreBounds)
@@ -195,28 +163,24 @@ Public Module Helpers
     ''' None and Application give "major.minor" (exactly one dot; _Aktivace and the project files
     ''' split on it); Program gives "major.minor.build" for display.
     ''' </summary>
-    Public Function bz(ByVal kind As FolderKind) As String
+    Public Function GetVersion(ByVal kind As FolderKind) As String
         Dim v As Version = My.Application.Info.Version
         If kind = FolderKind.Program Then Return v.Major & "." & v.Minor & "." & v.Build
         Return v.Major & "." & v.Minor
     End Function
 
-    Public Function Query(ByVal kind As FolderKind) As String
-        Return bz(kind)
-    End Function
-
-    Public Function GetAppValue(ByVal kind As FolderKind) As String
-        Return bz(kind)
+    ''' <summary>The address a link of the given kind shows: the program's home page.</summary>
+    Public Function LinkAddress(ByVal action As LinkAction) As String
+        Return HomePage
     End Function
 
     ''' <summary>
-    ''' Without target returns the link's address (its caption). With a target (even empty) opens
-    ''' it: the target itself, or the link's address when empty; on Unix through the desktop's
-    ''' opener (xdg-open), which Mono's Process.Start does not reach. Failures reach the caller.
+    ''' Opens the target, or the link's address when the target is empty; on Unix through the
+    ''' desktop's opener (xdg-open), which Mono's Process.Start does not reach. Failures reach the
+    ''' caller.
     ''' </summary>
-    Public Function bz(ByVal action As LinkAction, Optional ByVal target As String = Nothing) As String
-        Dim address As String = HomePage
-        If target Is Nothing Then Return address
+    Public Function OpenLink(ByVal action As LinkAction, ByVal target As String) As String
+        Dim address As String = LinkAddress(action)
         If target <> String.Empty Then address = target
         If Environment.OSVersion.Platform = PlatformID.Unix Then
             Process.Start("xdg-open", """" & address & """")
@@ -226,21 +190,9 @@ Public Module Helpers
         Return address
     End Function
 
-    Public Function Query(ByVal action As LinkAction, Optional ByVal target As String = Nothing) As String
-        Return bz(action, target)
-    End Function
-
-    Public Function OpenLink(ByVal action As LinkAction, Optional ByVal target As String = Nothing) As String
-        Return bz(action, If(target, String.Empty))
-    End Function
-
-    Public Function Resolve(ByVal action As LinkAction, ByVal target As String) As String
-        Return bz(action, If(target, String.Empty))
-    End Function
-
     ''' <summary>Help opens the program's home page, the only help address the sources give.</summary>
-    Public Sub bz(ByVal action As TextAction)
-        bz(LinkAction.Homepage, String.Empty)
+    Public Sub ShowHelp(ByVal action As TextAction)
+        OpenLink(LinkAction.Homepage, String.Empty)
     End Sub
 
 #End Region
@@ -264,10 +216,6 @@ Public Module Helpers
         Using about As New __about
             about.ShowDialog()
         End Using
-    End Sub
-
-    Public Sub ShowInformation()
-        ShowInfo()
     End Sub
 
     ''' <summary>The notice shown (bold, red) while the program runs unlicensed.</summary>

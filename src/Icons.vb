@@ -8,7 +8,7 @@ Public Module Icons
     ''' Code line the dialog rewrites, 21 lines and more than 200 bytes. No other line holds "#"
     ''' or "Code", since the dialog replaces those.
     ''' </summary>
-    Public Function arh() As String
+    Public Function SettingsTemplate() As String
         Dim lines As String() = { _
             "[" & Application.ProductName & "]", _
             "###", _
@@ -26,10 +26,6 @@ Public Module Icons
 
     Public Function FolderImage() As Image
         Return My.Resources.folder
-    End Function
-
-    Public Function FolderIcon() As Image
-        Return FolderImage()
     End Function
 
     Public Function DefaultThumbnail() As Image

@@ -10,11 +10,11 @@ Public Module AppFlags
     ''' True only when the licence is valid: set by _Aktivace after a correct activation code or
     ''' when the stored activation matches at start.
     ''' </summary>
-    Public IsDebugMode As Boolean
+    Public IsLicensed As Boolean
     ''' <summary>True once _Aktivace has handed over to the main form.</summary>
-    Public db As Boolean
+    Public MainFormStarted As Boolean
     ''' <summary>The host key in numeric form (its Flag hash).</summary>
-    Public da As Long
+    Public HostKeyNumber As Long
 
     Public Enum HashMode
         ''' <summary>12 digits (the user check hashes the user name twice).</summary>
@@ -25,7 +25,7 @@ Public Module AppFlags
         Product = 3
     End Enum
 
-    Public Function de(ByVal text As String, ByVal mode As HashMode) As String
+    Public Function HashText(ByVal text As String, ByVal mode As HashMode) As String
         Dim hash As Byte() = Digest(CInt(mode).ToString() & ":" & text)
         Select Case mode
             Case HashMode.Product
@@ -40,7 +40,7 @@ Public Module AppFlags
     ''' <summary>
     ''' The activation code of a key: 10 letters and digits (the dialog's box takes at most 10).
     ''' </summary>
-    Public Function aqw(ByVal text As String) As String
+    Public Function ActivationCode(ByVal text As String) As String
         Const Alphabet As String = "ABCDEFGHJKLMNPQRSTUVWXYZ23456789"
         Dim hash As Byte() = Digest("A:" & text)
         Dim sb As New StringBuilder()
@@ -70,15 +70,8 @@ End Module
 ''' </summary>
 Public Module RegistryValues
     ''' <summary>The prefix of the host key shown in the activation dialog.</summary>
-    Public Const cd As String = "PL-"
+    Public Const HostKeyPrefix As String = "PL-"
     ''' <summary>The registry value holding the activation check.</summary>
-    Public Const cj As String = "PL_Aktivace"
+    Public Const ActivationValueName As String = "PL_Aktivace"
 End Module
 
-Public Module LicenseState
-    Public ReadOnly Property IsLicensed() As Boolean
-        Get
-            Return AppFlags.IsDebugMode
-        End Get
-    End Property
-End Module

@@ -285,18 +285,6 @@ Module PaintHandlers
         DrawContent(e.Graphics, item, New Rectangle(square, 0, r.Width - square, r.Height), textColor, TextFormatFlags.Left)
     End Sub
 
-    Public Sub PaintMenuItem(ByVal sender As Object, ByVal e As PaintEventArgs)
-        PaintItem(sender, e)
-    End Sub
-
-    Public Sub MenuItemPaint(ByVal sender As Object, ByVal e As PaintEventArgs)
-        PaintItem(sender, e)
-    End Sub
-
-    Public Sub DrawItemBackground(ByVal sender As Object, ByVal e As PaintEventArgs)
-        PaintItem(sender, e)
-    End Sub
-
     Private Sub DrawContent(ByVal g As Graphics, ByVal item As ToolStripItem, ByVal r As Rectangle, ByVal textColor As Color, ByVal align As TextFormatFlags)
         If item.Image IsNot Nothing Then
             Dim size As Integer = Math.Min(16, r.Height)

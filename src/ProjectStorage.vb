@@ -4,7 +4,7 @@ Module ProjectStorage
     ''' Built once when the module is first used. The file sits in the common application data
     ''' folder, and its name includes the application value with one substring removed.
     ''' </summary>
-    Public SettingsFilePath As String = Helpers.EnsureFolder(Application.CommonAppDataPath) & StringTable.GetString(464192474) & Helpers.GetAppValue(FolderKind.Application).ToString().Replace(StringTable.GetString(464212278), String.Empty) & StringTable.GetString(464192488)
+    Public SettingsFilePath As String = Helpers.EnsureFolder(Application.CommonAppDataPath) & StringTable.GetString(464192474) & Helpers.GetVersion(FolderKind.Application).ToString().Replace(StringTable.GetString(464212278), String.Empty) & StringTable.GetString(464192488)
     ''' <summary>
     ''' The DataSet name becomes the root element of the XML that WriteXml produces.
     ''' </summary>
@@ -205,8 +205,8 @@ Module ProjectStorage
 
                     ' The item is new, so RemoveHandler has nothing to remove. The painter is
                     ' attached only while AppConfig.PaintOption is non-empty.
-                    RemoveHandler nove_tlacitko.Paint, AddressOf PaintHandlers.MenuItemPaint
-                    If AppConfig.PaintOption <> String.Empty Then AddHandler nove_tlacitko.Paint, AddressOf PaintHandlers.MenuItemPaint
+                    RemoveHandler nove_tlacitko.Paint, AddressOf PaintHandlers.PaintItem
+                    If AppConfig.PaintOption <> String.Empty Then AddHandler nove_tlacitko.Paint, AddressOf PaintHandlers.PaintItem
 
                     My.Forms.Form1._programRecentMenuItem.DropDownItems.Add(nove_tlacitko)
 
@@ -226,8 +226,8 @@ Module ProjectStorage
             nove_tlacitko.Enabled = False
             nove_tlacitko.Tag = String.Empty
 
-            RemoveHandler nove_tlacitko.Paint, AddressOf PaintHandlers.MenuItemPaint
-            If AppConfig.PaintOption <> String.Empty Then AddHandler nove_tlacitko.Paint, AddressOf PaintHandlers.MenuItemPaint
+            RemoveHandler nove_tlacitko.Paint, AddressOf PaintHandlers.PaintItem
+            If AppConfig.PaintOption <> String.Empty Then AddHandler nove_tlacitko.Paint, AddressOf PaintHandlers.PaintItem
 
             My.Forms.Form1._programRecentMenuItem.DropDownItems.Add(nove_tlacitko)
         End If
@@ -614,7 +614,7 @@ Module ProjectStorage
                 polozka(0) = String.Empty
                 polozka(1) = String.Format(StringTable.GetString(464206616), Date.Now.Day, Date.Now.Month, Date.Now.Year)
                 polozka(2) = String.Empty
-                polozka(3) = Helpers.GetAppValue(FolderKind.Application)
+                polozka(3) = Helpers.GetVersion(FolderKind.Application)
                 polozka(4) = ._basicSizeComboBox.SelectedIndex
                 polozka(5) = ViewMode
                 polozka(6) = ._descWidthUpDown.Value
@@ -842,7 +842,7 @@ Module ProjectStorage
                     ._maskCircleRadioButton.BackColor = .design.colorActivated
                     ._maskOvalRadioButton.BackColor = Color.Transparent
 
-                    Helpers.BindControl(._maskRadius1UpDown, ._maskRadius1Label, 0, True)
+                    Helpers.PlaceBeside(._maskRadius1UpDown, ._maskRadius1Label, 0, True)
                     ._maskRadius2UpDown.Visible = False
                     ._maskRadius2Label.Visible = False
 

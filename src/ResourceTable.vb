@@ -2,7 +2,7 @@ Imports Microsoft.Win32
 
 ''' <summary>
 ''' The interface texts of the active language: the message table (Messages), the program-text
-''' table (cy/GetText) and the list of languages. Each language is a file lang\&lt;code&gt;.txt beside
+''' table (GetText) and the list of languages. Each language is a file lang\&lt;code&gt;.txt beside
 ''' the program (UTF-8, one "key&lt;TAB&gt;text" per line): "@lang" carries the nine Languages fields,
 ''' "@TranslatePrompt"/"@TranslateAction" the two parts of the "help translate" link, "t&lt;id&gt;" the
 ''' program texts and "&lt;id&gt;" the messages. Lines starting with # are comments.
@@ -90,12 +90,8 @@ Public Module ResourceTable
         Return table
     End Function
 
-    Public Function cy(ByVal id As Integer) As String
-        Return CStr(_rows("t" & id)) & String.Empty
-    End Function
-
     Public Function GetText(ByVal id As Integer) As String
-        Return cy(id)
+        Return CStr(_rows("t" & id)) & String.Empty
     End Function
 
     Public ReadOnly Property TranslatePrompt() As String

@@ -23,7 +23,7 @@ Public Class _Aktivace
     Dim sCheck1, sCheck2 As String
     Dim reg As RegistryKey
     Dim iTrvani As Byte = 5
-    Dim FileName As String = Helpers.ca(Application.UserAppDataPath) & "MIATAX.8a0x"
+    Dim FileName As String = Helpers.AddBackslash(Application.UserAppDataPath) & "MIATAX.8a0x"
     Dim cd As Short = 23
     Dim cr As Short = 148
     Dim ca As Short = 83
@@ -82,21 +82,21 @@ Public Class _Aktivace
         Dim i, nKod As Byte
         ' Must be set before anything calls CopyIniFromRes or Relok, because they all open this
         ' path.
-        sAdresa = Helpers.ca(Application.UserAppDataPath) & "setting.ini"
-        Helpers.bz(Me, reg, CType(1, Helpers.DialogMode), True, CType(0, Helpers.FolderKind))
-        Me.Text = Application.ProductName & " " & ResourceTable.cy(16)
-        VersionLabel.Text = ResourceTable.cy(12).ToLower() & " " & Helpers.bz(CType(1, Helpers.FolderKind))
+        sAdresa = Helpers.AddBackslash(Application.UserAppDataPath) & "setting.ini"
+        Helpers._restoreWindow(Me, reg, CType(1, Helpers.DialogMode), True, CType(0, Helpers.FolderKind))
+        Me.Text = Application.ProductName & " " & ResourceTable.GetText(16)
+        VersionLabel.Text = ResourceTable.GetText(12).ToLower() & " " & Helpers.GetVersion(CType(1, Helpers.FolderKind))
         IconBox.Image = Me.Icon.ToBitmap()
         NameLabel.Text = Application.ProductName
-        InfoLabel.Text = ResourceTable.cy(17) & " " & ResourceTable.cy(18)
-        TitleLabel.Text = ResourceTable.cy(19)
-        ActivateLink.Text = Helpers.bz(CType(2, Helpers.LinkAction))
-        MoreInfoLabel.Text = ResourceTable.cy(31) & ":"
-        ActivationLabel.Text = ResourceTable.cy(21) & ":"
-        KeyLabel.Text = ResourceTable.cy(22) & ":"
-        ActivateButton.Text = ResourceTable.cy(23)
-        ExitButton.Text = ResourceTable.cy(3)
-        PlayButton.Text = ResourceTable.cy(24)
+        InfoLabel.Text = ResourceTable.GetText(17) & " " & ResourceTable.GetText(18)
+        TitleLabel.Text = ResourceTable.GetText(19)
+        ActivateLink.Text = Helpers.LinkAddress(CType(2, Helpers.LinkAction))
+        MoreInfoLabel.Text = ResourceTable.GetText(31) & ":"
+        ActivationLabel.Text = ResourceTable.GetText(21) & ":"
+        KeyLabel.Text = ResourceTable.GetText(22) & ":"
+        ActivateButton.Text = ResourceTable.GetText(23)
+        ExitButton.Text = ResourceTable.GetText(3)
+        PlayButton.Text = ResourceTable.GetText(24)
         ' Shows the starting count before the first timer tick.
         Tmr_Tick()
 
@@ -234,11 +234,11 @@ Public Class _Aktivace
                     End If
                 End If
                 ' Written on every successful pass, so the next start reuses the same sSP index i.
-                reg.SetValue("PL_Seriovy", Helpers.bz(CType(0, Helpers.FolderKind)) & "." & i & "." & sMD)
+                reg.SetValue("PL_Seriovy", Helpers.GetVersion(CType(0, Helpers.FolderKind)) & "." & i & "." & sMD)
                 Try
                     Dim sU As String = Environment.UserName
-                    Dim sWorkUser As String = AppFlags.de(sU, CType(0, AppFlags.HashMode))
-                    sWorkUser = AppFlags.de(sWorkUser, CType(0, AppFlags.HashMode))
+                    Dim sWorkUser As String = AppFlags.HashText(sU, CType(0, AppFlags.HashMode))
+                    sWorkUser = AppFlags.HashText(sWorkUser, CType(0, AppFlags.HashMode))
                     ' Hashes the user name twice and maps its digits through table i. If hashing
                     ' throws, the user check passes and sBoki stays empty.
                     sBoki = Relok(sWorkUser, i, CodeDirection.ToCode)
@@ -258,13 +258,13 @@ Public Class _Aktivace
                 sTMP = reg.GetValue("PL_Kulc", String.Empty)
                 If sTMP <> String.Empty Then
                     ' Decodes PL_Kulc back to "a.b.c.d" and turns each part into one SBStructure
-                    ' character, appended after RegistryValues.cd.
-                    sHostKey = RegistryValues.cd & Relok(CStr(Relok(sTMP, NumberShift.Decode)), SegmentMode.Compose)
-                    sFlag = AppFlags.de(sHostKey, CType(2, AppFlags.HashMode))
-                    sProductCode = AppFlags.de(sHostKey, CType(3, AppFlags.HashMode))
-                    sActCode = AppFlags.aqw(sHostKey)
+                    ' character, appended after RegistryValues.HostKeyPrefix.
+                    sHostKey = RegistryValues.HostKeyPrefix & Relok(CStr(Relok(sTMP, NumberShift.Decode)), SegmentMode.Compose)
+                    sFlag = AppFlags.HashText(sHostKey, CType(2, AppFlags.HashMode))
+                    sProductCode = AppFlags.HashText(sHostKey, CType(3, AppFlags.HashMode))
+                    sActCode = AppFlags.ActivationCode(sHostKey)
                     RegistrationBox.Text = sHostKey
-                    AppFlags.da = CLng(sFlag)
+                    AppFlags.HostKeyNumber = CLng(sFlag)
                     If System.IO.File.Exists(FileName) Then
                         rdr = New System.IO.StreamReader(FileName, System.Text.Encoding.UTF8)
                         sRadka = String.Empty
@@ -284,11 +284,11 @@ Public Class _Aktivace
                                 sVEC = sRadka.Substring(cr, iLU)
                                 sADU = sRadka.Substring(ca, iCD)
                                 ' This mirrors Write_History. The product field must equal
-                                ' sProductCode, the third field must equal aqw(aqw(sActCode)), and
-                                ' the registry value must equal aqw(sActCode). The user field must
+                                ' sProductCode, the third field must equal ActivationCode(ActivationCode(sActCode)), and
+                                ' the registry value must equal ActivationCode(sActCode). The user field must
                                 ' match sBoki unless sBoki is empty.
-                                If sST = sProductCode And sVEC = AppFlags.aqw(AppFlags.aqw(sActCode)) AndAlso (sADU = sBoki Or sBoki = String.Empty) AndAlso reg.GetValue(RegistryValues.cj) = AppFlags.aqw(sActCode) Then
-                                    AppFlags.IsDebugMode = True
+                                If sST = sProductCode And sVEC = AppFlags.ActivationCode(AppFlags.ActivationCode(sActCode)) AndAlso (sADU = sBoki Or sBoki = String.Empty) AndAlso reg.GetValue(RegistryValues.ActivationValueName) = AppFlags.ActivationCode(sActCode) Then
+                                    AppFlags.IsLicensed = True
                                     btnKonec_Click()
                                 End If
                             End If
@@ -296,7 +296,7 @@ Public Class _Aktivace
                     End If
                 End If
             End If
-            ActivateLink.Text = Helpers.bz(CType(0, Helpers.LinkAction))
+            ActivateLink.Text = Helpers.LinkAddress(CType(0, Helpers.LinkAction))
             Exit Sub
 Lab:
             If System.IO.File.Exists(sAdresa) Then
@@ -310,7 +310,7 @@ Lab:
                 Exit Do
             End If
         Loop
-        MessageBox.Show(String.Format(ResourceTable.cy(29), Environment.NewLine), Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Error)
+        MessageBox.Show(String.Format(ResourceTable.GetText(29), Environment.NewLine), Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Error)
         Application.ExitThread()
     End Sub
 
@@ -319,8 +319,8 @@ Lab:
         Dim bHistory As Boolean = False
         Dim bPI As Boolean = False
         Try
-            sCheck1 = AppFlags.aqw(sActCode)
-            sCheck2 = AppFlags.aqw(AppFlags.aqw(sActCode))
+            sCheck1 = AppFlags.ActivationCode(sActCode)
+            sCheck2 = AppFlags.ActivationCode(AppFlags.ActivationCode(sActCode))
             Dim sw As New System.IO.StreamWriter(FileName, False, System.Text.Encoding.UTF8)
             Dim ss As String = String.Empty
             Dim sS2 As String = String.Empty
@@ -392,10 +392,10 @@ Lab:
             sw.Close()
             ' The write only counts once the registry value reads back equal. The function returns
             ' True only if both the file and the registry value were written.
-            reg.SetValue(RegistryValues.cj, sCheck1)
-            If reg.GetValue(RegistryValues.cj) = sCheck1 Then bTemp = True
+            reg.SetValue(RegistryValues.ActivationValueName, sCheck1)
+            If reg.GetValue(RegistryValues.ActivationValueName) = sCheck1 Then bTemp = True
         Catch ex As Exception
-            MessageBox.Show(ResourceTable.cy(25), Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Warning)
+            MessageBox.Show(ResourceTable.GetText(25), Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Warning)
         End Try
         If bHistory And bTemp Then Return True Else Return False
     End Function
@@ -405,7 +405,7 @@ Lab:
     End Sub
 
     Private Sub LinkLabel1_LinkClicked(ByVal sender As Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs)
-        Helpers.bz(CType(0, Helpers.LinkAction), String.Empty)
+        Helpers.OpenLink(CType(0, Helpers.LinkAction), String.Empty)
     End Sub
 
     Private Sub cmdPlay_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PlayButton.Click
@@ -417,13 +417,13 @@ Lab:
     ''' closing this one. The overload that handles ExitButton quits the application instead.
     ''' </summary>
     Private Sub btnKonec_Click()
-        AppFlags.db = True
+        AppFlags.MainFormStarted = True
         My.Forms.Form1.Show()
         Me.Close()
     End Sub
 
     Private Sub LinkLabel2_LinkClicked(ByVal sender As Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles WebsiteLink.LinkClicked
-        Helpers.bz(CType(2, Helpers.LinkAction), String.Empty)
+        Helpers.OpenLink(CType(2, Helpers.LinkAction), String.Empty)
     End Sub
 
     ''' <summary>
@@ -450,20 +450,20 @@ Lab:
         ' This is an exact, case-sensitive comparison with the code derived from the host key.
         If ActivationBox.Text = sActCode.ToString() Then
             If Write_History() Then
-                MessageBox.Show(String.Format(ResourceTable.cy(26), vbCrLf), Application.ProductName, _
+                MessageBox.Show(String.Format(ResourceTable.GetText(26), vbCrLf), Application.ProductName, _
                                 MessageBoxButtons.OK, MessageBoxIcon.Information)
-                AppFlags.IsDebugMode = True
+                AppFlags.IsLicensed = True
                 Me.btnKonec_Click()
             Else
-                MessageBox.Show(ResourceTable.cy(27), Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Warning)
+                MessageBox.Show(ResourceTable.GetText(27), Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Warning)
             End If
         Else
-            MessageBox.Show(ResourceTable.cy(28), Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Warning)
+            MessageBox.Show(ResourceTable.GetText(28), Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Warning)
         End If
     End Sub
 
     Private Sub lblAct_LinkClicked(ByVal sender As Object, ByVal e As LinkLabelLinkClickedEventArgs) Handles ActivateLink.LinkClicked
-        Helpers.bz(CType(0, Helpers.LinkAction), String.Empty)
+        Helpers.OpenLink(CType(0, Helpers.LinkAction), String.Empty)
     End Sub
 
     ''' <summary>
@@ -647,7 +647,7 @@ Lab:
         Dim sb As Boolean = True
         Try
             Dim sOut As New System.IO.StreamWriter(sAdresa)
-            sOut.Write(Icons.arh())
+            sOut.Write(Icons.SettingsTemplate())
             sOut.Close()
             If reg.GetValue("PL_Kulc") <> String.Empty Then
                 reg.DeleteValue("PL_Kulc")

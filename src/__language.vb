@@ -29,7 +29,7 @@ Public Class __language
     End Sub
 
     Private Sub Language_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
-        Me.Text = ResourceTable.cy(14)
+        Me.Text = ResourceTable.GetText(14)
 
         ' Setting SelectedIndex here raises SelectedIndexChanged, which fills the translator
         ' texts. If no entry's code matches LanguageCode, nothing is selected.
@@ -43,7 +43,7 @@ Public Class __language
             Me.SaveButton.Text = ResourceTable.Languages.Item(Me.LanguageCombo.SelectedIndex)(7)
             Me.LanguageLabel.Text = ResourceTable.Languages.Item(Me.LanguageCombo.SelectedIndex)(6) & _sep
             NaplnOdkazy()
-            Me.VersionLabel.Text = ResourceTable.cy(12) & _vez & ResourceTable.Languages.Item(Me.LanguageCombo.SelectedIndex)(8)
+            Me.VersionLabel.Text = ResourceTable.GetText(12) & _vez & ResourceTable.Languages.Item(Me.LanguageCombo.SelectedIndex)(8)
             Helpers.PlaceBeside(Me.LanguageCombo, Me.LanguageLabel, 0, True)
         Catch ex As Exception
         End Try
@@ -98,7 +98,7 @@ Public Class __language
                 NaplnOdkazy()
                 Me.LanguageLabel.Text = ResourceTable.Languages.Item(Me.LanguageCombo.SelectedIndex)(6) & _sep
                 Me.SaveButton.Text = ResourceTable.Languages.Item(Me.LanguageCombo.SelectedIndex)(7)
-                Me.VersionLabel.Text = ResourceTable.cy(12) & _vez & ResourceTable.Languages.Item(Me.LanguageCombo.SelectedIndex)(8)
+                Me.VersionLabel.Text = ResourceTable.GetText(12) & _vez & ResourceTable.Languages.Item(Me.LanguageCombo.SelectedIndex)(8)
                 __link = ResourceTable.Languages.Item(Me.LanguageCombo.SelectedIndex)(4)
                 po = __link.IndexOf(_zzo)
                 ko = __link.IndexOf(_ozz)

@@ -36,13 +36,13 @@ Public Class loading
     End Sub
 
     Public Sub licence()
-        If Not (LicenseState.IsLicensed) Then
+        If Not (AppFlags.IsLicensed) Then
             Me.LicenseLabel.Text = Helpers.GetLicenseNotice()
             Me.LicenseLabel.Font = New Font("Tahoma", 13, FontStyle.Bold)
             Me.LicenseLabel.ForeColor = Color.Red
         Else
             If (My.Forms.Form1.reg IsNot Nothing) Then
-                Dim firstname As String = CStr(Config.ReadSetting(s.v(46), ResourceTable.cy(32)))
+                Dim firstname As String = CStr(Config.ReadSetting(s.v(46), ResourceTable.GetText(32)))
                 Dim lastname As String = CStr(Config.ReadSetting(s.v(159), String.Empty))
                 Dim name As String
                 ' The separator is added only with a non-empty last name, so a lone first name
@@ -70,7 +70,7 @@ Public Class loading
         Dim appText As Single = 20
         Dim versionText As Single = 27
         Dim fontText As New Font(s.v(71), 10, FontStyle.Bold)
-        gdi.DrawString(Application.ProductName & s.v(139) & Helpers.bz(Helpers.FolderKind.Program), fontText, Brushes.White, appText, versionText)
+        gdi.DrawString(Application.ProductName & s.v(139) & Helpers.GetVersion(Helpers.FolderKind.Program), fontText, Brushes.White, appText, versionText)
         fontText.Dispose()
         gdi.Dispose()
 

@@ -8,11 +8,11 @@ Public Class nastaveni
     Private PrevDimen As String = ResourceTable.Messages(1154)
     Private StyleIma As String = ResourceTable.Messages(1099)
     Private aLANG As Func(Of Integer, Object) = Function(i) ResourceTable.Languages.Item(i)
-    Private resizeLabel As Action(Of Control, Control, Integer, Boolean) = Sub(c, reference, gap, right) Helpers.bz(c, reference, gap, right)
-    Private regSave As Action(Of String, Object) = Sub(name, value) Config._Alter(name, value)
+    Private resizeLabel As Action(Of Control, Control, Integer, Boolean) = Sub(c, reference, gap, right) Helpers.PlaceBeside(c, reference, gap, right)
+    Private regSave As Action(Of String, Object) = Sub(name, value) Config.WriteValue(name, value)
     Private regSet As Action(Of String, Object) = regSave
-    Private setActDesignTool As Action(Of String, Boolean) = AddressOf AppConfig.SaveOption
-    Private OpenWith As Action(Of Integer, String) = Sub(kind, target) Helpers.Resolve(LinkAction.Open, If(target.Contains("://"), target, IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, target)))
+    Private setActDesignTool As Action(Of String, Boolean) = AddressOf AppConfig.ActivateStyle
+    Private OpenWith As Action(Of Integer, String) = Sub(kind, target) Helpers.OpenLink(LinkAction.Open, If(target.Contains("://"), target, IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, target)))
     Private setLanguage As Action(Of Object) = Sub(owner) My.Forms.__language.ShowDialog()
     Private testDirectory As Func(Of String, Boolean) = Function(name) name.IndexOfAny(MainForm.nepovolene_znaky) < 0
     Private Property savePath() As String

@@ -5,10 +5,10 @@ Public Class HelpersTests
 
     <Fact>
     Public Sub FittingKeepsProportionsDoesNotEnlargeAndSquaresPixels()
-        Assert.Equal(New Integer() {1000, 750}, Config.ec(4000, 3000, 1000, 1000, 0, 0, False))
-        Assert.Equal(New Integer() {200, 100}, Config.ec(200, 100, 1000, 1000, 0, 0, False))
+        Assert.Equal(New Integer() {1000, 750}, Config.FitSize(4000, 3000, 1000, 1000, 0, 0, False))
+        Assert.Equal(New Integer() {200, 100}, Config.FitSize(200, 100, 1000, 1000, 0, 0, False))
         ' 300 x 150 at 150/75 dpi shows as 300 x 300 square pixels.
-        Assert.Equal(New Integer() {100, 100}, Config.ec(300, 150, 100, 100, 150, 75, False))
+        Assert.Equal(New Integer() {100, 100}, Config.FitSize(300, 150, 100, 100, 150, 75, False))
     End Sub
 
     <Fact>
@@ -16,10 +16,10 @@ Public Class HelpersTests
         Using box As New ComboBox, first As New NumericUpDown, second As New NumericUpDown
             box.Items.AddRange(New Object() {"px", "%"})
             box.SelectedIndex = 0
-            Assert.Equal(Helpers.SizeUnit.px, Config.ec(box, False, first, second, Nothing))
+            Assert.Equal(Helpers.SizeUnit.px, Config.ResetUnitValues(box, False, first, second, Nothing))
             Assert.Equal(32767D, first.Maximum)
             box.SelectedIndex = 1
-            Assert.Equal(Helpers.SizeUnit.procenta, Config.ec(box, False, first, second, Nothing))
+            Assert.Equal(Helpers.SizeUnit.procenta, Config.ResetUnitValues(box, False, first, second, Nothing))
             Assert.Equal(New Decimal() {100, 100, 100}, New Decimal() {first.Value, second.Value, first.Maximum})
         End Using
     End Sub
@@ -35,8 +35,8 @@ Public Class HelpersTests
 
     <Fact>
     Public Sub CountPhraseLeavesOutAnEmptyWord()
-        Assert.Equal("3 files", Config.FormatText(CUShort(3), "files"))
-        Assert.Equal("5", Config.FormatText(CUShort(5), ""))
+        Assert.Equal("3 files", Config.FormatCount(CUShort(3), "files"))
+        Assert.Equal("5", Config.FormatCount(CUShort(5), ""))
     End Sub
 
     <Fact>
@@ -50,9 +50,9 @@ Public Class HelpersTests
     <Fact>
     Public Sub SettingsRoundTripInTheRegistry()
         Dim name As String = "HelpersTests_" & Guid.NewGuid().ToString("N")
-        Assert.Equal("none", Config._Global(name, "none"))
-        Config._Alter(name, 42)
-        Assert.Equal(42, CInt(Config._Global(name, 0)))
+        Assert.Equal("none", Config.ReadSetting(name, "none"))
+        Config.WriteValue(name, 42)
+        Assert.Equal(42, CInt(Config.ReadSetting(name, 0)))
         Using key As Microsoft.Win32.RegistryKey = Helpers.OpenProgramKey()
             key.DeleteValue(name)
         End Using

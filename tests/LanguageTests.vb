@@ -7,7 +7,7 @@ Public Class LanguageTests
         ResourceTable._prepare_data()
         Assert.True(ResourceTable.TextyNacteny)
         Assert.False(String.IsNullOrEmpty(CStr(ResourceTable.Messages(8))))
-        Assert.False(String.IsNullOrEmpty(ResourceTable.cy(12)))
+        Assert.False(String.IsNullOrEmpty(ResourceTable.GetText(12)))
     End Sub
 
     <Fact>
@@ -33,7 +33,7 @@ Public Class LanguageTests
         String.Format(m(504), vbCrLf, 2, "a\b")
         String.Format(m(20), vbCrLf, 1, 2, m(4), m(5))
         String.Format(m(507), "x") : String.Format(m(515), "x") : String.Format(m(43), "x")
-        String.Format(ResourceTable.cy(29), vbCrLf) : String.Format(ResourceTable.cy(26), vbCrLf)
+        String.Format(ResourceTable.GetText(29), vbCrLf) : String.Format(ResourceTable.GetText(26), vbCrLf)
         Assert.NotEqual(m(26), m(27))
         Assert.Equal(1, m(24).ToString.Length)
         Assert.Equal(1, m(1065).ToString.Length)
@@ -80,7 +80,7 @@ Public Class LanguageTests
             ResourceTable._prepare_data()
             Assert.Equal("zz", ResourceTable.LanguageCode)
             Assert.Equal("Go", ResourceTable.Messages(8))
-            Assert.Equal("Ver", ResourceTable.cy(12))
+            Assert.Equal("Ver", ResourceTable.GetText(12))
             Assert.Null(ResourceTable.Messages(9))
             Using key As Microsoft.Win32.RegistryKey = Microsoft.Win32.Registry.CurrentUser.OpenSubKey("Software\PhotoLaboratory")
                 Assert.Equal("zz", key.GetValue("Language"))

@@ -21,7 +21,7 @@ Public Class LicenceTests
         Assert.True(dlg.IsDisposed)
         Assert.Equal(Helpers.GetLicenseNotice(), notice.Text)
         Assert.Equal(Color.Red, notice.ForeColor)
-        Assert.False(LicenseState.IsLicensed)
+        Assert.False(AppFlags.IsLicensed)
     End Sub
 
     <Fact>
@@ -44,8 +44,8 @@ Public Class LicenceTests
             Assert.True(dlg.ActivateButton.Enabled)
             dlg.ActivateButton.PerformClick()
             closer.Stop()
-            Assert.Contains(ResourceTable.cy(28), texts)
-            Assert.False(LicenseState.IsLicensed)
+            Assert.Contains(ResourceTable.GetText(28), texts)
+            Assert.False(AppFlags.IsLicensed)
             Assert.True(dlg.Visible)
         End Using
     End Sub
@@ -78,7 +78,7 @@ Public Class LicenceTests
             dlg.Show()
             Assert.Contains(dlg.NameLabel.Text, File.ReadAllLines(iniPath)(0))
             Assert.True(New FileInfo(iniPath).Length >= 200)
-            Assert.StartsWith(RegistryValues.cd, dlg.RegistrationBox.Text)
+            Assert.StartsWith(RegistryValues.HostKeyPrefix, dlg.RegistrationBox.Text)
         End Using
     End Sub
 
@@ -93,7 +93,7 @@ Public Class LicenceTests
             dlg.Show()
             second = dlg.RegistrationBox.Text
         End Using
-        Assert.StartsWith(RegistryValues.cd, first)
+        Assert.StartsWith(RegistryValues.HostKeyPrefix, first)
         Assert.Equal(first, second)
     End Sub
 End Class

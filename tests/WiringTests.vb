@@ -117,7 +117,7 @@ Public Class WiringTests
         If f._imageListView.Columns.Count = 0 Then f._imageListView.Columns.Add("name")
         f._imageListView.Columns(0).Width = 123
         TestProgram.Raise(f, "OnFormClosing", New FormClosingEventArgs(CloseReason.UserClosing, False))
-        Assert.Equal(123, CInt(Config._Global(StringTable.GetString(3), 0)))
+        Assert.Equal(123, CInt(Config.ReadSetting(StringTable.GetString(3), 0)))
     End Sub
 
 End Class
