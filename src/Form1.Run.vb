@@ -90,7 +90,7 @@ Partial Public Class Form1
             Dim mGcd() As Integer
             If _currentState.RightEdges(0) > 0 And _currentState.RightEdges(1) > 0 Then
                 If _descWidthUpDown.Value > 0 And _descHeightUpDown.Value > 0 Then
-                    mGcd = CType(Config.FitSize(_currentState.RightEdges(0), _currentState.RightEdges(1), CInt(_descWidthUpDown.Value), CInt(_descHeightUpDown.Value), CSng(0), CSng(0), False), Integer())
+                    mGcd = Config.FitSize(_currentState.RightEdges(0), _currentState.RightEdges(1), CInt(_descWidthUpDown.Value), CInt(_descHeightUpDown.Value), CSng(0), CSng(0), False)
                     ' The factor is the source width divided by the first fitted value, so a 4000
                     ' px source with a fitted width of 800 gives 5.0. A zero edge or a zero spin
                     ' box gives 1.0 instead.
@@ -160,12 +160,12 @@ Partial Public Class Form1
                 _isDirty = False
                 Exit Sub
             Else
-                _pathToolStripTextBox.Text = CStr(Helpers.AddBackslash(_pathStatusLabel.Text))
+                _pathToolStripTextBox.Text = Helpers.AddBackslash(_pathStatusLabel.Text)
             End If
         End If
         ' The paths are compared without regard to case, and the job is refused when both folders
         ' match.
-        If CStr(Helpers.AddBackslash(_pathToolStripTextBox.Text) & AppConfig.SubfolderName).TrimEnd("/"c, "\"c).ToLower = _pathStatusLabel.Text.TrimEnd("/"c, "\"c).ToLower Then
+        If (Helpers.AddBackslash(_pathToolStripTextBox.Text) & AppConfig.SubfolderName).TrimEnd("/"c, "\"c).ToLower = _pathStatusLabel.Text.TrimEnd("/"c, "\"c).ToLower Then
             MessageBox.Show(CStr(ResourceTable.Messages(1012)), Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Warning)
             _isDirty = False
             Exit Sub
@@ -178,10 +178,10 @@ Partial Public Class Form1
             If mOptionChecked Then
                 SetRunState(True)
             End If
-            _pathToolStripTextBox.Text = CStr(Helpers.AddBackslash(_pathToolStripTextBox.Text))
+            _pathToolStripTextBox.Text = Helpers.AddBackslash(_pathToolStripTextBox.Text)
             ' SourceFolder ends with a backslash, so names from _effectList can be appended to it
             ' directly when the code checks for existing files.
-            SourceFolder = CStr(_pathToolStripTextBox.Text & Helpers.AddBackslash(AppConfig.SubfolderName))
+            SourceFolder = _pathToolStripTextBox.Text & Helpers.AddBackslash(AppConfig.SubfolderName)
             Try
                 If Not Directory.Exists(SourceFolder) Then
                     ' The inner catch reports a failure to create the folder. The outer catch
@@ -418,7 +418,7 @@ Partial Public Class Form1
                         End If
                     End If
                 End If
-                Dim mHH() As Integer = CType(Config.FitSize(mSource.Width, mSource.Height, _resizePictureBox.Width, _resizePictureBox.Height, mSource.HorizontalResolution, mSource.VerticalResolution, False), Integer())
+                Dim mHH() As Integer = Config.FitSize(mSource.Width, mSource.Height, _resizePictureBox.Width, _resizePictureBox.Height, mSource.HorizontalResolution, mSource.VerticalResolution, False)
                 Dim mTemp As New Drawing.Bitmap(_resizePictureBox.Width, _resizePictureBox.Height)
                 Dim mGr As Drawing.Graphics = Drawing.Graphics.FromImage(mTemp)
                 ' This centres the fitted image in the box. A 400 px wide box with a fitted width
@@ -428,7 +428,7 @@ Partial Public Class Form1
                 mGr.Clear(BackgroundColor)
                 DrawEffectImage(mGr, mSource, mHH, xbitmap11, ybitmap11, mHH(0), mHH(1), EffectDrawMode.draw2)
                 Dim shown As Image = _resizePictureBox.Image
-                _resizePictureBox.Image = CType(mTemp, Image)
+                _resizePictureBox.Image = mTemp
                 If shown IsNot Nothing Then shown.Dispose()
                 mSource.Dispose()
                 mGr.Dispose()
@@ -475,7 +475,7 @@ Partial Public Class Form1
                     ' background image is cleared.
                     If Not _previewPictureBox.Image Is Nothing And (_currentState.RightEdges(0) > 0 And _currentState.RightEdges(1) > 0) Then
                         zobrazDetaily(_borderPreviewPictureBox, New Integer() {mNewWH(0), mNewWH(1)}, mGr, _previewPictureBox.Image, True, True)
-                        _borderPreviewPictureBox.BackgroundImage = CType(mTemp, Image)
+                        _borderPreviewPictureBox.BackgroundImage = mTemp
                     Else
                         _borderPreviewPictureBox.BackgroundImage = Nothing
                     End If
