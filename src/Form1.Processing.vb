@@ -129,7 +129,7 @@ Partial Public Class Form1
             Dim percent As Double = _descWidthUpDown.Value
             Return New Integer() {Math.Max(1, CInt(width * percent / 100)), Math.Max(1, CInt(height * percent / 100))}
         End If
-        If PaddingX > 0 And PaddingY > 0 Then Return CType(Config.FitSize(width, height, PaddingX, PaddingY, CSng(0), CSng(0), False), Integer())
+        If PaddingX > 0 And PaddingY > 0 Then Return Config.FitSize(width, height, PaddingX, PaddingY, CSng(0), CSng(0), False)
         If PaddingX > 0 Then Return New Integer() {PaddingX, Math.Max(1, CInt(height * PaddingX / width))}
         If PaddingY > 0 Then Return New Integer() {Math.Max(1, CInt(width * PaddingY / height)), PaddingY}
         Return New Integer() {width, height}
@@ -288,7 +288,7 @@ Partial Public Class Form1
     Private Sub DrawSourceImage(ByVal box As Control, ByVal size() As Integer, ByRef g As Graphics, ByVal source As Image, ByVal preview As Boolean, ByVal fitted As Boolean)
         Dim target As New Rectangle(0, 0, size(0), size(1))
         If fitted Then
-            Dim fit() As Integer = CType(Config.FitSize(source.Width, source.Height, size(0), size(1), CSng(0), CSng(0), False), Integer())
+            Dim fit() As Integer = Config.FitSize(source.Width, source.Height, size(0), size(1), CSng(0), CSng(0), False)
             target = New Rectangle((size(0) - fit(0)) \ 2, (size(1) - fit(1)) \ 2, fit(0), fit(1))
         End If
         If preview Or Not UseHighQualityScaling Then
