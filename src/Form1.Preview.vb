@@ -147,8 +147,8 @@ Partial Public Class Form1
                     If textSize.Width > 0 And textSize.Height > 0 Then
                         ' Ceiling plus the inclusive 0 To loops below draw one extra row and
                         ' column, so partial tiles at the right and bottom edges are filled.
-                        columns = Math.Ceiling(CSng(targetWidth / CSng(textSize.Width)))
-                        rows = Math.Ceiling(CSng(targetHeight / CSng(textSize.Height)))
+                        columns = Math.Ceiling(targetWidth / textSize.Width)
+                        rows = Math.Ceiling(targetHeight / textSize.Height)
                         Dim tileBrush As New SolidBrush(Color.FromArgb(alpha, _markTextColorButton.BackColor))
                         For row As Int16 = 0 To rows
                             For col As Int16 = 0 To columns
