@@ -209,9 +209,8 @@ Partial Public Class Form1
                             ' This collects the target names that already exist, so the user
                             ' answers once for the whole batch.
                             _existingFiles.Clear()
-                            Dim mC As Integer = 0
                             Dim mIndex As Short
-                            For mIndex = CShort(mC) To CShort(_effectList.Count - 1)
+                            For mIndex = 0 To CShort(_effectList.Count - 1)
                                 If System.IO.File.Exists(CStr(SourceFolder & _effectList.Item(mIndex))) Then
                                     _existingFiles.Add(_effectList.Item(mIndex))
                                 End If
@@ -457,13 +456,6 @@ Partial Public Class Form1
                 Dim mNewWH(1) As Integer
                 mNewWH(0) = _currentState.RightEdges(0)
                 mNewWH(1) = _currentState.RightEdges(1)
-                If _borderInOutComboBox.SelectedIndex = 1 Then
-                    mNewWH(0) = _currentState.RightEdges(0)
-                    mNewWH(1) = _currentState.RightEdges(1)
-                Else
-                    mNewWH(0) = _currentState.RightEdges(0)
-                    mNewWH(1) = _currentState.RightEdges(1)
-                End If
                 ' The canvas takes its size from LeftEdges, and the content drawn on it takes its
                 ' size from RightEdges.
                 Dim mTemp As New Drawing.Bitmap(_currentState.LeftEdges(0), _currentState.LeftEdges(1))
