@@ -488,10 +488,8 @@ Partial Public Class Form1
                 ' Demand throws when full file access is not granted. The catch then gives the
                 ' item the fallback image key.
                 permission.Demand()
-                Dim s As String
-                s = _imageListView.Items.Item(index).Name
 
-                Dim original_image As Bitmap = New Bitmap(s) 'Original image
+                Dim original_image As Bitmap = New Bitmap(_imageListView.Items.Item(index).Name) 'Original image
                 Dim new_image As Bitmap = New Bitmap(48, 48) 'New, small image
                 Dim gra As Graphics = Graphics.FromImage(new_image)
                 Dim ne_rozmer() As Integer = Config.FitSize(original_image.Width, original_image.Height, 48, 48, original_image.HorizontalResolution, original_image.VerticalResolution, False)
