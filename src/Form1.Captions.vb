@@ -105,11 +105,9 @@ Partial Public Class Form1
             tmf = New Font(Me._comboBox.Text,
                            Convert.ToSingle(Me._stringSizeUpDown.Value), _FontStyle, GraphicsUnit.Pixel)
 
-            Dim _string_as_array As String = _textBox.Text
             Dim size_of_text As SizeF
-            Dim index As Integer = 0
 
-            _string = Config.Compose(_string_as_array, index, Nothing, True)
+            _string = Config.Compose(_textBox.Text, 0, Nothing, True)
 
             size_of_text = gr2.MeasureString(_string, tmf)
 
