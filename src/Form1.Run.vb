@@ -54,11 +54,11 @@ Partial Public Class Form1
                 End If
                 Exit Sub
             Case Else
-                Dim mAddSizeIndex As Short = CShort(_basicSizeComboBox.SelectedIndex)
+                Dim sizeIndex As Short = CShort(_basicSizeComboBox.SelectedIndex)
                 _descWidthUpDown.Enabled = True
                 _descHeightUpDown.Enabled = True
                 _sizeProcComboBox.Enabled = True
-                If _itemList.Item(mAddSizeIndex)(0) = StringTable.GetString(464193544) Then
+                If _itemList.Item(sizeIndex)(0) = StringTable.GetString(464193544) Then
                     _resizeToolStripTextBox.Enabled = True
                     _resizeSaveToolStripButton.Enabled = True
                     _resizeCopyToolStripButton.Enabled = True
@@ -71,30 +71,30 @@ Partial Public Class Form1
                     _resizeDeleteToolStripButton.Enabled = False
                     ProjectStorage.SetPanelEnabled(False)
                 End If
-                If _itemList.Item(mAddSizeIndex)(4) = SizeUnit.px Then
+                If _itemList.Item(sizeIndex)(4) = SizeUnit.px Then
                     _sizeProcComboBox.SelectedIndex = 0
                     ' Width and height are copied only when both are positive. Otherwise the spin
                     ' boxes keep their previous values.
-                    If _itemList.Item(mAddSizeIndex)(2) > 0 And _itemList.Item(mAddSizeIndex)(3) > 0 Then
-                        _descWidthUpDown.Value = CDec(_itemList.Item(mAddSizeIndex)(2))
-                        _descHeightUpDown.Value = CDec(_itemList.Item(mAddSizeIndex)(3))
+                    If _itemList.Item(sizeIndex)(2) > 0 And _itemList.Item(sizeIndex)(3) > 0 Then
+                        _descWidthUpDown.Value = CDec(_itemList.Item(sizeIndex)(2))
+                        _descHeightUpDown.Value = CDec(_itemList.Item(sizeIndex)(3))
                     End If
                 Else
                     ' Any unit other than px switches to percent and copies only field 2.
                     _sizeProcComboBox.SelectedIndex = 1
-                    _descWidthUpDown.Value = CDec(_itemList.Item(mAddSizeIndex)(2))
+                    _descWidthUpDown.Value = CDec(_itemList.Item(sizeIndex)(2))
                 End If
         End Select
         If _sizeProcComboBox.SelectedIndex = 0 Then
             _zoomMode = ZoomMode.Pixels
-            Dim mGcd() As Integer
+            Dim fitted() As Integer
             If _currentState.RightEdges(0) > 0 And _currentState.RightEdges(1) > 0 Then
                 If _descWidthUpDown.Value > 0 And _descHeightUpDown.Value > 0 Then
-                    mGcd = Config.FitSize(_currentState.RightEdges(0), _currentState.RightEdges(1), CInt(_descWidthUpDown.Value), CInt(_descHeightUpDown.Value), CSng(0), CSng(0), False)
+                    fitted = Config.FitSize(_currentState.RightEdges(0), _currentState.RightEdges(1), CInt(_descWidthUpDown.Value), CInt(_descHeightUpDown.Value), CSng(0), CSng(0), False)
                     ' The factor is the source width divided by the first fitted value, so a 4000
                     ' px source with a fitted width of 800 gives 5.0. A zero edge or a zero spin
                     ' box gives 1.0 instead.
-                    _zoomFactor = CSng((_currentState.RightEdges(0) / mGcd(0)))
+                    _zoomFactor = CSng((_currentState.RightEdges(0) / fitted(0)))
                 Else
                     _zoomFactor = 1.0F
                 End If
@@ -174,8 +174,8 @@ Partial Public Class Form1
             Config.WriteValue(StringTable.GetString(464194530), _pathToolStripTextBox.Text)
             ' This is read once, so the SetRunState(False) near the end, and the one before each
             ' early exit, pairs with the SetRunState(True) here.
-            Dim mOptionChecked As Boolean = _thumbTimer.Enabled
-            If mOptionChecked Then
+            Dim timerWasEnabled As Boolean = _thumbTimer.Enabled
+            If timerWasEnabled Then
                 SetRunState(True)
             End If
             _pathToolStripTextBox.Text = Helpers.AddBackslash(_pathToolStripTextBox.Text)
@@ -190,13 +190,13 @@ Partial Public Class Form1
                         System.IO.Directory.CreateDirectory(SourceFolder)
                     Catch ex As Exception
                         MessageBox.Show(CStr(ResourceTable.Messages.Item(1014)), Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Warning)
-                        If mOptionChecked Then SetRunState(False)
+                        If timerWasEnabled Then SetRunState(False)
                         Exit Sub
                     End Try
                 End If
-            Catch y As Exception
+            Catch ex As Exception
                 MessageBox.Show(CStr(ResourceTable.Messages.Item(1013)), Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Warning)
-                If mOptionChecked Then SetRunState(False)
+                If timerWasEnabled Then SetRunState(False)
                 Exit Sub
             End Try
             If Not (_isDirty Or _isLocked) Then
@@ -222,7 +222,7 @@ Partial Public Class Form1
                                 ' previous value.
                                 If mResult = Windows.Forms.DialogResult.Cancel Then
                                     _existingFiles.Clear()
-                                    If mOptionChecked Then SetRunState(False)
+                                    If timerWasEnabled Then SetRunState(False)
                                     Exit Sub
                                 End If
                                 If mResult = Windows.Forms.DialogResult.No Then
@@ -270,20 +270,20 @@ Partial Public Class Form1
                 SetWorkingState()
                 _timer.Enabled = False
             End If
-            If mOptionChecked Then
+            If timerWasEnabled Then
                 SetRunState(False)
             End If
         End If
     End Sub
-    Private Sub SetNavigationEnabled(ByVal e As Boolean)
-        _refreshToolStripButton.Enabled = e
-        _commandSortWhMenuItem.Enabled = e
+    Private Sub SetNavigationEnabled(ByVal enabled As Boolean)
+        _refreshToolStripButton.Enabled = enabled
+        _commandSortWhMenuItem.Enabled = enabled
     End Sub
-    Private Sub SetToolsEnabled(ByVal e As Boolean)
-        _rotLeftToolStripButton.Enabled = e
-        _rotRightToolStripButton.Enabled = e
-        _leftToolStripButton.Enabled = e
-        _rightToolStripButton.Enabled = e
+    Private Sub SetToolsEnabled(ByVal enabled As Boolean)
+        _rotLeftToolStripButton.Enabled = enabled
+        _rotRightToolStripButton.Enabled = enabled
+        _leftToolStripButton.Enabled = enabled
+        _rightToolStripButton.Enabled = enabled
     End Sub
     Private Sub LayoutButtons()
         ' _playButton sits 10 px from the right edge, and the other buttons follow it with a 5 px
@@ -344,20 +344,20 @@ Partial Public Class Form1
         ' This lets the form repaint the new state before the method returns.
         Application.DoEvents()
     End Sub
-    Private Sub SetControlsEnabled(ByVal e As Boolean)
-        _listView.Enabled = e
-        _imageListView.Enabled = e
-        _listView.Enabled = e
-        _pathToolStripTextBox.Enabled = e
-        _tabMenuStrip.Enabled = e
-        _toolStrip.Enabled = e
-        _toolStrip2.Enabled = e
-        InputPanel.Enabled = e
-        Dim mIndexStat As Byte
+    Private Sub SetControlsEnabled(ByVal enabled As Boolean)
+        _listView.Enabled = enabled
+        _imageListView.Enabled = enabled
+        _listView.Enabled = enabled
+        _pathToolStripTextBox.Enabled = enabled
+        _tabMenuStrip.Enabled = enabled
+        _toolStrip.Enabled = enabled
+        _toolStrip2.Enabled = enabled
+        InputPanel.Enabled = enabled
+        Dim panelIndex As Byte
         ' _previewPanels must hold between 1 and 256 panels, because a Byte counter cannot hold
         ' other bounds.
-        For mIndexStat = CByte(0) To CByte(_previewPanels.Length - 1)
-            _previewPanels(mIndexStat).Enabled = e
+        For panelIndex = CByte(0) To CByte(_previewPanels.Length - 1)
+            _previewPanels(panelIndex).Enabled = enabled
         Next
     End Sub
     Private Sub OnQualityPresetChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles _qualityComboBox.SelectedIndexChanged
@@ -417,15 +417,15 @@ Partial Public Class Form1
                         End If
                     End If
                 End If
-                Dim mHH() As Integer = Config.FitSize(mSource.Width, mSource.Height, _resizePictureBox.Width, _resizePictureBox.Height, mSource.HorizontalResolution, mSource.VerticalResolution, False)
+                Dim fitted() As Integer = Config.FitSize(mSource.Width, mSource.Height, _resizePictureBox.Width, _resizePictureBox.Height, mSource.HorizontalResolution, mSource.VerticalResolution, False)
                 Dim mTemp As New Drawing.Bitmap(_resizePictureBox.Width, _resizePictureBox.Height)
                 Dim mGr As Drawing.Graphics = Drawing.Graphics.FromImage(mTemp)
                 ' This centres the fitted image in the box. A 400 px wide box with a fitted width
                 ' of 300 gives an offset of 50.
-                Dim xbitmap11 As Single = CSng(((_resizePictureBox.Width - mHH(0)) / 2))
-                Dim ybitmap11 As Single = CSng(((_resizePictureBox.Height - mHH(1)) / 2))
+                Dim offsetX As Single = CSng(((_resizePictureBox.Width - fitted(0)) / 2))
+                Dim offsetY As Single = CSng(((_resizePictureBox.Height - fitted(1)) / 2))
                 mGr.Clear(BackgroundColor)
-                DrawEffectImage(mGr, mSource, mHH, xbitmap11, ybitmap11, mHH(0), mHH(1), EffectDrawMode.draw2)
+                DrawEffectImage(mGr, mSource, fitted, offsetX, offsetY, fitted(0), fitted(1), EffectDrawMode.draw2)
                 Dim shown As Image = _resizePictureBox.Image
                 _resizePictureBox.Image = mTemp
                 If shown IsNot Nothing Then shown.Dispose()
@@ -453,9 +453,9 @@ Partial Public Class Form1
                 _borderLineCheckBox.Enabled = False
             End If
             If _previewPictureBox.Image IsNot Nothing Then
-                Dim mNewWH(1) As Integer
-                mNewWH(0) = _currentState.RightEdges(0)
-                mNewWH(1) = _currentState.RightEdges(1)
+                Dim contentSize(1) As Integer
+                contentSize(0) = _currentState.RightEdges(0)
+                contentSize(1) = _currentState.RightEdges(1)
                 ' The canvas takes its size from LeftEdges, and the content drawn on it takes its
                 ' size from RightEdges.
                 Dim mTemp As New Drawing.Bitmap(_currentState.LeftEdges(0), _currentState.LeftEdges(1))
@@ -466,7 +466,7 @@ Partial Public Class Form1
                     ' The detail view is drawn only when both edges are positive. Otherwise the
                     ' background image is cleared.
                     If Not _previewPictureBox.Image Is Nothing And (_currentState.RightEdges(0) > 0 And _currentState.RightEdges(1) > 0) Then
-                        zobrazDetaily(_borderPreviewPictureBox, New Integer() {mNewWH(0), mNewWH(1)}, mGr, _previewPictureBox.Image, True, True)
+                        zobrazDetaily(_borderPreviewPictureBox, New Integer() {contentSize(0), contentSize(1)}, mGr, _previewPictureBox.Image, True, True)
                         _borderPreviewPictureBox.BackgroundImage = mTemp
                     Else
                         _borderPreviewPictureBox.BackgroundImage = Nothing
