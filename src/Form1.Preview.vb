@@ -2,7 +2,7 @@ Imports System.Security.Permissions
 Partial Public Class Form1
     Inherits System.Windows.Forms.Form
 
-    Private Sub RenderPreview(ByRef g As Graphics, ByVal canvasSize() As Integer, ByVal useCustomSize As Boolean, ByVal customSize() As Integer)
+    Private Sub DrawWatermark(ByRef g As Graphics, ByVal canvasSize() As Integer, ByVal useCustomSize As Boolean, ByVal customSize() As Integer)
         Dim targetHeight As Single
         Dim border As Int16
         Dim canvasHeight, canvasWidth, targetWidth, offsetX As Single
@@ -168,21 +168,21 @@ Partial Public Class Form1
         If Created = True Then
             Dim previewBitmap As Bitmap
             Dim previewGraphics As Graphics
-            Dim game_dimension_canvas() As Integer = {_markPictureBox.Width, _markPictureBox.Height}
-            Dim aux_img_new_size() As Integer = {0, 0}
-            Dim choosed As Int16 = ProjectStorage.GetOrientationCode()
-            If choosed = 2 AndAlso LoadedImage IsNot Nothing Then aux_img_new_size = Config.FitSize(BackupImage.Width, BackupImage.Height, _markPictureBox.Width, _markPictureBox.Height, BackupImage.HorizontalResolution, BackupImage.VerticalResolution, False)
-            If choosed = 2 Or choosed = 3 Then 'If conversion is aux image or text
+            Dim canvasSize() As Integer = {_markPictureBox.Width, _markPictureBox.Height}
+            Dim imageSize() As Integer = {0, 0}
+            Dim markKind As Int16 = ProjectStorage.GetOrientationCode()
+            If markKind = 2 AndAlso LoadedImage IsNot Nothing Then imageSize = Config.FitSize(BackupImage.Width, BackupImage.Height, _markPictureBox.Width, _markPictureBox.Height, BackupImage.HorizontalResolution, BackupImage.VerticalResolution, False)
+            If markKind = 2 Or markKind = 3 Then 'If conversion is aux image or text
 
                 ' Image mode without a loaded image clears the box instead of drawing.
-                If choosed = 2 And LoadedImage Is Nothing Then
+                If markKind = 2 And LoadedImage Is Nothing Then
                     _markPictureBox.BackgroundImage = Nothing
                     Exit Sub
                 End If
                 ' A Bitmap cannot have a zero side, so nothing is drawn while the drop box has no
                 ' area.
-                If Not game_dimension_canvas(0) = 0 And Not game_dimension_canvas(1) = 0 Then
-                    previewBitmap = New Bitmap(game_dimension_canvas(0), game_dimension_canvas(1))
+                If Not canvasSize(0) = 0 And Not canvasSize(1) = 0 Then
+                    previewBitmap = New Bitmap(canvasSize(0), canvasSize(1))
                     previewGraphics = Graphics.FromImage(previewBitmap)
                     previewGraphics.SmoothingMode = Drawing2D.SmoothingMode.AntiAlias
                     previewGraphics.TextRenderingHint = System.Drawing.Text.TextRenderingHint.AntiAliasGridFit
@@ -193,7 +193,7 @@ Partial Public Class Form1
                     Else
                         previewGraphics.Clear(Color.White)
                     End If
-                    RenderPreview(previewGraphics, game_dimension_canvas, True, aux_img_new_size)
+                    DrawWatermark(previewGraphics, canvasSize, True, imageSize)
                     previewGraphics.Dispose()
                     ' The preview is drawn off-screen and assigned in one step, so the box never
                     ' shows a half-drawn frame; the frame it replaces is released.

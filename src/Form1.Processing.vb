@@ -44,7 +44,7 @@ Partial Public Class Form1
             g.TextRenderingHint = Drawing.Text.TextRenderingHint.AntiAliasGridFit
             DrawCaptions(g, total(0), total(1), CShort(If(IsNumeric(index), index, 0)))
             ' The picture at its own size: OnMarkSizeChanged has scaled it already.
-            RenderPreview(g, total, False, Nothing)
+            DrawWatermark(g, total, False, Nothing)
             g.Dispose() : g = Nothing
 
             If mode = ProcessingMode.Preview Then
