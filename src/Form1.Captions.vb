@@ -2,18 +2,18 @@ Partial Public Class Form1
     Inherits System.Windows.Forms.Form
 
 
-    Private Sub RefreshStatus(ByVal e As StatusMode)
-        If e = StatusMode.Normal Then
-            Dim AllSeq As String = String.Empty
+    Private Sub RefreshStatus(ByVal mode As StatusMode)
+        If mode = StatusMode.Normal Then
+            Dim countText As String = String.Empty
             If _imageListView.SelectedItems.Count > 0 Then
-                AllSeq = CStr(Config.FormatCount(CUShort(_imageListView.SelectedItems.Count), StringTable.GetString(464194123)) & StringTable.GetString(464213370) & ResourceTable.Messages(79) & StringTable.GetString(464213370))
-                AllSeq &= Config.FormatCount(CUShort(_imageListView.Items.Count), StringTable.GetString(464194137))
+                countText = CStr(Config.FormatCount(CUShort(_imageListView.SelectedItems.Count), StringTable.GetString(464194123)) & StringTable.GetString(464213370) & ResourceTable.Messages(79) & StringTable.GetString(464213370))
+                countText &= Config.FormatCount(CUShort(_imageListView.Items.Count), StringTable.GetString(464194137))
             Else
-                AllSeq &= Config.FormatCount(CUShort(_imageListView.Items.Count), StringTable.GetString(464194413))
+                countText &= Config.FormatCount(CUShort(_imageListView.Items.Count), StringTable.GetString(464194413))
             End If
 
             Call RefreshFileSelection()
-            _filesCountLabel.Text = AllSeq
+            _filesCountLabel.Text = countText
         End If
     End Sub
 
@@ -40,39 +40,39 @@ Partial Public Class Form1
         Dim ToDisplay As Boolean = True
 
 
-        Dim _FontStyle As FontStyle
+        Dim textStyle As FontStyle
         ' Draws only when Texty has at least one slot past slot 0, that is, once an item's
         ' settings exist.
         If Texty.GetUpperBound(0) > 0 Then
 
 
-            Dim gr2 As Graphics
+            Dim canvas As Graphics
             Dim bmp_txt As Bitmap
-            Dim tmf As Font
-            Dim _string As String
+            Dim textFont As Font
+            Dim textValue As String
 
 
-            Dim R, G, b, _max As Byte
+            Dim R, G, b, brightest As Byte
 
 
             If gr Is Nothing Then
 
-                gr2 = Graphics.FromImage(bmp)
-                gr2.SmoothingMode = Drawing2D.SmoothingMode.AntiAlias
-                gr2.TextRenderingHint = Drawing.Text.TextRenderingHint.AntiAliasGridFit
+                canvas = Graphics.FromImage(bmp)
+                canvas.SmoothingMode = Drawing2D.SmoothingMode.AntiAlias
+                canvas.TextRenderingHint = Drawing.Text.TextRenderingHint.AntiAliasGridFit
 
                 R = Me._textColorButton.BackColor.R
                 G = Me._textColorButton.BackColor.G
                 b = Me._textColorButton.BackColor.B
 
-                _max = Math.Max(R, G)
-                _max = Math.Max(_max, b)
+                brightest = Math.Max(R, G)
+                brightest = Math.Max(brightest, b)
 
                 ' The background is a grey that mirrors the brightest channel of _textColorButton's
                 ' colour. For example, (200, 100, 50) gives 255 - 200 = 55, so the fill is (55,
                 ' 55, 55).
-                Dim background As New SolidBrush(Color.FromArgb(255 - _max, 255 - _max, 255 - _max))
-                gr2.FillRectangle(background,
+                Dim background As New SolidBrush(Color.FromArgb(255 - brightest, 255 - brightest, 255 - brightest))
+                canvas.FillRectangle(background,
                                   0, 0, Me._textPreviewPictureBox.Width, Me._textPreviewPictureBox.Height)
                 background.Dispose()
 
@@ -80,39 +80,39 @@ Partial Public Class Form1
                 ' A caller that supplies its own Graphics gets the caption drawn into it, and the
                 ' preview image is left unchanged.
                 ToDisplay = False
-                gr2 = gr
+                canvas = gr
 
             End If
 
 
             Try
                 If Me._stringItalicCheckBox.Checked = True Then
-                    _FontStyle = FontStyle.Italic
+                    textStyle = FontStyle.Italic
                 Else
-                    _FontStyle = FontStyle.Regular
+                    textStyle = FontStyle.Regular
                 End If
                 If Me._stringBoldCheckBox.Checked = True Then
-                    _FontStyle = _FontStyle Or FontStyle.Bold
+                    textStyle = textStyle Or FontStyle.Bold
                 End If
                 If Me._stringItalicCheckBox.Checked = True Then
-                    _FontStyle = _FontStyle Or FontStyle.Italic
+                    textStyle = textStyle Or FontStyle.Italic
                 End If
             Catch ex As Exception
             End Try
 
 
             ' The font size is in pixels, not points.
-            tmf = New Font(Me._comboBox.Text,
-                           Convert.ToSingle(Me._stringSizeUpDown.Value), _FontStyle, GraphicsUnit.Pixel)
+            textFont = New Font(Me._comboBox.Text,
+                           Convert.ToSingle(Me._stringSizeUpDown.Value), textStyle, GraphicsUnit.Pixel)
 
             Dim size_of_text As SizeF
 
-            _string = Config.Compose(_textBox.Text, 0, Nothing, True)
+            textValue = Config.Compose(_textBox.Text, 0, Nothing, True)
 
-            size_of_text = gr2.MeasureString(_string, tmf)
+            size_of_text = canvas.MeasureString(textValue, textFont)
 
             bmp_txt = Nothing
-            Config.CreateText(bmp_txt, _string, tmf, _FontStyle, Me._stringUnderlineCheckBox.Checked,
+            Config.CreateText(bmp_txt, textValue, textFont, textStyle, Me._stringUnderlineCheckBox.Checked,
                            Me._textTypeComboBox.SelectedIndex, Me._textBackgroundCheckBox.Checked, Me._textBackTransHScrollBar.Value,
                            Me._textBackgroundColorButton.BackColor, Me._textColorButton.BackColor,
                            255 - Me._textTransHScrollBar.Value, 0,
@@ -120,12 +120,12 @@ Partial Public Class Form1
                            Me._textStrokeColorButton.BackColor, New RectangleF(x, y, size_of_text.Width, size_of_text.Height))
 
             If Not bmp_txt Is Nothing Then
-                gr2.DrawImage(bmp_txt, New PointF(0, 0))
+                canvas.DrawImage(bmp_txt, New PointF(0, 0))
                 bmp_txt.Dispose()
             End If
-            tmf.Dispose()
+            textFont.Dispose()
             ' Only the Graphics made here is released; a supplied one stays with its caller.
-            If ToDisplay = True Then gr2.Dispose()
+            If ToDisplay = True Then canvas.Dispose()
         End If
         ' The picture the preview replaces is released, and so is the unused bitmap when the
         ' caption went into a supplied Graphics.
@@ -146,10 +146,10 @@ Partial Public Class Form1
 
             ' _textStrokeUpDown is capped at a tenth of the font size, rounded down: size 45 allows at
             ' most 4.
-            Dim _max As Short = Math.Floor(_stringSizeUpDown.Value / 10)
+            Dim maxStroke As Short = Math.Floor(_stringSizeUpDown.Value / 10)
             ' The value is lowered before the maximum, so it never sits above the new limit.
-            If _textStrokeUpDown.Value > _max Then _textStrokeUpDown.Value = _max
-            _textStrokeUpDown.Maximum = _max
+            If _textStrokeUpDown.Value > maxStroke Then _textStrokeUpDown.Value = maxStroke
+            _textStrokeUpDown.Maximum = maxStroke
         End If
     End Sub
 
@@ -169,8 +169,8 @@ Partial Public Class Form1
         SetRunState(True)
     End Sub
 
-    Private Sub SetRunState(ByVal e As Boolean)
-        If e Then
+    Private Sub SetRunState(ByVal paused As Boolean)
+        If paused Then
             _thumbTimer.Enabled = False
             _stopToolStripButton.Enabled = False
             _startToolStripButton.Enabled = True
