@@ -250,15 +250,14 @@ Partial Public Class Form1
             ' A picture that could not be saved is released, so the source file is not kept open.
             If rotated IsNot Nothing Then rotated.Dispose()
             MessageBox.Show(ResourceTable.Messages(1003), Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
-            ' This resets the busy state taken at 188 when any step throws.
+            ' This resets the busy state taken above when any step throws.
             SetBusyState(False)
         End Try
     End Sub
 
     Private Sub OnPreviewClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles _previewButton.Click
         If _imageListView.Items.Count > 0 Then
-            ' The timer state is saved first, so the same state is restored at 243 after the
-            ' preview.
+            ' The timer state is saved first, so the same state is restored after the preview.
             Dim timerWasEnabled As Boolean = _thumbTimer.Enabled
             If timerWasEnabled = True Then SetRunState(True)
             UpdateCropSizes()
