@@ -6,8 +6,8 @@ Partial Public Class Form1
 
     Private Sub OnSizePresetChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles _basicSizeComboBox.SelectedIndexChanged
         ' Each _itemList entry is read by position: field 0 picks the branch below, fields 2 and 3
-        ' hold the size and field 4 its unit. Field 5 goes to _focusedIndex and field 6 to the
-        ' search box.
+        ' hold the size and field 4 its unit. Field 5 goes to _focusedIndex and field 6 to
+        ' _resizeToolStripTextBox.
         _focusedIndex = CShort(_itemList.Item(_basicSizeComboBox.SelectedIndex)(5))
         If _itemList.Item(_basicSizeComboBox.SelectedIndex)(6) <> String.Empty Then
             _resizeToolStripTextBox.Text = CStr(_itemList.Item(_basicSizeComboBox.SelectedIndex)(6))
@@ -438,7 +438,7 @@ Partial Public Class Form1
         ' Nothing runs until the form has been created, so changes raised during setup have no
         ' effect.
         If Me.Created Then
-            ' And binds tighter than Or, so the histogram controls are enabled for index 1, or for
+            ' And binds tighter than Or, so the stroke controls are enabled for index 1, or for
             ' index 0 with _borderStretchCheckBox checked.
             If _borderInOutComboBox.SelectedIndex = 0 And _borderStretchCheckBox.Checked Or _borderInOutComboBox.SelectedIndex = 1 Then
                 _borderStrokeGroupBox.Enabled = True
