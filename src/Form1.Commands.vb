@@ -453,7 +453,7 @@ Partial Public Class Form1
             If _resultNameComboBox.SelectedIndex = 0 Then
                 For i = 0 To _imageListView.SelectedItems.Count - 1
                     If Not _fileNamePreviewTextBox.Text = String.Empty Then _fileNamePreviewTextBox.Text &= ", " & vbNewLine
-                    temp = dodej_priponu(CStr(Config.ReadEntry(_imageListView.SelectedItems(i).Name)))
+                    temp = dodej_priponu(Config.ReadEntry(_imageListView.SelectedItems(i).Name))
                     _fileNamePreviewTextBox.Text &= temp
                     _effectList.Add(temp)
 
