@@ -33,8 +33,7 @@ Partial Public Class Form1
     End Sub
 
     Private Sub OnFavoriteItemClicked(sender As Object, e As System.EventArgs)
-        Dim mc As ToolStripMenuItem = DirectCast(sender, ToolStripMenuItem)
-        CheckFavoriteItem(CInt(mc.Tag))
+        CheckFavoriteItem(CInt(DirectCast(sender, ToolStripMenuItem).Tag))
     End Sub
 
     ''' <summary>
@@ -371,9 +370,8 @@ Partial Public Class Form1
     End Sub
 
     Private Sub OnResultNameModeChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles _resultNameComboBox.SelectedIndexChanged
-        Dim i As Int32 = _resultNameComboBox.SelectedIndex
         ' Only mode 1 uses _fileNamePatternTextBox; every other mode disables it together with _exportInsertButton.
-        If i = 1 Then
+        If _resultNameComboBox.SelectedIndex = 1 Then
             _fileNamePatternTextBox.Enabled = True
             _exportInsertButton.Enabled = True
         Else
