@@ -201,9 +201,9 @@ Partial Public Class Form1
         End If
         If align = _text_align.MiddleLeft Or align = _text_align.MiddleCenter Or align = _text_align.MiddleRight Then
             ' The middle block is centred as a whole. With areaHeight 400 and a stored extent of
-            ' 100, the first middle line starts at 150. The value align - 3 must fall inside
-            ' MiddleExtents.
-            If AlignCursors(align) = -1 Then AlignCursors(align) = (areaHeight - MiddleExtents(align - 3)) / 2
+            ' 100, the first middle line starts at 150. The value align - MiddleLeft must fall
+            ' inside MiddleExtents.
+            If AlignCursors(align) = -1 Then AlignCursors(align) = (areaHeight - MiddleExtents(align - _text_align.MiddleLeft)) / 2
             textY = AlignCursors(align) : AlignCursors(align) += Me.Texty(index).LineHeight
         End If
         If align = _text_align.BottomLeft Or align = _text_align.BottomCenter Or align = _text_align.BottomRight Then
