@@ -33,7 +33,7 @@ Partial Public Class Form1
     End Sub
 
     Private Sub OnFavoriteItemClicked(sender As Object, e As System.EventArgs)
-        CheckFavoriteItem(CInt(DirectCast(sender, ToolStripMenuItem).Tag))
+        SelectExportFormat(CInt(DirectCast(sender, ToolStripMenuItem).Tag))
     End Sub
 
     ''' <summary>
@@ -41,7 +41,7 @@ Partial Public Class Form1
     ''' is checked and all others are unchecked; an index past the end checks nothing and leaves txt
     ''' empty.
     ''' </summary>
-    Private Sub CheckFavoriteItem(index As Byte)
+    Private Sub SelectExportFormat(index As Byte)
 
         Dim i As Int16 = 0
         Dim txt As String = String.Empty
@@ -139,35 +139,35 @@ Partial Public Class Form1
     ''' The flag is inverted: True disables the editor, as done when no format exists.
     ''' </summary>
     Private Sub SetEditorEnabled(nastav As Boolean)
-        Dim temp As Boolean
+        Dim enable As Boolean
 
-        temp = Not (nastav)
-        _comboBox.Enabled = temp
-        _stringSizeUpDown.Enabled = temp
-        _textColorButton.Enabled = temp
-        AdjustmentsGroup.Enabled = temp
+        enable = Not (nastav)
+        _comboBox.Enabled = enable
+        _stringSizeUpDown.Enabled = enable
+        _textColorButton.Enabled = enable
+        AdjustmentsGroup.Enabled = enable
         For Each r As RadioButton In AdjustmentsGroup.Controls
-            r.Enabled = temp
+            r.Enabled = enable
         Next
-        _textBackgroundCheckBox.Enabled = temp
-        _textBackgroundColorButton.Enabled = temp
-        _textTypeComboBox.Enabled = temp
-        _textTypeComboBox.Enabled = temp
-        _textBox.Enabled = temp
-        _textCharComboBox.Enabled = temp
-        _addPresetButton.Enabled = temp
-        _textTransHScrollBar.Enabled = temp
+        _textBackgroundCheckBox.Enabled = enable
+        _textBackgroundColorButton.Enabled = enable
+        _textTypeComboBox.Enabled = enable
+        _textTypeComboBox.Enabled = enable
+        _textBox.Enabled = enable
+        _textCharComboBox.Enabled = enable
+        _addPresetButton.Enabled = enable
+        _textTransHScrollBar.Enabled = enable
 
-        _stringBoldCheckBox.Enabled = temp
-        _stringItalicCheckBox.Enabled = temp
-        _stringUnderlineCheckBox.Enabled = temp
-        _textStrokeCheckBox.Enabled = temp
-        _textStrokeGroupBox.Enabled = temp
-        _textBackTransHScrollBar.Enabled = temp
-        _textBackgroundProcUpDown.Enabled = temp
-        _textTransUpDown.Enabled = temp
-        _textInsertButton.Enabled = temp
-        _textMarginUpDown.Enabled = temp
+        _stringBoldCheckBox.Enabled = enable
+        _stringItalicCheckBox.Enabled = enable
+        _stringUnderlineCheckBox.Enabled = enable
+        _textStrokeCheckBox.Enabled = enable
+        _textStrokeGroupBox.Enabled = enable
+        _textBackTransHScrollBar.Enabled = enable
+        _textBackgroundProcUpDown.Enabled = enable
+        _textTransUpDown.Enabled = enable
+        _textInsertButton.Enabled = enable
+        _textMarginUpDown.Enabled = enable
 
         _texty()
     End Sub
@@ -387,17 +387,17 @@ Partial Public Class Form1
         ' ImageFormats. The name is lowercased, so only lowercase entries can match, and the
         ' extension may appear anywhere in the name.
         If _resultNameComboBox.SelectedIndex = 1 AndAlso _effectList.Count > 0 Then
-            Dim done As Boolean
+            Dim hasExtension As Boolean
             Dim i As Int16
             Dim chyby As String
             Dim k As Int16
             Dim j As Byte
             For i = 0 To _effectList.Count - 1
-                done = False
+                hasExtension = False
 
                 For k = 0 To ImageFormats.GetUpperBound(0)
                     If _effectList(i).ToString.ToLower.IndexOf("." & ImageFormats(k, 2)) <> -1 Then
-                        done = True
+                        hasExtension = True
                         Exit For
                     End If
                 Next
@@ -410,7 +410,7 @@ Partial Public Class Form1
                 Next
                 chyby &= "'"
 
-                If Not done Then
+                If Not hasExtension Then
 
                     ' Warns only when OnNamePatternChanged set _isBusy, then clears it, so each retry
                     ' gives at most one message. The first bad name stops the check.
@@ -438,12 +438,12 @@ Partial Public Class Form1
 
     Private Sub RefreshFileSelection()
 
-        Dim chck As Boolean = False
+        Dim duplicate As Boolean = False
         _exportStatusLabel.Text = String.Empty
         If _imageListView.SelectedItems.Count > 0 Then
             _fileNamePreviewTextBox.Text = String.Empty
             _effectList.Clear()
-            Dim temp As String = Nothing
+            Dim outputName As String = Nothing
             Dim i As Int16
 
             ' Mode 0 reads each output name from Config per selected file; no duplicate check is
@@ -451,9 +451,9 @@ Partial Public Class Form1
             If _resultNameComboBox.SelectedIndex = 0 Then
                 For i = 0 To _imageListView.SelectedItems.Count - 1
                     If Not _fileNamePreviewTextBox.Text = String.Empty Then _fileNamePreviewTextBox.Text &= ", " & vbNewLine
-                    temp = dodej_priponu(Config.ReadEntry(_imageListView.SelectedItems(i).Name))
-                    _fileNamePreviewTextBox.Text &= temp
-                    _effectList.Add(temp)
+                    outputName = dodej_priponu(Config.ReadEntry(_imageListView.SelectedItems(i).Name))
+                    _fileNamePreviewTextBox.Text &= outputName
+                    _effectList.Add(outputName)
 
                 Next
             Else
@@ -463,23 +463,23 @@ Partial Public Class Form1
                         _fileNamePreviewTextBox.Text &= ", " & vbNewLine
                     End If
 
-                    temp = dodej_priponu(Config.Compose(_fileNamePatternTextBox.Text, i, Nothing, True) & IO.Path.GetExtension(_imageListView.SelectedItems(i).Name))
+                    outputName = dodej_priponu(Config.Compose(_fileNamePatternTextBox.Text, i, Nothing, True) & IO.Path.GetExtension(_imageListView.SelectedItems(i).Name))
 
-                    _fileNamePreviewTextBox.Text &= temp
+                    _fileNamePreviewTextBox.Text &= outputName
                     ' Empty names are shown but skipped in the duplicate check.
-                    If temp <> String.Empty Then
+                    If outputName <> String.Empty Then
                         For j = 0 To _effectList.Count - 1
                             ' Compares as strings, case-sensitive under the default Option Compare
                             ' Binary. The first duplicate sets _exportStatusLabel and stops the preview
-                            ' there, and chck stays True so _playButton is disabled.
-                            If _effectList.Item(j) = temp Then
-                                chck = True
+                            ' there, and duplicate stays True so _playButton is disabled.
+                            If _effectList.Item(j) = outputName Then
+                                duplicate = True
                                 Exit For
                             End If
                         Next
 
-                        If Not chck Then
-                            _effectList.Add(temp)
+                        If Not duplicate Then
+                            _effectList.Add(outputName)
                         Else
                             _exportStatusLabel.Text = CStr(ResourceTable.Messages(1007))
                             Exit For
@@ -499,7 +499,7 @@ Partial Public Class Form1
         Else
             ' Outside mode 0, opening needs pattern text, no duplicate name and a non-empty
             ' preview.
-            If _fileNamePatternTextBox.Text <> String.Empty And Not chck And _fileNamePreviewTextBox.Text <> String.Empty Then
+            If _fileNamePatternTextBox.Text <> String.Empty And Not duplicate And _fileNamePreviewTextBox.Text <> String.Empty Then
                 _playButton.Enabled = True
 
             Else
@@ -510,7 +510,7 @@ Partial Public Class Form1
 
     Private Sub OnExportFormatChanged(ByVal sender As Object, ByVal e As EventArgs) Handles _exportExtensionComboBox.SelectedIndexChanged
         If _exportExtensionComboBox.Items.Count > 0 Then
-            CheckFavoriteItem(_exportExtensionComboBox.SelectedIndex)
+            SelectExportFormat(_exportExtensionComboBox.SelectedIndex)
         End If
         RefreshFileSelection()
     End Sub
