@@ -243,7 +243,7 @@ Partial Public Class Form1
             ' Upper bound 0 means only the unused slot exists, i.e. no formats.
             If Texty.GetUpperBound(0) > 0 Then
                 Dim n As Int16 = Texty.GetUpperBound(0)
-                ' Outside debug mode at most two formats are listed. ReDim Preserve keeps upper
+                ' Without a licence at most two formats are listed. ReDim Preserve keeps upper
                 ' bound 2, the two listed, and drops every entry above it.
                 If Not AppFlags.IsLicensed AndAlso Texty.GetUpperBound(0) > 2 Then
                     n = 2

@@ -138,10 +138,10 @@ Partial Public Class Form1
 
     Public Sub _filtr(ByVal fltr As String)
         Me.filtr = fltr
-        ' The text list is reloaded before the menu check marks change.
+        ' The file list is reloaded before the menu check marks change.
         Nacti(String.Empty, ListingMode.Texty)
-        ' Menu item 9 is checked only for the show-all filter. Item 10 is checked for any other
-        ' filter.
+        ' _viewAllMenuItem is checked only for the show-all filter. _viewCustomMenuItem is checked
+        ' for any other filter.
         If fltr = filtr_vse Then
             _viewAllMenuItem.Checked = True
             _viewCustomMenuItem.Checked = False
@@ -333,7 +333,7 @@ Partial Public Class Form1
             If _markCountComboBox.SelectedIndex = 0 Then
                 _markGroupBox.Enabled = True
                 Dim orientation As Byte = CByte(ProjectStorage.GetOrientationCode())
-                ' Width can be edited only with preset 0 and orientation code 1 or 2.
+                ' The margin can be edited only with count option 0 and orientation code 1 or 2.
                 If orientation = 1 Or orientation = 2 Then
                     _markMarginUpDown.Enabled = True
                 Else
@@ -365,8 +365,8 @@ Partial Public Class Form1
     End Function
 
     ''' <summary>
-    ''' Serves enter, drop, over and leave for _markTextBox. Enter and drop load a supported image, and
-    ''' over shows the hint.
+    ''' Serves drop, over and leave for _markTextBox and _markPictureBox. Drop loads a supported image,
+    ''' and over shows the hint.
     ''' </summary>
     Private Sub HandleDrag(ByVal sender As Object, ByVal e As DragEventArgs, ByVal stage As DragStage)
         ' The empty Catch swallows every exception, including one from Image.FromFile on an
