@@ -119,7 +119,7 @@ Partial Public Class Form1
                 insertText = dialog.DetailsList.SelectedItems(0).SubItems(0).Text
                 ' The caret must sit on an existing character, because the marker check below
                 ' reads the character at the caret.
-                If target.SelectionStart >= 0 And target.SelectionStart < target.Text.ToString.Length Then
+                If target.SelectionStart >= 0 And target.SelectionStart < target.Text.Length Then
                     Dim openPos As Int16, closePos As Int16
                     openPos = target.Text.IndexOf(ResourceTable.Messages(24), 0)
                     closePos = target.Text.IndexOf(ResourceTable.Messages(1065), target.SelectionStart)

@@ -124,7 +124,7 @@ Partial Public Class Form1
     End Sub
     Private Sub LoadFolder(ByVal caption As String, ByVal icon As System.Drawing.Image, ByVal folder As String)
         ' The folder is kept in Tag so the export button can load it again later.
-        _folderToolStripSplitButton.Tag = DirectCast(folder, Object)
+        _folderToolStripSplitButton.Tag = folder
         _folderToolStripSplitButton.Text = caption
         _folderToolStripSplitButton.Image = icon
         ' Lets the button repaint with its new caption and icon before the load blocks the UI.
@@ -152,20 +152,20 @@ Partial Public Class Form1
 
         Select Case mark_align
             Case _text_align.TopLeft, _text_align.MiddleLeft, _text_align.BottomLeft
-                ' CShort rounds the offset to a whole number and must stay within the Int16 range.
-                x = CShort(markMargin + posun)
+                ' Both terms are Int16, so their sum must stay within the Int16 range.
+                x = markMargin + posun
             Case _text_align.TopRight, _text_align.MiddleRight, _text_align.BottomRight
                 x = wh(0) - wdt - markMargin - posun
             Case _text_align.TopCenter, _text_align.MiddleCenter, _text_align.BottomCenter
-                x = CSng((wh(0) - wdt) / 2)
+                x = (wh(0) - wdt) / 2
         End Select
         Select Case mark_align
             Case _text_align.BottomLeft, _text_align.BottomCenter, _text_align.BottomRight
                 y = wh(1) - hgt - markMargin - posun
             Case _text_align.MiddleLeft, _text_align.MiddleCenter, _text_align.MiddleRight
-                y = CSng((wh(1) - hgt) / 2)
+                y = (wh(1) - hgt) / 2
             Case _text_align.TopLeft, _text_align.TopCenter, _text_align.TopRight
-                y = CShort(markMargin + posun)
+                y = markMargin + posun
         End Select
 
     End Sub
@@ -413,7 +413,7 @@ Partial Public Class Form1
         If _imageListView.SelectedItems.Count > 0 Then
 
             Dim odeb As Boolean = True
-            If MessageBox.Show(String.Concat(ResourceTable.Messages(CInt(&H200)), Config.FormatCount(CUShort(_imageListView.SelectedItems.Count), StringTable.GetString(464194413))).ToString, Application.ProductName, MessageBoxButtons.YesNo, MessageBoxIcon.Question) = Windows.Forms.DialogResult.No Then
+            If MessageBox.Show(String.Concat(ResourceTable.Messages(512), Config.FormatCount(CUShort(_imageListView.SelectedItems.Count), StringTable.GetString(464194413))), Application.ProductName, MessageBoxButtons.YesNo, MessageBoxIcon.Question) = Windows.Forms.DialogResult.No Then
                 odeb = False
             End If
             If odeb Then
