@@ -240,7 +240,7 @@ Partial Public Class Form1
         ProjectStorage.SetMaskMode(CShort(radio.Tag))
     End Sub
     Public Sub _mask_prev()
-        Dim preview As Bitmap, maskImage As Image
+        Dim preview As Bitmap
         If Me.Created Then
             If Me._previewPictureBox.Image Is Nothing = False Then
                 preview = New Bitmap(Me._previewPictureBox.Image.Width, Me._previewPictureBox.Image.Height)
@@ -255,7 +255,6 @@ Partial Public Class Form1
                     Me._maskTransGroupBox.Enabled = True
                 End If
 
-                maskImage = Nothing
                 ' With nothing selected in the list, the picture box keeps whatever background it
                 ' had.
                 If Me._imageListView.SelectedItems.Count > 0 Then
@@ -284,7 +283,6 @@ Partial Public Class Form1
         layerGraphics = Graphics.FromImage(layer)
         Dim gpat As System.Drawing.Drawing2D.GraphicsPath = New System.Drawing.Drawing2D.GraphicsPath
         Dim fillArea As System.Drawing.Rectangle
-        Dim useOffset As Boolean = _maskPosCheckBox.Checked
         layerGraphics.Clear(Color.Transparent)
 
         Dim pp As Single = 1

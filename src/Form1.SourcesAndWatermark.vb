@@ -500,8 +500,7 @@ Partial Public Class Form1
                 ' Drops the trailing separator left by AddBackslash so the last folder name can
                 ' be cut out.
                 path = path.Substring(0, path.Length - 1)
-                Dim ii As String = path.Substring(path.LastIndexOf(StringTable.GetString(464215741)) + 1)
-                If ii.ToLower = stary_nazev.ToLower Then
+                If path.Substring(path.LastIndexOf(StringTable.GetString(464215741)) + 1).ToLower = stary_nazev.ToLower Then
                     hs = Helpers.AddBackslash(path.Substring(0, path.LastIndexOf(StringTable.GetString(464215741)) + 1) & AppConfig._up_folder)
                 End If
             End If
