@@ -23,8 +23,8 @@ Partial Public Class Form1
                 _markGroupBox.Enabled = False
                 ' For Each casts every child to RadioButton, so _markGroupBox must contain only radio
                 ' buttons.
-                For Each tbn As Windows.Forms.RadioButton In _markGroupBox.Controls
-                    tbn.Enabled = False
+                For Each radio As Windows.Forms.RadioButton In _markGroupBox.Controls
+                    radio.Enabled = False
                 Next
                 _markSizeUpDown.Enabled = False
                 _markTextGroupBox.Enabled = False
@@ -40,8 +40,8 @@ Partial Public Class Form1
                 _markTextBox.Enabled = True
                 _markLoadButton.Enabled = True
                 _markGroupBox.Enabled = True
-                For Each tbn As Windows.Forms.RadioButton In _markGroupBox.Controls
-                    tbn.Enabled = True
+                For Each radio As Windows.Forms.RadioButton In _markGroupBox.Controls
+                    radio.Enabled = True
                 Next
                 _markSizeUpDown.Enabled = True
                 _markTextGroupBox.Enabled = False
@@ -57,8 +57,8 @@ Partial Public Class Form1
             ' mode.
             Case 3
                 _markGroupBox.Enabled = True
-                For Each tbn As Windows.Forms.RadioButton In _markGroupBox.Controls
-                    tbn.Enabled = True
+                For Each radio As Windows.Forms.RadioButton In _markGroupBox.Controls
+                    radio.Enabled = True
                 Next
                 _markSizeUpDown.Enabled = False
                 _markTextGroupBox.Enabled = True
@@ -82,9 +82,9 @@ Partial Public Class Form1
             combo.DropDownHeight = 300
             ' Cleared first so repeated calls do not duplicate the font names.
             combo.Items.Clear()
-            Dim ioutFonts As New System.Drawing.Text.InstalledFontCollection
-            For Each ioutFont As System.Drawing.FontFamily In ioutFonts.Families
-                combo.Items.Add(ioutFont.Name)
+            Dim installedFonts As New System.Drawing.Text.InstalledFontCollection
+            For Each family As System.Drawing.FontFamily In installedFonts.Families
+                combo.Items.Add(family.Name)
             Next
             ' Throws when no fonts are installed. The Catch then shows the warning.
             combo.SelectedIndex = 0
@@ -242,28 +242,28 @@ Partial Public Class Form1
             _refreshToolStripButton.Enabled = False
             _imageListView.Items.Clear()
             f_dat.Clear()
-            ' The guard is needed because obf is sized Count - 1, which would be -1 on an empty
+            ' The guard is needed because items is sized Count - 1, which would be -1 on an empty
             ' list.
             If customFiles.Count > 0 Then
-                Dim obf(customFiles.Count - 1) As ListViewItem
+                Dim items(customFiles.Count - 1) As ListViewItem
                 ' The Int16 counter limits this loop to 32767 entries.
                 For u As Int16 = 0 To CShort(customFiles.Count - 1)
-                    obf(u) = New ListViewItem
-                    obf(u).Text = Config.FormatText(CStr(customFiles(u)(1)), CaseMode._nazev)
-                    obf(u).Tag = customFiles(u)(1)
+                    items(u) = New ListViewItem
+                    items(u).Text = Config.FormatText(CStr(customFiles(u)(1)), CaseMode._nazev)
+                    items(u).Tag = customFiles(u)(1)
                     ' Name holds the full path, which _pridej_soubor compares when rejecting
                     ' duplicates.
-                    obf(u).Name = CStr(customFiles(u)(0))
+                    items(u).Name = CStr(customFiles(u)(0))
 
-                    obf(u).SubItems.Add(customFiles(u)(3))
-                    obf(u).SubItems.Add(Config.FormatDate(CStr(customFiles(u)(2))))
-                    obf(u).SubItems.Add(customFiles(u)(1))
+                    items(u).SubItems.Add(customFiles(u)(3))
+                    items(u).SubItems.Add(Config.FormatDate(CStr(customFiles(u)(2))))
+                    items(u).SubItems.Add(customFiles(u)(1))
 
-                    obf(u).ToolTipText = Config.FormatText(CStr(customFiles(u)(3)), CStr(customFiles(u)(1)), CStr(customFiles(u)(2)))
+                    items(u).ToolTipText = Config.FormatText(CStr(customFiles(u)(3)), CStr(customFiles(u)(1)), CStr(customFiles(u)(2)))
 
                     f_dat.Add(customFiles(u)(2))
                 Next
-                _imageListView.Items.AddRange(obf)
+                _imageListView.Items.AddRange(items)
 
                 If _imageListView.Items.Count > 0 Then
                     createThumbs()
@@ -282,7 +282,7 @@ Partial Public Class Form1
                 ProjectStorage.LoadProject(file_proc.FullName)
                 Exit Sub
             End If
-            Dim jso As Boolean = False
+            Dim duplicate As Boolean = False
 
             ' Only the first file added after a source button click, when SourceMode is 0,
             ' switches to the custom list and seeds the default thumbnail. Setting -1 makes later
@@ -295,14 +295,14 @@ Partial Public Class Form1
                 _imageList.Images.Add(StringTable.GetString(464194492), Icons.DefaultThumbnail)
                 My.Application.SourceMode = -1
             End If
-            Dim jose As Boolean = False
+            Dim supported As Boolean = False
             Dim ui As Byte
-            jose = False
+            supported = False
             ' ui is a Byte, so ImageFormats may hold at most 256 rows. Column 2 holds the
             ' extension without its leading prefix.
             For ui = 0 To CByte(ImageFormats.GetUpperBound(0))
                 If file_proc.Extension.ToLower = StringTable.GetString(464212278) & ImageFormats(ui, 2) Then
-                    jose = True
+                    supported = True
                     Exit For
                 End If
             Next
@@ -311,30 +311,30 @@ Partial Public Class Form1
             Dim uh As Int16
 
 
-            If jose Then
+            If supported Then
                 For uh = 0 To CShort(_imageListView.Items.Count - 1)
                     jkj &= [file] & StringTable.GetString(464194088) & _imageListView.Items.Item(uh).Name & StringTable.GetString(464214434)
                     ' Duplicates are detected by full path, ignoring case, against the item Name
                     ' set below.
                     If [file].ToLower = _imageListView.Items.Item(uh).Name.ToLower Then
 
-                        jso = True
+                        duplicate = True
                         Exit For
                     End If
                 Next
 
-                If Not jso Then
+                If Not duplicate Then
                     Dim itm As System.Windows.Forms.ListViewItem = _imageListView.Items.Add(Config.FormatText(file_proc.Name, CaseMode._nazev))
                     itm.Tag = file_proc.Name
                     itm.Name = file_proc.FullName
-                    Dim fg As String = GetFileTimestamp(file_proc)
-                    f_dat.Add(fg)
+                    Dim stamp As String = GetFileTimestamp(file_proc)
+                    f_dat.Add(stamp)
                     itm.SubItems.Add(Config.FormatText(file_proc.Name, CaseMode._tip))
-                    itm.SubItems.Add(Config.FormatDate(fg))
+                    itm.SubItems.Add(Config.FormatDate(stamp))
                     itm.SubItems.Add(file_proc.FullName)
                     ' Extension is non-empty here because it matched a format, so Substring(1)
                     ' only drops the leading character.
-                    itm.ToolTipText = Config.FormatText(file_proc.Extension.ToUpper.Substring(1), file_proc.Name, fg)
+                    itm.ToolTipText = Config.FormatText(file_proc.Extension.ToUpper.Substring(1), file_proc.Name, stamp)
 
                     ' Mirrored into customFiles as {full path, name, timestamp, extension}.
                     ' _slozka_mistni_vlastni(False) rebuilds the list from this.
@@ -493,7 +493,7 @@ Partial Public Class Form1
     ''' AppConfig._up_folder. Otherwise, or on any error, the text is returned unchanged.
     ''' </summary>
     Public Function _tPath_obnova(Optional ByVal stary_nazev As String = "")
-        Dim hs As String = _pathToolStripTextBox.Text
+        Dim result As String = _pathToolStripTextBox.Text
         Try
             If _pathToolStripTextBox.Text <> String.Empty AndAlso stary_nazev <> String.Empty Then
                 Dim path As String = Helpers.AddBackslash(_pathToolStripTextBox.Text)
@@ -501,13 +501,13 @@ Partial Public Class Form1
                 ' be cut out.
                 path = path.Substring(0, path.Length - 1)
                 If path.Substring(path.LastIndexOf(StringTable.GetString(464215741)) + 1).ToLower = stary_nazev.ToLower Then
-                    hs = Helpers.AddBackslash(path.Substring(0, path.LastIndexOf(StringTable.GetString(464215741)) + 1) & AppConfig._up_folder)
+                    result = Helpers.AddBackslash(path.Substring(0, path.LastIndexOf(StringTable.GetString(464215741)) + 1) & AppConfig._up_folder)
                 End If
             End If
         Catch exp As Exception
 
         End Try
-        Return hs
+        Return result
     End Function
     Private Sub OnUseCurrentFolderClick(ByVal sender As Object, ByVal e As EventArgs) Handles _pathAddToolStripButton.Click
         _pathToolStripTextBox.Text = Helpers.AddBackslash(_pathStatusLabel.Text)
