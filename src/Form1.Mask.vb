@@ -277,7 +277,7 @@ Partial Public Class Form1
         End If
     End Sub
     Private Sub PaintMaskedImage(ByRef target As Graphics, ByVal source As Bitmap, ByVal drawSize As Integer(), ByVal canvasSize As Integer(), ByVal resized As Boolean, ByVal cropSize As Integer())
-        Dim DA As Single, DB As Single, DC As Single, DD As Single 'drobne
+        Dim maskX As Single, maskY As Single, maskWidth As Single, maskHeight As Single 'drobne
         Dim layer As Bitmap = New Bitmap(canvasSize(0), canvasSize(1))
         Dim layerGraphics As Graphics
         layerGraphics = Graphics.FromImage(layer)
@@ -285,48 +285,48 @@ Partial Public Class Form1
         Dim fillArea As System.Drawing.Rectangle
         layerGraphics.Clear(Color.Transparent)
 
-        Dim pp As Single = 1
+        Dim previewScale As Single = 1
         If resized = True Then
-            Dim nw As Single
+            Dim outputWidth As Single
             If _zoomMode = ZoomMode.Percent Then
-                nw = _currentState.RightEdges(0) * _zoomFactor / 100
+                outputWidth = _currentState.RightEdges(0) * _zoomFactor / 100
             Else
-                nw = _currentState.RightEdges(0) / _zoomFactor
+                outputWidth = _currentState.RightEdges(0) / _zoomFactor
             End If
-            ' pp is how many preview pixels stand for 100 output pixels. For example, output 1000
-            ' wide shown 500 wide gives pp 50, so a 200 px mask becomes 100 px.
-            pp = (_currentState.LeftEdges(0) * 100) / nw 'reseni crop a neorizovani obrazek
+            ' previewScale is how many preview pixels stand for 100 output pixels. For example,
+            ' output 1000 wide shown 500 wide gives previewScale 50, so a 200 px mask becomes 100 px.
+            previewScale = (_currentState.LeftEdges(0) * 100) / outputWidth 'reseni crop a neorizovani obrazek
         Else
             ' Without resizing, the crop is the drawn size and the scale is 100, so mask values
             ' are used exactly as entered.
             cropSize = drawSize 'reseni noresize
-            pp = 100 'reseni noresize
+            previewScale = 100 'reseni noresize
         End If
 
         fillArea = New System.Drawing.Rectangle(0, 0, canvasSize(0), canvasSize(1))
         If pouzita_maska = _maska.oval Then
-            DC = Me._maskRadius1UpDown.Value
-            DD = Me._maskRadius2UpDown.Value
-            ' Index 0 means pixel values scaled by pp. Any other index means a percentage of the
-            ' crop, so 25 on an 800 wide crop gives 200.
+            maskWidth = Me._maskRadius1UpDown.Value
+            maskHeight = Me._maskRadius2UpDown.Value
+            ' Index 0 means pixel values scaled by previewScale. Any other index means a percentage
+            ' of the crop, so 25 on an 800 wide crop gives 200.
             If Me._maskProcComboBox.SelectedIndex = 0 Then
-                DC = (DC * pp) / 100
-                DD = (DD * pp) / 100
+                maskWidth = (maskWidth * previewScale) / 100
+                maskHeight = (maskHeight * previewScale) / 100
             Else
-                DC = cropSize(0) * (DC / 100)
-                DD = cropSize(1) * (DD / 100)
+                maskWidth = cropSize(0) * (maskWidth / 100)
+                maskHeight = cropSize(1) * (maskHeight / 100)
             End If
 
         ElseIf pouzita_maska = _maska.round Then
-            DC = Me._maskRoundAUpDown.Value
-            DD = Me._maskRoundBUpDown.Value
+            maskWidth = Me._maskRoundAUpDown.Value
+            maskHeight = Me._maskRoundBUpDown.Value
             ' The same unit choice as the oval, but read from the round mask's own combo box.
             If Me._maskRoundProcComboBox.SelectedIndex = 0 Then
-                DC = (DC * pp) / 100
-                DD = (DD * pp) / 100
+                maskWidth = (maskWidth * previewScale) / 100
+                maskHeight = (maskHeight * previewScale) / 100
             Else
-                DC = cropSize(0) * (DC / 100)
-                DD = cropSize(1) * (DD / 100)
+                maskWidth = cropSize(0) * (maskWidth / 100)
+                maskHeight = cropSize(1) * (maskHeight / 100)
             End If
 
         End If
@@ -335,29 +335,29 @@ Partial Public Class Form1
         Select Case pouzita_maska
             Case _maska.oval
 
-                ' With the height control hidden, the oval is a circle of width DC.
-                If Me._maskRadius2UpDown.Visible = False Then DD = DC
-                ComputeMaskOffset(DA, DB, cropSize, canvasSize, DC, DD, pp)
-                gpat.AddEllipse(New System.Drawing.Rectangle(DA, DB, DC, DD))
+                ' With the height control hidden, the oval is a circle of width maskWidth.
+                If Me._maskRadius2UpDown.Visible = False Then maskHeight = maskWidth
+                ComputeMaskOffset(maskX, maskY, cropSize, canvasSize, maskWidth, maskHeight, previewScale)
+                gpat.AddEllipse(New System.Drawing.Rectangle(maskX, maskY, maskWidth, maskHeight))
 
                 ' The fill area is the crop centred on the canvas. A 600x400 canvas with a 500x300
                 ' crop gives (50, 50, 500, 300).
                 If resized = True Then fillArea = New Rectangle(((canvasSize(0) - cropSize(0)) / 2), (canvasSize(1) - cropSize(1)) / 2, cropSize(0), cropSize(1))
             Case _maska.round
-                Dim DE As Single, DF As Single, DG As Single
+                Dim bodyHeight As Single, radius As Single, cornerSize As Single
                 If Me._maskRoundProcComboBox.SelectedIndex = 0 Then
-                    DF = (Me._maskRoundRadiusUpDown.Value * pp) / 100
+                    radius = (Me._maskRoundRadiusUpDown.Value * previewScale) / 100
                 Else
-                    DF = cropSize(0) * (Me._maskRoundRadiusUpDown.Value / 100)
+                    radius = cropSize(0) * (Me._maskRoundRadiusUpDown.Value / 100)
                 End If
-                DG = DF / 2
-                ' The body height is DD minus DG, and the strips added above and below are DG/2
-                ' each, so the total is DD again. For example, DD 100 and DF 40 give DG 20, a body
-                ' of 80 and two strips of 10.
-                DE = DD - DG
-                ' The body is centred using DE, not DD; because the strips are the same on both
-                ' sides, the whole shape stays centred.
-                ComputeMaskOffset(DA, DB, cropSize, canvasSize, DC, DE, pp)
+                cornerSize = radius / 2
+                ' The body height is maskHeight minus cornerSize, and the strips added above and below
+                ' are cornerSize/2 each, so the total is maskHeight again. For example, maskHeight 100
+                ' and radius 40 give cornerSize 20, a body of 80 and two strips of 10.
+                bodyHeight = maskHeight - cornerSize
+                ' The body is centred using bodyHeight, not maskHeight; because the strips are the same
+                ' on both sides, the whole shape stays centred.
+                ComputeMaskOffset(maskX, maskY, cropSize, canvasSize, maskWidth, bodyHeight, previewScale)
                 ' Winding fill mode makes the overlapping rectangles and pies fill as one shape;
                 ' with the default alternate mode, the areas where they overlap would be left
                 ' empty.
@@ -365,15 +365,15 @@ Partial Public Class Form1
 
 
                 'nahore
-                gpat.AddRectangle(New System.Drawing.RectangleF(DA, DB, DC, DE))
-                ' The strips start DG/2 in from each side and are DG narrower than the body, so
-                ' they run between the centres of the corner pies, which are DG wide.
-                gpat.AddRectangle(New System.Drawing.RectangleF(DA + (DG / 2), DB - (DG / 2), DC - (DF / 2), DG / 2))
-                gpat.AddRectangle(New System.Drawing.RectangleF(DA + (DG / 2), DB + DE, DC - (DF / 2), DG / 2))
-                gpat.AddPie(DA, DB - (DG / 2), DG, DG, 180, 90)
-                gpat.AddPie(DA + DC - (DG), DB - (DG / 2), DG, DG, 270, 90)
-                gpat.AddPie(DA, DB + DE - (DG / 2), DG, DG, 90, 90)
-                gpat.AddPie(DA + DC - (DG), DB + DE - (DG / 2), DG, DG, 0, 90)
+                gpat.AddRectangle(New System.Drawing.RectangleF(maskX, maskY, maskWidth, bodyHeight))
+                ' The strips start cornerSize/2 in from each side and are cornerSize narrower than the
+                ' body, so they run between the centres of the corner pies, which are cornerSize wide.
+                gpat.AddRectangle(New System.Drawing.RectangleF(maskX + (cornerSize / 2), maskY - (cornerSize / 2), maskWidth - (radius / 2), cornerSize / 2))
+                gpat.AddRectangle(New System.Drawing.RectangleF(maskX + (cornerSize / 2), maskY + bodyHeight, maskWidth - (radius / 2), cornerSize / 2))
+                gpat.AddPie(maskX, maskY - (cornerSize / 2), cornerSize, cornerSize, 180, 90)
+                gpat.AddPie(maskX + maskWidth - (cornerSize), maskY - (cornerSize / 2), cornerSize, cornerSize, 270, 90)
+                gpat.AddPie(maskX, maskY + bodyHeight - (cornerSize / 2), cornerSize, cornerSize, 90, 90)
+                gpat.AddPie(maskX + maskWidth - (cornerSize), maskY + bodyHeight - (cornerSize / 2), cornerSize, cornerSize, 0, 90)
 
                 If resized = True Then fillArea = New Rectangle(((canvasSize(0) - cropSize(0)) / 2), (canvasSize(1) - cropSize(1)) / 2, cropSize(0), cropSize(1))
             ' With no mask, the image is drawn and the method returns before any clip or fill is
@@ -443,26 +443,26 @@ Partial Public Class Form1
                 End Select
 
 
-                Dim brgr As Drawing2D.LinearGradientBrush, kes As Color, kes2 As Color
+                Dim gradientBrush As Drawing2D.LinearGradientBrush, startColor As Color, endColor As Color
                 ' This check box swaps the two colours, which reverses the gradient direction.
                 If Me._maskReverseColorCheckBox.Checked = True Then
-                    kes = Me._maskColor1Button.BackColor
-                    kes2 = Me._maskColor2Button.BackColor
+                    startColor = Me._maskColor1Button.BackColor
+                    endColor = Me._maskColor2Button.BackColor
                 Else
-                    kes = Me._maskColor2Button.BackColor
-                    kes2 = Me._maskColor1Button.BackColor
+                    startColor = Me._maskColor2Button.BackColor
+                    endColor = Me._maskColor1Button.BackColor
                 End If
                 ' LinearGradientBrush throws on a rectangle with zero width or height, so fillArea
                 ' must not be empty.
-                brgr = New Drawing2D.LinearGradientBrush(fillArea, Color.FromArgb(255 - Me._maskTransHScrollBar.Value, kes), Color.FromArgb(255 - Me._maskTransHScrollBar.Value, kes2), rezim)
+                gradientBrush = New Drawing2D.LinearGradientBrush(fillArea, Color.FromArgb(255 - Me._maskTransHScrollBar.Value, startColor), Color.FromArgb(255 - Me._maskTransHScrollBar.Value, endColor), rezim)
 
                 If Me._maskInvertCheckBox.Checked = True Then
                     layerGraphics.SetClip(gpat, Drawing2D.CombineMode.Exclude)
                 Else
                     layerGraphics.SetClip(gpat, Drawing2D.CombineMode.Intersect)
                 End If
-                layerGraphics.FillRectangle(brgr, fillArea)
-                brgr.Dispose()
+                layerGraphics.FillRectangle(gradientBrush, fillArea)
+                gradientBrush.Dispose()
                 target.DrawImage(layer, 0, 0, drawSize(0), drawSize(1))
 
         End Select
@@ -471,8 +471,8 @@ Partial Public Class Form1
     End Sub
     ''' <summary>
     ''' When _maskPosCheckBox is checked, the X offset comes from _maskPosXUpDown and the Y offset from
-    ''' _maskPosYUpDown, either scaled by pp or taken as a percentage of the crop. Otherwise the
-    ''' mask is centred: canvas 600 and mask 200 give 200.
+    ''' _maskPosYUpDown, either multiplied by scale / 100 or taken as a percentage of the crop.
+    ''' Otherwise the mask is centred: canvas 600 and mask 200 give 200.
     ''' </summary>
     Private Sub ComputeMaskOffset(ByRef offsetX As Single, ByRef offsetY As Single, ByVal cropSize As Integer(), ByVal canvasSize As Integer(), ByVal maskWidth As Single, ByVal maskHeight As Single, ByVal scale As Single)
         If Me._maskPosCheckBox.Checked = True Then
