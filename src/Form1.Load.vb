@@ -35,10 +35,10 @@ Partial Public Class Form1
     Public Sub GetCommandLine(ByVal programove As Boolean)
         Try
 
-            Dim _commandLine As String
+            Dim report As String
 
             If My.Application.CommandLineArgs.Count > 0 Then
-                _commandLine = String.Empty
+                report = String.Empty
                 If programove Then
                     If My.Application.CommandLineArgs.Item(0).Substring(0, 1) = "/" Then
                         ' The switch name is compared after the slash is removed and the name
@@ -51,14 +51,14 @@ Partial Public Class Form1
                                 ' afterwards, so whichever language was built last never stays in
                                 ' use.
                                 For i As Short = 0 To ResourceTable.Languages.Count - 1
-                                    _commandLine &= ResourceTable.Languages.Item(i)(0) & ("; ")
-                                    ResourceTable._create_interface(CShort(i), True)
+                                    report &= ResourceTable.Languages.Item(i)(0) & ("; ")
+                                    ResourceTable._create_interface(i, True)
 
                                     ResourceTable._prepare_data()
 
-                                    _commandLine &= ResourceTable.Messages.Count & _misc(1)
+                                    report &= ResourceTable.Messages.Count & _misc(1)
                                 Next
-                                If _commandLine <> String.Empty Then MessageBox.Show(_commandLine,
+                                If report <> String.Empty Then MessageBox.Show(report,
                                      Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Information)
                                 Me.Close()
                                 Helpers.CloseProgram()
@@ -80,15 +80,15 @@ Partial Public Class Form1
     End Sub
 
     Private Sub HandleFormLoad(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
-        Dim _load As New loading
-        _load.Show()
+        Dim loadingForm As New loading
+        loadingForm.Show()
         SetBusyState(True)
         ' The saved folder is read only when the window state was actually restored. Otherwise
         ' CurrentFolder stays as it is and is replaced by the default drive further down.
         If Helpers._restoreWindow(Me, reg, Helpers.DialogMode.Normal, True, Helpers.FolderKind.None) = Helpers.RestoreResult.Restored Then CurrentFolder = Config.ReadSetting(_misc(2), String.Empty)
 
 
-        _load.licence()
+        loadingForm.licence()
         ' Captured before GetCommandLine, which can rebuild the message data for other languages.
         ResourceTable.OriginalMessages = ResourceTable._prepare_data()
 
@@ -100,7 +100,7 @@ Partial Public Class Form1
                 ' Blocks the UI thread for two seconds while the loading form is shown.
                 System.Threading.Thread.Sleep(2000)
 
-                Config.ShowSplashMessage(_load, ResourceTable.Messages.Item(9990))
+                Config.ShowSplashMessage(loadingForm, ResourceTable.Messages.Item(9990))
                 If Not Helpers.IsClosing Then
 
                     _statusTextLabel.Text = String.Empty
@@ -115,28 +115,27 @@ Partial Public Class Form1
 
                     ' A stored width of 0 means no width was saved, so the defaults 200, 60, 120
                     ' and 200 are used. CShort throws for stored values outside -32768..32767.
-                    Dim cs As Short = 0
-                    cs = CShort(Config.ReadSetting(_misc(3), 0))
-                    If cs <> 0 Then
-                        _imageListView.Columns.Add(_misc(4), cs)
+                    Dim columnWidth As Short = CShort(Config.ReadSetting(_misc(3), 0))
+                    If columnWidth <> 0 Then
+                        _imageListView.Columns.Add(_misc(4), columnWidth)
                     Else
                         _imageListView.Columns.Add(_misc(4), 200)
                     End If
-                    cs = CShort(Config.ReadSetting(_misc(5), 0))
-                    If cs <> 0 Then
-                        _imageListView.Columns.Add(_misc(6), cs)
+                    columnWidth = CShort(Config.ReadSetting(_misc(5), 0))
+                    If columnWidth <> 0 Then
+                        _imageListView.Columns.Add(_misc(6), columnWidth)
                     Else
                         _imageListView.Columns.Add(_misc(6), 60)
                     End If
-                    cs = CShort(Config.ReadSetting(_misc(7), 0))
-                    If cs <> 0 Then
-                        _imageListView.Columns.Add(_misc(8), cs)
+                    columnWidth = CShort(Config.ReadSetting(_misc(7), 0))
+                    If columnWidth <> 0 Then
+                        _imageListView.Columns.Add(_misc(8), columnWidth)
                     Else
                         _imageListView.Columns.Add(_misc(8), 120)
                     End If
-                    cs = CShort(Config.ReadSetting(_misc(9), 0))
-                    If cs <> 0 Then
-                        _imageListView.Columns.Add(_misc(10), cs)
+                    columnWidth = CShort(Config.ReadSetting(_misc(9), 0))
+                    If columnWidth <> 0 Then
+                        _imageListView.Columns.Add(_misc(10), columnWidth)
                     Else
                         _imageListView.Columns.Add(_misc(10), 200)
                     End If
@@ -146,9 +145,9 @@ Partial Public Class Form1
 
                         ' Joins one entry per row of ImageFormats with ";". Three formats give
                         ' "Pa;Pb;Pc", where P is _misc(11) and a..c are the column 2 values.
-                        For i14 As Short = 0 To ImageFormats.GetUpperBound(0)
-                            If i14 > 0 Then filtr_vse &= ";"
-                            filtr_vse &= _misc(11) & ImageFormats(i14, 2)
+                        For formatIndex As Short = 0 To ImageFormats.GetUpperBound(0)
+                            If formatIndex > 0 Then filtr_vse &= ";"
+                            filtr_vse &= _misc(11) & ImageFormats(formatIndex, 2)
                         Next
 
                         With _currentState
@@ -157,17 +156,16 @@ Partial Public Class Form1
                             .RightEdges = New Integer() {0, 0}
                         End With
 
-                        Config.ShowSplashMessage(_load, ResourceTable.Messages.Item(9991))
+                        Config.ShowSplashMessage(loadingForm, ResourceTable.Messages.Item(9991))
 
-                        Dim _int_date As String
-                        _int_date = Config.ReadSetting(_misc(12), String.Empty)
+                        Dim fontName As String = Config.ReadSetting(_misc(12), String.Empty)
 
 
                         ' If the saved font name cannot be turned into a FontFamily, a message is
                         ' shown and active_font is left unchanged. The stored name is kept.
-                        If _int_date <> String.Empty Then
+                        If fontName <> String.Empty Then
                             Try
-                                active_font = New FontFamily(_int_date)
+                                active_font = New FontFamily(fontName)
                             Catch ex As Exception
                                 Helpers._message(active_font, 0, ResourceTable.Messages.Item(17), Helpers.MessageStyle.Normal, 0)
                             End Try
@@ -185,22 +183,22 @@ Partial Public Class Form1
                         inicializace()
                         If Not Helpers.IsClosing Then
 
-                            Config.ShowSplashMessage(_load, ResourceTable.Messages.Item(9996))
+                            Config.ShowSplashMessage(loadingForm, ResourceTable.Messages.Item(9996))
                             LoadFileMenu()
 
                             If Not Helpers.IsClosing Then
 
-                                Config.ShowSplashMessage(_load, ResourceTable.Messages.Item(9992))
+                                Config.ShowSplashMessage(loadingForm, ResourceTable.Messages.Item(9992))
 
-                                Dim fFa As String = Config.ReadSetting(_misc(13), String.Empty)
+                                Dim styleId As String = Config.ReadSetting(_misc(13), String.Empty)
 
-                                PaintHandlers.FixPath(fFa)
+                                PaintHandlers.FixPath(styleId)
 
-                                AppConfig.ActivateStyle(fFa, True)
+                                AppConfig.ActivateStyle(styleId, True)
 
                                 If Not Helpers.IsClosing Then
 
-                                    Config.ShowSplashMessage(_load, ResourceTable.Messages.Item(9993))
+                                    Config.ShowSplashMessage(loadingForm, ResourceTable.Messages.Item(9993))
 
                                     NactiTexty()
 
@@ -221,18 +219,18 @@ Partial Public Class Form1
 
                                         ResetColorsToBlack()
 
-                                        Config.ShowSplashMessage(_load, ResourceTable.Messages.Item(9994))
+                                        Config.ShowSplashMessage(loadingForm, ResourceTable.Messages.Item(9994))
                                         ' The schema is ensured before the recent-projects menu is
                                         ' rebuilt from storage.
                                         ProjectStorage.EnsureSchema()
                                         ProjectStorage.RebuildRecentMenu()
 
                                         _saveFileDialog.AddExtension = True
-                                        Config.ShowSplashMessage(_load, ResourceTable.Messages.Item(9995))
+                                        Config.ShowSplashMessage(loadingForm, ResourceTable.Messages.Item(9995))
 
                                         ' The loading form is disposed, the busy state cleared and
                                         ' the timer started only on this successful path.
-                                        _load.Dispose()
+                                        loadingForm.Dispose()
                                         SetBusyState(False)
 
                                         _runTimer.Enabled = True
