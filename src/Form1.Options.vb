@@ -4,7 +4,7 @@ Partial Public Class Form1
     Inherits Form
 
     Public Sub DesignStart()
-        Dim i As Byte, ir As Byte, pt As Point
+        Dim i As Byte, panelIndex As Byte
         PaintHandlers.ApplyTheme(Me)
         PaintHandlers.ApplyTheme(_resizePresetToolStrip)
         PaintHandlers.ApplyTheme(_toolStrip)
@@ -37,40 +37,39 @@ Partial Public Class Form1
             If AppConfig.PaintOption <> String.Empty Then AddHandler tsmi.Paint, AddressOf PaintHandlers.ApplyStyle
             tsmi = Nothing
         Next i
-        For ir = 0 To _previewPanels.Length - 1
-            pt = New Point(10, 335)
-            With _previewPanels(ir)
+        For panelIndex = 0 To _previewPanels.Length - 1
+            With _previewPanels(panelIndex)
                 .BackColor = design.tabBgColor
-                PaintHandlers.ApplyTheme(_previewPanels(ir))
+                PaintHandlers.ApplyTheme(_previewPanels(panelIndex))
                 ' Same remove-then-add pattern as for the menu items, so a repeat call does not
                 ' stack PaintTab handlers.
                 RemoveHandler .Paint, AddressOf PaintHandlers.PaintTab
                 If AppConfig.PaintOption <> String.Empty Then AddHandler .Paint, AddressOf PaintHandlers.PaintTab
             End With
-        Next ir
+        Next panelIndex
     End Sub
     Private Sub OnModeItemClick(ByVal sender As Object, ByVal e As EventArgs)
-        Dim g As ToolStripMenuItem = sender, x As ToolStripMenuItem
+        Dim clicked As ToolStripMenuItem = sender, item As ToolStripMenuItem
         ' Every item of _tabMenuStrip must be a ToolStripMenuItem, or this loop's cast fails. Items
         ' are matched by the Name set in DesignStart.
-        For Each x In _tabMenuStrip.Items
-            If x.Name = g.Name Then
-                x.Checked = True
-            Else : x.Checked = False
+        For Each item In _tabMenuStrip.Items
+            If item.Name = clicked.Name Then
+                item.Checked = True
+            Else : item.Checked = False
             End If
         Next
-        ShowModePanel(g.Tag)
+        ShowModePanel(clicked.Tag)
     End Sub
-    Private Sub ShowModePanel(ByVal e As MainTab)
+    Private Sub ShowModePanel(ByVal tab As MainTab)
         ' Only the panel whose Name equals the tab's name stays visible. If none matches, all
         ' panels are hidden.
         For i As Byte = 0 To _previewPanels.Length - 1
-            If _previewPanels(i).Name = e.ToString Then
+            If _previewPanels(i).Name = tab.ToString Then
                 _previewPanels(i).Visible = True
             Else : _previewPanels(i).Visible = False
             End If
         Next i
-        _activeTab = e
+        _activeTab = tab
         RefreshActiveTab()
     End Sub
     Private Sub CheckBorderOnEnter(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles _borderWidthUpDown.Enter, _borderInOutComboBox.Enter, _borderColorComboBox.Enter, _borderTransTypeComboBox.Enter
@@ -131,8 +130,8 @@ Partial Public Class Form1
         key.Close()
     End Sub
     Private Sub OnSizePresetAddClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles _resizeCopyToolStripButton.Click
-        Dim aShellName As String = Config.AskText(ResourceTable.Messages(105), _resizeToolStripTextBox.Text)
-        If aShellName = String.Empty Then GoTo c
+        Dim presetName As String = Config.AskText(ResourceTable.Messages(105), _resizeToolStripTextBox.Text)
+        If presetName = String.Empty Then GoTo failed
         Dim index As Short = 1
         Dim key As Microsoft.Win32.RegistryKey
         key = Microsoft.Win32.Registry.CurrentUser.OpenSubKey("Software\" & Application.ProductName & StringTable.GetString(464193635), True)
@@ -148,7 +147,7 @@ Partial Public Class Form1
         ' value, so the loop stops and the preset is stored as "3". With no names at all, index
         ' stays 1.
         Dim names() As String = key.GetValueNames
-        Dim iName As Short, i1 As Exception
+        Dim iName As Short, ex As Exception
         For iName = 0 To names.GetUpperBound(0)
             If IsNumeric(names(iName)) Then
                 If CDbl(names(iName)) <> iName + 1 Then
@@ -164,23 +163,23 @@ Partial Public Class Form1
             End If
         Next
         Try
-            key.SetValue(index, aShellName & "~" & _descWidthUpDown.Value & "~" & _descHeightUpDown.Value & _
+            key.SetValue(index, presetName & "~" & _descWidthUpDown.Value & "~" & _descHeightUpDown.Value & _
                          "~" & _sizeProcComboBox.SelectedIndex)
             MsgBox(ResourceTable.Messages(514), MsgBoxStyle.Information)
-            PopulateFolderList(aShellName)
-        Catch i1
+            PopulateFolderList(presetName)
+        Catch ex
             key.Close()
-            GoTo c
+            GoTo failed
         End Try
 
         key.Close()
         Exit Sub
-c:      MsgBox(ResourceTable.Messages(1034), MsgBoxStyle.Exclamation)
+failed: MsgBox(ResourceTable.Messages(1034), MsgBoxStyle.Exclamation)
     End Sub
     Private Sub OnSizePresetDeleteClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles _resizeDeleteToolStripButton.Click
         ' -1 means no preset is selected. The check is repeated after the confirmation dialog.
         If _focusedIndex = -1 Then Exit Sub
-        Dim i1 As Exception
+        Dim ex As Exception
         If MsgBox(String.Format(ResourceTable.Messages(515), _resizeToolStripTextBox.Text), MsgBoxStyle.YesNo Or MsgBoxStyle.Question) = _
             MsgBoxResult.Yes AndAlso _focusedIndex <> -1 Then
             Dim key As Microsoft.Win32.RegistryKey
@@ -195,7 +194,7 @@ c:      MsgBox(ResourceTable.Messages(1034), MsgBoxStyle.Exclamation)
                 MsgBox(ResourceTable.Messages(516), MsgBoxStyle.Information)
                 ' After a deletion the list is refreshed without a search text.
                 PopulateFolderList(String.Empty)
-            Catch i1
+            Catch ex
                 MsgBox(ResourceTable.Messages(1035), MsgBoxStyle.Exclamation)
             End Try
             key.Close()
@@ -206,9 +205,9 @@ c:      MsgBox(ResourceTable.Messages(1034), MsgBoxStyle.Exclamation)
         AppConfig.ActivateStyle(AppConfig.PaintOption, True)
     End Sub
     Private Sub OnRadioChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles _rotateR1RadioButton.CheckedChanged, _rotateR2RadioButton.CheckedChanged, _rotateR3RadioButton.CheckedChanged
-        Dim b As RadioButton = sender
+        Dim button As RadioButton = sender
         ' Each radio button's Tag must hold a number convertible to Short.
-        ProjectStorage.SetViewMode(CShort(b.Tag))
+        ProjectStorage.SetViewMode(CShort(button.Tag))
     End Sub
 
     Private Sub OnTextTransparencyScroll(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles _textTransHScrollBar.Scroll
@@ -222,7 +221,7 @@ c:      MsgBox(ResourceTable.Messages(1034), MsgBoxStyle.Exclamation)
         _texty()
     End Sub
     Private Sub ProcessPhotos(ByVal sender As System.Object, ByVal e As System.EventArgs)
-        Dim j As ListViewItem
+        Dim item As ListViewItem
         ' With no output folder, the user may cancel. On OK the folder is taken from the status
         ' text.
         If _pathToolStripTextBox.Text = String.Empty Then
@@ -242,21 +241,21 @@ c:      MsgBox(ResourceTable.Messages(1034), MsgBoxStyle.Exclamation)
                 OriginalsFolder = _pathToolStripTextBox.Text & Helpers.AddBackslash(ResourceTable.Messages(27)) : PreviewFolder = _pathToolStripTextBox.Text & Helpers.AddBackslash(ResourceTable.Messages(26))
                 ' A file counts as existing if it is already in either the originals or the
                 ' preview folder.
-                For Each j In _imageListView.Items
-                    Dim name As String = Config.ReadEntry(j.Name)
+                For Each item In _imageListView.Items
+                    Dim name As String = Config.ReadEntry(item.Name)
                     If IO.File.Exists(OriginalsFolder & name) Or IO.File.Exists(PreviewFolder & name) Then _
                         _existingFiles.Add(name)
                 Next
                 If _existingFiles.Count > 0 Then
-                    Dim l As DialogResult = _
+                    Dim answer As DialogResult = _
                         MessageBox.Show(String.Format(ResourceTable.Messages(504), Environment.NewLine, Config.FormatCount(CUShort(_existingFiles.Count), "souborů"), _
                                         ResourceTable.Messages(27) & StringTable.GetString(464194504) & ResourceTable.Messages(26)), Application.ProductName, _
                                         MessageBoxButtons.YesNoCancel, MessageBoxIcon.Question)
                     ' Cancel clears the collected names and leaves _isLocked unset, so no batch
                     ' starts. Yes sets _overwriteAll, and No leaves it unchanged.
-                    If l = DialogResult.Cancel Then
+                    If answer = DialogResult.Cancel Then
                         _existingFiles.Clear() : Exit Sub
-                    ElseIf l = DialogResult.Yes Then
+                    ElseIf answer = DialogResult.Yes Then
                         _overwriteAll = True
                     End If
                 End If
@@ -297,7 +296,7 @@ c:      MsgBox(ResourceTable.Messages(1034), MsgBoxStyle.Exclamation)
         SetRunState(False)
     End Sub
     Private Sub OnBorderLineToggled(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles _borderLineCheckBox.CheckedChanged
-        ' The gamma value can be edited only while the mirror option is checked.
+        ' _borderLineUpDown can be edited only while _borderLineCheckBox is checked.
         _borderLineUpDown.Enabled = _borderLineCheckBox.Checked
         RefreshPreview()
     End Sub
@@ -399,8 +398,7 @@ c:      MsgBox(ResourceTable.Messages(1034), MsgBoxStyle.Exclamation)
         ' The menu was already cleared above, so a missing folder leaves it empty. An existing
         ' folder with no matching files gets a single disabled placeholder item.
         If IO.Directory.Exists(folder) Then
-            Dim dirInfo As New IO.DirectoryInfo(folder & StringTable.GetString(464215717))
-            Dim files() As IO.FileInfo = dirInfo.GetFiles(StringTable.GetString(464194883))
+            Dim files() As IO.FileInfo = New IO.DirectoryInfo(folder & StringTable.GetString(464215717)).GetFiles(StringTable.GetString(464194883))
             Dim items() As ToolStripMenuItem
             Dim index As Short
             Dim emptyItem As ToolStripMenuItem
