@@ -248,9 +248,9 @@ Partial Public Class Form1
 
     End Sub
 
-    Private Sub ShowColorMenu(ByVal e As Button)
+    Private Sub ShowColorMenu(ByVal button As Button)
 
-        _activeButton = e
+        _activeButton = button
         ' Opens the menu at the bottom-left corner of the button.
         _colorContextMenu.Show(_activeButton, 0, _activeButton.Height)
 
