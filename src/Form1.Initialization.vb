@@ -169,11 +169,11 @@ Partial Public Class Form1
                         .Parent = Me
                         .Location = panelLocation
                     End With
-                    ' The index is raised before the store, so from 0 the first panel lands in
-                    ' slot 1 and slot 0 stays empty; SByte allows at most 127 panels.
-                    _activePanelIndex += 1
-                    ReDim Preserve _previewPanels(_activePanelIndex)
-                    _previewPanels(_activePanelIndex) = panelControl
+                    ' The index starts at -1 and is raised before the store, so the first panel
+                    ' lands in slot 0; the SByte index allows at most 128 panels.
+                    _lastPanelIndex += 1
+                    ReDim Preserve _previewPanels(_lastPanelIndex)
+                    _previewPanels(_lastPanelIndex) = panelControl
                     Exit For
                 End If
             Next
@@ -192,13 +192,13 @@ Partial Public Class Form1
             ' 32767 is the largest Int16 value.
             _descWidthUpDown.Maximum = 32767
             _textCharComboBox.Items.Clear()
-            For ImageCount = 0 To act.GetUpperBound(0)
-                If act(ImageCount, 2) = StringTable.GetString(464221372) Then
-                    itemText = Config.Compose(act(ImageCount, 0), 0, Nothing, False) & StringTable.GetString(464194037) & act(ImageCount, 0) & StringTable.GetString(464214986)
-                ElseIf act(ImageCount, 2) = StringTable.GetString(464215709) Then
-                    itemText = StringTable.GetString(464193932) & ResourceTable.Messages(CInt(act(ImageCount, 1))) & StringTable.GetString(464193927)
+            For RowIndex = 0 To act.GetUpperBound(0)
+                If act(RowIndex, 2) = StringTable.GetString(464221372) Then
+                    itemText = Config.Compose(act(RowIndex, 0), 0, Nothing, False) & StringTable.GetString(464194037) & act(RowIndex, 0) & StringTable.GetString(464214986)
+                ElseIf act(RowIndex, 2) = StringTable.GetString(464215709) Then
+                    itemText = StringTable.GetString(464193932) & ResourceTable.Messages(CInt(act(RowIndex, 1))) & StringTable.GetString(464193927)
                 Else
-                    itemText = act(ImageCount, 0)
+                    itemText = act(RowIndex, 0)
                 End If
                 _textCharComboBox.Items.Add(itemText)
             Next
@@ -269,22 +269,22 @@ Partial Public Class Form1
             key.Close()
         End If
         Dim isHeader As Boolean = False
-        For ImageCount = 0 To _formatTable.GetUpperBound(0)
+        For RowIndex = 0 To _formatTable.GetUpperBound(0)
             Dim isNamed As Boolean = False
             isHeader = False
-            If _formatTable(ImageCount, 3).Length > 0 Then
+            If _formatTable(RowIndex, 3).Length > 0 Then
                 ' A named row: the caption is the text between the first and last characters, so a
                 ' 6-character value yields its middle 4.
-                If _formatTable(ImageCount, 3).Substring(0, 1) = StringTable.GetString(464213354) Then ' pojmenovany vykres
-                    caption = _formatTable(ImageCount, 3).Substring(1, _formatTable(ImageCount, 3).Length - 2)
+                If _formatTable(RowIndex, 3).Substring(0, 1) = StringTable.GetString(464213354) Then ' pojmenovany vykres
+                    caption = _formatTable(RowIndex, 3).Substring(1, _formatTable(RowIndex, 3).Length - 2)
                     isNamed = True
                     Select Case caption
                         Case StringTable.GetString(464193560)
                             ' The screen size is written back into _formatTable, so after this
                             ' call the table holds the current working area, which excludes the
                             ' taskbar.
-                            _formatTable(ImageCount, 0) = System.Windows.Forms.Screen.PrimaryScreen.WorkingArea.Width
-                            _formatTable(ImageCount, 1) = System.Windows.Forms.Screen.PrimaryScreen.WorkingArea.Height
+                            _formatTable(RowIndex, 0) = System.Windows.Forms.Screen.PrimaryScreen.WorkingArea.Width
+                            _formatTable(RowIndex, 1) = System.Windows.Forms.Screen.PrimaryScreen.WorkingArea.Height
                             caption = ResourceTable.Messages(1450)
                         Case StringTable.GetString(464193583)
                             caption = ResourceTable.Messages(1451)
@@ -298,11 +298,11 @@ Partial Public Class Form1
                             caption = StringTable.GetString(464193760)
                     End Select
                     If isHeader = False Then
-                        _itemList.Add(New String() {StringTable.GetString(464193779), _formatTable(ImageCount, 0) & StringTable.GetString(464193689) & _formatTable(ImageCount, 1) & IIf(_formatTable(ImageCount, 3) <> Nothing, StringTable.GetString(464194037) & caption & StringTable.GetString(464214986), String.Empty), _formatTable(ImageCount, 0), _formatTable(ImageCount, 1), 0, StringTable.GetString(464193601), String.Empty})
-                        _basicSizeComboBox.Items.Add(_formatTable(ImageCount, 0) & StringTable.GetString(464193689) & _formatTable(ImageCount, 1) & IIf(_formatTable(ImageCount, 3) <> Nothing, StringTable.GetString(464194037) & caption & StringTable.GetString(464214986), String.Empty))
+                        _itemList.Add(New String() {StringTable.GetString(464193779), _formatTable(RowIndex, 0) & StringTable.GetString(464193689) & _formatTable(RowIndex, 1) & IIf(_formatTable(RowIndex, 3) <> Nothing, StringTable.GetString(464194037) & caption & StringTable.GetString(464214986), String.Empty), _formatTable(RowIndex, 0), _formatTable(RowIndex, 1), 0, StringTable.GetString(464193601), String.Empty})
+                        _basicSizeComboBox.Items.Add(_formatTable(RowIndex, 0) & StringTable.GetString(464193689) & _formatTable(RowIndex, 1) & IIf(_formatTable(RowIndex, 3) <> Nothing, StringTable.GetString(464194037) & caption & StringTable.GetString(464214986), String.Empty))
                     Else
-                        _itemList.Add(New String() {StringTable.GetString(464193779), caption & StringTable.GetString(464213370) & _formatTable(ImageCount, 0) & StringTable.GetString(464193689) & _formatTable(ImageCount, 1) & StringTable.GetString(464193683), _formatTable(ImageCount, 0), _formatTable(ImageCount, 1), 2, StringTable.GetString(464193601), String.Empty})
-                        _basicSizeComboBox.Items.Add(caption & StringTable.GetString(464213370) & _formatTable(ImageCount, 0) & StringTable.GetString(464193689) & _formatTable(ImageCount, 1) & StringTable.GetString(464193683))
+                        _itemList.Add(New String() {StringTable.GetString(464193779), caption & StringTable.GetString(464213370) & _formatTable(RowIndex, 0) & StringTable.GetString(464193689) & _formatTable(RowIndex, 1) & StringTable.GetString(464193683), _formatTable(RowIndex, 0), _formatTable(RowIndex, 1), 2, StringTable.GetString(464193601), String.Empty})
+                        _basicSizeComboBox.Items.Add(caption & StringTable.GetString(464213370) & _formatTable(RowIndex, 0) & StringTable.GetString(464193689) & _formatTable(RowIndex, 1) & StringTable.GetString(464193683))
                     End If
                 End If
             End If
@@ -310,19 +310,19 @@ Partial Public Class Form1
                 ' Column 2 at zero means a width-by-height row; zero width and height together
                 ' make a placeholder row with value name -1; otherwise a single-value row using
                 ' column 2, marked 1.
-                If _formatTable(ImageCount, 2) = 0 Then
-                    If _formatTable(ImageCount, 0) <> 0 Or _formatTable(ImageCount, 1) <> 0 Then
+                If _formatTable(RowIndex, 2) = 0 Then
+                    If _formatTable(RowIndex, 0) <> 0 Or _formatTable(RowIndex, 1) <> 0 Then
                         ' prazdny vykres
-                        caption = _formatTable(ImageCount, 3)
-                        _basicSizeComboBox.Items.Add(_formatTable(ImageCount, 0) & StringTable.GetString(464193689) & _formatTable(ImageCount, 1) & IIf(_formatTable(ImageCount, 3) <> Nothing, StringTable.GetString(464194037) & caption & StringTable.GetString(464214986), String.Empty))
-                        _itemList.Add(New String() {StringTable.GetString(464193779), _formatTable(ImageCount, 0) & StringTable.GetString(464193689) & _formatTable(ImageCount, 1) & IIf(_formatTable(ImageCount, 3) <> Nothing, StringTable.GetString(464194037) & caption & StringTable.GetString(464214986), String.Empty), _formatTable(ImageCount, 0), _formatTable(ImageCount, 1), 0, StringTable.GetString(464193601), String.Empty})
+                        caption = _formatTable(RowIndex, 3)
+                        _basicSizeComboBox.Items.Add(_formatTable(RowIndex, 0) & StringTable.GetString(464193689) & _formatTable(RowIndex, 1) & IIf(_formatTable(RowIndex, 3) <> Nothing, StringTable.GetString(464194037) & caption & StringTable.GetString(464214986), String.Empty))
+                        _itemList.Add(New String() {StringTable.GetString(464193779), _formatTable(RowIndex, 0) & StringTable.GetString(464193689) & _formatTable(RowIndex, 1) & IIf(_formatTable(RowIndex, 3) <> Nothing, StringTable.GetString(464194037) & caption & StringTable.GetString(464214986), String.Empty), _formatTable(RowIndex, 0), _formatTable(RowIndex, 1), 0, StringTable.GetString(464193601), String.Empty})
                     Else
                         _itemList.Add(New String() {StringTable.GetString(464193654), 0, 0, 0, 0, -1, String.Empty})
                         _basicSizeComboBox.Items.Add(placeholder)
                     End If
                 Else
-                    _itemList.Add(New String() {StringTable.GetString(464193779), _formatTable(ImageCount, 2) & StringTable.GetString(464193706) & IIf(_formatTable(ImageCount, 3) <> Nothing, StringTable.GetString(464194037) & _formatTable(ImageCount, 3) & StringTable.GetString(464214986), String.Empty), _formatTable(ImageCount, 2), 0, 1, StringTable.GetString(464193601), String.Empty})
-                    _basicSizeComboBox.Items.Add(_formatTable(ImageCount, 2) & StringTable.GetString(464193706) & IIf(_formatTable(ImageCount, 3) <> Nothing, StringTable.GetString(464194037) & _formatTable(ImageCount, 3) & StringTable.GetString(464214986), String.Empty))
+                    _itemList.Add(New String() {StringTable.GetString(464193779), _formatTable(RowIndex, 2) & StringTable.GetString(464193706) & IIf(_formatTable(RowIndex, 3) <> Nothing, StringTable.GetString(464194037) & _formatTable(RowIndex, 3) & StringTable.GetString(464214986), String.Empty), _formatTable(RowIndex, 2), 0, 1, StringTable.GetString(464193601), String.Empty})
+                    _basicSizeComboBox.Items.Add(_formatTable(RowIndex, 2) & StringTable.GetString(464193706) & IIf(_formatTable(RowIndex, 3) <> Nothing, StringTable.GetString(464194037) & _formatTable(RowIndex, 3) & StringTable.GetString(464214986), String.Empty))
                 End If
             End If
         Next

@@ -11,7 +11,7 @@ Partial Public Class Form1
     Inherits System.Windows.Forms.Form
 
 #Region "own variables"
-    Private ImageCount As Integer = 0
+    Private RowIndex As Integer = 0
     Private FileIndex As Integer = 0
     ''' <summary>
     ''' GetThumbnailImage requires a callback of this type, so one instance is kept for every call.
@@ -92,7 +92,7 @@ Partial Public Class Form1
     ''' </summary>
     Private _previewPanels(0) As Panel
 
-    Private _activePanelIndex As SByte = -1
+    Private _lastPanelIndex As SByte = -1
     Private _itemList As New ArrayList
 
     Private _isInitialized As Boolean = False
