@@ -153,7 +153,7 @@ Partial Public Class Form1
             _qualityComboBox.Items.Add(ResourceTable.Messages(18))
 
             ' Index 3 selects the fourth and last of the four presets added above, which is
-            ' Entries(18).
+            ' Messages(18).
             _qualityComboBox.SelectedIndex = 3
             Helpers.PlaceBeside(_qualityComboBox, _qualityLabel, 0, True)
 
@@ -234,27 +234,27 @@ Partial Public Class Form1
 
             ' The three scroll bars are lined up against one shared label, so they start at
             ' the same left edge.
-            Dim LabelVybratEllipsa As Label
+            Dim longestLabel As Label
 
             ' _effectsRLabel is chosen when its text is at least as long as _effectsGLabel's and _effectsBLabel's.
             ' Otherwise the longer of _effectsGLabel and _effectsBLabel is chosen. Example: lengths 5, 8 and 3
             ' choose _effectsGLabel.
             If _effectsRLabel.Text.Length >= _effectsGLabel.Text.Length AndAlso _effectsRLabel.Text.Length >= _effectsBLabel.Text.Length Then
 
-                LabelVybratEllipsa = _effectsRLabel
+                longestLabel = _effectsRLabel
 
             ElseIf (_effectsGLabel.Text.Length >= _effectsBLabel.Text.Length) Then
 
-                LabelVybratEllipsa = _effectsGLabel
+                longestLabel = _effectsGLabel
 
             Else
 
-                LabelVybratEllipsa = _effectsBLabel
+                longestLabel = _effectsBLabel
             End If
 
-            Helpers.PlaceBeside(_effectsRHScrollBar, LabelVybratEllipsa, 0, True)
-            Helpers.PlaceBeside(_effectsGHScrollBar, LabelVybratEllipsa, 0, True)
-            Helpers.PlaceBeside(_effectsBHScrollBar, LabelVybratEllipsa, 0, True)
+            Helpers.PlaceBeside(_effectsRHScrollBar, longestLabel, 0, True)
+            Helpers.PlaceBeside(_effectsGHScrollBar, longestLabel, 0, True)
+            Helpers.PlaceBeside(_effectsBHScrollBar, longestLabel, 0, True)
 
             ' Each number box is placed after its scroll bar, because the scroll bar is the
             ' anchor it is lined up against.
@@ -328,7 +328,7 @@ Partial Public Class Form1
 
 
             ' Cleared before adding so a repeated call does not duplicate the three choices.
-            ' Item 0 here is Entries(359), followed by the same two entries _borderColorComboBox uses.
+            ' Item 0 here is Messages(359), followed by the same two entries _borderColorComboBox uses.
             _maskColorComboBox.Items.Clear()
             _maskColorComboBox.Items.Add(ResourceTable.Messages(359))
             _maskColorComboBox.Items.Add(ResourceTable.Messages(206))
@@ -406,7 +406,7 @@ Partial Public Class Form1
             _exportExportLabel.Text = ResourceTable.Messages(406) & ""
 
             _exportExtensionComboBox.Items.Clear()
-            ' Item 0 is the combined entry listing every format, with Entries(405) between the
+            ' Item 0 is the combined entry listing every format, with Messages(405) between the
             ' GIF and WMF patterns. The per-format entries follow from index 1.
             _exportExtensionComboBox.Items.Add("  *.BMP; *.JPG; *.GIF; " & ResourceTable.Messages(405) & "; *.WMF")
 
@@ -415,18 +415,18 @@ Partial Public Class Form1
             _formatToolStripButton.DropDownItems.Clear()
             ' The combined menu item starts checked, and Tag 0 matches its position as item 0
             ' in _exportExtensionComboBox.
-            Dim ItalicMenuItem As ToolStripMenuItem = DirectCast(_formatToolStripButton.DropDownItems.Add("  *.BMP; *.JPG; *.GIF; " & ResourceTable.Messages(405) & "; *.WMF"), ToolStripMenuItem)
-            ItalicMenuItem.Checked = True
-            ItalicMenuItem.Tag = 0
-            AddHandler ItalicMenuItem.Click, AddressOf OnFavoriteItemClicked
+            Dim formatItem As ToolStripMenuItem = DirectCast(_formatToolStripButton.DropDownItems.Add("  *.BMP; *.JPG; *.GIF; " & ResourceTable.Messages(405) & "; *.WMF"), ToolStripMenuItem)
+            formatItem.Checked = True
+            formatItem.Tag = 0
+            AddHandler formatItem.Click, AddressOf OnFavoriteItemClicked
             ' Removing before adding leaves at most one Paint subscription. The custom paint
             ' handler is attached only when PaintOption is not empty.
-            RemoveHandler ItalicMenuItem.Paint, AddressOf PaintHandlers.PaintItem
-            If AppConfig.PaintOption <> String.Empty Then AddHandler ItalicMenuItem.Paint, AddressOf PaintHandlers.PaintItem
+            RemoveHandler formatItem.Paint, AddressOf PaintHandlers.PaintItem
+            If AppConfig.PaintOption <> String.Empty Then AddHandler formatItem.Paint, AddressOf PaintHandlers.PaintItem
             ' The click handler is called directly to apply the checked combined entry as the
             ' starting choice. Its event argument is Nothing, so the handler must not read it
             ' on this path.
-            OnFavoriteItemClicked(ItalicMenuItem, Nothing)
+            OnFavoriteItemClicked(formatItem, Nothing)
 
             ' The loop variable is a Byte, so the upper bound of ImageFormats must lie between
             ' 0 and 255. Outside that range the conversion throws and the Catch block runs.
@@ -436,18 +436,18 @@ Partial Public Class Form1
                 ' ImageFormats.
                 _exportExtensionComboBox.Items.Add(ImageFormats(i, 0))
 
-                ItalicMenuItem = DirectCast(_formatContextMenu.Items.Add(ImageFormats(i, 0)), ToolStripMenuItem)
+                formatItem = DirectCast(_formatContextMenu.Items.Add(ImageFormats(i, 0)), ToolStripMenuItem)
 
                 ' Tag i + 1 matches the row's index in _exportExtensionComboBox, because item 0 there is the
                 ' combined entry. Example: the first row, i = 0, gets Tag 1, which is its
                 ' _exportExtensionComboBox index.
-                ItalicMenuItem.Tag = i + 1
+                formatItem.Tag = i + 1
 
-                AddHandler ItalicMenuItem.Click, AddressOf OnFavoriteItemClicked
+                AddHandler formatItem.Click, AddressOf OnFavoriteItemClicked
 
-                RemoveHandler ItalicMenuItem.Paint, AddressOf PaintHandlers.PaintItem
+                RemoveHandler formatItem.Paint, AddressOf PaintHandlers.PaintItem
                 ' Same single-subscription rule as for the combined item above.
-                If AppConfig.PaintOption <> String.Empty Then AddHandler ItalicMenuItem.Paint, AddressOf PaintHandlers.PaintItem
+                If AppConfig.PaintOption <> String.Empty Then AddHandler formatItem.Paint, AddressOf PaintHandlers.PaintItem
 
             Next
 
