@@ -286,7 +286,7 @@ failed: MsgBox(ResourceTable.Messages(1034), MsgBoxStyle.Exclamation)
             _mark3RadioButton.Checked = True
         End If
     End Sub
-    Private Sub RefreshIfEmpty(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles _textBox.Enter
+    Private Sub AddTextFormatIfEmpty(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles _textBox.Enter
         ' When the queue is empty, a text format is added first.
         If _textListBox.Items.Count = 0 Then
             AddTextFormat()
@@ -333,7 +333,8 @@ failed: MsgBox(ResourceTable.Messages(1034), MsgBoxStyle.Exclamation)
         _stringUnderlineCheckBox.Checked = False
         _textStrokeCheckBox.Checked = False
         ' Assigning a value outside Minimum–Maximum throws. These controls must allow 0, and
-        ' _effectsGUpDown to 6 must allow 100. The others are set to their Minimum.
+        ' _markSizeUpDown and the three _effects up-downs must allow 100. The others are set to
+        ' their Minimum.
         _textStrokeUpDown.Value = 0
         _textTypeComboBox.SelectedIndex = 0
         _textBackgroundProcUpDown.Value = _textBackgroundProcUpDown.Minimum
