@@ -439,9 +439,10 @@ Partial Public Class Form1
     Friend WithEvents _colorColorMenuItem As System.Windows.Forms.ToolStripMenuItem
 
     ''' <summary>
-    ''' None of these fields has an initializer, so each starts at its type default: Nothing for
-    ''' strings, arrays, ArrayLists and other references, 0 for numbers, and False for Booleans.
-    ''' Code that reads a field before it is assigned must cope with that default.
+    ''' Apart from design, none of these fields has an initializer, so each starts at its type
+    ''' default: Nothing for strings, arrays, ArrayLists and other references, 0 for numbers, and
+    ''' False for Booleans. Code that reads a field before it is assigned must cope with that
+    ''' default.
     ''' </summary>
     Private SelectedFolderName As String
     Public filtr As String
