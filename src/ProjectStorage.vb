@@ -4,7 +4,7 @@ Module ProjectStorage
     ''' Built once when the module is first used. The file sits in the common application data
     ''' folder, and its name includes the application value with one substring removed.
     ''' </summary>
-    Public SettingsFilePath As String = Helpers.EnsureFolder(Application.CommonAppDataPath) & StringTable.GetString(464192474) & Helpers.GetVersion(FolderKind.Application).ToString().Replace(StringTable.GetString(464212278), String.Empty) & StringTable.GetString(464192488)
+    Public SettingsFilePath As String = Helpers.EnsureFolder(Application.CommonAppDataPath) & StringTable.GetString(464192474) & Helpers.GetVersion(FolderKind.Application).Replace(StringTable.GetString(464212278), String.Empty) & StringTable.GetString(464192488)
     ''' <summary>
     ''' The DataSet name becomes the root element of the XML that WriteXml produces.
     ''' </summary>
