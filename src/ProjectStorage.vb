@@ -238,8 +238,7 @@ Module ProjectStorage
     ''' Tag is typed Object; it holds the path string set in RebuildRecentMenu.
     ''' </summary>
     Private Sub recentFileClick(ByVal sender As System.Object, ByVal e As System.EventArgs)
-        Dim _tlacitko As ToolStripMenuItem = CType(sender, ToolStripMenuItem)
-        LoadProject(_tlacitko.Tag)
+        LoadProject(CType(sender, ToolStripMenuItem).Tag)
     End Sub
 
     ''' <summary>
@@ -307,7 +306,6 @@ Module ProjectStorage
         Dim buffer2() As String
         Dim rozdelovac As String
         Dim pocet_textu As Short
-        Dim buffer() As String
         Dim sirka As Integer
 
         Try
@@ -330,9 +328,7 @@ Module ProjectStorage
             ' part is compared with the running major version; e.g. "3.1.0" gives 3 and is refused
             ' by a build whose major version is 2. A non-numeric first part makes CDbl throw,
             ' which ends in the outer handler.
-            buffer = SettingsDataSet.Tables(StringTable.GetString(464192384)).Rows(0).Item(StringTable.GetString(464212291)).ToString.Split("."c)
-
-            If CDbl(buffer(0)) > My.Application.Info.Version.Major Then
+            If CDbl(SettingsDataSet.Tables(StringTable.GetString(464192384)).Rows(0).Item(StringTable.GetString(464212291)).ToString.Split("."c)(0)) > My.Application.Info.Version.Major Then
                 MsgBox(ResourceTable.Messages(1040), MsgBoxStyle.Exclamation)
                 Exit Sub
             End If
@@ -544,8 +540,6 @@ Module ProjectStorage
     End Sub
 
     Public Sub SaveProject(Optional ByVal nic As String = "")
-        Dim zamena As Boolean = False
-        Dim pocet As Short = 0
         Dim cesta As String = String.Empty
 
         If nic = String.Empty Then
