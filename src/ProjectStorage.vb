@@ -796,7 +796,7 @@ Module ProjectStorage
         With My.Forms.Form1
             .pouzita_maska = CType(jemyto, Form1._maska)
 
-            If .pouzita_maska > 0 Then
+            If .pouzita_maska > Form1._maska._nic Then
                 ._maskTransGroupBox.Enabled = True
             Else
                 ._maskTransGroupBox.Enabled = False
