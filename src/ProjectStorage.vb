@@ -303,7 +303,7 @@ Module ProjectStorage
     End Sub
 
     Public Sub LoadProject(Optional ByVal cesta As String = "")
-        Dim buffer2() As String
+        Dim values() As String
         Dim rozdelovac As String
         Dim pocet_textu As Short
         Dim sirka As Integer
@@ -471,50 +471,50 @@ Module ProjectStorage
                     ' Each overlay field is one column holding every overlay's value joined by the
                     ' separator, and overlay a reads element a - 1. Splitting uses only the first
                     ' character of rozdelovac. A column with fewer than pocet_textu elements
-                    ' raises in buffer2(a - 1), and the inner handler then starts a new project.
+                    ' raises in values(a - 1), and the inner handler then starts a new project.
                     For a As Short = 1 To pocet_textu
-                        buffer2 = SettingsDataSet.Tables(StringTable.GetString(464192384)).Rows(0).Item(StringTable.GetString(464192164)).ToString.Split(CChar(rozdelovac))
-                        .Texty(a)._Text = buffer2(a - 1)
-                        buffer2 = SettingsDataSet.Tables(StringTable.GetString(464192384)).Rows(0).Item(StringTable.GetString(464192185)).ToString.Split(CChar(rozdelovac))
-                        .Texty(a).LineHeight = CSng(buffer2(a - 1))
-                        buffer2 = SettingsDataSet.Tables(StringTable.GetString(464192384)).Rows(0).Item(StringTable.GetString(464192836)).ToString.Split(CChar(rozdelovac))
-                        .Texty(a).LineWidth = CSng(buffer2(a - 1))
-                        buffer2 = SettingsDataSet.Tables(StringTable.GetString(464192384)).Rows(0).Item(StringTable.GetString(464192848)).ToString.Split(CChar(rozdelovac))
-                        .Texty(a)._FontFamily = buffer2(a - 1)
-                        buffer2 = SettingsDataSet.Tables(StringTable.GetString(464192384)).Rows(0).Item(StringTable.GetString(464192865)).ToString.Split(CChar(rozdelovac))
-                        .Texty(a)._FontFamilyIndex = CShort(buffer2(a - 1))
-                        buffer2 = SettingsDataSet.Tables(StringTable.GetString(464192384)).Rows(0).Item(StringTable.GetString(464192781)).ToString.Split(CChar(rozdelovac))
-                        .Texty(a)._FontSize = CByte(buffer2(a - 1))
-                        buffer2 = SettingsDataSet.Tables(StringTable.GetString(464192384)).Rows(0).Item(StringTable.GetString(464192770)).ToString.Split(CChar(rozdelovac))
-                        .Texty(a)._Color = Color.FromArgb(CInt(buffer2(a - 1)))
-                        buffer2 = SettingsDataSet.Tables(StringTable.GetString(464192384)).Rows(0).Item(StringTable.GetString(464192828)).ToString.Split(CChar(rozdelovac))
-                        .Texty(a)._Background = CBool(buffer2(a - 1))
-                        buffer2 = SettingsDataSet.Tables(StringTable.GetString(464192384)).Rows(0).Item(StringTable.GetString(464192973)).ToString.Split(CChar(rozdelovac))
-                        .Texty(a)._BackgroundColor = Color.FromArgb(CInt(buffer2(a - 1)))
-                        buffer2 = SettingsDataSet.Tables(StringTable.GetString(464192384)).Rows(0).Item(StringTable.GetString(464192985)).ToString.Split(CChar(rozdelovac))
-                        .Texty(a)._BackgroundTransparency = CShort(buffer2(a - 1))
-                        buffer2 = SettingsDataSet.Tables(StringTable.GetString(464192384)).Rows(0).Item(StringTable.GetString(464192992)).ToString.Split(CChar(rozdelovac))
-                        .Texty(a)._TitleInList = buffer2(a - 1)
-                        buffer2 = SettingsDataSet.Tables(StringTable.GetString(464192384)).Rows(0).Item(StringTable.GetString(464193008)).ToString.Split(CChar(rozdelovac))
-                        .Texty(a)._Align = CType(CInt(buffer2(a - 1)), Form1._text_align)
-                        buffer2 = SettingsDataSet.Tables(StringTable.GetString(464192384)).Rows(0).Item(StringTable.GetString(464192896)).ToString.Split(CChar(rozdelovac))
-                        .Texty(a)._Transparency = CByte(buffer2(a - 1))
-                        buffer2 = SettingsDataSet.Tables(StringTable.GetString(464192384)).Rows(0).Item(StringTable.GetString(464192912)).ToString.Split(CChar(rozdelovac))
-                        .Texty(a)._Bold = CBool(buffer2(a - 1))
-                        buffer2 = SettingsDataSet.Tables(StringTable.GetString(464192384)).Rows(0).Item(StringTable.GetString(464192929)).ToString.Split(CChar(rozdelovac))
-                        .Texty(a)._Italic = CBool(buffer2(a - 1))
-                        buffer2 = SettingsDataSet.Tables(StringTable.GetString(464192384)).Rows(0).Item(StringTable.GetString(464192944)).ToString.Split(CChar(rozdelovac))
-                        .Texty(a)._Underline = CBool(buffer2(a - 1))
-                        buffer2 = SettingsDataSet.Tables(StringTable.GetString(464192384)).Rows(0).Item(StringTable.GetString(464192604)).ToString.Split(CChar(rozdelovac))
-                        .Texty(a)._StrokeOnly = CBool(buffer2(a - 1))
-                        buffer2 = SettingsDataSet.Tables(StringTable.GetString(464192384)).Rows(0).Item(StringTable.GetString(464192623)).ToString.Split(CChar(rozdelovac))
-                        .Texty(a)._StrokeWidth = CShort(buffer2(a - 1))
-                        buffer2 = SettingsDataSet.Tables(StringTable.GetString(464192384)).Rows(0).Item(StringTable.GetString(464192629)).ToString.Split(CChar(rozdelovac))
-                        .Texty(a)._StrokeColor = Color.FromArgb(CInt(buffer2(a - 1)))
-                        buffer2 = SettingsDataSet.Tables(StringTable.GetString(464192384)).Rows(0).Item(StringTable.GetString(464192515)).ToString.Split(CChar(rozdelovac))
-                        .Texty(a)._Type = CByte(buffer2(a - 1))
-                        buffer2 = SettingsDataSet.Tables(StringTable.GetString(464192384)).Rows(0).Item(StringTable.GetString(464192528)).ToString.Split(CChar(rozdelovac))
-                        .Texty(a)._Offset = CShort(buffer2(a - 1))
+                        values = SettingsDataSet.Tables(StringTable.GetString(464192384)).Rows(0).Item(StringTable.GetString(464192164)).ToString.Split(CChar(rozdelovac))
+                        .Texty(a)._Text = values(a - 1)
+                        values = SettingsDataSet.Tables(StringTable.GetString(464192384)).Rows(0).Item(StringTable.GetString(464192185)).ToString.Split(CChar(rozdelovac))
+                        .Texty(a).LineHeight = CSng(values(a - 1))
+                        values = SettingsDataSet.Tables(StringTable.GetString(464192384)).Rows(0).Item(StringTable.GetString(464192836)).ToString.Split(CChar(rozdelovac))
+                        .Texty(a).LineWidth = CSng(values(a - 1))
+                        values = SettingsDataSet.Tables(StringTable.GetString(464192384)).Rows(0).Item(StringTable.GetString(464192848)).ToString.Split(CChar(rozdelovac))
+                        .Texty(a)._FontFamily = values(a - 1)
+                        values = SettingsDataSet.Tables(StringTable.GetString(464192384)).Rows(0).Item(StringTable.GetString(464192865)).ToString.Split(CChar(rozdelovac))
+                        .Texty(a)._FontFamilyIndex = CShort(values(a - 1))
+                        values = SettingsDataSet.Tables(StringTable.GetString(464192384)).Rows(0).Item(StringTable.GetString(464192781)).ToString.Split(CChar(rozdelovac))
+                        .Texty(a)._FontSize = CByte(values(a - 1))
+                        values = SettingsDataSet.Tables(StringTable.GetString(464192384)).Rows(0).Item(StringTable.GetString(464192770)).ToString.Split(CChar(rozdelovac))
+                        .Texty(a)._Color = Color.FromArgb(CInt(values(a - 1)))
+                        values = SettingsDataSet.Tables(StringTable.GetString(464192384)).Rows(0).Item(StringTable.GetString(464192828)).ToString.Split(CChar(rozdelovac))
+                        .Texty(a)._Background = CBool(values(a - 1))
+                        values = SettingsDataSet.Tables(StringTable.GetString(464192384)).Rows(0).Item(StringTable.GetString(464192973)).ToString.Split(CChar(rozdelovac))
+                        .Texty(a)._BackgroundColor = Color.FromArgb(CInt(values(a - 1)))
+                        values = SettingsDataSet.Tables(StringTable.GetString(464192384)).Rows(0).Item(StringTable.GetString(464192985)).ToString.Split(CChar(rozdelovac))
+                        .Texty(a)._BackgroundTransparency = CShort(values(a - 1))
+                        values = SettingsDataSet.Tables(StringTable.GetString(464192384)).Rows(0).Item(StringTable.GetString(464192992)).ToString.Split(CChar(rozdelovac))
+                        .Texty(a)._TitleInList = values(a - 1)
+                        values = SettingsDataSet.Tables(StringTable.GetString(464192384)).Rows(0).Item(StringTable.GetString(464193008)).ToString.Split(CChar(rozdelovac))
+                        .Texty(a)._Align = CType(CInt(values(a - 1)), Form1._text_align)
+                        values = SettingsDataSet.Tables(StringTable.GetString(464192384)).Rows(0).Item(StringTable.GetString(464192896)).ToString.Split(CChar(rozdelovac))
+                        .Texty(a)._Transparency = CByte(values(a - 1))
+                        values = SettingsDataSet.Tables(StringTable.GetString(464192384)).Rows(0).Item(StringTable.GetString(464192912)).ToString.Split(CChar(rozdelovac))
+                        .Texty(a)._Bold = CBool(values(a - 1))
+                        values = SettingsDataSet.Tables(StringTable.GetString(464192384)).Rows(0).Item(StringTable.GetString(464192929)).ToString.Split(CChar(rozdelovac))
+                        .Texty(a)._Italic = CBool(values(a - 1))
+                        values = SettingsDataSet.Tables(StringTable.GetString(464192384)).Rows(0).Item(StringTable.GetString(464192944)).ToString.Split(CChar(rozdelovac))
+                        .Texty(a)._Underline = CBool(values(a - 1))
+                        values = SettingsDataSet.Tables(StringTable.GetString(464192384)).Rows(0).Item(StringTable.GetString(464192604)).ToString.Split(CChar(rozdelovac))
+                        .Texty(a)._StrokeOnly = CBool(values(a - 1))
+                        values = SettingsDataSet.Tables(StringTable.GetString(464192384)).Rows(0).Item(StringTable.GetString(464192623)).ToString.Split(CChar(rozdelovac))
+                        .Texty(a)._StrokeWidth = CShort(values(a - 1))
+                        values = SettingsDataSet.Tables(StringTable.GetString(464192384)).Rows(0).Item(StringTable.GetString(464192629)).ToString.Split(CChar(rozdelovac))
+                        .Texty(a)._StrokeColor = Color.FromArgb(CInt(values(a - 1)))
+                        values = SettingsDataSet.Tables(StringTable.GetString(464192384)).Rows(0).Item(StringTable.GetString(464192515)).ToString.Split(CChar(rozdelovac))
+                        .Texty(a)._Type = CByte(values(a - 1))
+                        values = SettingsDataSet.Tables(StringTable.GetString(464192384)).Rows(0).Item(StringTable.GetString(464192528)).ToString.Split(CChar(rozdelovac))
+                        .Texty(a)._Offset = CShort(values(a - 1))
                     Next
 
                     IsLoading = False
@@ -732,15 +732,15 @@ Module ProjectStorage
     ''' polozka(12).
     ''' </summary>
     Public Sub SetRotation(ByVal nazev As Form1.otoceni)
-        Dim _RadioButton As New RadioButton
-        For Each _castItem As Control In My.Forms.Form1._rotateGroupBox.Controls
-            If TypeOf (_castItem) Is RadioButton Then
-                _RadioButton = CType(_castItem, RadioButton)
-                If _RadioButton.Tag = nazev Then
-                    _RadioButton.BackColor = My.Forms.Form1.design.colorActivated
+        Dim radio As New RadioButton
+        For Each child As Control In My.Forms.Form1._rotateGroupBox.Controls
+            If TypeOf (child) Is RadioButton Then
+                radio = CType(child, RadioButton)
+                If radio.Tag = nazev Then
+                    radio.BackColor = My.Forms.Form1.design.colorActivated
                 Else
-                    _RadioButton.Checked = False
-                    _RadioButton.BackColor = Color.Transparent
+                    radio.Checked = False
+                    radio.BackColor = Color.Transparent
                 End If
             End If
         Next
@@ -862,10 +862,10 @@ Module ProjectStorage
     ''' other control throws InvalidCastException. Only the container whose name is tested below
     ''' also updates mark_align from the matching Tag and refreshes that preview.
     ''' </summary>
-    Public Sub SelectRadioByTag(ByVal text As Control, ByVal jake As String)
+    Public Sub SelectRadioByTag(ByVal container As Control, ByVal jake As String)
         Dim radio As RadioButton
 
-        For Each radio In text.Controls
+        For Each radio In container.Controls
             If radio.Tag <> jake Then
                 radio.BackColor = Color.Transparent
                 radio.Checked = False
@@ -873,7 +873,7 @@ Module ProjectStorage
                 radio.BackColor = My.Forms.Form1.design.colorActivated
                 radio.Checked = True
 
-                If text.Name = StringTable.GetString(464217592) Then
+                If container.Name = StringTable.GetString(464217592) Then
                     My.Forms.Form1.mark_align = CType(CInt(radio.Tag), Form1._text_align)
                     My.Forms.Form1._mark_prev()
                 End If
