@@ -2,7 +2,7 @@ Imports Microsoft.Win32
 
 ''' <summary>
 ''' General helpers (paths, placement, window restore, version, links, dialog placement). Each
-''' behaviour is written once; the other names the files use forward to it.
+''' behaviour is written once.
 ''' </summary>
 Public Module Helpers
 
