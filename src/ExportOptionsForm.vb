@@ -5,7 +5,7 @@ Public Class ExportOptionsForm
     Private Sub ExportOptionsForm_Load(ByVal sender As Object, ByVal e As EventArgs) Handles MyBase.Load
         DetailsList.Items.Clear()
         For Each token As String In My.Forms.Form1.PlaceholderTokens()
-            DetailsList.Items.Add(New ListViewItem(New String() {token, CStr(Config.Compose(token, 0, Nothing, False))}))
+            DetailsList.Items.Add(New ListViewItem(New String() {token, Config.Compose(token, 0, Nothing, False)}))
         Next
         If DetailsList.Items.Count > 0 Then DetailsList.Items(0).Selected = True
     End Sub

@@ -17,14 +17,14 @@ Partial Public Class __about
             OrganizationLabel.Text = CStr(IIf(Not organization = String.Empty, organization, String.Empty))
         End If
         NameLabel.Text = Application.ProductName
-        VersionLabel.Text = CStr(ResourceTable.GetText(12) & StringTable.GetString(464214107) & Helpers.GetVersion(Helpers.FolderKind.Program))
+        VersionLabel.Text = ResourceTable.GetText(12) & StringTable.GetString(464214107) & Helpers.GetVersion(Helpers.FolderKind.Program)
         CopyrightLabel.Text = My.Application.Info.Copyright
         LogoPicture.Image = Icons.GetLogo()
         ' Keeps the logo 10 pixels from the right edge whatever its width; with the designer's
         ' 371-wide client area and 64-wide logo, Left becomes 297.
         LogoPicture.Left = Me.ClientSize.Width - LogoPicture.Width - 10
         LogoPicture.Top = 10
-        WebsiteLink.Text = CStr(Helpers.LinkAddress(Helpers.LinkAction.Homepage))
+        WebsiteLink.Text = Helpers.LinkAddress(Helpers.LinkAction.Homepage)
         ProductLink.Text = ResourceTable.GetText(13)
     End Sub
 
