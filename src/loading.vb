@@ -44,11 +44,9 @@ Public Class loading
             If (My.Forms.Form1.reg IsNot Nothing) Then
                 Dim firstname As String = CStr(Config.ReadSetting(s.v(46), ResourceTable.GetText(32)))
                 Dim lastname As String = CStr(Config.ReadSetting(s.v(159), String.Empty))
-                Dim name As String
                 ' The separator is added only with a non-empty last name, so a lone first name
                 ' has no trailing gap.
-                name = firstname & IIf(lastname <> String.Empty, s.v(150) & lastname, String.Empty)
-                Me.LicenseLabel.Text = name
+                Me.LicenseLabel.Text = firstname & IIf(lastname <> String.Empty, s.v(150) & lastname, String.Empty)
             End If
         End If
         ' Run this after the text and font change so the AutoSize width is current; it keeps
@@ -67,10 +65,10 @@ Public Class loading
         gdi.DrawImage(Me.backgroundBitmap, 0, 0)
         gdi.DrawImage(ImageResources.Overlay(), 0, 0, Me.frame.Width, Me.frame.Height)
 
-        Dim appText As Single = 20
-        Dim versionText As Single = 27
+        Dim textLeft As Single = 20
+        Dim textTop As Single = 27
         Dim fontText As New Font(s.v(71), 10, FontStyle.Bold)
-        gdi.DrawString(Application.ProductName & s.v(139) & Helpers.GetVersion(Helpers.FolderKind.Program), fontText, Brushes.White, appText, versionText)
+        gdi.DrawString(Application.ProductName & s.v(139) & Helpers.GetVersion(Helpers.FolderKind.Program), fontText, Brushes.White, textLeft, textTop)
         fontText.Dispose()
         gdi.Dispose()
 
@@ -80,7 +78,7 @@ Public Class loading
     End Sub
 
     Private Sub RefreshTimer_Tick(ByVal sender As Object, ByVal e As System.EventArgs) Handles RefreshTimer.Tick
-        ' _timer checks this every 1000 ms.
+        ' RefreshTimer checks this every 1000 ms.
         If (Not (My.Forms.Form1.Created)) Then
             Me.Close()
         End If
