@@ -1,17 +1,17 @@
 Public Class __language
 
-    Private lnk As String = String.Empty
+    Private translatorAddress As String = String.Empty
     ' Label suffix; the text between "Version" and the translation's version; the value of
     ' language field (2) that shows the "help translate" link; the joiner between its two parts
     ' (two characters, the link starts after it); the markers around the translator's address in
     ' field (4); the page the "help translate" link opens.
     Private Const _sep As String = ":"
-    Private Const _vez As String = " "
+    Private Const _versionGap As String = " "
     Private Const _http As String = "http://"
-    Private Const _oz As String = ", "
-    Private Const _zzo As String = "<"
-    Private Const _ozz As String = ">"
-    Private Const _rez As String = _http & "www.homepage.example/translate"
+    Private Const _linkJoiner As String = ", "
+    Private Const _addressOpen As String = "<"
+    Private Const _addressClose As String = ">"
+    Private Const _translatePage As String = _http & "www.homepage.example/translate"
 
     Public Sub New()
 
@@ -43,7 +43,7 @@ Public Class __language
             Me.SaveButton.Text = ResourceTable.Languages.Item(Me.LanguageCombo.SelectedIndex)(7)
             Me.LanguageLabel.Text = ResourceTable.Languages.Item(Me.LanguageCombo.SelectedIndex)(6) & _sep
             NaplnOdkazy()
-            Me.VersionLabel.Text = ResourceTable.GetText(12) & _vez & ResourceTable.Languages.Item(Me.LanguageCombo.SelectedIndex)(8)
+            Me.VersionLabel.Text = ResourceTable.GetText(12) & _versionGap & ResourceTable.Languages.Item(Me.LanguageCombo.SelectedIndex)(8)
             Helpers.PlaceBeside(Me.LanguageCombo, Me.LanguageLabel, 0, True)
         Catch ex As Exception
         End Try
@@ -67,7 +67,7 @@ Public Class __language
             Me.MoreLanguagesLink.Links.Clear()
             Me.MoreLanguagesLink.Text = ResourceTable.Languages.Item(Me.LanguageCombo.SelectedIndex)(5)
             ' The whole text is made clickable.
-            Me.MoreLanguagesLink.Links.Add(0, ResourceTable.Languages.Item(Me.LanguageCombo.SelectedIndex)(5).ToString.Length)
+            Me.MoreLanguagesLink.Links.Add(0, ResourceTable.Languages.Item(Me.LanguageCombo.SelectedIndex)(5).Length)
 
             If ResourceTable.Languages.Item(Me.LanguageCombo.SelectedIndex)(2) <> _http Then
                 Me.TranslateLink.Text = String.Empty : Me.TranslateLink.Visible = False
@@ -75,7 +75,7 @@ Public Class __language
                 ' the version line.
                 Me.Height = Me.TranslateLink.Top + 40 + Me.SaveButton.Height
             Else
-                Me.TranslateLink.Links.Clear() : Me.TranslateLink.Text = ResourceTable.TranslatePrompt & _oz & ResourceTable.TranslateAction
+                Me.TranslateLink.Links.Clear() : Me.TranslateLink.Text = ResourceTable.TranslatePrompt & _linkJoiner & ResourceTable.TranslateAction
                 ' The clickable part starts two characters past the end of the prompt and is as
                 ' long as the action text.
                 Me.TranslateLink.Links.Add(ResourceTable.TranslatePrompt.Length + 2, ResourceTable.TranslateAction.Length)
@@ -86,50 +86,50 @@ Public Class __language
     End Sub
 
     Private Sub LanguageCombo_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles LanguageCombo.SelectedIndexChanged
-        Dim __txtl As String = String.Empty
-        Dim __linkl As String = String.Empty
-        Dim po, ko As Int16
-        Dim __link As String
+        Dim translatorCaption As String = String.Empty
+        Dim translatorLinkText As String = String.Empty
+        Dim openAt, closeAt As Int16
+        Dim translatorField As String
 
         If ResourceTable.Languages.Count > 0 Then
             Try
-                __txtl = ResourceTable.Languages.Item(Me.LanguageCombo.SelectedIndex)(3)
-                __linkl = ResourceTable.Languages.Item(Me.LanguageCombo.SelectedIndex)(4)
+                translatorCaption = ResourceTable.Languages.Item(Me.LanguageCombo.SelectedIndex)(3)
+                translatorLinkText = ResourceTable.Languages.Item(Me.LanguageCombo.SelectedIndex)(4)
                 NaplnOdkazy()
                 Me.LanguageLabel.Text = ResourceTable.Languages.Item(Me.LanguageCombo.SelectedIndex)(6) & _sep
                 Me.SaveButton.Text = ResourceTable.Languages.Item(Me.LanguageCombo.SelectedIndex)(7)
-                Me.VersionLabel.Text = ResourceTable.GetText(12) & _vez & ResourceTable.Languages.Item(Me.LanguageCombo.SelectedIndex)(8)
-                __link = ResourceTable.Languages.Item(Me.LanguageCombo.SelectedIndex)(4)
-                po = __link.IndexOf(_zzo)
-                ko = __link.IndexOf(_ozz)
-                ' If both markers are found but the end comes first, the labels and lnk keep their
-                ' earlier values.
-                If po > -1 And ko > -1 Then
-                    If ko > po Then
-                        Me.TranslationLabel.Text = __txtl
-                        Me.TranslationLink.Text = __linkl
+                Me.VersionLabel.Text = ResourceTable.GetText(12) & _versionGap & ResourceTable.Languages.Item(Me.LanguageCombo.SelectedIndex)(8)
+                translatorField = ResourceTable.Languages.Item(Me.LanguageCombo.SelectedIndex)(4)
+                openAt = translatorField.IndexOf(_addressOpen)
+                closeAt = translatorField.IndexOf(_addressClose)
+                ' If both markers are found but the end comes first, the labels and translatorAddress
+                ' keep their earlier values.
+                If openAt > -1 And closeAt > -1 Then
+                    If closeAt > openAt Then
+                        Me.TranslationLabel.Text = translatorCaption
+                        Me.TranslationLink.Text = translatorLinkText
                         Me.TranslationLink.LinkBehavior = Windows.Forms.LinkBehavior.AlwaysUnderline
                         Me.TranslationLink.Links.Clear()
-                        Me.TranslationLink.Links.Add(po, ko - po)
-                        ' Only the text strictly between the markers is kept. For example, po = 5
-                        ' and ko = 12 give Substring(6, 6).
-                        lnk = __link.Substring(po + 1, ko - po - 1)
+                        Me.TranslationLink.Links.Add(openAt, closeAt - openAt)
+                        ' Only the text strictly between the markers is kept. For example, openAt = 5
+                        ' and closeAt = 12 give Substring(6, 6).
+                        translatorAddress = translatorField.Substring(openAt + 1, closeAt - openAt - 1)
                     End If
                 Else
-                    lnk = String.Empty
+                    translatorAddress = String.Empty
                 End If
 
             Catch ex As Exception
             End Try
         Else
-            Me.TranslationLabel.Text = __txtl
-            Me.TranslationLink.Text = __linkl
+            Me.TranslationLabel.Text = translatorCaption
+            Me.TranslationLink.Text = translatorLinkText
         End If
         Helpers.PlaceBeside(Me.TranslationLink, Me.TranslationLabel, 0, True)
     End Sub
 
     Private Sub TranslationLink_LinkClicked(ByVal sender As Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles TranslationLink.LinkClicked
-        Helpers.OpenLink(Helpers.LinkAction.Open, lnk)
+        Helpers.OpenLink(Helpers.LinkAction.Open, translatorAddress)
     End Sub
 
     Private Sub MoreLanguagesLink_LinkClicked(ByVal sender As System.Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles MoreLanguagesLink.LinkClicked
@@ -137,6 +137,6 @@ Public Class __language
     End Sub
 
     Private Sub TranslateLink_LinkClicked(ByVal sender As System.Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles TranslateLink.LinkClicked
-        Helpers.OpenLink(Helpers.LinkAction.Open, _rez)
+        Helpers.OpenLink(Helpers.LinkAction.Open, _translatePage)
     End Sub
 End Class
