@@ -11,8 +11,8 @@ Public Class frmPrev
     Dim _kvalita As Byte = 10
     Dim _img_left As Single = 0.0F
     Dim _menu_h As Single = 0.0F
-    Dim _pos_x As Single = 0.0F
-    Dim _pos_y As Single = 0.0F
+    Dim _prev_width As Single = 0.0F
+    Dim _prev_height As Single = 0.0F
 
 #End Region
 
@@ -65,13 +65,13 @@ Public Class frmPrev
 
             ' The bitmap keeps tmp.bmp open until it is disposed in _close_.
             _new_image = New Bitmap(Helpers.AddBackslash(Application.UserAppDataPath) & "tmp.bmp")
-            Dim _new_width As Int32 = Screen.PrimaryScreen.WorkingArea.Width
-            Dim _new_height As Int32 = Screen.PrimaryScreen.WorkingArea.Height
+            Dim maxWidth As Int32 = Screen.PrimaryScreen.WorkingArea.Width
+            Dim maxHeight As Int32 = Screen.PrimaryScreen.WorkingArea.Height
 
             ' Both values must come back positive, otherwise _prev draws nothing.
-            Dim pom As Integer() = Config.FitSize(_new_image.Width, _new_image.Height, _new_width, _new_height, _new_image.HorizontalResolution, _new_image.VerticalResolution, False)
-            _pos_x = pom(0)
-            _pos_y = pom(1)
+            Dim pom As Integer() = Config.FitSize(_new_image.Width, _new_image.Height, maxWidth, maxHeight, _new_image.HorizontalResolution, _new_image.VerticalResolution, False)
+            _prev_width = pom(0)
+            _prev_height = pom(1)
 
             _prev(-1)
 
@@ -84,7 +84,7 @@ Public Class frmPrev
             End If
 
             ' The client area gets the toolbar height on top of the image height.
-            Me.SetClientSizeCore(_pos_x, _pos_y + ts.Height)
+            Me.SetClientSizeCore(_prev_width, _prev_height + ts.Height)
 
             With Me
 
@@ -111,7 +111,7 @@ Public Class frmPrev
         Me._procent = _procent
 
         ' Nothing is drawn until the form exists and a positive size is known.
-        If Me.Created And ((_pos_x > 0) And (_pos_y > 0)) Then
+        If Me.Created And ((_prev_width > 0) And (_prev_height > 0)) Then
 
             Dim g As Graphics
 
@@ -121,43 +121,43 @@ Public Class frmPrev
                     ' Fit height is the working area minus the window's non-client height and a
                     ' 100 px margin; the width follows the aspect ratio. Example: area 1040, frame
                     ' 30, image 4000x3000 gives 910 high, about 1213 wide, 30 percent.
-                    Me._pos_y = Screen.PrimaryScreen.WorkingArea.Height - (Me.Height - Me.ClientSize.Height) - 100
-                    _pos_x = _pos_y / (_new_image.Height / _new_image.Width)
-                    Me._procent = _pos_x * 100 / _new_image.Width
+                    Me._prev_height = Screen.PrimaryScreen.WorkingArea.Height - (Me.Height - Me.ClientSize.Height) - 100
+                    _prev_width = _prev_height / (_new_image.Height / _new_image.Width)
+                    Me._procent = _prev_width * 100 / _new_image.Width
                 End If
             Else
                 '/*** Nahled dle velikosti ***/
                 If _new_image.Width > _new_image.Height Then
                     ' Landscape images scale by width; 50 percent of 4000x3000 gives 2000x1500.
-                    _pos_x = (_new_image.Width * _procent) / 100
-                    _pos_y = _pos_x / (_new_image.Width / _new_image.Height)
+                    _prev_width = (_new_image.Width * _procent) / 100
+                    _prev_height = _prev_width / (_new_image.Width / _new_image.Height)
                 Else
-                    _pos_y = (_new_image.Height * _procent) / 100
-                    _pos_x = _pos_y / (_new_image.Height / _new_image.Width)
+                    _prev_height = (_new_image.Height * _procent) / 100
+                    _prev_width = _prev_height / (_new_image.Height / _new_image.Width)
                 End If
 
                 ' The percent is recomputed from the width and rounded into the Integer field.
-                Me._procent = _pos_x * 100 / _new_image.Width
+                Me._procent = _prev_width * 100 / _new_image.Width
 
             End If
 
             ' The canvas includes the toolbar strip so the image can sit below it.
-            Dim _pom As New Bitmap(CInt(_pos_x), CInt(_pos_y + ts.Height))
+            Dim _pom As New Bitmap(CInt(_prev_width), CInt(_prev_height + ts.Height))
             g = Graphics.FromImage(_pom)
 
             ' Tile counts use the client size; the inclusive loops add one extra row and column,
             ' clipped by the canvas.
-            Dim w As Integer = CInt(Math.Ceiling(Me.ClientSize.Width / ImageResources.TextureLeather.Width))
-            Dim h As Integer = CInt(Math.Ceiling(Me.ClientSize.Height / ImageResources.TextureLeather.Height))
+            Dim tilesAcross As Integer = CInt(Math.Ceiling(Me.ClientSize.Width / ImageResources.TextureLeather.Width))
+            Dim tilesDown As Integer = CInt(Math.Ceiling(Me.ClientSize.Height / ImageResources.TextureLeather.Height))
 
-            For i As Int16 = 0 To w
-                For j As Int16 = 0 To h
+            For i As Int16 = 0 To tilesAcross
+                For j As Int16 = 0 To tilesDown
                     g.DrawImage(ImageResources.TextureLeather, New Rectangle(ImageResources.TextureLeather.Width * i, ts.Height + ImageResources.TextureLeather.Height * j, ImageResources.TextureLeather.Width, ImageResources.TextureLeather.Height), New Rectangle(0, 0, ImageResources.TextureLeather.Width, ImageResources.TextureLeather.Height), GraphicsUnit.Pixel)
                 Next
             Next
 
             '/*** Nahled ***/
-            g.DrawImage(_new_image, New Rectangle(_img_left, _menu_h, _pos_x, _pos_y), New Rectangle(0, 0, _new_image.Width, _new_image.Height), GraphicsUnit.Pixel)
+            g.DrawImage(_new_image, New Rectangle(_img_left, _menu_h, _prev_width, _prev_height), New Rectangle(0, 0, _new_image.Width, _new_image.Height), GraphicsUnit.Pixel)
 
             '/*** Rozliseni ***/
 
