@@ -1,6 +1,6 @@
 Imports Microsoft.Win32
 Public Class folders
-    Private rk As RegistryKey
+    Private favoritesKey As RegistryKey
 
 #Region "Inicializace"
 
@@ -19,7 +19,7 @@ Public Class folders
     Private Sub folders_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed
         ' Every change is already stored, so closing only releases the key and reloads the tree if
         ' something changed.
-        rk.Close()
+        favoritesKey.Close()
         If bZmeny_Pouzit_ihned Then My.Forms.Form1.NactiOblibeneSlozky()
     End Sub
 
@@ -33,30 +33,30 @@ Public Class folders
 
         ' Opened writable because every action writes straight to this key. It stays open until
         ' the form closes.
-        rk = Registry.CurrentUser.OpenSubKey(RegistrySubKey & Application.ProductName & "\Favorites", True)
-        If rk Is Nothing Then
+        favoritesKey = Registry.CurrentUser.OpenSubKey(RegistrySubKey & Application.ProductName & "\Favorites", True)
+        If favoritesKey Is Nothing Then
             Registry.CurrentUser.CreateSubKey(RegistrySubKey & Application.ProductName & "\Favorites").Close()
-            rk = Registry.CurrentUser.OpenSubKey(RegistrySubKey & Application.ProductName & "\Favorites", True)
+            favoritesKey = Registry.CurrentUser.OpenSubKey(RegistrySubKey & Application.ProductName & "\Favorites", True)
         End If
 
-        Dim values() As String = rk.GetValueNames
+        Dim values() As String = favoritesKey.GetValueNames
         If values.Length > 0 Then
-            Dim s As String, a() As String, i As ListViewItem
+            Dim entry As String, parts() As String, item As ListViewItem
             For x As Short = 0 To values.Length - 1
-                s = rk.GetValue(values(x))
+                entry = favoritesKey.GetValue(values(x))
                 ' Each value holds "caption|path". Values without a separator are skipped but stay
                 ' in the registry.
-                If s = String.Empty OrElse s.IndexOf("|") = -1 Then Continue For
-                a = s.Split("|")
-                i = New ListViewItem
+                If entry = String.Empty OrElse entry.IndexOf("|") = -1 Then Continue For
+                parts = entry.Split("|")
+                item = New ListViewItem
                 ' The tag keeps the registry value name, which rename, relocate and delete use to
                 ' find the entry.
-                i.Text = a(0) : i.ImageIndex = 0 : i.SubItems.Add(StringCatch(a(1))) : i.Tag = values(x)
-                FolderList.Items.Add(i)
+                item.Text = parts(0) : item.ImageIndex = 0 : item.SubItems.Add(ShownPath(parts(1))) : item.Tag = values(x)
+                FolderList.Items.Add(item)
             Next
             If FolderList.Items.Count > 0 Then FolderList.Focus() : FolderList.Items(0).Selected = True
-            lv_SelectedIndexChanged()
-            lv_ItemSelectionChanged()
+            ShowPlaceholderIfEmpty()
+            UpdateToolButtons()
         End If
 
     End Sub
@@ -72,7 +72,7 @@ Public Class folders
             FolderDialog.ShowNewFolderButton = True
             If FolderDialog.ShowDialog = Windows.Forms.DialogResult.OK Then
                 bZmeny_Pouzit_ihned = True  'poté prohledat novou složku
-                rk.SetValue(FolderList.SelectedItems(0).Tag, FolderList.SelectedItems(0).SubItems(0).Text & "|" & FolderDialog.SelectedPath)
+                favoritesKey.SetValue(FolderList.SelectedItems(0).Tag, FolderList.SelectedItems(0).SubItems(0).Text & "|" & FolderDialog.SelectedPath)
                 FolderList.SelectedItems(0).SubItems(1).Text = FolderDialog.SelectedPath
             End If
         End If
@@ -91,7 +91,7 @@ Public Class folders
             ' String.Empty, so nothing is written then.
             If Not e.Label = String.Empty Then
                 bZmeny_Pouzit_ihned = True
-                rk.SetValue(FolderList.Items(e.Item).Tag, e.Label & "|" & FolderList.Items(e.Item).SubItems(1).Text)
+                favoritesKey.SetValue(FolderList.Items(e.Item).Tag, e.Label & "|" & FolderList.Items(e.Item).SubItems(1).Text)
             End If
         End If
     End Sub
@@ -99,12 +99,12 @@ Public Class folders
     Private Sub tDelete_Click(ByVal sender As Object, ByVal e As EventArgs) Handles DeleteButton.Click
         If FolderList.SelectedItems.Count > 0 Then
             bZmeny_Pouzit_ihned = True
-            rk.DeleteValue(FolderList.SelectedItems(0).Tag)
+            favoritesKey.DeleteValue(FolderList.SelectedItems(0).Tag)
             FolderList.SelectedItems(0).Remove()
 
             ' The removed row was the selection, so the tool buttons are disabled again.
-            lv_SelectedIndexChanged()
-            lv_ItemSelectionChanged()
+            ShowPlaceholderIfEmpty()
+            UpdateToolButtons()
         End If
     End Sub
 
@@ -112,7 +112,7 @@ Public Class folders
     ''' An empty list gets one placeholder row in List view and is disabled, so the placeholder
     ''' cannot be renamed, relocated or deleted.
     ''' </summary>
-    Private Sub lv_SelectedIndexChanged()
+    Private Sub ShowPlaceholderIfEmpty()
         If FolderList.Items.Count = 0 Then
             FolderList.View = View.List
             FolderList.Items.Add(ResourceTable.Messages(9800))
@@ -129,7 +129,7 @@ Public Class folders
 
     End Sub
 
-    Private Sub lv_ItemSelectionChanged()
+    Private Sub UpdateToolButtons()
         If FolderList.SelectedItems.Count = 0 Then
             LocateButton.Enabled = False : RenameButton.Enabled = False : DeleteButton.Enabled = False
         Else
@@ -143,31 +143,31 @@ Public Class folders
         FolderDialog.ShowNewFolderButton = True
         If FolderDialog.ShowDialog = Windows.Forms.DialogResult.OK Then
             bZmeny_Pouzit_ihned = True
-            Dim iMaxvalue As Short = rk.ValueCount
+            Dim iMaxvalue As Short = favoritesKey.ValueCount
             ' Value names are numbers. The probe starts at the value count and steps up past names
             ' in use. With "1", "2" and "4" stored, the count is 3 and "4" is taken, so the new
             ' value is "5".
-            Do While rk.GetValue(CStr(iMaxvalue + 1)) IsNot Nothing
+            Do While favoritesKey.GetValue(CStr(iMaxvalue + 1)) IsNot Nothing
                 iMaxvalue += 1
             Loop
             Dim sName As String = GetVolumeLabel(FolderDialog.SelectedPath)
-            rk.SetValue(iMaxvalue + 1, sName & "|" & FolderDialog.SelectedPath)
-            Dim i As New ListViewItem
-            i.Text = sName : i.ImageIndex = 0 : i.SubItems.Add(StringCatch(FolderDialog.SelectedPath)) : i.Tag = iMaxvalue + 1
+            favoritesKey.SetValue(iMaxvalue + 1, sName & "|" & FolderDialog.SelectedPath)
+            Dim item As New ListViewItem
+            item.Text = sName : item.ImageIndex = 0 : item.SubItems.Add(ShownPath(FolderDialog.SelectedPath)) : item.Tag = iMaxvalue + 1
             ' A disabled list holds only the placeholder, which must be cleared before the first
             ' real entry goes in.
             If Not FolderList.Enabled Then
                 FolderList.View = Windows.Forms.View.Details : FolderList.Items.Clear() : FolderList.Enabled = True
             End If
-            FolderList.Items.Add(i)
-            lv_ItemSelectionChanged()
+            FolderList.Items.Add(item)
+            UpdateToolButtons()
         End If
     End Sub
 
 #End Region
 
-    Private Sub lv_ItemSelectionChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles FolderList.SelectedIndexChanged
-        lv_ItemSelectionChanged()
+    Private Sub lv_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles FolderList.SelectedIndexChanged
+        UpdateToolButtons()
     End Sub
 
     Private Sub folders_Resize(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Resize
@@ -185,7 +185,7 @@ Public Class folders
     End Property
 
     ''' <summary>A stored path as the list shows it; the text is written back as the path.</summary>
-    Private Function StringCatch(ByVal path As String) As String
+    Private Function ShownPath(ByVal path As String) As String
         If path Is Nothing Then Return String.Empty
         Return path
     End Function
