@@ -1,56 +1,16 @@
 Public Class nastaveni
-    ' The names this dialog was written against, pointed at the helper, config and language
-    ' services (AppConfig, PaintHandlers, Helpers, Config, ResourceTable).
+    ' The main form, the styles found when the dialog is created, the registry value names of
+    ' the dimensions and style-picture options, the link opener and the subfolder name check.
     Private MainForm As Form1 = My.Forms.Form1
     Private designToolsList As List(Of String()) = PaintHandlers.StyleList()
-    Private styleDir As String = PaintHandlers.StyleFolder
-    Private SavePazz As String = AppConfig.SubfolderValueName
     Private PrevDimen As String = ResourceTable.Messages(1154)
     Private StyleIma As String = ResourceTable.Messages(1099)
-    Private aLANG As Func(Of Integer, Object) = Function(i) ResourceTable.Languages.Item(i)
-    Private resizeLabel As Action(Of Control, Control, Integer, Boolean) = Sub(c, reference, gap, right) Helpers.PlaceBeside(c, reference, gap, right)
-    Private regSave As Action(Of String, Object) = Sub(name, value) Config.WriteValue(name, value)
-    Private regSet As Action(Of String, Object) = regSave
-    Private setActDesignTool As Action(Of String, Boolean) = AddressOf AppConfig.ActivateStyle
     Private OpenWith As Action(Of Integer, String) = Sub(kind, target) Helpers.OpenLink(LinkAction.Open, If(target.Contains("://"), target, IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, target)))
-    Private setLanguage As Action(Of Object) = Sub(owner) My.Forms.__language.ShowDialog()
     Private testDirectory As Func(Of String, Boolean) = Function(name) name.IndexOfAny(MainForm.nepovolene_znaky) < 0
-    Private Property savePath() As String
-        Get
-            Return AppConfig.SubfolderName
-        End Get
-        Set(ByVal value As String)
-            AppConfig.SubfolderName = value
-        End Set
-    End Property
-    Private Property Prev_QUALITY() As Boolean
-        Get
-            Return AppConfig.OptionA
-        End Get
-        Set(ByVal value As Boolean)
-            AppConfig.OptionA = value
-        End Set
-    End Property
-    Private Property PrevDimension() As Boolean
-        Get
-            Return AppConfig.OptionB
-        End Get
-        Set(ByVal value As Boolean)
-            AppConfig.OptionB = value
-        End Set
-    End Property
-    Private Property StyleImage() As Boolean
-        Get
-            Return AppConfig.OptionC
-        End Get
-        Set(ByVal value As Boolean)
-            AppConfig.OptionC = value
-        End Set
-    End Property
     ''' <summary>
     ''' Index of the current language in ResourceTable.Languages.
     ''' </summary>
-    Private Function actLangLisName() As Integer
+    Private Function currentLanguageIndex() As Integer
         For i As Integer = 0 To ResourceTable.Languages.Count - 1
             If ResourceTable.Languages.Item(i)(0) = ResourceTable.LanguageCode Then Return i
         Next
@@ -62,10 +22,10 @@ Public Class nastaveni
         Me.Text = ResourceTable.Messages.Item(2001).ToString.Replace("&", String.Empty)
         lblOptions.Text = ResourceTable.Messages.Item(9)
 
-        lblLangTxt.Text = aLANG(actLangLisName)(6) & ":"
-        resizeLabel(lblLang, lblLangTxt, 0, True)
-        lblLang.Text = aLANG(actLangLisName)(1)
-        resizeLabel(btnLang, lblLangTxt, 0, True)
+        lblLangTxt.Text = ResourceTable.Languages.Item(currentLanguageIndex)(6) & ":"
+        Helpers.PlaceBeside(lblLang, lblLangTxt, 0, True)
+        lblLang.Text = ResourceTable.Languages.Item(currentLanguageIndex)(1)
+        Helpers.PlaceBeside(btnLang, lblLangTxt, 0, True)
 
         chkPrevQ.Text = ResourceTable.Messages.Item(1500)
         lblPrevDim.Text = ResourceTable.Messages.Item(1503)
@@ -73,13 +33,13 @@ Public Class nastaveni
         btnCancel.Text = ResourceTable.Messages.Item(40)
 
         lblDest.Text = ResourceTable.Messages.Item(1502) & ":"
-        txtDest.Text = savePath
+        txtDest.Text = AppConfig.SubfolderName
 
         If cbDsgTool.Items.Count > 0 Then cbDsgTool.Items(0) = ResourceTable.Messages.Item(10000)
         lblStyleAuthor.Text = ResourceTable.Messages.Item(10001) & ":"
         grbStyle.Text = ResourceTable.Messages.Item(1504)
 
-        resizeLabel(lnkStyleContact, lblStyleAuthor, 0, True)
+        Helpers.PlaceBeside(lnkStyleContact, lblStyleAuthor, 0, True)
         lnkHowCreateStyle.Text = ResourceTable.Messages.Item(10003)
         lnkStyleHome.Text = ResourceTable.Messages.Item(10004)
         chkStyleImage.Text = ResourceTable.Messages.Item(1505)
@@ -107,28 +67,28 @@ Public Class nastaveni
             cbDsgTool.Text = PaintOption
         End If
 
-        chkPrevQ.Checked = Prev_QUALITY
-        lblPrevDim.Checked = PrevDimension
-        chkStyleImage.Checked = StyleImage
+        chkPrevQ.Checked = AppConfig.OptionA
+        lblPrevDim.Checked = AppConfig.OptionB
+        chkStyleImage.Checked = AppConfig.OptionC
     End Sub
 
     Private Sub Save(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnSave.Click
         'instantne menit
-        If Prev_QUALITY <> chkPrevQ.Checked Then
-            Prev_QUALITY = chkPrevQ.Checked
-            regSet(ResourceTable.Messages(1146), Prev_QUALITY)
+        If AppConfig.OptionA <> chkPrevQ.Checked Then
+            AppConfig.OptionA = chkPrevQ.Checked
+            Config.WriteValue(ResourceTable.Messages(1146), AppConfig.OptionA)
             MainForm.SHOWimgPrev()
         End If
 
-        ' An empty box leaves savePath unchanged.
+        ' An empty box leaves the subfolder name unchanged.
         If txtDest.Text <> vbNullString Then
-            ' The old path is kept for _tPath_obnova after savePath changes.
-            Dim testpath As String = savePath
+            ' The old name is kept for _tPath_obnova after the subfolder name changes.
+            Dim previousSubfolder As String = AppConfig.SubfolderName
             If testDirectory(txtDest.Text) Then
-                savePath = txtDest.Text
-                If savePath = vbNullString Then savePath = ResourceTable.Messages.Item(49)
-                regSave(SavePazz, savePath)
-                MainForm._pathToolStripTextBox.Text = MainForm._tPath_obnova(testpath)
+                AppConfig.SubfolderName = txtDest.Text
+                If AppConfig.SubfolderName = vbNullString Then AppConfig.SubfolderName = ResourceTable.Messages.Item(49)
+                Config.WriteValue(AppConfig.SubfolderValueName, AppConfig.SubfolderName)
+                MainForm._pathToolStripTextBox.Text = MainForm._tPath_obnova(previousSubfolder)
             Else
                 ' Returns without setting DialogResult, so the dialog stays open; preview quality
                 ' is already stored, the remaining settings are not.
@@ -136,21 +96,21 @@ Public Class nastaveni
             End If
         End If
 
-        PrevDimension = lblPrevDim.Checked
-        regSave(PrevDimen, PrevDimension)
-        StyleImage = chkStyleImage.Checked
-        regSave(StyleIma, StyleImage)
+        AppConfig.OptionB = lblPrevDim.Checked
+        Config.WriteValue(PrevDimen, AppConfig.OptionB)
+        AppConfig.OptionC = chkStyleImage.Checked
+        Config.WriteValue(StyleIma, AppConfig.OptionC)
 
         If cbDsgTool.SelectedIndex = 0 Then
-            setActDesignTool(String.Empty, True)
+            AppConfig.ActivateStyle(String.Empty, True)
         Else
-            setActDesignTool(designToolsList(cbDsgTool.SelectedIndex - 1)(1), True)
+            AppConfig.ActivateStyle(designToolsList(cbDsgTool.SelectedIndex - 1)(1), True)
         End If
 
         Me.DialogResult = System.Windows.Forms.DialogResult.OK
     End Sub
 
-    Private Sub lnkMan_Designer(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cbDsgTool.SelectedIndexChanged
+    Private Sub cbDsgTool_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cbDsgTool.SelectedIndexChanged
         Dim nameAuthor, nameHome As String
         If cbDsgTool.SelectedIndex = 0 Then
             nameAuthor = " - - - "
@@ -162,9 +122,9 @@ Public Class nastaveni
             nameAuthor = designToolsList(cbDsgTool.SelectedIndex - 1)(3)
             nameHome = designToolsList(cbDsgTool.SelectedIndex - 1)(4)
 
-            ' Preview path is styleDir plus the style's id plus "_prev.jpe", e.g. id "x" gives
-            ' styleDir & "x_prev.jpe". A missing file clears the picture.
-            Dim filePREV As String = styleDir & designToolsList(cbDsgTool.SelectedIndex - 1)(1) & "_prev" & ".jpe"
+            ' Preview path is the style folder plus the style's id plus "_prev.jpe", e.g. id "x"
+            ' gives StyleFolder & "x_prev.jpe". A missing file clears the picture.
+            Dim filePREV As String = PaintHandlers.StyleFolder & designToolsList(cbDsgTool.SelectedIndex - 1)(1) & "_prev" & ".jpe"
             If System.IO.File.Exists(filePREV) Then
                 picStyle.ImageLocation = filePREV
             Else
@@ -172,25 +132,25 @@ Public Class nastaveni
             End If
         End If
 
-        Dim li As Byte
+        Dim linkOffset As Byte
 
         If (nameAuthor.Length + nameHome.Length + 2) > 30 Then
             lnkStyleContact.Text = nameAuthor & " (" & nameHome & " )"
-            li = 2
+            linkOffset = 2
         Else
             lnkStyleContact.Text = nameAuthor & " - " & nameHome & " )"
-            li = 3
+            linkOffset = 3
         End If
 
         lnkStyleContact.Links.Clear()
         lnkStyleContact.Tag = nameHome
         lnkStyleContact.LinkBehavior = LinkBehavior.AlwaysUnderline
-        ' The link region covers only the nameHome characters, starting li characters after the
-        ' author name; clicking it opens the address kept in Tag.
-        lnkStyleContact.Links.Add((nameAuthor.Length + li), nameHome.Length)
+        ' The link region covers only the nameHome characters, starting linkOffset characters after
+        ' the author name; clicking it opens the address kept in Tag.
+        lnkStyleContact.Links.Add((nameAuthor.Length + linkOffset), nameHome.Length)
     End Sub
 
-    Private Sub lnkHome_DESIGNER(ByVal sender As System.Object, ByVal e As LinkLabelLinkClickedEventArgs) Handles lnkStyleContact.LinkClicked
+    Private Sub lnkStyleContact_LinkClicked(ByVal sender As System.Object, ByVal e As LinkLabelLinkClickedEventArgs) Handles lnkStyleContact.LinkClicked
         OpenWith(7, "http://" & lnkStyleContact.Tag)
     End Sub
 
@@ -198,7 +158,7 @@ Public Class nastaveni
         OpenWith(6, "http://www.homepage.example")
     End Sub
 
-    Private Sub lnkNewDesignTool(ByVal sender As System.Object, ByVal e As LinkLabelLinkClickedEventArgs) Handles lnkHowCreateStyle.LinkClicked
+    Private Sub lnkHowCreateStyle_LinkClicked(ByVal sender As System.Object, ByVal e As LinkLabelLinkClickedEventArgs) Handles lnkHowCreateStyle.LinkClicked
         OpenWith(1, "styles_help.htm")
     End Sub
 
@@ -209,8 +169,8 @@ Public Class nastaveni
     ''' <summary>
     ''' Relabels this open dialog in the newly chosen language.
     ''' </summary>
-    Private Sub save_DEFAULT(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnLang.Click
-        setLanguage(Nothing)
+    Private Sub btnLang_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnLang.Click
+        My.Forms.__language.ShowDialog()
         iniTXT()
     End Sub
 End Class
