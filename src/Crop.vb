@@ -3,8 +3,8 @@
 ''' </summary>
 Public Class Crop
 	Dim bm As Bitmap
-	Dim bm1 As Bitmap
-	Dim g1 As Graphics
+	Dim composed As Bitmap
+	Dim composedGraphics As Graphics
 	''' <summary>
 	''' Frame top-left and size in client pixels; starts as 150x100 at the origin.
 	''' </summary>
@@ -22,8 +22,8 @@ Public Class Crop
 	End Sub
 
 	Sub Form1_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
-		' Relative path, resolved against the working directory; TST draws from bm, so it must
-		' load before any mouse move.
+		' Relative path, resolved against the working directory; DrawFrame draws from bm, so it
+		' must load before any mouse move.
 		bm = New Bitmap("vspl.bmp")
 	End Sub
 	Sub Form1_MouseMove(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles MyBase.MouseMove
@@ -44,10 +44,10 @@ Public Class Crop
 		End If
 
 		' Redraws even with no button held, so handles follow the cursor.
-		TST(b, e.X, e.Y, x, y, w, h)
+		DrawFrame(b, e.X, e.Y, x, y, w, h)
 		Me.Text = String.Format("e.X: {0} x: {1} e.Y: {2} y: {3}", e.X, x, e.Y, y)
 	End Sub
-	Private Sub TST(ByVal MOUSE_DOWN As Boolean, ByVal MouseX As Single, ByVal MouseY As Single, _
+	Private Sub DrawFrame(ByVal MOUSE_DOWN As Boolean, ByVal MouseX As Single, ByVal MouseY As Single, _
 					ByVal MovableRectX As Single, ByVal MovableRectY As Single, ByVal w As Single, ByVal h As Single)
 
 		Dim MPointsArray(2) As System.Drawing.Point
@@ -56,33 +56,33 @@ Public Class Crop
 
 
 		' Composes off-screen into a fresh bitmap each call, then shows it as the background.
-		bm1 = New Bitmap(bm.Width, bm.Height)
-		g1 = Graphics.FromImage(bm1)
+		composed = New Bitmap(bm.Width, bm.Height)
+		composedGraphics = Graphics.FromImage(composed)
 
-		g1.DrawImage(bm, New Rectangle(0, 0, bm.Width, bm.Height), New Rectangle(0, 0, bm.Width, bm.Height), GraphicsUnit.Pixel)
+		composedGraphics.DrawImage(bm, New Rectangle(0, 0, bm.Width, bm.Height), New Rectangle(0, 0, bm.Width, bm.Height), GraphicsUnit.Pixel)
 
 		'ТОЧКИ
-		g1.DrawRectangle(Pens.Black, MovableRectX, MovableRectY, w, h)
+		composedGraphics.DrawRectangle(Pens.Black, MovableRectX, MovableRectY, w, h)
 
 		' Each handle is a 15x15 zone inside a corner; only the hovered corner gets the icon.
 		If MouseX >= MovableRectX And MouseX <= MovableRectX + MRectSize And MouseY >= MovableRectY And MouseY < MovableRectY + MRectSize Then
-			g1.DrawImage(ImageResources.RotationsGet, New Rectangle(MovableRectX, MovableRectY, 15, 15), New Rectangle(0, 0, 15, 15), GraphicsUnit.Pixel)
+			composedGraphics.DrawImage(ImageResources.RotationsGet, New Rectangle(MovableRectX, MovableRectY, 15, 15), New Rectangle(0, 0, 15, 15), GraphicsUnit.Pixel)
 		End If
 
 		If MouseX >= MovableRectX + w - MRectSize And MouseX <= MovableRectX + w And MouseY >= MovableRectY And MouseY < MovableRectY + MRectSize Then
-			g1.DrawImage(ImageResources.RotationsGet, New Rectangle(MovableRectX + w - MRectSize, MovableRectY, 15, 15), New Rectangle(0, 0, 15, 15), GraphicsUnit.Pixel)
+			composedGraphics.DrawImage(ImageResources.RotationsGet, New Rectangle(MovableRectX + w - MRectSize, MovableRectY, 15, 15), New Rectangle(0, 0, 15, 15), GraphicsUnit.Pixel)
 		End If
 
 		If MouseX >= MovableRectX And MouseX <= MovableRectX + MRectSize And MouseY >= MovableRectY + h - MRectSize And MouseY <= MovableRectY + h Then
-			g1.DrawImage(ImageResources.RotationsGet, New Rectangle(MovableRectX, MovableRectY + h - MRectSize, 15, 15), New Rectangle(0, 0, 15, 15), GraphicsUnit.Pixel)
+			composedGraphics.DrawImage(ImageResources.RotationsGet, New Rectangle(MovableRectX, MovableRectY + h - MRectSize, 15, 15), New Rectangle(0, 0, 15, 15), GraphicsUnit.Pixel)
 		End If
 
 		If MouseX >= MovableRectX + w - MRectSize And MouseX <= MovableRectX + w And MouseY >= MovableRectY + h - MRectSize And MouseY < MovableRectY + h Then
-			g1.DrawImage(ImageResources.RotationsGet, New Rectangle(MovableRectX + w - MRectSize, MovableRectY + h - MRectSize, 15, 15), New Rectangle(0, 0, 15, 15), GraphicsUnit.Pixel)
+			composedGraphics.DrawImage(ImageResources.RotationsGet, New Rectangle(MovableRectX + w - MRectSize, MovableRectY + h - MRectSize, 15, 15), New Rectangle(0, 0, 15, 15), GraphicsUnit.Pixel)
 		End If
-		g1.Dispose()
+		composedGraphics.Dispose()
 		Dim shown As Image = Me.BackgroundImage
-		Me.BackgroundImage = bm1
+		Me.BackgroundImage = composed
 		If shown IsNot Nothing Then shown.Dispose()
 	End Sub
 
