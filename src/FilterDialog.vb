@@ -2,7 +2,7 @@ Public Class FilterDialog
 	Inherits Form
 
 	''' <summary>
-	''' One checkbox per ImageFormats row, labelled from column 2, checked when fp.filtr contains
+	''' One checkbox per ImageFormats row, labelled from column 2, checked when Form1.filtr contains
 	''' "файлы" plus that label.
 	''' </summary>
 	Private Sub Filter_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
@@ -22,12 +22,12 @@ Public Class FilterDialog
 				filt.Checked = True
 			End If
 			' Attached after Checked is set, so loading the initial state does not run it.
-			AddHandler filt.CheckedChanged, AddressOf CountOfnSelected
+			AddHandler filt.CheckedChanged, AddressOf LockSingleChecked
 			lastTop = filt.Top
 			Me.grbFilter.Controls.Add(filt)
 		Next
 		' A single checked format is locked from the start, as a click would lock it.
-		CountOfnSelected(Nothing, Nothing)
+		LockSingleChecked(Nothing, Nothing)
 
 		Me.grbFilter.Height = lastTop + 30
 		Me.Height = lastTop + Me.grbFilter.Height + 15
@@ -50,25 +50,25 @@ Public Class FilterDialog
 				n += 1
 			End If
 		Next
-		' All formats checked uses fp.filtr_vse instead of the list.
+		' All formats checked uses Form1.filtr_vse instead of the list.
 		If n = Me.grbFilter.Controls.Count Then
 			str = My.Forms.Form1.filtr_vse
 		End If
 		My.Forms.Form1._filtr(str)
 		Me.DialogResult = Windows.Forms.DialogResult.OK
 	End Sub
-	Private Sub CountOfnSelected(ByVal sender As System.Object, ByVal e As System.EventArgs)
-		Dim NotCkecked As Short = 0
+	Private Sub LockSingleChecked(ByVal sender As System.Object, ByVal e As System.EventArgs)
+		Dim uncheckedCount As Short = 0
 		Dim filt As CheckBox, ff As CheckBox, f As CheckBox
 
 		For Each filt In grbFilter.Controls
 			If filt.Checked = False Then
-				NotCkecked = NotCkecked + 1
+				uncheckedCount = uncheckedCount + 1
 			End If
 		Next
 		' Exactly one checked box is disabled so it cannot be cleared; once another is checked,
 		' all are enabled again.
-		If NotCkecked = grbFilter.Controls.Count - 1 Then
+		If uncheckedCount = grbFilter.Controls.Count - 1 Then
 			For Each ff In grbFilter.Controls
 				If ff.Checked = True Then
 					ff.Enabled = False
