@@ -83,14 +83,14 @@ Public Class _Aktivace
         ' Must be set before anything calls CopyIniFromRes or Relok, because they all open this
         ' path.
         sAdresa = Helpers.AddBackslash(Application.UserAppDataPath) & "setting.ini"
-        Helpers._restoreWindow(Me, reg, CType(1, Helpers.DialogMode), True, CType(0, Helpers.FolderKind))
+        Helpers._restoreWindow(Me, reg, Helpers.DialogMode.Dialog, True, Helpers.FolderKind.None)
         Me.Text = Application.ProductName & " " & ResourceTable.GetText(16)
-        VersionLabel.Text = ResourceTable.GetText(12).ToLower() & " " & Helpers.GetVersion(CType(1, Helpers.FolderKind))
+        VersionLabel.Text = ResourceTable.GetText(12).ToLower() & " " & Helpers.GetVersion(Helpers.FolderKind.Program)
         IconBox.Image = Me.Icon.ToBitmap()
         NameLabel.Text = Application.ProductName
         InfoLabel.Text = ResourceTable.GetText(17) & " " & ResourceTable.GetText(18)
         TitleLabel.Text = ResourceTable.GetText(19)
-        ActivateLink.Text = Helpers.LinkAddress(CType(2, Helpers.LinkAction))
+        ActivateLink.Text = Helpers.LinkAddress(Helpers.LinkAction.Homepage)
         MoreInfoLabel.Text = ResourceTable.GetText(31) & ":"
         ActivationLabel.Text = ResourceTable.GetText(21) & ":"
         KeyLabel.Text = ResourceTable.GetText(22) & ":"
@@ -234,11 +234,11 @@ Public Class _Aktivace
                     End If
                 End If
                 ' Written on every successful pass, so the next start reuses the same sSP index i.
-                reg.SetValue("PL_Seriovy", Helpers.GetVersion(CType(0, Helpers.FolderKind)) & "." & i & "." & sMD)
+                reg.SetValue("PL_Seriovy", Helpers.GetVersion(Helpers.FolderKind.None) & "." & i & "." & sMD)
                 Try
                     Dim sU As String = Environment.UserName
-                    Dim sWorkUser As String = AppFlags.HashText(sU, CType(0, AppFlags.HashMode))
-                    sWorkUser = AppFlags.HashText(sWorkUser, CType(0, AppFlags.HashMode))
+                    Dim sWorkUser As String = AppFlags.HashText(sU, AppFlags.HashMode.User)
+                    sWorkUser = AppFlags.HashText(sWorkUser, AppFlags.HashMode.User)
                     ' Hashes the user name twice and maps its digits through table i. If hashing
                     ' throws, the user check passes and sBoki stays empty.
                     sBoki = Relok(sWorkUser, i, CodeDirection.ToCode)
@@ -260,8 +260,8 @@ Public Class _Aktivace
                     ' Decodes PL_Kulc back to "a.b.c.d" and turns each part into one SBStructure
                     ' character, appended after RegistryValues.HostKeyPrefix.
                     sHostKey = RegistryValues.HostKeyPrefix & Relok(CStr(Relok(sTMP, NumberShift.Decode)), SegmentMode.Compose)
-                    sFlag = AppFlags.HashText(sHostKey, CType(2, AppFlags.HashMode))
-                    sProductCode = AppFlags.HashText(sHostKey, CType(3, AppFlags.HashMode))
+                    sFlag = AppFlags.HashText(sHostKey, AppFlags.HashMode.Flag)
+                    sProductCode = AppFlags.HashText(sHostKey, AppFlags.HashMode.Product)
                     sActCode = AppFlags.ActivationCode(sHostKey)
                     RegistrationBox.Text = sHostKey
                     AppFlags.HostKeyNumber = CLng(sFlag)
@@ -296,7 +296,7 @@ Public Class _Aktivace
                     End If
                 End If
             End If
-            ActivateLink.Text = Helpers.LinkAddress(CType(0, Helpers.LinkAction))
+            ActivateLink.Text = Helpers.LinkAddress(Helpers.LinkAction.ProductPage)
             Exit Sub
 Lab:
             If System.IO.File.Exists(sAdresa) Then
@@ -405,7 +405,7 @@ Lab:
     End Sub
 
     Private Sub LinkLabel1_LinkClicked(ByVal sender As Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs)
-        Helpers.OpenLink(CType(0, Helpers.LinkAction), String.Empty)
+        Helpers.OpenLink(Helpers.LinkAction.ProductPage, String.Empty)
     End Sub
 
     Private Sub cmdPlay_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PlayButton.Click
@@ -423,7 +423,7 @@ Lab:
     End Sub
 
     Private Sub LinkLabel2_LinkClicked(ByVal sender As Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles WebsiteLink.LinkClicked
-        Helpers.OpenLink(CType(2, Helpers.LinkAction), String.Empty)
+        Helpers.OpenLink(Helpers.LinkAction.Homepage, String.Empty)
     End Sub
 
     ''' <summary>
@@ -463,7 +463,7 @@ Lab:
     End Sub
 
     Private Sub lblAct_LinkClicked(ByVal sender As Object, ByVal e As LinkLabelLinkClickedEventArgs) Handles ActivateLink.LinkClicked
-        Helpers.OpenLink(CType(0, Helpers.LinkAction), String.Empty)
+        Helpers.OpenLink(Helpers.LinkAction.ProductPage, String.Empty)
     End Sub
 
     ''' <summary>
