@@ -20,14 +20,14 @@ Public Class _Aktivace
 
     Dim sHostKey, sFlag, sProductCode, sActCode As String
     Dim sSD As String
-    Dim sCheck1, sCheck2 As String
+    Dim sRegistryCheck, sFileCheck As String
     Dim reg As RegistryKey
     Dim iTrvani As Byte = 5
     Dim FileName As String = Helpers.AddBackslash(Application.UserAppDataPath) & "MIATAX.8a0x"
-    Dim cd As Short = 23
-    Dim cr As Short = 148
-    Dim ca As Short = 83
-    Dim cy As Integer() _
+    Dim productOffset As Short = 23
+    Dim checkOffset As Short = 148
+    Dim userOffset As Short = 83
+    Dim fillerDigits As Integer() _
     = {5, 9, 7, 1, 0, 2, 3, 4, _
     7, 8, 9, 5, 4, 1, 2, 8, _
     7, 3, 4, 6, 7, 5, 0, 4}
@@ -75,13 +75,13 @@ Public Class _Aktivace
         New String() {"-1", "O", "D", "Z", "Y", "B", "G", "0", "S", "5"}}
     Dim arrNumbers As Byte() = {0, 0, 0, 0}
     Dim sUD As String = String.Empty
-    Dim sO As String = String.Empty
+    Dim sGeneratedCode As String = String.Empty
     Dim sAdresa As String
 
     Private Sub Aktivace_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Load
         Dim i, nKod As Byte
-        ' Must be set before anything calls CopyIniFromRes or Relok, because they all open this
-        ' path.
+        ' Must be set before anything calls CopyIniFromRes, WriteIniCode or ReadIniKey, because
+        ' they all open this path.
         sAdresa = Helpers.AddBackslash(Application.UserAppDataPath) & "setting.ini"
         Helpers._restoreWindow(Me, reg, Helpers.DialogMode.Dialog, True, Helpers.FolderKind.None)
         Me.Text = Application.ProductName & " " & ResourceTable.GetText(16)
@@ -98,7 +98,7 @@ Public Class _Aktivace
         ExitButton.Text = ResourceTable.GetText(3)
         PlayButton.Text = ResourceTable.GetText(24)
         ' Shows the starting count before the first timer tick.
-        Tmr_Tick()
+        ShowCountdown()
 
         Dim sTMP As String
         Dim rdr As System.IO.StreamReader
@@ -189,17 +189,17 @@ Public Class _Aktivace
                                 bNacitani(1) = True
                                 bNacitani(2) = True
                                 GenerateCode()
-                                Relok(sO)
-                                reg.SetValue("PL_Kulc", Relok(sO, NumberShift.Encode))
+                                WriteIniCode(sGeneratedCode)
+                                reg.SetValue("PL_Kulc", ShiftNumbers(sGeneratedCode, NumberShift.Encode))
                             Else
                                 bNacitani(1) = False
                             End If
                         End If
                     ElseIf sHe.Substring(1, 1) = sHe.Substring(0, 1) And sHe.Substring(2, 1) = sHe.Substring(0, 1) Then
                         sEndStatus = sHe.Substring(0, 1)
-                        For sVia As Byte = 0 To sSP.Length - 1
-                            If sSP(sVia).Substring(0, 1) = sEndStatus Then
-                                nKod = sVia
+                        For iKey As Byte = 0 To sSP.Length - 1
+                            If sSP(iKey).Substring(0, 1) = sEndStatus Then
+                                nKod = iKey
                                 Exit For
                             End If
                         Next
@@ -209,7 +209,7 @@ Public Class _Aktivace
                             bNacitani(1) = False
                         End If
                         Dim oZaznamKULC As Object = reg.GetValue("PL_Kulc", String.Empty)
-                        oZaznamKULC = Relok(CStr(oZaznamKULC), NumberShift.Decode)
+                        oZaznamKULC = ShiftNumbers(CStr(oZaznamKULC), NumberShift.Decode)
                         If oZaznamKULC <> String.Empty Then
                             If oZaznamKULC.ToString.Length > 0 Then
                                 Dim sKodik() As String
@@ -241,7 +241,7 @@ Public Class _Aktivace
                     sWorkUser = AppFlags.HashText(sWorkUser, AppFlags.HashMode.User)
                     ' Hashes the user name twice and maps its digits through table i. If hashing
                     ' throws, the user check passes and sBoki stays empty.
-                    sBoki = Relok(sWorkUser, i, CodeDirection.ToCode)
+                    sBoki = MapDigits(sWorkUser, i, CodeDirection.ToCode)
                     If reg.GetValue("PL_atd", String.Empty) = String.Empty Then
                         reg.SetValue("PL_atd", sWorkUser)
                         bNacitani(3) = True
@@ -259,7 +259,7 @@ Public Class _Aktivace
                 If sTMP <> String.Empty Then
                     ' Decodes PL_Kulc back to "a.b.c.d" and turns each part into one SBStructure
                     ' character, appended after RegistryValues.HostKeyPrefix.
-                    sHostKey = RegistryValues.HostKeyPrefix & Relok(CStr(Relok(sTMP, NumberShift.Decode)), SegmentMode.Compose)
+                    sHostKey = RegistryValues.HostKeyPrefix & ConvertSegments(CStr(ShiftNumbers(sTMP, NumberShift.Decode)), SegmentMode.Compose)
                     sFlag = AppFlags.HashText(sHostKey, AppFlags.HashMode.Flag)
                     sProductCode = AppFlags.HashText(sHostKey, AppFlags.HashMode.Product)
                     sActCode = AppFlags.ActivationCode(sHostKey)
@@ -271,25 +271,25 @@ Public Class _Aktivace
                         sRadka = rdr.ReadToEnd
                         rdr.Close()
                         If sRadka <> String.Empty Then
-                            ' The stored file must be longer than cr + 100 (248) before the three
-                            ' fields are parsed. Write_History produces about 1551 characters,
-                            ' which clears this.
-                            If sRadka.Length > cr + 100 Then
-                                Dim iCL, iLU, iCD As Short
-                                Dim sADU, sVEC, sST As String
-                                iCL = Short.Parse(sRadka.Substring(cd - 2, 2))
-                                iLU = Short.Parse(sRadka.Substring(cr - 2, 2))
-                                iCD = Short.Parse(sRadka.Substring(ca - 2, 2))
-                                sST = sRadka.Substring(cd, iCL)
-                                sVEC = sRadka.Substring(cr, iLU)
-                                sADU = sRadka.Substring(ca, iCD)
+                            ' The stored file must be longer than checkOffset + 100 (248) before
+                            ' the three fields are parsed. Write_History produces about 1551
+                            ' characters, which clears this.
+                            If sRadka.Length > checkOffset + 100 Then
+                                Dim iProductLen, iCheckLen, iUserLen As Short
+                                Dim sUserField, sCheckField, sProductField As String
+                                iProductLen = Short.Parse(sRadka.Substring(productOffset - 2, 2))
+                                iCheckLen = Short.Parse(sRadka.Substring(checkOffset - 2, 2))
+                                iUserLen = Short.Parse(sRadka.Substring(userOffset - 2, 2))
+                                sProductField = sRadka.Substring(productOffset, iProductLen)
+                                sCheckField = sRadka.Substring(checkOffset, iCheckLen)
+                                sUserField = sRadka.Substring(userOffset, iUserLen)
                                 ' This mirrors Write_History. The product field must equal
                                 ' sProductCode, the third field must equal ActivationCode(ActivationCode(sActCode)), and
                                 ' the registry value must equal ActivationCode(sActCode). The user field must
                                 ' match sBoki unless sBoki is empty.
-                                If sST = sProductCode And sVEC = AppFlags.ActivationCode(AppFlags.ActivationCode(sActCode)) AndAlso (sADU = sBoki Or sBoki = String.Empty) AndAlso reg.GetValue(RegistryValues.ActivationValueName) = AppFlags.ActivationCode(sActCode) Then
+                                If sProductField = sProductCode And sCheckField = AppFlags.ActivationCode(AppFlags.ActivationCode(sActCode)) AndAlso (sUserField = sBoki Or sBoki = String.Empty) AndAlso reg.GetValue(RegistryValues.ActivationValueName) = AppFlags.ActivationCode(sActCode) Then
                                     AppFlags.IsLicensed = True
-                                    btnKonec_Click()
+                                    OpenMainForm()
                                 End If
                             End If
                         End If
@@ -315,89 +315,89 @@ Lab:
     End Sub
 
     Private Function Write_History() As Boolean
-        Dim bTemp As Boolean = False
-        Dim bHistory As Boolean = False
-        Dim bPI As Boolean = False
+        Dim bRegistryWritten As Boolean = False
+        Dim bFileWritten As Boolean = False
+        Dim bFieldWritten As Boolean = False
         Try
-            sCheck1 = AppFlags.ActivationCode(sActCode)
-            sCheck2 = AppFlags.ActivationCode(AppFlags.ActivationCode(sActCode))
+            sRegistryCheck = AppFlags.ActivationCode(sActCode)
+            sFileCheck = AppFlags.ActivationCode(AppFlags.ActivationCode(sActCode))
             Dim sw As New System.IO.StreamWriter(FileName, False, System.Text.Encoding.UTF8)
-            Dim ss As String = String.Empty
-            Dim sS2 As String = String.Empty
+            Dim sContent As String = String.Empty
+            Dim sLength As String = String.Empty
             ' An empty sBoki is stored as "-". Load accepts any stored value when its own sBoki is
             ' empty, so this placeholder never has to match.
             If sBoki = String.Empty Then sBoki = "-"
-            Dim ii As Short
-            ' Builds the license file as one string. At offset cd - 2 (21) it writes a two-digit
-            ' length and then sProductCode, at ca - 2 (81) a length and then sBoki, and at cr - 2
-            ' (146) a length and then sCheck2. Every other position gets one filler digit. Load
-            ' reads back at the same offsets, so cd, ca and cr must not change unless both sides
-            ' change together.
-            For ii = 0 To 1550
-                bPI = False
-                If ii = cd - 2 Then
-                    sS2 = sProductCode.Length.ToString
-                    ss += sS2.PadLeft(2, "0") + sProductCode
+            Dim iPos As Short
+            ' Builds the license file as one string. At offset productOffset - 2 (21) it writes a
+            ' two-digit length and then sProductCode, at userOffset - 2 (81) a length and then sBoki,
+            ' and at checkOffset - 2 (146) a length and then sFileCheck. Every other position gets
+            ' one filler digit. Load reads back at the same offsets, so productOffset, userOffset and
+            ' checkOffset must not change unless both sides change together.
+            For iPos = 0 To 1550
+                bFieldWritten = False
+                If iPos = productOffset - 2 Then
+                    sLength = sProductCode.Length.ToString
+                    sContent += sLength.PadLeft(2, "0") + sProductCode
                     ' Moves the counter to the last character of the field, so Next lands just
                     ' past it. For example, a code of length 8 puts "08" at 21..22 and the code at
                     ' 23..30, and the loop resumes at 31. The code must be 58 characters or fewer,
                     ' or it runs into the field at 81. Likewise sBoki must end before 146.
-                    ii = cd + sProductCode.Length - 1
-                    bPI = True
+                    iPos = productOffset + sProductCode.Length - 1
+                    bFieldWritten = True
                 End If
-                If ii = ca - 2 Then
-                    sS2 = sBoki.Length.ToString
-                    ss += sS2.PadLeft(2, "0") + sBoki
-                    ii = ca + sBoki.Length - 1
-                    bPI = True
+                If iPos = userOffset - 2 Then
+                    sLength = sBoki.Length.ToString
+                    sContent += sLength.PadLeft(2, "0") + sBoki
+                    iPos = userOffset + sBoki.Length - 1
+                    bFieldWritten = True
                 End If
-                If ii = cr - 2 Then
-                    sS2 = sCheck2.Length.ToString
-                    ss += sS2.PadLeft(2, "0") + sCheck2
-                    ii = cr + sCheck2.Length - 1
-                    bPI = True
+                If iPos = checkOffset - 2 Then
+                    sLength = sFileCheck.Length.ToString
+                    sContent += sLength.PadLeft(2, "0") + sFileCheck
+                    iPos = checkOffset + sFileCheck.Length - 1
+                    bFieldWritten = True
                 End If
-                If bPI = False Then
+                If bFieldWritten = False Then
                     Dim iRnd As Single
                     Randomize()
-                    iRnd = Math.Round(Rnd() * (cy.Length - 1))
-                    Dim iRnd2 As Short = 0
+                    iRnd = Math.Round(Rnd() * (fillerDigits.Length - 1))
+                    Dim iSwap As Short = 0
                     If iRnd = 0 Then
                         Randomize()
-                        iRnd2 = Math.Round(Rnd() * (cy.Length - 1 - 1)) + 1
-                    ElseIf iRnd = cy.Length - 1 Then
+                        iSwap = Math.Round(Rnd() * (fillerDigits.Length - 1 - 1)) + 1
+                    ElseIf iRnd = fillerDigits.Length - 1 Then
                         Randomize()
-                        iRnd2 = Math.Round(Rnd() * (iRnd - 1))
+                        iSwap = Math.Round(Rnd() * (iRnd - 1))
                     Else
                         Randomize()
                         If ((Math.Round(Rnd() * 3) + 1) Mod 2) = 0 Then
                             Randomize()
-                            iRnd2 = Math.Round(Rnd() * (iRnd - 1))
+                            iSwap = Math.Round(Rnd() * (iRnd - 1))
                         Else
                             Randomize()
-                            iRnd2 = Math.Round(Rnd() * (cy.Length - 1 - iRnd)) + iRnd
+                            iSwap = Math.Round(Rnd() * (fillerDigits.Length - 1 - iRnd)) + iRnd
                         End If
                     End If
-                    ' The filler digits come from cy, with two entries swapped after each pick. cy
-                    ' is a field, so its order carries over into later calls. The filler is never
-                    ' read back; only the three length-prefixed fields matter.
-                    ss += cy(iRnd).ToString()
-                    Dim ir As Byte = cy(iRnd)
-                    cy(iRnd) = cy(iRnd2)
-                    cy(iRnd2) = ir
+                    ' The filler digits come from fillerDigits, with two entries swapped after each
+                    ' pick. fillerDigits is a field, so its order carries over into later calls. The
+                    ' filler is never read back; only the three length-prefixed fields matter.
+                    sContent += fillerDigits(iRnd).ToString()
+                    Dim ir As Byte = fillerDigits(iRnd)
+                    fillerDigits(iRnd) = fillerDigits(iSwap)
+                    fillerDigits(iSwap) = ir
                 End If
             Next
-            sw.Write(ss)
-            bHistory = True
+            sw.Write(sContent)
+            bFileWritten = True
             sw.Close()
             ' The write only counts once the registry value reads back equal. The function returns
             ' True only if both the file and the registry value were written.
-            reg.SetValue(RegistryValues.ActivationValueName, sCheck1)
-            If reg.GetValue(RegistryValues.ActivationValueName) = sCheck1 Then bTemp = True
+            reg.SetValue(RegistryValues.ActivationValueName, sRegistryCheck)
+            If reg.GetValue(RegistryValues.ActivationValueName) = sRegistryCheck Then bRegistryWritten = True
         Catch ex As Exception
             MessageBox.Show(ResourceTable.GetText(25), Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Warning)
         End Try
-        If bHistory And bTemp Then Return True Else Return False
+        If bFileWritten And bRegistryWritten Then Return True Else Return False
     End Function
 
     Private Sub btnKonec_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ExitButton.Click
@@ -409,20 +409,20 @@ Lab:
     End Sub
 
     Private Sub cmdPlay_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PlayButton.Click
-        btnKonec_Click()
+        OpenMainForm()
     End Sub
 
     ''' <summary>
-    ''' This parameterless overload goes on into the application by showing the main form and
-    ''' closing this one. The overload that handles ExitButton quits the application instead.
+    ''' Goes on into the application by showing the main form and closing this one. ExitButton
+    ''' quits the application instead.
     ''' </summary>
-    Private Sub btnKonec_Click()
+    Private Sub OpenMainForm()
         AppFlags.MainFormStarted = True
         My.Forms.Form1.Show()
         Me.Close()
     End Sub
 
-    Private Sub LinkLabel2_LinkClicked(ByVal sender As Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles WebsiteLink.LinkClicked
+    Private Sub WebsiteLink_LinkClicked(ByVal sender As Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles WebsiteLink.LinkClicked
         Helpers.OpenLink(Helpers.LinkAction.Homepage, String.Empty)
     End Sub
 
@@ -431,7 +431,7 @@ Lab:
     ''' label, enables PlayButton and stops the timer. That is five ticks, about five seconds.
     ''' Because of the stop at 1, the Byte never wraps below zero.
     ''' </summary>
-    Private Sub Tmr_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CountdownTimer.Tick
+    Private Sub CountdownTimer_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CountdownTimer.Tick
         If iTrvani = 1 Then
             CountdownLabel.Visible = False
             PlayButton.Enabled = True
@@ -439,10 +439,10 @@ Lab:
             Exit Sub
         End If
         iTrvani = iTrvani - 1
-        Tmr_Tick()
+        ShowCountdown()
     End Sub
 
-    Private Sub Tmr_Tick()
+    Private Sub ShowCountdown()
         CountdownLabel.Text = iTrvani
     End Sub
 
@@ -453,7 +453,7 @@ Lab:
                 MessageBox.Show(String.Format(ResourceTable.GetText(26), vbCrLf), Application.ProductName, _
                                 MessageBoxButtons.OK, MessageBoxIcon.Information)
                 AppFlags.IsLicensed = True
-                Me.btnKonec_Click()
+                Me.OpenMainForm()
             Else
                 MessageBox.Show(ResourceTable.GetText(27), Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Warning)
             End If
@@ -478,10 +478,10 @@ Lab:
     End Sub
 
     ''' <summary>
-    ''' ToCode replaces each digit d with SBStr(iMD)(d) and drops any character that is not a digit.
-    ''' iMD must be 0..4.
+    ''' ToCode replaces each digit d with SBStr(iTable)(d) and drops any character that is not a
+    ''' digit. iTable must be 0..4.
     ''' </summary>
-    Private Function Relok(ByVal sFrom As String, ByVal iMD As Byte, ByVal t As CodeDirection) As Object
+    Private Function MapDigits(ByVal sFrom As String, ByVal iTable As Byte, ByVal direction As CodeDirection) As Object
         Dim sR As String = String.Empty
         Dim iC, iCT As Byte
         Dim sTMP As String
@@ -491,24 +491,24 @@ Lab:
         SBStr(2) = New String() {"0", "-1", "G", "B", "5", "S", "D", "Z", "O", "Y"}
         SBStr(3) = New String() {"-1", "B", "D", "5", "0", "O", "G", "Y", "0", "S"}
         SBStr(4) = New String() {"G", "0", "D", "Y", "B", "Z", "S", "O", "-1", "5"}
-        If t = CodeDirection.ToCode Then
+        If direction = CodeDirection.ToCode Then
             For iC = 0 To sFrom.Length - 1
                 sTMP = sFrom.Substring(iC, 1)
-                If IsNumeric(sTMP) Then sR += SBStr(iMD)(Byte.Parse(sTMP))
+                If IsNumeric(sTMP) Then sR += SBStr(iTable)(Byte.Parse(sTMP))
             Next
         End If
-        If t = CodeDirection.FromCode Then
+        If direction = CodeDirection.FromCode Then
             For iC = 0 To sFrom.Length - 1
                 sTMP = sFrom.Substring(iC, 1)
-                For iCT = 0 To SBStr(iMD).Length
-                    If sTMP = SBStr(iMD)(iCT) Then
+                For iCT = 0 To SBStr(iTable).Length
+                    If sTMP = SBStr(iTable)(iCT) Then
                         sR += CStr(iCT)
                         Exit For
                     End If
                 Next
             Next
         End If
-        Relok = sR
+        MapDigits = sR
     End Function
 
     Private Sub GenerateCode()
@@ -516,8 +516,8 @@ Lab:
             Randomize()
             arrNumbers(i) = CByte(Math.Round(Rnd() * (SBStructure(i).Length - 1)))
             sUD += SBStructure(i)(arrNumbers(i))
-            If i > 0 Then sO += "."
-            sO += CStr(arrNumbers(i))
+            If i > 0 Then sGeneratedCode += "."
+            sGeneratedCode += CStr(arrNumbers(i))
         Next
     End Sub
 
@@ -526,11 +526,11 @@ Lab:
     ''' must be at most four parts, each within its row's length. Tail returns the last seven
     ''' characters of a 10-character string. Any other length gives an empty result.
     ''' </summary>
-    Private Function Relok(ByVal t As String, ByVal i As SegmentMode) As Object
+    Private Function ConvertSegments(ByVal sText As String, ByVal mode As SegmentMode) As Object
         Dim sAd As String = String.Empty
-        Dim sbp As String = t
-        If i = SegmentMode.ParseLong AndAlso t.Length = 10 Then sbp = t.Substring(3)
-        If (i = SegmentMode.Parse Or i = SegmentMode.ParseLong) AndAlso sbp.Length = 7 Then
+        Dim sbp As String = sText
+        If mode = SegmentMode.ParseLong AndAlso sText.Length = 10 Then sbp = sText.Substring(3)
+        If (mode = SegmentMode.Parse Or mode = SegmentMode.ParseLong) AndAlso sbp.Length = 7 Then
             Dim sPole() As String = New String(3) {sbp.Substring(0, 2), sbp.Substring(2, 2), sbp.Substring(4, 2), sbp.Substring(6, 1)}
             If sPole.Length = 4 Then
                 Dim ix, iy As Byte
@@ -545,7 +545,7 @@ Lab:
                 Next
             End If
         End If
-        If i = SegmentMode.Compose Then
+        If mode = SegmentMode.Compose Then
             If sbp.Length > 0 Then
                 Dim ix As Byte
                 Dim sPole() As String = sbp.Split(".")
@@ -554,15 +554,15 @@ Lab:
                 Next
             End If
         End If
-        If i = SegmentMode.Tail Then
-            If t.Length = 10 Then
-                sAd = t.Substring(3)
+        If mode = SegmentMode.Tail Then
+            If sText.Length = 10 Then
+                sAd = sText.Substring(3)
             End If
         End If
-        Relok = sAd
+        ConvertSegments = sAd
     End Function
 
-    Private Function Relok() As Object
+    Private Function ReadIniKey() As Object
         Dim sKey As String = String.Empty
         Dim sRadka As String = String.Empty
         Dim reader_input As New System.IO.StreamReader(sAdresa, System.Text.Encoding.UTF8)
@@ -579,11 +579,11 @@ Lab:
     End Function
 
     ''' <summary>
-    ''' Rewrites every line containing "Code" with the first four dot parts of sSP, so sSP needs at
-    ''' least four. The file is written back with CRLF between lines and no trailing newline.
+    ''' Rewrites every line containing "Code" with the first four dot parts of sCode, so sCode needs
+    ''' at least four. The file is written back with CRLF between lines and no trailing newline.
     ''' </summary>
-    Private Sub Relok(ByVal sSP As String)
-        Dim sVNov As String = sSP
+    Private Sub WriteIniCode(ByVal sCode As String)
+        Dim sVNov As String = sCode
         Dim PoleVerJ() As String = sVNov.Split(".")
         Dim reader_input As New System.IO.StreamReader(sAdresa, System.Text.Encoding.UTF8)
         Dim sRadek As String = String.Empty
@@ -614,20 +614,20 @@ Lab:
         writer.Close()
     End Sub
 
-    Private Function Relok(ByVal StringKeyOrVersion As String, ByVal TP As NumberShift) As Object
+    Private Function ShiftNumbers(ByVal StringKeyOrVersion As String, ByVal shift As NumberShift) As Object
         Dim strWorkingKey As String = String.Empty
         If StringKeyOrVersion.Length > 0 Then
             Dim i As Byte
             Dim sB() As String = StringKeyOrVersion.Split(".")
             For i = 0 To sB.Length - 1
                 If i > 0 Then strWorkingKey += "."
-                If TP = NumberShift.Encode Then
+                If shift = NumberShift.Encode Then
                     If IsNumeric(sB(i)) Then
                         If CDbl(sB(i)) < 0 Then sB(i) = CStr(0)
                         strWorkingKey += (CInt(sB(i)) + 150).ToString
                     End If
                 End If
-                If TP = NumberShift.Decode Then
+                If shift = NumberShift.Decode Then
                     If IsNumeric(sB(i)) Then
                         If CDbl(sB(i)) < 150 Then sB(i) = CStr(150)
                         strWorkingKey += (CInt(sB(i)) - 150).ToString
@@ -644,7 +644,7 @@ Lab:
     ''' so the next pass follows the first-run path. It returns False only if an exception occurs.
     ''' </summary>
     Private Function CopyIniFromRes() As Object
-        Dim sb As Boolean = True
+        Dim bCopied As Boolean = True
         Try
             Dim sOut As New System.IO.StreamWriter(sAdresa)
             sOut.Write(Icons.SettingsTemplate())
@@ -659,8 +659,8 @@ Lab:
                 reg.DeleteValue("PL_atd")
             End If
         Catch ex As Exception
-            sb = False
+            bCopied = False
         End Try
-        Return sb
+        Return bCopied
     End Function
 End Class
