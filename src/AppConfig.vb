@@ -7,15 +7,15 @@ Module AppConfig
     ''' <summary>
     ''' Id of the active style (its file name in PaintHandlers.StyleFolder); empty = no style.
     ''' </summary>
-    Public PaintOption As String = String.Empty
+    Public ActiveStyle As String = String.Empty
     Public LanguageName As String = String.Empty
     ''' <summary>
-    ''' nastaveni: OptionA = preview quality, OptionB = show the dimensions on the preview,
-    ''' OptionC = paint the style's picture.
+    ''' The options dialog's switches: preview quality, the dimensions shown on the preview, and
+    ''' the style's picture painted.
     ''' </summary>
-    Public OptionA As Boolean = True
-    Public OptionB As Boolean = True
-    Public OptionC As Boolean = True
+    Public PreviewQuality As Boolean = True
+    Public ShowPreviewDimensions As Boolean = True
+    Public ShowStyleImage As Boolean = True
     ''' <summary>
     ''' Registry value name of the output subfolder name (nastaveni's SavePazz).
     ''' </summary>
@@ -36,17 +36,6 @@ Module AppConfig
         End Set
     End Property
 
-    Public ReadOnly Property _up_folder() As String
-        Get
-            Return SubfolderName
-        End Get
-    End Property
-
-    Public ReadOnly Property DaOrezyFotku() As Boolean
-        Get
-            Return OptionB
-        End Get
-    End Property
 
     ''' <summary>
     ''' Activates style id ("" = none): loads its file into Form1.design, applies it through
@@ -54,12 +43,12 @@ Module AppConfig
     ''' </summary>
     Public Sub ActivateStyle(ByVal id As String, ByVal store As Boolean)
         Dim f As Form1 = My.Forms.Form1
-        PaintOption = id
+        ActiveStyle = id
         f.design = PaintHandlers.LoadDesign(id)
         f.DesignStart()
-        If PaintOption = String.Empty Then f.nastaveni()
+        If ActiveStyle = String.Empty Then f.nastaveni()
         PaintHandlers.RefreshLayout(f)
-        If store Then Config.WriteValue(f.StyleValueName, PaintOption)
+        If store Then Config.WriteValue(f.StyleValueName, ActiveStyle)
     End Sub
 
 End Module

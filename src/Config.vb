@@ -154,7 +154,7 @@ Public Module Config
     End Function
 
     ''' <summary>The output name of a file: its name without folder.</summary>
-    Public Function ReadEntry(ByVal path As String) As String
+    Public Function OutputName(ByVal path As String) As String
         Return IO.Path.GetFileName(path)
     End Function
 
@@ -181,7 +181,7 @@ Public Module Config
     End Sub
 
     ''' <summary>The stored name is usable: not empty and free of characters a folder name refuses.</summary>
-    Public Function LanguageExists(ByVal name As String) As Boolean
+    Public Function IsValidFolderName(ByVal name As String) As Boolean
         Return Not String.IsNullOrEmpty(name) AndAlso name.IndexOfAny(IO.Path.GetInvalidFileNameChars()) = -1
     End Function
 

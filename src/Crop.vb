@@ -21,12 +21,12 @@ Public Class Crop
 
 	End Sub
 
-	Sub Form1_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
+	Sub Crop_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
 		' Relative path, resolved against the working directory; DrawFrame draws from bm, so it
 		' must load before any mouse move.
 		bm = New Bitmap("vspl.bmp")
 	End Sub
-	Sub Form1_MouseMove(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles MyBase.MouseMove
+	Sub Crop_MouseMove(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles MyBase.MouseMove
 		Dim b As Boolean = False
 
 		If e.Button = Windows.Forms.MouseButtons.Left Then

@@ -25,9 +25,9 @@ Public Enum EffectDrawMode
 End Enum
 
 Public Enum DragStage
-    poradiTextu = 0
-    tbTexty = 1
-    is_leave = 2
+    Drop = 0
+    Over = 1
+    Leave = 2
 End Enum
 
 Public Enum RotateDirection

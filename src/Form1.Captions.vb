@@ -166,10 +166,10 @@ Partial Public Class Form1
     End Sub
 
     Private Sub OnStopThumbnailsClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles _stopToolStripButton.Click
-        SetRunState(True)
+        SetThumbnailsPaused(True)
     End Sub
 
-    Private Sub SetRunState(ByVal paused As Boolean)
+    Private Sub SetThumbnailsPaused(ByVal paused As Boolean)
         If paused Then
             _thumbTimer.Enabled = False
             _stopToolStripButton.Enabled = False

@@ -26,13 +26,13 @@ Partial Public Class Form1
         AddHandler itm.Click, AddressOf OnSaveFavoriteClicked
 
         RemoveHandler itm.Paint, AddressOf PaintHandlers.PaintItem
-        ' The custom paint handler is attached only when AppConfig.PaintOption is not empty.
-        If AppConfig.PaintOption <> String.Empty Then AddHandler itm.Paint, AddressOf PaintHandlers.PaintItem
+        ' The custom paint handler is attached only when AppConfig.ActiveStyle is not empty.
+        If AppConfig.ActiveStyle <> String.Empty Then AddHandler itm.Paint, AddressOf PaintHandlers.PaintItem
 
 
     End Sub
 
-    Private Sub OnFavoriteItemClicked(sender As Object, e As System.EventArgs)
+    Private Sub OnFormatItemClicked(sender As Object, e As System.EventArgs)
         SelectExportFormat(CInt(DirectCast(sender, ToolStripMenuItem).Tag))
     End Sub
 
@@ -314,7 +314,7 @@ Partial Public Class Form1
     End Sub
 
     Private Sub OnRefreshClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles _refreshToolStripButton.Click
-        SetRunState(True)
+        SetThumbnailsPaused(True)
         Nacti(String.Empty, ListingMode.Default)
     End Sub
 
@@ -386,17 +386,17 @@ Partial Public Class Form1
         ' Runs only in mode 1. Each name must contain "." plus an extension from column 2 of
         ' ImageFormats. The name is lowercased, so only lowercase entries can match, and the
         ' extension may appear anywhere in the name.
-        If _resultNameComboBox.SelectedIndex = 1 AndAlso _effectList.Count > 0 Then
+        If _resultNameComboBox.SelectedIndex = 1 AndAlso _outputNames.Count > 0 Then
             Dim hasExtension As Boolean
             Dim i As Int16
             Dim chyby As String
             Dim k As Int16
             Dim j As Byte
-            For i = 0 To _effectList.Count - 1
+            For i = 0 To _outputNames.Count - 1
                 hasExtension = False
 
                 For k = 0 To ImageFormats.GetUpperBound(0)
-                    If _effectList(i).ToString.ToLower.IndexOf("." & ImageFormats(k, 2)) <> -1 Then
+                    If _outputNames(i).ToString.ToLower.IndexOf("." & ImageFormats(k, 2)) <> -1 Then
                         hasExtension = True
                         Exit For
                     End If
@@ -412,14 +412,14 @@ Partial Public Class Form1
 
                 If Not hasExtension Then
 
-                    ' Warns only when OnNamePatternChanged set _isBusy, then clears it, so each retry
+                    ' Warns only when OnNamePatternChanged set _patternChanged, then clears it, so each retry
                     ' gives at most one message. The first bad name stops the check.
-                    If _isBusy Then
+                    If _patternChanged Then
 
 
                         MessageBox.Show(CStr(ResourceTable.Messages(1033) & StringTable.GetString(464213370) & chyby), Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
                         _fileNamePatternTextBox.Focus()
-                        _isBusy = False
+                        _patternChanged = False
                     End If
                     Exit For
                 End If
@@ -432,7 +432,7 @@ Partial Public Class Form1
     End Sub
 
     Private Sub OnNamePatternChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles _fileNamePatternTextBox.TextChanged
-        _isBusy = True
+        _patternChanged = True
         RefreshFileSelection()
     End Sub
 
@@ -442,7 +442,7 @@ Partial Public Class Form1
         _exportStatusLabel.Text = String.Empty
         If _imageListView.SelectedItems.Count > 0 Then
             _fileNamePreviewTextBox.Text = String.Empty
-            _effectList.Clear()
+            _outputNames.Clear()
             Dim outputName As String = Nothing
             Dim i As Int16
 
@@ -451,9 +451,9 @@ Partial Public Class Form1
             If _resultNameComboBox.SelectedIndex = 0 Then
                 For i = 0 To _imageListView.SelectedItems.Count - 1
                     If Not _fileNamePreviewTextBox.Text = String.Empty Then _fileNamePreviewTextBox.Text &= ", " & vbNewLine
-                    outputName = dodej_priponu(Config.ReadEntry(_imageListView.SelectedItems(i).Name))
+                    outputName = dodej_priponu(Config.OutputName(_imageListView.SelectedItems(i).Name))
                     _fileNamePreviewTextBox.Text &= outputName
-                    _effectList.Add(outputName)
+                    _outputNames.Add(outputName)
 
                 Next
             Else
@@ -468,18 +468,18 @@ Partial Public Class Form1
                     _fileNamePreviewTextBox.Text &= outputName
                     ' Empty names are shown but skipped in the duplicate check.
                     If outputName <> String.Empty Then
-                        For j = 0 To _effectList.Count - 1
+                        For j = 0 To _outputNames.Count - 1
                             ' Compares as strings, case-sensitive under the default Option Compare
                             ' Binary. The first duplicate sets _exportStatusLabel and stops the preview
                             ' there, and duplicate stays True so _playButton is disabled.
-                            If _effectList.Item(j) = outputName Then
+                            If _outputNames.Item(j) = outputName Then
                                 duplicate = True
                                 Exit For
                             End If
                         Next
 
                         If Not duplicate Then
-                            _effectList.Add(outputName)
+                            _outputNames.Add(outputName)
                         Else
                             _exportStatusLabel.Text = CStr(ResourceTable.Messages(1007))
                             Exit For
@@ -490,7 +490,7 @@ Partial Public Class Form1
             End If
 
         Else
-            ' With no selection, _effectList and _fileNamePreviewTextBox keep their previous contents.
+            ' With no selection, _outputNames and _fileNamePreviewTextBox keep their previous contents.
             _previewPictureBox.BackgroundImage = Nothing
         End If
 
@@ -594,7 +594,7 @@ Partial Public Class Form1
 
     Private Sub OnBorderColorModeChanged(ByVal sender As Object, ByVal e As EventArgs) Handles _borderColorComboBox.SelectedIndexChanged
         UpdateRelatedControls(_borderColorComboBox, _borderColorButton1, _borderColorButton2, _borderTransTypeComboBox, _borderTransRevCheckBox)
-        RefreshPreview()
+        RefreshBorderPreview()
     End Sub
 
     ''' <summary>
@@ -603,7 +603,7 @@ Partial Public Class Form1
     Private Sub OnBorderColorModeEnabledChanged(ByVal sender As Object, ByVal e As EventArgs) Handles _borderColorComboBox.EnabledChanged
         If _borderColorComboBox.Enabled Then
             UpdateRelatedControls(_borderColorComboBox, _borderColorButton1, _borderColorButton2, _borderTransTypeComboBox, _borderTransRevCheckBox)
-            RefreshPreview()
+            RefreshBorderPreview()
         End If
     End Sub
 
@@ -648,6 +648,6 @@ Partial Public Class Form1
     End Sub
 
     Private Sub OnBorderTransparencyTypeChanged(ByVal sender As Object, ByVal e As EventArgs) Handles _borderTransTypeComboBox.SelectedIndexChanged
-        RefreshPreview()
+        RefreshBorderPreview()
     End Sub
 End Class

@@ -89,15 +89,15 @@ Partial Public Class Form1
     End Sub
 
     Private Sub OnBorderToothChanged(ByVal sender As Object, ByVal e As EventArgs) Handles _borderToothUpDown.ValueChanged
-        RefreshPreview()
+        RefreshBorderPreview()
     End Sub
 
     Private Sub OnBorderStretchChanged(ByVal sender As Object, ByVal e As EventArgs) Handles _borderStretchCheckBox.CheckedChanged
-        RefreshPreview()
+        RefreshBorderPreview()
     End Sub
 
     Private Sub OnBorderWidthChanged(ByVal sender As Object, ByVal e As EventArgs) Handles _borderWidthUpDown.ValueChanged
-        RefreshPreview()
+        RefreshBorderPreview()
     End Sub
 
     Private Sub RenderPreview()
@@ -162,7 +162,7 @@ Partial Public Class Form1
             BackupImage = LoadedImage
             markImage = LoadedImage
             If previous IsNot Nothing Then previous.Dispose()
-            SetControlsEnabled2(True)
+            SetMarkControlsEnabled(True)
             _mark_prev()
         End If
     End Sub
@@ -222,11 +222,11 @@ Partial Public Class Form1
         BackupImage = Nothing
         markImage = Nothing
         _markSizeUpDown.Value = 100
-        SetControlsEnabled2(False)
+        SetMarkControlsEnabled(False)
         _mark_prev()
     End Sub
 
-    Private Sub SetControlsEnabled2(ByVal enable As Boolean)
+    Private Sub SetMarkControlsEnabled(ByVal enable As Boolean)
         _markGroupBox.Enabled = enable
         _markSizeUpDown.Enabled = enable
         _markHScrollBar.Enabled = enable
@@ -265,9 +265,9 @@ Partial Public Class Form1
         Dim running As Boolean = _thumbTimer.Enabled
         ' The run state is switched only if _thumbTimer was enabled on entry, and it is switched
         ' back afterwards.
-        If running Then SetRunState(True)
+        If running Then SetThumbnailsPaused(True)
         _uloz_jednotlive()
-        If running Then SetRunState(False)
+        If running Then SetThumbnailsPaused(False)
     End Sub
 
     ''' <summary>
@@ -276,10 +276,10 @@ Partial Public Class Form1
     ''' </summary>
     Public Sub _uloz_jednotlive()
         If _imageListView.Items.Count > 0 Then
-            UpdateCropSizes()
-            ' This check depends on the values set by UpdateCropSizes. It returns before the busy
+            UpdateOutputSize()
+            ' This check depends on the values set by UpdateOutputSize. It returns before the busy
             ' state is set.
-            If _basicSizeComboBox.SelectedIndex > 0 And (PaddingX = 0 And PaddingY = 0) Then MessageBox.Show(ResourceTable.Messages(511), Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Error) : Return
+            If _basicSizeComboBox.SelectedIndex > 0 And (OutputWidth = 0 And OutputHeight = 0) Then MessageBox.Show(ResourceTable.Messages(511), Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Error) : Return
 
             Try
                 SetBusyState(True)
@@ -332,7 +332,7 @@ Partial Public Class Form1
         If Me.Created Then
             If _markCountComboBox.SelectedIndex = 0 Then
                 _markGroupBox.Enabled = True
-                Dim orientation As Byte = CByte(ProjectStorage.GetOrientationCode())
+                Dim orientation As Byte = CByte(ProjectStorage.GetMarkKind())
                 ' The margin can be edited only with count option 0 and orientation code 1 or 2.
                 If orientation = 1 Or orientation = 2 Then
                     _markMarginUpDown.Enabled = True
@@ -348,15 +348,15 @@ Partial Public Class Form1
     End Sub
 
     Private Sub OnMarkPictureDragDrop(ByVal sender As Object, ByVal e As DragEventArgs) Handles _markPictureBox.DragDrop
-        HandleDrag(sender, e, DragStage.poradiTextu)
+        HandleDrag(sender, e, DragStage.Drop)
     End Sub
 
     Private Sub OnMarkPathDragDrop(ByVal sender As Object, ByVal e As DragEventArgs) Handles _markTextBox.DragDrop
-        HandleDrag(sender, e, DragStage.poradiTextu)
+        HandleDrag(sender, e, DragStage.Drop)
     End Sub
 
     Private Sub OnMarkPathDragOver(ByVal sender As Object, ByVal e As DragEventArgs) Handles _markTextBox.DragOver
-        HandleDrag(sender, e, DragStage.tbTexty)
+        HandleDrag(sender, e, DragStage.Over)
     End Sub
 
     Private Function CanAcceptDrop(ByVal e As DragEventArgs) As Boolean
@@ -373,7 +373,7 @@ Partial Public Class Form1
         ' unreadable file. In that case LoadedImage keeps its previous value.
         Try
             If Me.Created Then
-                If stage = DragStage.poradiTextu Then
+                If stage = DragStage.Drop Then
                     If CanAcceptDrop(e) Then
                         Dim fileName As String = String.Empty
                         If e.Data.GetDataPresent(DataFormats.FileDrop) Then
@@ -399,7 +399,7 @@ Partial Public Class Form1
                             BackupImage = LoadedImage
                             markImage = LoadedImage
                             If previous IsNot Nothing Then previous.Dispose()
-                            SetControlsEnabled2(True)
+                            SetMarkControlsEnabled(True)
                             _mark_prev()
                         Else
                             MessageBox.Show(ResourceTable.Messages(1009), Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
@@ -407,7 +407,7 @@ Partial Public Class Form1
                     End If
                     SetDropHighlight(False, _markTextBox)
                 End If
-                If stage = DragStage.tbTexty Then
+                If stage = DragStage.Over Then
                     If CanAcceptDrop(e) Then
                         ShowDropHint(True, _markTextBox, ResourceTable.Messages(20), e)
                         e.Effect = DragDropEffects.Move
@@ -416,7 +416,7 @@ Partial Public Class Form1
                         e.Effect = DragDropEffects.None
                     End If
                 End If
-                If stage = DragStage.is_leave Then
+                If stage = DragStage.Leave Then
                     SetDropHighlight(False, _markTextBox)
                 End If
             End If
@@ -447,16 +447,16 @@ Partial Public Class Form1
     End Sub
 
     Private Sub OnMarkPictureDragOver(ByVal sender As Object, ByVal e As DragEventArgs) Handles _markPictureBox.DragOver
-        HandleDrag(sender, e, DragStage.tbTexty)
+        HandleDrag(sender, e, DragStage.Over)
     End Sub
 
     Private Sub OnMarkPathDragLeave(ByVal sender As Object, ByVal e As EventArgs) Handles _markTextBox.DragLeave
         ' The leave stage never reads e, so a Nothing from TryCast does no harm.
-        HandleDrag(sender, TryCast(e, DragEventArgs), DragStage.is_leave)
+        HandleDrag(sender, TryCast(e, DragEventArgs), DragStage.Leave)
     End Sub
 
     Private Sub OnMarkPictureDragLeave(ByVal sender As Object, ByVal e As EventArgs) Handles _markPictureBox.DragLeave
-        HandleDrag(sender, TryCast(e, DragEventArgs), DragStage.is_leave)
+        HandleDrag(sender, TryCast(e, DragEventArgs), DragStage.Leave)
     End Sub
 
     Private Sub OnBorderStrokeColorClick(ByVal sender As Object, ByVal e As EventArgs) Handles _borderStrokeColorButton.Click
@@ -471,21 +471,21 @@ Partial Public Class Form1
         ' Both dependent controls follow the checkbox state.
         _borderStrokeUpDown.Enabled = _borderStrokeCheckBox.Checked
         _borderStrokeColorButton.Enabled = _borderStrokeCheckBox.Checked
-        RefreshPreview()
+        RefreshBorderPreview()
     End Sub
 
     Private Sub OnBorderBorderToggled(ByVal sender As Object, ByVal e As EventArgs) Handles _borderBorderCheckBox.CheckedChanged
         _borderBorderUpDown.Enabled = _borderBorderCheckBox.Checked
         _borderBorderColorButton.Enabled = _borderBorderCheckBox.Checked
-        RefreshPreview()
+        RefreshBorderPreview()
     End Sub
 
     Private Sub OnBorderStrokeWidthChanged(ByVal sender As Object, ByVal e As EventArgs) Handles _borderStrokeUpDown.ValueChanged
-        RefreshPreview()
+        RefreshBorderPreview()
     End Sub
 
     Private Sub OnBorderBorderWidthChanged(ByVal sender As Object, ByVal e As EventArgs) Handles _borderBorderUpDown.ValueChanged
-        RefreshPreview()
+        RefreshBorderPreview()
     End Sub
 
 End Class

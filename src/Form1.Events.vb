@@ -59,7 +59,7 @@ Partial Public Class Form1
     ''' Thumbnails stop first, because they are built by list position.
     ''' </summary>
     Private Sub OnSortClick(ByVal sender As Object, ByVal e As EventArgs) Handles _commandSortWhMenuItem.Click
-        SetRunState(True)
+        SetThumbnailsPaused(True)
         Dim items(_imageListView.Items.Count - 1) As ListViewItem, areas(_imageListView.Items.Count - 1) As Long
         _imageListView.Items.CopyTo(items, 0)
         For index As Integer = 0 To items.Length - 1

@@ -36,9 +36,9 @@ Partial Public Class Form1
                                 menuItem.Tag = Helpers.AddBackslash(parts(1))
                                 AddHandler menuItem.Click, AddressOf OnFavoriteMenuClick
                                 ' Removing a handler that is not attached does nothing; Paint is
-                                ' hooked only while AppConfig.PaintOption is non-empty.
+                                ' hooked only while AppConfig.ActiveStyle is non-empty.
                                 RemoveHandler menuItem.Paint, AddressOf PaintHandlers.PaintItem
-                                If AppConfig.PaintOption <> String.Empty Then
+                                If AppConfig.ActiveStyle <> String.Empty Then
                                     AddHandler menuItem.Paint, AddressOf PaintHandlers.PaintItem
                                 End If
                             End If
@@ -211,12 +211,12 @@ Partial Public Class Form1
             _markAdjustCheckBox.Text = ResourceTable.Messages(315)
             ' prekomponovat obrazek
             maska_polomery()
-            PopulateFolderList(String.Empty)
+            PopulateSizePresets(String.Empty)
             _borderInOutComboBox.Items.Clear()
             _borderInOutComboBox.Items.Add(ResourceTable.Messages(216))
             _borderInOutComboBox.Items.Add(ResourceTable.Messages(217))
             _borderInOutComboBox.SelectedIndex = 0
-            SetControlsEnabled2(False)
+            SetMarkControlsEnabled(False)
             _textTypeComboBox.Items.Add(ResourceTable.Messages(168))
             _textTypeComboBox.Items.Add(ResourceTable.Messages(167))
             _textTypeComboBox.SelectedIndex = 0
@@ -229,7 +229,7 @@ Partial Public Class Form1
     ''' Each branch below adds one _basicSizeComboBox row and one _itemList entry together; adding only
     ''' one side shifts every later index.
     ''' </summary>
-    Private Sub PopulateFolderList(ByVal selection As String)
+    Private Sub PopulateSizePresets(ByVal selection As String)
         Dim placeholder As String = StringTable.GetString(464193950)
         Dim caption As String
         Dim key As RegistryKey

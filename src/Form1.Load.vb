@@ -19,7 +19,7 @@ Partial Public Class Form1
             _timer.Enabled = False
         End If
         If rezim = _rezim.styl Then
-            If e.KeyCode = Keys.F5 Then AppConfig.ActivateStyle(AppConfig.PaintOption, True)
+            If e.KeyCode = Keys.F5 Then AppConfig.ActivateStyle(AppConfig.ActiveStyle, True)
         End If
     End Sub
 
@@ -85,7 +85,7 @@ Partial Public Class Form1
         SetBusyState(True)
         ' The saved folder is read only when the window state was actually restored. Otherwise
         ' CurrentFolder stays as it is and is replaced by the default drive further down.
-        If Helpers._restoreWindow(Me, reg, Helpers.DialogMode.Normal, True, Helpers.FolderKind.None) = Helpers.RestoreResult.Restored Then CurrentFolder = Config.ReadSetting(_misc(2), String.Empty)
+        If Helpers.RestoreWindow(Me, reg, Helpers.DialogMode.Normal, True, Helpers.FolderKind.None) = Helpers.RestoreResult.Restored Then CurrentFolder = Config.ReadSetting(_misc(2), String.Empty)
 
 
         loadingForm.licence()
@@ -167,12 +167,12 @@ Partial Public Class Form1
                             Try
                                 active_font = New FontFamily(fontName)
                             Catch ex As Exception
-                                Helpers._message(active_font, 0, ResourceTable.Messages.Item(17), Helpers.MessageStyle.Normal, 0)
+                                Helpers.EnsureFontFamily(active_font, 0, ResourceTable.Messages.Item(17), Helpers.MessageStyle.Normal, 0)
                             End Try
                         Else
                             ' With no saved font, the current active_font name is stored so the
                             ' next start has a value.
-                            Helpers._message(active_font, 0, ResourceTable.Messages.Item(17), Helpers.MessageStyle.Normal, 0)
+                            Helpers.EnsureFontFamily(active_font, 0, ResourceTable.Messages.Item(17), Helpers.MessageStyle.Normal, 0)
                             Config.WriteValue(_misc(12), active_font.Name)
                         End If
 

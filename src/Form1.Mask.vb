@@ -33,7 +33,7 @@ Partial Public Class Form1
                         AddHandler item.Click, AddressOf OnDriveItemClick
                         RemoveHandler item.Paint, AddressOf PaintHandlers.PaintItem
                         ' The paint handler is attached only when a paint option is configured.
-                        If AppConfig.PaintOption <> String.Empty Then
+                        If AppConfig.ActiveStyle <> String.Empty Then
                             AddHandler item.Paint, AddressOf PaintHandlers.PaintItem
                         End If
                     End If
@@ -73,11 +73,11 @@ Partial Public Class Form1
     End Sub
     Private Sub ReloadCurrentDrive(ByVal sender As Object, ByVal e As System.EventArgs) Handles _hddToolStripSplitButton.ButtonClick
         If _hddToolStripSplitButton.Tag <> String.Empty Then
-            ' SetRunState is called around the load only when the timer was running at entry.
+            ' SetThumbnailsPaused is called around the load only when the timer was running at entry.
             Dim wasRunning As Boolean = _thumbTimer.Enabled
-            If wasRunning = True Then SetRunState(True)
+            If wasRunning = True Then SetThumbnailsPaused(True)
             Nacti(_hddToolStripSplitButton.Tag, ListingMode.None)
-            If wasRunning = True Then SetRunState(False)
+            If wasRunning = True Then SetThumbnailsPaused(False)
         End If
     End Sub
     Private Sub AdjustPanelWidth(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Resize
@@ -172,11 +172,11 @@ Partial Public Class Form1
         If _folderBrowserDialog.ShowDialog = DialogResult.OK Then _pathToolStripTextBox.Text = _folderBrowserDialog.SelectedPath
     End Sub
     Private Sub LoadSettings()
-        AppConfig.OptionA = Config.ReadSetting(ResourceTable.Messages(1146), True)
+        AppConfig.PreviewQuality = Config.ReadSetting(ResourceTable.Messages(1146), True)
         AppConfig.LanguageName = Config.ReadSetting(ResourceTable.Messages(1153), ResourceTable.Messages(49))
 
-        AppConfig.OptionB = Config.ReadSetting(ResourceTable.Messages(1154), True)
-        AppConfig.OptionC = Config.ReadSetting(ResourceTable.Messages(1099), True)
+        AppConfig.ShowPreviewDimensions = Config.ReadSetting(ResourceTable.Messages(1154), True)
+        AppConfig.ShowStyleImage = Config.ReadSetting(ResourceTable.Messages(1099), True)
 
         Dim found As Boolean = False
         ' The level must be numeric and between 1 and 5; otherwise level 1 is applied.
@@ -190,7 +190,7 @@ Partial Public Class Form1
         If found = False Then Config.ApplyLevel(1)
 
         ' An unknown language name falls back to the default after loading.
-        If Config.LanguageExists(AppConfig.LanguageName) = False Then AppConfig.LanguageName = ResourceTable.Messages(49)
+        If Config.IsValidFolderName(AppConfig.LanguageName) = False Then AppConfig.LanguageName = ResourceTable.Messages(49)
     End Sub
     Private Sub OnBorderInOutChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles _borderInOutComboBox.SelectedIndexChanged
         ' _borderStretchCheckBox is only available in the first mode.
@@ -199,10 +199,10 @@ Partial Public Class Form1
         Else
             Me._borderStretchCheckBox.Enabled = False
         End If
-        RefreshPreview()
+        RefreshBorderPreview()
     End Sub
     Private Sub RefreshControlStates(ByVal sender As Object, ByVal e As System.EventArgs)
-        RefreshPreview()
+        RefreshBorderPreview()
     End Sub
     Private Sub HandleExtraButtonClick(ByVal sender As Object, ByVal e As System.EventArgs)
         Helpers.ShowInfo()
@@ -572,7 +572,7 @@ Partial Public Class Form1
     End Sub
     Private Sub OnBorderTransparencyReverseChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles _borderTransRevCheckBox.CheckedChanged
         SetCheckBoxHighlight(Me._borderTransRevCheckBox)
-        RefreshPreview()
+        RefreshBorderPreview()
     End Sub
     Private Sub SetCheckBoxHighlight(ByVal box As CheckBox)
         If box.Checked Then

@@ -34,7 +34,7 @@ Partial Public Class Form1
             ' The handler is removed before it may be added, so running DesignStart again never
             ' attaches it twice. With no paint option set, the item keeps its default painting.
             RemoveHandler tsmi.Paint, AddressOf PaintHandlers.ApplyStyle
-            If AppConfig.PaintOption <> String.Empty Then AddHandler tsmi.Paint, AddressOf PaintHandlers.ApplyStyle
+            If AppConfig.ActiveStyle <> String.Empty Then AddHandler tsmi.Paint, AddressOf PaintHandlers.ApplyStyle
             tsmi = Nothing
         Next i
         For panelIndex = 0 To _previewPanels.Length - 1
@@ -44,7 +44,7 @@ Partial Public Class Form1
                 ' Same remove-then-add pattern as for the menu items, so a repeat call does not
                 ' stack PaintTab handlers.
                 RemoveHandler .Paint, AddressOf PaintHandlers.PaintTab
-                If AppConfig.PaintOption <> String.Empty Then AddHandler .Paint, AddressOf PaintHandlers.PaintTab
+                If AppConfig.ActiveStyle <> String.Empty Then AddHandler .Paint, AddressOf PaintHandlers.PaintTab
             End With
         Next panelIndex
     End Sub
@@ -123,7 +123,7 @@ Partial Public Class Form1
             key.SetValue(_focusedIndex, _resizeToolStripTextBox.Text & "~" & _
                          _descWidthUpDown.Value & "~" & _descHeightUpDown.Value & "~" & _sizeProcComboBox.SelectedIndex)
             MsgBox(ResourceTable.Messages(514), MsgBoxStyle.Information)
-            PopulateFolderList(_resizeToolStripTextBox.Text)
+            PopulateSizePresets(_resizeToolStripTextBox.Text)
         Catch ex As Exception
             MsgBox(ResourceTable.Messages(1034), MsgBoxStyle.Exclamation)
         End Try
@@ -166,7 +166,7 @@ Partial Public Class Form1
             key.SetValue(index, presetName & "~" & _descWidthUpDown.Value & "~" & _descHeightUpDown.Value & _
                          "~" & _sizeProcComboBox.SelectedIndex)
             MsgBox(ResourceTable.Messages(514), MsgBoxStyle.Information)
-            PopulateFolderList(presetName)
+            PopulateSizePresets(presetName)
         Catch ex
             key.Close()
             GoTo failed
@@ -193,7 +193,7 @@ failed: MsgBox(ResourceTable.Messages(1034), MsgBoxStyle.Exclamation)
                 key.DeleteValue(_focusedIndex)
                 MsgBox(ResourceTable.Messages(516), MsgBoxStyle.Information)
                 ' After a deletion the list is refreshed without a search text.
-                PopulateFolderList(String.Empty)
+                PopulateSizePresets(String.Empty)
             Catch ex
                 MsgBox(ResourceTable.Messages(1035), MsgBoxStyle.Exclamation)
             End Try
@@ -202,7 +202,7 @@ failed: MsgBox(ResourceTable.Messages(1034), MsgBoxStyle.Exclamation)
     End Sub
 
     Private Sub OnStyleRefreshClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles _styleRefreshButton.Click
-        AppConfig.ActivateStyle(AppConfig.PaintOption, True)
+        AppConfig.ActivateStyle(AppConfig.ActiveStyle, True)
     End Sub
     Private Sub OnRadioChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles _rotateR1RadioButton.CheckedChanged, _rotateR2RadioButton.CheckedChanged, _rotateR3RadioButton.CheckedChanged
         Dim button As RadioButton = sender
@@ -232,7 +232,7 @@ failed: MsgBox(ResourceTable.Messages(1034), MsgBoxStyle.Exclamation)
             Else : _pathToolStripTextBox.Text = Helpers.AddBackslash(_pathStatusLabel.Text)
             End If
         End If
-        SetRunState(True)
+        SetThumbnailsPaused(True)
         ' The same button starts and stops the batch. While _isLocked is set, a second click only
         ' stops it and disables the timer.
         If Not _isLocked Then
@@ -242,7 +242,7 @@ failed: MsgBox(ResourceTable.Messages(1034), MsgBoxStyle.Exclamation)
                 ' A file counts as existing if it is already in either the originals or the
                 ' preview folder.
                 For Each item In _imageListView.Items
-                    Dim name As String = Config.ReadEntry(item.Name)
+                    Dim name As String = Config.OutputName(item.Name)
                     If IO.File.Exists(OriginalsFolder & name) Or IO.File.Exists(PreviewFolder & name) Then _
                         _existingFiles.Add(name)
                 Next
@@ -268,14 +268,14 @@ failed: MsgBox(ResourceTable.Messages(1034), MsgBoxStyle.Exclamation)
 
     End Sub
     Private Sub OnCommandRefreshClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles _commandRefreshMenuItem.Click
-        SetRunState(True)
+        SetThumbnailsPaused(True)
         Nacti(String.Empty, ListingMode.None)
     End Sub
     Private Sub OnCommandStartClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles _commandStartMenuItem.Click
-        SetRunState(False)
+        SetThumbnailsPaused(False)
     End Sub
     Private Sub OnCommandStopClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles _commandStopMenuItem.Click
-        SetRunState(True)
+        SetThumbnailsPaused(True)
     End Sub
     Private Sub CheckBorderOnClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles _borderColorButton1.Click, _borderColorButton2.Click, _borderTransRevCheckBox.Click
         If _borderCheckBox.Checked = False Then _
@@ -293,25 +293,25 @@ failed: MsgBox(ResourceTable.Messages(1034), MsgBoxStyle.Exclamation)
         End If
     End Sub
     Private Sub OnMakeThumbnailsClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles _startToolStripButton.Click
-        SetRunState(False)
+        SetThumbnailsPaused(False)
     End Sub
     Private Sub OnBorderLineToggled(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles _borderLineCheckBox.CheckedChanged
         ' _borderLineUpDown can be edited only while _borderLineCheckBox is checked.
         _borderLineUpDown.Enabled = _borderLineCheckBox.Checked
-        RefreshPreview()
+        RefreshBorderPreview()
     End Sub
     Private Sub OnBorderLineWidthChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles _borderLineUpDown.ValueChanged
-        RefreshPreview()
+        RefreshBorderPreview()
     End Sub
     Private Sub CheckBorderToothOnEnter(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles _borderToothUpDown.Enter
         If _borderToothCheckBox.Checked = False Then _
             _borderToothCheckBox.Checked = True
-        RefreshPreview()
+        RefreshBorderPreview()
     End Sub
     Private Sub OnBorderToothToggled(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles _borderToothCheckBox.CheckedChanged
         ' _borderToothUpDown can be edited only while _borderToothCheckBox is checked.
         _borderToothUpDown.Enabled = _borderToothCheckBox.Checked
-        RefreshPreview()
+        RefreshBorderPreview()
     End Sub
     Private Sub OnProjectNewClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles _projectNewMenuItem.Click
         ProjectStorage.NewProject()

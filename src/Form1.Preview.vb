@@ -10,7 +10,7 @@ Partial Public Class Form1
         offsetX = 0
         Dim offsetY As Single = 0
         border = 5
-        Select Case ProjectStorage.GetOrientationCode()
+        Select Case ProjectStorage.GetMarkKind()
             Case 2
                 If LoadedImage IsNot Nothing Then
                     If useCustomSize = True Then
@@ -170,7 +170,7 @@ Partial Public Class Form1
             Dim previewGraphics As Graphics
             Dim canvasSize() As Integer = {_markPictureBox.Width, _markPictureBox.Height}
             Dim imageSize() As Integer = {0, 0}
-            Dim markKind As Int16 = ProjectStorage.GetOrientationCode()
+            Dim markKind As Int16 = ProjectStorage.GetMarkKind()
             If markKind = 2 AndAlso LoadedImage IsNot Nothing Then imageSize = Config.FitSize(BackupImage.Width, BackupImage.Height, _markPictureBox.Width, _markPictureBox.Height, BackupImage.HorizontalResolution, BackupImage.VerticalResolution, False)
             If markKind = 2 Or markKind = 3 Then 'If conversion is aux image or text
 
@@ -259,11 +259,11 @@ Partial Public Class Form1
         If _imageListView.Items.Count > 0 Then
             ' The timer state is saved first, so the same state is restored after the preview.
             Dim timerWasEnabled As Boolean = _thumbTimer.Enabled
-            If timerWasEnabled = True Then SetRunState(True)
-            UpdateCropSizes()
+            If timerWasEnabled = True Then SetThumbnailsPaused(True)
+            UpdateOutputSize()
             ' A preview runs with the first paper size, or with any other paper size only when
             ' some padding is set.
-            If _basicSizeComboBox.SelectedIndex = 0 Or (_basicSizeComboBox.SelectedIndex > 0 And (PaddingX > 0 Or PaddingY > 0)) Then
+            If _basicSizeComboBox.SelectedIndex = 0 Or (_basicSizeComboBox.SelectedIndex > 0 And (OutputWidth > 0 Or OutputHeight > 0)) Then
                 If _imageListView.SelectedItems.Count > 0 Then
                     SetBusyState(True)
                     ' Only the proved_befng result opens the preview window. Any other result
@@ -278,7 +278,7 @@ Partial Public Class Form1
                         SetBusyState(False)
                     End If
                 End If
-                If timerWasEnabled = True Then SetRunState(False)
+                If timerWasEnabled = True Then SetThumbnailsPaused(False)
             Else
                 MessageBox.Show(ResourceTable.Messages(1002), Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Information)
                 SetBusyState(False)
@@ -295,7 +295,7 @@ Partial Public Class Form1
             _borderTransTypeComboBox.Enabled = _borderCheckBox.Checked
             _borderTransRevCheckBox.Enabled = _borderCheckBox.Checked
             _borderInOutComboBox.Enabled = _borderCheckBox.Checked
-            RefreshPreview()
+            RefreshBorderPreview()
         End If
     End Sub
 
@@ -474,7 +474,7 @@ Partial Public Class Form1
             PageIndex += 1
             If PageIndex >= _imageListView.Items.Count Then
                 PageIndex = 0
-                SetRunState(True)
+                SetThumbnailsPaused(True)
                 _thumbTimer.Enabled = False
             End If
         End If

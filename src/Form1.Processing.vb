@@ -123,15 +123,15 @@ Partial Public Class Form1
     ''' batch has disabled the boxes' panel, so it keeps the sizes read before it started.
     ''' </summary>
     Private Function OutputSize(ByVal width As Integer, ByVal height As Integer) As Integer()
-        If Not (_isDirty Or _isLocked) Then UpdateCropSizes()
+        If Not (_isDirty Or _isLocked) Then UpdateOutputSize()
         If _basicSizeComboBox.SelectedIndex <= 0 Then Return New Integer() {width, height}
         If _sizeProcComboBox.SelectedIndex = 1 Then
             Dim percent As Double = _descWidthUpDown.Value
             Return New Integer() {Math.Max(1, CInt(width * percent / 100)), Math.Max(1, CInt(height * percent / 100))}
         End If
-        If PaddingX > 0 And PaddingY > 0 Then Return Config.FitSize(width, height, PaddingX, PaddingY, CSng(0), CSng(0), False)
-        If PaddingX > 0 Then Return New Integer() {PaddingX, Math.Max(1, CInt(height * PaddingX / width))}
-        If PaddingY > 0 Then Return New Integer() {Math.Max(1, CInt(width * PaddingY / height)), PaddingY}
+        If OutputWidth > 0 And OutputHeight > 0 Then Return Config.FitSize(width, height, OutputWidth, OutputHeight, CSng(0), CSng(0), False)
+        If OutputWidth > 0 Then Return New Integer() {OutputWidth, Math.Max(1, CInt(height * OutputWidth / width))}
+        If OutputHeight > 0 Then Return New Integer() {Math.Max(1, CInt(width * OutputHeight / height)), OutputHeight}
         Return New Integer() {width, height}
     End Function
 
@@ -183,7 +183,7 @@ Partial Public Class Form1
     End Function
 
     ''' <summary>
-    ''' The target name the batch writes for a file name (Config.ReadEntry): with an output format
+    ''' The target name the batch writes for a file name (Config.OutputName): with an output format
     ''' chosen in _exportExtensionComboBox (row n = ImageFormats row n - 1) its extension replaces the source's;
     ''' row 0 (the source's own format) keeps the name.
     ''' </summary>
@@ -317,7 +317,7 @@ Partial Public Class Form1
             Case MainTab.tabEfekty
                 RenderPreview()
             Case MainTab.tabOkraj
-                RefreshPreview()
+                RefreshBorderPreview()
             Case MainTab.tabMask
                 _mask_prev()
             Case MainTab.tabMark
@@ -353,7 +353,7 @@ Partial Public Class Form1
 
     ''' <summary>
     ''' One file per tick. OnStartClick (_isDirty) runs the selected files into SourceFolder under
-    ''' the _effectList names; ProcessPhotos (_isLocked) runs every listed file into OriginalsFolder
+    ''' the _outputNames names; ProcessPhotos (_isLocked) runs every listed file into OriginalsFolder
     ''' at full size and into PreviewFolder resized. Names the user chose not to overwrite are
     ''' skipped; failures go to FailedConversions and _fileNamePreviewTextBox. After the last file: idle.
     ''' </summary>
@@ -368,13 +368,13 @@ Partial Public Class Form1
             If _isDirty Then
                 item = _imageListView.SelectedItems(FileIndex)
                 Dim name As String
-                If FileIndex < _effectList.Count Then name = CStr(_effectList(FileIndex)) Else name = dodej_priponu(Config.ReadEntry(item.Name))
+                If FileIndex < _outputNames.Count Then name = CStr(_outputNames(FileIndex)) Else name = dodej_priponu(Config.OutputName(item.Name))
                 If _overwriteAll OrElse Not _existingFiles.Contains(name) Then
                     ok = proved_upravu(item.Name, SourceFolder & name, ProcessingMode.file, FileIndex, False, CShort(_exportExtensionComboBox.SelectedIndex - 1)) <> ProcessResult.chyba
                 End If
             Else
                 item = _imageListView.Items(FileIndex)
-                Dim name As String = Config.ReadEntry(item.Name)
+                Dim name As String = Config.OutputName(item.Name)
                 If _overwriteAll OrElse Not _existingFiles.Contains(name) Then
                     IO.Directory.CreateDirectory(OriginalsFolder)
                     IO.Directory.CreateDirectory(PreviewFolder)

@@ -140,16 +140,16 @@ Partial Public Class Form1
     ''' A disabled spin box counts as 0, so a locked dimension cannot pass the size check in
     ''' OnStartClick.
     ''' </summary>
-    Private Sub UpdateCropSizes()
+    Private Sub UpdateOutputSize()
         If _descWidthUpDown.Enabled Then
-            PaddingX = CInt(_descWidthUpDown.Value)
+            OutputWidth = CInt(_descWidthUpDown.Value)
         Else
-            PaddingX = 0
+            OutputWidth = 0
         End If
         If _descHeightUpDown.Enabled Then
-            PaddingY = CInt(_descHeightUpDown.Value)
+            OutputHeight = CInt(_descHeightUpDown.Value)
         Else
-            PaddingY = 0
+            OutputHeight = 0
         End If
     End Sub
     Private Sub OnStartClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles _playButton.Click
@@ -172,14 +172,14 @@ Partial Public Class Form1
         Else
             FailedConversions.Clear()
             Config.WriteValue(StringTable.GetString(464194530), _pathToolStripTextBox.Text)
-            ' This is read once, so the SetRunState(False) near the end, and the one before each
-            ' early exit, pairs with the SetRunState(True) here.
+            ' This is read once, so the SetThumbnailsPaused(False) near the end, and the one before each
+            ' early exit, pairs with the SetThumbnailsPaused(True) here.
             Dim timerWasEnabled As Boolean = _thumbTimer.Enabled
             If timerWasEnabled Then
-                SetRunState(True)
+                SetThumbnailsPaused(True)
             End If
             _pathToolStripTextBox.Text = Helpers.AddBackslash(_pathToolStripTextBox.Text)
-            ' SourceFolder ends with a backslash, so names from _effectList can be appended to it
+            ' SourceFolder ends with a backslash, so names from _outputNames can be appended to it
             ' directly when the code checks for existing files.
             SourceFolder = _pathToolStripTextBox.Text & Helpers.AddBackslash(AppConfig.SubfolderName)
             Try
@@ -190,29 +190,29 @@ Partial Public Class Form1
                         System.IO.Directory.CreateDirectory(SourceFolder)
                     Catch ex As Exception
                         MessageBox.Show(CStr(ResourceTable.Messages.Item(1014)), Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Warning)
-                        If timerWasEnabled Then SetRunState(False)
+                        If timerWasEnabled Then SetThumbnailsPaused(False)
                         Exit Sub
                     End Try
                 End If
             Catch ex As Exception
                 MessageBox.Show(CStr(ResourceTable.Messages.Item(1013)), Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Warning)
-                If timerWasEnabled Then SetRunState(False)
+                If timerWasEnabled Then SetThumbnailsPaused(False)
                 Exit Sub
             End Try
             If Not (_isDirty Or _isLocked) Then
                 If _imageListView.SelectedItems.Count > 0 Then
                     If Not _isDirty Then
 
-                        UpdateCropSizes()
+                        UpdateOutputSize()
                         'kontrola jestli jsou rozmery vetsi nez 0x0
-                        If ((_basicSizeComboBox.SelectedIndex = 0) Or ((_basicSizeComboBox.SelectedIndex > 0) And ((PaddingX > 0) Or (PaddingY > 0)))) Then
+                        If ((_basicSizeComboBox.SelectedIndex = 0) Or ((_basicSizeComboBox.SelectedIndex > 0) And ((OutputWidth > 0) Or (OutputHeight > 0)))) Then
                             ' This collects the target names that already exist, so the user
                             ' answers once for the whole batch.
                             _existingFiles.Clear()
                             Dim mIndex As Short
-                            For mIndex = 0 To CShort(_effectList.Count - 1)
-                                If System.IO.File.Exists(CStr(SourceFolder & _effectList.Item(mIndex))) Then
-                                    _existingFiles.Add(_effectList.Item(mIndex))
+                            For mIndex = 0 To CShort(_outputNames.Count - 1)
+                                If System.IO.File.Exists(CStr(SourceFolder & _outputNames.Item(mIndex))) Then
+                                    _existingFiles.Add(_outputNames.Item(mIndex))
                                 End If
                             Next
                             If _existingFiles.Count > 0 Then
@@ -222,7 +222,7 @@ Partial Public Class Form1
                                 ' previous value.
                                 If mResult = Windows.Forms.DialogResult.Cancel Then
                                     _existingFiles.Clear()
-                                    If timerWasEnabled Then SetRunState(False)
+                                    If timerWasEnabled Then SetThumbnailsPaused(False)
                                     Exit Sub
                                 End If
                                 If mResult = Windows.Forms.DialogResult.No Then
@@ -271,7 +271,7 @@ Partial Public Class Form1
                 _timer.Enabled = False
             End If
             If timerWasEnabled Then
-                SetRunState(False)
+                SetThumbnailsPaused(False)
             End If
         End If
     End Sub
@@ -434,7 +434,7 @@ Partial Public Class Form1
             End If
         End If
     End Sub
-    Private Sub RefreshPreview()
+    Private Sub RefreshBorderPreview()
         ' Nothing runs until the form has been created, so changes raised during setup have no
         ' effect.
         If Me.Created Then

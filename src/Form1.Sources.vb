@@ -128,7 +128,7 @@ Partial Public Class Form1
         For Each itm As ListViewItem In _imageListView.Items
             itm.ImageKey = StringTable.GetString(464194492)
         Next
-        SetRunState(False)
+        SetThumbnailsPaused(False)
     End Sub
 
     ''' <summary>GetThumbnailImage never stops early.</summary>

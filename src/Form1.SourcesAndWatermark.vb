@@ -203,7 +203,7 @@ Partial Public Class Form1
         ' _pridej_soubor.
         My.Application.SourceMode = 0
         thumbCounter = 0
-        SetRunState(True)
+        SetThumbnailsPaused(True)
 
         If button.Name = StringTable.GetString(464195913) Then
             _slozka_mistni_vlastni(True)
@@ -490,7 +490,7 @@ Partial Public Class Form1
     End Sub
     ''' <summary>
     ''' If the last folder of the path equals stary_nazev, ignoring case, it is replaced with
-    ''' AppConfig._up_folder. Otherwise, or on any error, the text is returned unchanged.
+    ''' AppConfig.SubfolderName. Otherwise, or on any error, the text is returned unchanged.
     ''' </summary>
     Public Function _tPath_obnova(Optional ByVal stary_nazev As String = "")
         Dim result As String = _pathToolStripTextBox.Text
@@ -501,7 +501,7 @@ Partial Public Class Form1
                 ' be cut out.
                 path = path.Substring(0, path.Length - 1)
                 If path.Substring(path.LastIndexOf(StringTable.GetString(464215741)) + 1).ToLower = stary_nazev.ToLower Then
-                    result = Helpers.AddBackslash(path.Substring(0, path.LastIndexOf(StringTable.GetString(464215741)) + 1) & AppConfig._up_folder)
+                    result = Helpers.AddBackslash(path.Substring(0, path.LastIndexOf(StringTable.GetString(464215741)) + 1) & AppConfig.SubfolderName)
                 End If
             End If
         Catch exp As Exception

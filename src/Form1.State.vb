@@ -27,7 +27,7 @@ Partial Public Class Form1
     Private SourceFolder As String = String.Empty
     Private OriginalsFolder As String = String.Empty
     Private PreviewFolder As String = String.Empty
-    Private _isBusy As Boolean = True
+    Private _patternChanged As Boolean = True
     ''' <summary>
     ''' The numbers become strings in this String array, so readers must convert them back. Rows 8
     ''' to 10 have zero width and height and carry only the third value.
@@ -41,7 +41,7 @@ Partial Public Class Form1
     ''' </summary>
     Public nepovolene_znaky() As Char = {"*", "/", "\", "{", "}", "?", ":", "|", Chr(34), "<", ">"}
     'stare efekty
-    Private _effectList As New ArrayList
+    Private _outputNames As New ArrayList
     Private _overwriteAll As Boolean = False
     Private _existingFiles As New ArrayList
     Private FailedConversions As New ArrayList
@@ -82,8 +82,8 @@ Partial Public Class Form1
     Private _jpegQuality As Integer = 100
 
     Private UseHighQualityScaling As Boolean = True
-    Private PaddingX As Integer = 0 'vodorovne posunuti
-    Private PaddingY As Integer = 0 'svisle posunuti
+    Private OutputWidth As Integer = 0
+    Private OutputHeight As Integer = 0
     Private PageIndex As Short = 0
 
     Private _previewEnabled As Boolean = True

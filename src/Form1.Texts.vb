@@ -28,7 +28,7 @@ Partial Public Class Form1
             _stopToolStripButton.Text = ResourceTable.Messages(1904)
             _startToolStripButton.Text = ResourceTable.Messages(1905)
 
-            SetRunState(True)
+            SetThumbnailsPaused(True)
 
             _textSpecLinkLabel.Text = ResourceTable.Messages(163)
             _exportSpecLinkLabel.Text = ResourceTable.Messages(163)
@@ -418,15 +418,15 @@ Partial Public Class Form1
             Dim formatItem As ToolStripMenuItem = DirectCast(_formatToolStripButton.DropDownItems.Add("  *.BMP; *.JPG; *.GIF; " & ResourceTable.Messages(405) & "; *.WMF"), ToolStripMenuItem)
             formatItem.Checked = True
             formatItem.Tag = 0
-            AddHandler formatItem.Click, AddressOf OnFavoriteItemClicked
+            AddHandler formatItem.Click, AddressOf OnFormatItemClicked
             ' Removing before adding leaves at most one Paint subscription. The custom paint
-            ' handler is attached only when PaintOption is not empty.
+            ' handler is attached only when ActiveStyle is not empty.
             RemoveHandler formatItem.Paint, AddressOf PaintHandlers.PaintItem
-            If AppConfig.PaintOption <> String.Empty Then AddHandler formatItem.Paint, AddressOf PaintHandlers.PaintItem
+            If AppConfig.ActiveStyle <> String.Empty Then AddHandler formatItem.Paint, AddressOf PaintHandlers.PaintItem
             ' The click handler is called directly to apply the checked combined entry as the
             ' starting choice. Its event argument is Nothing, so the handler must not read it
             ' on this path.
-            OnFavoriteItemClicked(formatItem, Nothing)
+            OnFormatItemClicked(formatItem, Nothing)
 
             ' The loop variable is a Byte, so the upper bound of ImageFormats must lie between
             ' 0 and 255. Outside that range the conversion throws and the Catch block runs.
@@ -443,11 +443,11 @@ Partial Public Class Form1
                 ' _exportExtensionComboBox index.
                 formatItem.Tag = i + 1
 
-                AddHandler formatItem.Click, AddressOf OnFavoriteItemClicked
+                AddHandler formatItem.Click, AddressOf OnFormatItemClicked
 
                 RemoveHandler formatItem.Paint, AddressOf PaintHandlers.PaintItem
                 ' Same single-subscription rule as for the combined item above.
-                If AppConfig.PaintOption <> String.Empty Then AddHandler formatItem.Paint, AddressOf PaintHandlers.PaintItem
+                If AppConfig.ActiveStyle <> String.Empty Then AddHandler formatItem.Paint, AddressOf PaintHandlers.PaintItem
 
             Next
 

@@ -229,7 +229,7 @@ Partial Public Class Form1
 
         ' Passes Color.Transparent through the same path as a picked colour, so the button and the
         ' matching setting both become transparent.
-        colorDialogFinnaly(Color.Transparent)
+        ApplyPickedColor(Color.Transparent)
 
     End Sub
 
@@ -242,7 +242,7 @@ Partial Public Class Form1
 
         If (_colorDialog.ShowDialog() = Windows.Forms.DialogResult.OK) Then
 
-            colorDialogFinnaly(_colorDialog.Color)
+            ApplyPickedColor(_colorDialog.Color)
 
         End If
 
@@ -257,7 +257,7 @@ Partial Public Class Form1
     End Sub
 
     'Color handling
-    Public Sub colorDialogFinnaly(ByVal colr As Color)
+    Public Sub ApplyPickedColor(ByVal colr As Color)
 
         ' The button shows the new colour even for names not handled below.
         _activeButton.BackColor = colr
@@ -303,11 +303,11 @@ Partial Public Class Form1
 
             Case "_labelSimpleFrameColor", "_labelCustomFrameColor"
 
-                Call RefreshPreview()
+                Call RefreshBorderPreview()
 
             Case "_LabelSeparatorColor", "_LabelFrameColor"
 
-                Call RefreshPreview()
+                Call RefreshBorderPreview()
 
             Case "_LabelImageColor"
 

@@ -124,7 +124,7 @@ Public Module Helpers
     ''' dialog). With saveOnClose the place is stored again when the form closes. Restored only
     ''' when a saved place existed.
     ''' </summary>
-    Public Function _restoreWindow(ByVal form As Form, ByRef reg As RegistryKey, ByVal mode As DialogMode, ByVal saveOnClose As Boolean, ByVal kind As FolderKind) As RestoreResult
+    Public Function RestoreWindow(ByVal form As Form, ByRef reg As RegistryKey, ByVal mode As DialogMode, ByVal saveOnClose As Boolean, ByVal kind As FolderKind) As RestoreResult
         reg = OpenProgramKey()
         Dim result As RestoreResult = RestoreResult.NotRestored
         Dim parts() As String = CStr(reg.GetValue(form.Name & PlacementValue, String.Empty)).Split(","c)
@@ -151,7 +151,7 @@ Public Module Helpers
     End Sub
 
     ''' <summary>Resets the window title to the product name.</summary>
-    Public Sub RefreshForm(ByVal form As Form)
+    Public Sub ResetTitle(ByVal form As Form)
         form.Text = Application.ProductName
     End Sub
 
@@ -208,7 +208,7 @@ Public Module Helpers
     ''' <summary>
     ''' Leaves a usable font family in font: one that is missing gets the default UI family.
     ''' </summary>
-    Public Sub _message(ByRef font As FontFamily, ByVal kind As Integer, ByVal text As Object, ByVal style As MessageStyle, ByVal flags As Integer)
+    Public Sub EnsureFontFamily(ByRef font As FontFamily, ByVal kind As Integer, ByVal text As Object, ByVal style As MessageStyle, ByVal flags As Integer)
         If font Is Nothing Then font = SystemFonts.DefaultFont.FontFamily
     End Sub
 
@@ -224,7 +224,7 @@ Public Module Helpers
     End Function
 
     ''' <summary>Centres the dialog over the main form.</summary>
-    Public Sub SetOwner(ByVal dialog As Form, ByVal owner As Form)
+    Public Sub CenterOver(ByVal dialog As Form, ByVal owner As Form)
         If owner Is Nothing Then Return
         dialog.StartPosition = FormStartPosition.Manual
         dialog.Location = New Point(owner.Left + (owner.Width - dialog.Width) \ 2, owner.Top + (owner.Height - dialog.Height) \ 2)

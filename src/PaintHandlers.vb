@@ -2,7 +2,7 @@ Imports System.Drawing.Drawing2D
 
 ''' <summary>
 ''' Styles: paints the menus, tool strips, tabs and items from Form1.design while a style is
-''' active (AppConfig.PaintOption not empty). A style is the file StyleFolder &amp; id &amp; ".style",
+''' active (AppConfig.ActiveStyle not empty). A style is the file StyleFolder &amp; id &amp; ".style",
 ''' lines "key=value": author, site, and any field of Form1.DesignOptions (colours as #RRGGBB or
 ''' a colour name, the glass levels 0-255 and directions 0-3 as numbers).
 ''' </summary>
@@ -21,7 +21,7 @@ Module PaintHandlers
     End Property
 
     Private Function Styled() As Boolean
-        Return AppConfig.PaintOption <> String.Empty
+        Return AppConfig.ActiveStyle <> String.Empty
     End Function
 
     Private Function ReadStyle(ByVal path As String) As Dictionary(Of String, String)
@@ -235,13 +235,14 @@ Module PaintHandlers
     End Sub
 
     ''' <summary>
-    ''' Paint handler of the preview panels: border, and the style's picture when OptionC is on.
+    ''' Paint handler of the preview panels: border, and the style's picture when
+    ''' AppConfig.ShowStyleImage is on.
     ''' </summary>
     Public Sub PaintTab(ByVal sender As Object, ByVal e As PaintEventArgs)
         Dim panel As Control = DirectCast(sender, Control)
         If Not Styled() Then Exit Sub
         Dim picture As String = StyleFolder & D.imgName
-        If AppConfig.OptionC AndAlso D.imgName <> String.Empty AndAlso IO.File.Exists(picture) Then
+        If AppConfig.ShowStyleImage AndAlso D.imgName <> String.Empty AndAlso IO.File.Exists(picture) Then
             Using img As Image = Image.FromFile(picture)
                 e.Graphics.DrawImage(img, panel.Width - img.Width, panel.Height - img.Height, img.Width, img.Height)
             End Using

@@ -148,7 +148,7 @@ Module ProjectStorage
     ''' RefreshForm.
     ''' </summary>
     Public Sub UpdateWindowTitle()
-        Helpers.RefreshForm(My.Forms.Form1)
+        Helpers.ResetTitle(My.Forms.Form1)
         My.Forms.Form1.Text &= StringTable.GetString(464206705) & CurrentFilePath & StringTable.GetString(464213330)
     End Sub
 
@@ -167,7 +167,7 @@ Module ProjectStorage
             EnsureSchema()
         End If
         ReDim My.Forms.Form1.Texty(0) ' the captions go with the other settings
-        Helpers.RefreshForm(My.Forms.Form1)
+        Helpers.ResetTitle(My.Forms.Form1)
         My.Forms.Form1._projectCloseMenuItem.Enabled = False
         My.Forms.Form1._projectSaveMenuItem.Enabled = False
     End Sub
@@ -204,9 +204,9 @@ Module ProjectStorage
                     AddHandler nove_tlacitko.Click, AddressOf recentFileClick
 
                     ' The item is new, so RemoveHandler has nothing to remove. The painter is
-                    ' attached only while AppConfig.PaintOption is non-empty.
+                    ' attached only while AppConfig.ActiveStyle is non-empty.
                     RemoveHandler nove_tlacitko.Paint, AddressOf PaintHandlers.PaintItem
-                    If AppConfig.PaintOption <> String.Empty Then AddHandler nove_tlacitko.Paint, AddressOf PaintHandlers.PaintItem
+                    If AppConfig.ActiveStyle <> String.Empty Then AddHandler nove_tlacitko.Paint, AddressOf PaintHandlers.PaintItem
 
                     My.Forms.Form1._programRecentMenuItem.DropDownItems.Add(nove_tlacitko)
 
@@ -227,7 +227,7 @@ Module ProjectStorage
             nove_tlacitko.Tag = String.Empty
 
             RemoveHandler nove_tlacitko.Paint, AddressOf PaintHandlers.PaintItem
-            If AppConfig.PaintOption <> String.Empty Then AddHandler nove_tlacitko.Paint, AddressOf PaintHandlers.PaintItem
+            If AppConfig.ActiveStyle <> String.Empty Then AddHandler nove_tlacitko.Paint, AddressOf PaintHandlers.PaintItem
 
             My.Forms.Form1._programRecentMenuItem.DropDownItems.Add(nove_tlacitko)
         End If
@@ -422,7 +422,7 @@ Module ProjectStorage
                     ._fileNamePatternTextBox.Text = CStr(SettingsDataSet.Tables(StringTable.GetString(464192384)).Rows(0).Item(StringTable.GetString(464206116)))
                     ._exportExtensionComboBox.SelectedIndex = CInt(SettingsDataSet.Tables(StringTable.GetString(464192384)).Rows(0).Item(StringTable.GetString(464206134)))
 
-                    ' Reads the code GetOrientationCode wrote into polozka(62). 2 selects B, 3
+                    ' Reads the code GetMarkKind wrote into polozka(62). 2 selects B, 3
                     ' selects A, and any other value, including 1, selects C.
                     Select Case CInt(SettingsDataSet.Tables(StringTable.GetString(464192384)).Rows(0).Item(StringTable.GetString(464193122)))
                         Case 2
@@ -668,7 +668,7 @@ Module ProjectStorage
                 polozka(59) = ._effectsRUpDown.Value
                 polozka(60) = ._effectsGUpDown.Value
                 polozka(61) = ._effectsBUpDown.Value
-                polozka(62) = GetOrientationCode()
+                polozka(62) = GetMarkKind()
                 polozka(63) = CStr(.mark_align)
                 polozka(64) = ._markCountComboBox.SelectedIndex
                 polozka(65) = ._markTextBox.Text
@@ -931,13 +931,13 @@ Module ProjectStorage
     ''' Returns 1, 2 or 3 for radio C, B or A. LoadProject maps these codes back when it reads
     ''' polozka(62).
     ''' </summary>
-    Function GetOrientationCode() As Object
+    Function GetMarkKind() As Object
         If My.Forms.Form1._mark1RadioButton.Checked = True Then
-            GetOrientationCode = 1
+            GetMarkKind = 1
         ElseIf My.Forms.Form1._mark2RadioButton.Checked = True Then
-            GetOrientationCode = 2
+            GetMarkKind = 2
         Else
-            GetOrientationCode = 3
+            GetMarkKind = 3
         End If
     End Function
 

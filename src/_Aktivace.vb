@@ -83,7 +83,7 @@ Public Class _Aktivace
         ' Must be set before anything calls CopyIniFromRes, WriteIniCode or ReadIniKey, because
         ' they all open this path.
         sAdresa = Helpers.AddBackslash(Application.UserAppDataPath) & "setting.ini"
-        Helpers._restoreWindow(Me, reg, Helpers.DialogMode.Dialog, True, Helpers.FolderKind.None)
+        Helpers.RestoreWindow(Me, reg, Helpers.DialogMode.Dialog, True, Helpers.FolderKind.None)
         Me.Text = Application.ProductName & " " & ResourceTable.GetText(16)
         VersionLabel.Text = ResourceTable.GetText(12).ToLower() & " " & Helpers.GetVersion(Helpers.FolderKind.Program)
         IconBox.Image = Me.Icon.ToBitmap()

@@ -88,7 +88,7 @@ Public Class frmPrev
 
             With Me
 
-                Helpers.SetOwner(Me, My.Forms.Form1)
+                Helpers.CenterOver(Me, My.Forms.Form1)
 
                 tSave.Text = ResourceTable.Messages(19) & ResourceTable.Messages(89)
                 tClose.Text = ResourceTable.Messages(47) & ResourceTable.Messages(20)
@@ -161,7 +161,7 @@ Public Class frmPrev
 
             '/*** Rozliseni ***/
 
-            If AppConfig.DaOrezyFotku = True Then
+            If AppConfig.ShowPreviewDimensions = True Then
 
                 Dim message As String = String.Format(CStr(ResourceTable.Messages(20)), Environment.NewLine, _new_image.Width, _new_image.Height, ResourceTable.Messages(4), ResourceTable.Messages(5))
                 Dim messageFont As New Font(My.Forms.Form1.active_font, 10), boldFont As New Font(My.Forms.Form1.active_font, 10, FontStyle.Bold)

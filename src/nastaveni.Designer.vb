@@ -23,7 +23,7 @@ Partial Class nastaveni
         Me.chkPrevQ = New System.Windows.Forms.CheckBox
         Me.txtDest = New System.Windows.Forms.TextBox
         Me.lblDest = New System.Windows.Forms.Label
-        Me.lblPrevDim = New System.Windows.Forms.CheckBox
+        Me.chkPrevDim = New System.Windows.Forms.CheckBox
         Me.cbDsgTool = New System.Windows.Forms.ComboBox
         Me.lblStyleAuthor = New System.Windows.Forms.Label
         Me.picStyle = New System.Windows.Forms.PictureBox
@@ -79,16 +79,16 @@ Partial Class nastaveni
         Me.lblDest.TabIndex = 5
         Me.lblDest.Text = "lblDest"
         '
-        'lblPrevDim
+        'chkPrevDim
         '
-        Me.lblPrevDim.AutoSize = True
-        Me.lblPrevDim.BackColor = System.Drawing.Color.Transparent
-        Me.lblPrevDim.Location = New System.Drawing.Point(24, 119)
-        Me.lblPrevDim.Name = "lblPrevDim"
-        Me.lblPrevDim.Size = New System.Drawing.Size(76, 17)
-        Me.lblPrevDim.TabIndex = 2
-        Me.lblPrevDim.Text = "lblPrevDim"
-        Me.lblPrevDim.UseVisualStyleBackColor = False
+        Me.chkPrevDim.AutoSize = True
+        Me.chkPrevDim.BackColor = System.Drawing.Color.Transparent
+        Me.chkPrevDim.Location = New System.Drawing.Point(24, 119)
+        Me.chkPrevDim.Name = "chkPrevDim"
+        Me.chkPrevDim.Size = New System.Drawing.Size(76, 17)
+        Me.chkPrevDim.TabIndex = 2
+        Me.chkPrevDim.Text = "chkPrevDim"
+        Me.chkPrevDim.UseVisualStyleBackColor = False
         '
         'cbDsgTool
         '
@@ -243,7 +243,7 @@ Partial Class nastaveni
         Me.Controls.Add(Me.btnLang)
         Me.Controls.Add(Me.btnCancel)
         Me.Controls.Add(Me.grbStyle)
-        Me.Controls.Add(Me.lblPrevDim)
+        Me.Controls.Add(Me.chkPrevDim)
         Me.Controls.Add(Me.lblDest)
         Me.Controls.Add(Me.txtDest)
         Me.Controls.Add(Me.btnSave)
@@ -267,7 +267,7 @@ Partial Class nastaveni
     Friend WithEvents chkPrevQ As System.Windows.Forms.CheckBox
     Friend WithEvents txtDest As System.Windows.Forms.TextBox
     Friend WithEvents lblDest As System.Windows.Forms.Label
-    Friend WithEvents lblPrevDim As System.Windows.Forms.CheckBox
+    Friend WithEvents chkPrevDim As System.Windows.Forms.CheckBox
     Friend WithEvents cbDsgTool As System.Windows.Forms.ComboBox
     Friend WithEvents lblStyleAuthor As System.Windows.Forms.Label
     Friend WithEvents picStyle As System.Windows.Forms.PictureBox

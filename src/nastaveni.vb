@@ -28,7 +28,7 @@ Public Class nastaveni
         Helpers.PlaceBeside(btnLang, lblLangTxt, 0, True)
 
         chkPrevQ.Text = ResourceTable.Messages.Item(1500)
-        lblPrevDim.Text = ResourceTable.Messages.Item(1503)
+        chkPrevDim.Text = ResourceTable.Messages.Item(1503)
         btnSave.Text = ResourceTable.Messages.Item(2)
         btnCancel.Text = ResourceTable.Messages.Item(40)
 
@@ -61,22 +61,22 @@ Public Class nastaveni
         Next
         ' Either branch raises SelectedIndexChanged, which fills the author link and preview for
         ' the initial choice.
-        If PaintOption = vbNullString Then
+        If ActiveStyle = vbNullString Then
             cbDsgTool.SelectedIndex = 0
         Else
-            cbDsgTool.Text = PaintOption
+            cbDsgTool.Text = ActiveStyle
         End If
 
-        chkPrevQ.Checked = AppConfig.OptionA
-        lblPrevDim.Checked = AppConfig.OptionB
-        chkStyleImage.Checked = AppConfig.OptionC
+        chkPrevQ.Checked = AppConfig.PreviewQuality
+        chkPrevDim.Checked = AppConfig.ShowPreviewDimensions
+        chkStyleImage.Checked = AppConfig.ShowStyleImage
     End Sub
 
     Private Sub Save(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnSave.Click
         'instantne menit
-        If AppConfig.OptionA <> chkPrevQ.Checked Then
-            AppConfig.OptionA = chkPrevQ.Checked
-            Config.WriteValue(ResourceTable.Messages(1146), AppConfig.OptionA)
+        If AppConfig.PreviewQuality <> chkPrevQ.Checked Then
+            AppConfig.PreviewQuality = chkPrevQ.Checked
+            Config.WriteValue(ResourceTable.Messages(1146), AppConfig.PreviewQuality)
             MainForm.SHOWimgPrev()
         End If
 
@@ -96,10 +96,10 @@ Public Class nastaveni
             End If
         End If
 
-        AppConfig.OptionB = lblPrevDim.Checked
-        Config.WriteValue(PrevDimen, AppConfig.OptionB)
-        AppConfig.OptionC = chkStyleImage.Checked
-        Config.WriteValue(StyleIma, AppConfig.OptionC)
+        AppConfig.ShowPreviewDimensions = chkPrevDim.Checked
+        Config.WriteValue(PrevDimen, AppConfig.ShowPreviewDimensions)
+        AppConfig.ShowStyleImage = chkStyleImage.Checked
+        Config.WriteValue(StyleIma, AppConfig.ShowStyleImage)
 
         If cbDsgTool.SelectedIndex = 0 Then
             AppConfig.ActivateStyle(String.Empty, True)

@@ -62,12 +62,12 @@ Public Class HelpersTests
     Public Sub WindowPlacementIsSavedOnCloseAndRestored()
         Dim reg As Microsoft.Win32.RegistryKey = Nothing
         Using form As New Form With {.Name = "HelpersTests_" & Guid.NewGuid().ToString("N"), .StartPosition = FormStartPosition.Manual}
-            Assert.Equal(Helpers.RestoreResult.NotRestored, Helpers._restoreWindow(form, reg, Helpers.DialogMode.Normal, True, Helpers.FolderKind.None))
+            Assert.Equal(Helpers.RestoreResult.NotRestored, Helpers.RestoreWindow(form, reg, Helpers.DialogMode.Normal, True, Helpers.FolderKind.None))
             form.Show()
             form.Bounds = New Rectangle(40, 50, 300, 200)
             form.Close()
             Using again As New Form With {.Name = form.Name}
-                Assert.Equal(Helpers.RestoreResult.Restored, Helpers._restoreWindow(again, reg, Helpers.DialogMode.Normal, False, Helpers.FolderKind.None))
+                Assert.Equal(Helpers.RestoreResult.Restored, Helpers.RestoreWindow(again, reg, Helpers.DialogMode.Normal, False, Helpers.FolderKind.None))
                 Assert.Equal(New Rectangle(40, 50, 300, 200), again.Bounds)
             End Using
             reg.DeleteValue(form.Name & "_placement")

@@ -13,7 +13,7 @@ Public Class ProcessingTests
     Public Sub New()
         Directory.CreateDirectory(folder)
         form = TestProgram.MainForm()
-        ' What the load sequence gives (Form1.Load, inicializace, PopulateFolderList), which this form
+        ' What the load sequence gives (Form1.Load, inicializace, PopulateSizePresets), which this form
         ' does not run: the preview edges, the size rows (original, own size), the px/% units and
         ' the pickers' choices.
         Dim stateField As FieldInfo = GetType(Form1).GetField("_currentState", BindingFlags.NonPublic Or BindingFlags.Instance)
@@ -527,7 +527,7 @@ Public Class ProcessingTests
         End Try
     End Sub
 
-    ' Add size stores the preset as the size list reads it back (Form1.Initialization, PopulateFolderList): four
+    ' Add size stores the preset as the size list reads it back (Form1.Initialization, PopulateSizePresets): four
     ' fields split on "~". The stand-in names the key that list reads otherwise than the one
     ' written here, so the stored value itself is read.
     <Fact>

@@ -50,13 +50,13 @@ Public Class ProjectTests
     End Sub
 
     ''' <summary>
-    ''' The lists the load fills after its stop: the size rows and their table (PopulateFolderList,
+    ''' The lists the load fills after its stop: the size rows and their table (PopulateSizePresets,
     ''' with the row handler removed while it runs) and the pickers New selects in.
     ''' </summary>
     Private Shared Sub FillLists(ByVal f As Form1)
         Dim rowHandler As EventHandler = CType([Delegate].CreateDelegate(GetType(EventHandler), f, "OnSizePresetChanged"), EventHandler)
         RemoveHandler f._basicSizeComboBox.SelectedIndexChanged, rowHandler
-        GetType(Form1).GetMethod("PopulateFolderList", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(f, New Object() {String.Empty})
+        GetType(Form1).GetMethod("PopulateSizePresets", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(f, New Object() {String.Empty})
         AddHandler f._basicSizeComboBox.SelectedIndexChanged, rowHandler
         For Each combo As ComboBox In New ComboBox() {f._sizeProcComboBox, f._textTypeComboBox, f._maskColorComboBox, f._borderColorComboBox, f._markCountComboBox, f._resultNameComboBox, f._exportExtensionComboBox}
             If combo.Items.Count = 0 Then combo.Items.Add("item")
