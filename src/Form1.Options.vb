@@ -33,8 +33,8 @@ Partial Public Class Form1
             tsmi.Name = "vid" & i + 1
             ' The handler is removed before it may be added, so running DesignStart again never
             ' attaches it twice. With no paint option set, the item keeps its default painting.
-            RemoveHandler tsmi.Paint, AddressOf PaintHandlers.ApplyStyle
-            If AppConfig.ActiveStyle <> String.Empty Then AddHandler tsmi.Paint, AddressOf PaintHandlers.ApplyStyle
+            RemoveHandler tsmi.Paint, AddressOf PaintHandlers.PaintTabItem
+            If AppConfig.ActiveStyle <> String.Empty Then AddHandler tsmi.Paint, AddressOf PaintHandlers.PaintTabItem
             tsmi = Nothing
         Next i
         For panelIndex = 0 To _previewPanels.Length - 1
@@ -42,9 +42,9 @@ Partial Public Class Form1
                 .BackColor = design.tabBgColor
                 PaintHandlers.ApplyTheme(_previewPanels(panelIndex))
                 ' Same remove-then-add pattern as for the menu items, so a repeat call does not
-                ' stack PaintTab handlers.
-                RemoveHandler .Paint, AddressOf PaintHandlers.PaintTab
-                If AppConfig.ActiveStyle <> String.Empty Then AddHandler .Paint, AddressOf PaintHandlers.PaintTab
+                ' stack PaintPreviewPanel handlers.
+                RemoveHandler .Paint, AddressOf PaintHandlers.PaintPreviewPanel
+                If AppConfig.ActiveStyle <> String.Empty Then AddHandler .Paint, AddressOf PaintHandlers.PaintPreviewPanel
             End With
         Next panelIndex
     End Sub

@@ -218,7 +218,7 @@ Module PaintHandlers
     ''' <summary>
     ''' Paint handler of the tab items (vid1 to vid7): tab bar colours, checked = active tab.
     ''' </summary>
-    Public Sub ApplyStyle(ByVal sender As Object, ByVal e As PaintEventArgs)
+    Public Sub PaintTabItem(ByVal sender As Object, ByVal e As PaintEventArgs)
         Dim item As ToolStripItem = DirectCast(sender, ToolStripItem)
         If Not Styled() OrElse Not Own(item, True) Then Exit Sub
         Dim menuItem As ToolStripMenuItem = TryCast(sender, ToolStripMenuItem)
@@ -238,7 +238,7 @@ Module PaintHandlers
     ''' Paint handler of the preview panels: border, and the style's picture when
     ''' AppConfig.ShowStyleImage is on.
     ''' </summary>
-    Public Sub PaintTab(ByVal sender As Object, ByVal e As PaintEventArgs)
+    Public Sub PaintPreviewPanel(ByVal sender As Object, ByVal e As PaintEventArgs)
         Dim panel As Control = DirectCast(sender, Control)
         If Not Styled() Then Exit Sub
         Dim picture As String = StyleFolder & D.imgName
