@@ -17,14 +17,14 @@ Partial Public Class Form1
         End If
     End Sub
 
-    Private Sub OnCaptionTextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles _textBox.TextChanged
+    Private Sub OnCaptionTextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles _textValueBox.TextChanged
         _texty()
 
         If _textListBox.Items.Count > 0 Then
 
             ' Caption settings are indexed one above the list position, so queue item 0 uses
             ' Texty(1) and slot 0 holds no item.
-            Texty(_textListBox.SelectedIndex + 1)._Text = _textBox.Text
+            Texty(_textListBox.SelectedIndex + 1)._Text = _textValueBox.Text
         End If
 
     End Sub
@@ -102,12 +102,12 @@ Partial Public Class Form1
 
 
             ' The font size is in pixels, not points.
-            textFont = New Font(Me._comboBox.Text,
+            textFont = New Font(Me._textFontComboBox.Text,
                            Convert.ToSingle(Me._stringSizeUpDown.Value), textStyle, GraphicsUnit.Pixel)
 
             Dim size_of_text As SizeF
 
-            textValue = Config.Compose(_textBox.Text, 0, Nothing, True)
+            textValue = Config.Compose(_textValueBox.Text, 0, Nothing, True)
 
             size_of_text = canvas.MeasureString(textValue, textFont)
 

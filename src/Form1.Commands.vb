@@ -72,13 +72,13 @@ Partial Public Class Form1
             'Nastavení hodnot
             Try
                 ' A failure here is ignored, so the remaining fields still load.
-                _comboBox.Text = Texty(index)._FontFamily
+                _textFontComboBox.Text = Texty(index)._FontFamily
             Catch ex As Exception
 
             End Try
 
             _stringSizeUpDown.Value = Texty(index)._FontSize
-            _textBox.Text = Texty(index)._Text
+            _textValueBox.Text = Texty(index)._Text
             _textBackgroundCheckBox.Checked = Texty(index)._Background
             _textBackgroundColorButton.BackColor = Texty(index)._BackgroundColor
             _stringBoldCheckBox.Checked = Texty(index)._Bold
@@ -142,7 +142,7 @@ Partial Public Class Form1
         Dim enable As Boolean
 
         enable = Not (nastav)
-        _comboBox.Enabled = enable
+        _textFontComboBox.Enabled = enable
         _stringSizeUpDown.Enabled = enable
         _textColorButton.Enabled = enable
         AdjustmentsGroup.Enabled = enable
@@ -153,7 +153,7 @@ Partial Public Class Form1
         _textBackgroundColorButton.Enabled = enable
         _textTypeComboBox.Enabled = enable
         _textTypeComboBox.Enabled = enable
-        _textBox.Enabled = enable
+        _textValueBox.Enabled = enable
         _textCharComboBox.Enabled = enable
         _addPresetButton.Enabled = enable
         _textTransHScrollBar.Enabled = enable
@@ -216,15 +216,15 @@ Partial Public Class Form1
                 Texty(i)._StrokeWidth = CShort(_textStrokeUpDown.Value)
                 Texty(i)._Transparency = _textTransHScrollBar.Value
 
-                Texty(i)._FontFamily = _comboBox.Text
-                Texty(i)._FontFamilyIndex = _comboBox.SelectedIndex
+                Texty(i)._FontFamily = _textFontComboBox.Text
+                Texty(i)._FontFamilyIndex = _textFontComboBox.SelectedIndex
                 Texty(i)._FontSize = _stringSizeUpDown.Value
                 Texty(i)._Type = _textTypeComboBox.SelectedIndex
                 Texty(i)._Offset = _textMarginUpDown.Value
                 If (clear_tb) Then
                     Texty(i)._Text = title
                 Else
-                    Texty(i)._Text = _textBox.Text
+                    Texty(i)._Text = _textValueBox.Text
                 End If
                 ' An empty title keeps the existing list title.
                 If (title <> String.Empty) Then
@@ -271,7 +271,7 @@ Partial Public Class Form1
 
             Else
                 _textListBox.Items.Clear()
-                _textBox.Text = String.Empty
+                _textValueBox.Text = String.Empty
                 SetEditorEnabled(True)
             End If
         Catch ex As Exception
@@ -303,7 +303,7 @@ Partial Public Class Form1
 
     Private Sub OnInsertSnippetClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles _addPresetButton.Click
         ' Column 0 of act holds the text inserted for the chosen _textCharComboBox row.
-        TextBox_Insert(_textBox, act(_textCharComboBox.SelectedIndex, 0))
+        TextBox_Insert(_textValueBox, act(_textCharComboBox.SelectedIndex, 0))
         _texty_prev(0, 0, Nothing, 0)
     End Sub
 

@@ -12,9 +12,9 @@ Partial Public Class Form1
     Private Sub InitializeComponent()
         Me._components = New System.ComponentModel.Container
         Me._toolTip = New ToolTip(Me._components)
-        Me._timer = New Timer(Me._components)
+        Me._batchTimer = New Timer(Me._components)
         Me._thumbTimer = New Timer(Me._components)
-        Me._runTimer = New Timer(Me._components)
+        Me._selectionTimer = New Timer(Me._components)
         Me._imageList = New ImageList(Me._components)
         Me._imageList2Thumb = New ImageList(Me._components)
         Me._listViewImageList = New ImageList(Me._components)
@@ -128,7 +128,7 @@ Partial Public Class Form1
         Me._colorTransparentMenuItem = New ToolStripMenuItem
         Me.InputPanel = New Panel
         Me._folderCountLabel = New Label
-        Me._listView = New ListView
+        Me._folderListView = New ListView
         Me._filesCountLabel = New Label
         Me._filterLabel = New Label
         Me._imageListView = New ListView
@@ -197,10 +197,10 @@ Partial Public Class Form1
         Me._textTypeComboBox = New ComboBox
         Me._textTextGroupBox = New GroupBox
         Me._textLabel = New Label
-        Me._textBox = New TextBox
+        Me._textValueBox = New TextBox
         Me._textInsertButton = New Button
         Me._fontNameLabel = New Label
-        Me._comboBox = New ComboBox
+        Me._textFontComboBox = New ComboBox
         Me._stringSizeLabel = New Label
         Me._stringSizeUpDown = New NumericUpDown
         Me._textColorButton = New Button
@@ -391,9 +391,9 @@ Partial Public Class Form1
         Me._tabMenuStrip.SuspendLayout()
         Me._resizePresetToolStrip.SuspendLayout()
         Me.SuspendLayout()
-        Me._timer.Interval = 100
+        Me._batchTimer.Interval = 100
         Me._thumbTimer.Interval = 50
-        Me._runTimer.Interval = 300
+        Me._selectionTimer.Interval = 300
         Me._imageList.ColorDepth = ColorDepth.Depth32Bit
         Me._imageList.ImageSize = New Size(48, 48)
         Me._imageList2Thumb.ColorDepth = ColorDepth.Depth32Bit
@@ -429,10 +429,10 @@ Partial Public Class Form1
         Me.InputPanel.SetBounds(10, 78, 560, 226)
         Me._folderCountLabel.AutoSize = True
         Me._folderCountLabel.Location = New Point(0, 0)
-        Me._listView.SetBounds(0, 18, 200, 208)
-        Me._listView.View = View.List
-        Me._listView.MultiSelect = False
-        Me._listView.HideSelection = False
+        Me._folderListView.SetBounds(0, 18, 200, 208)
+        Me._folderListView.View = View.List
+        Me._folderListView.MultiSelect = False
+        Me._folderListView.HideSelection = False
         Me._filesCountLabel.AutoSize = True
         Me._filesCountLabel.Location = New Point(210, 0)
         Me._filterLabel.AutoSize = True
@@ -581,13 +581,13 @@ Partial Public Class Form1
         Me._textTextGroupBox.SetBounds(160, 5, 250, 150)
         Me._textLabel.AutoSize = True
         Me._textLabel.Location = New Point(8, 20)
-        Me._textBox.SetBounds(60, 17, 182, 20)
+        Me._textValueBox.SetBounds(60, 17, 182, 20)
         Me._textInsertButton.SetBounds(60, 40, 90, 23)
         Me._fontNameLabel.AutoSize = True
         Me._fontNameLabel.Location = New Point(8, 70)
-        Me._comboBox.SetBounds(60, 67, 182, 21)
-        Me._comboBox.DropDownStyle = ComboBoxStyle.DropDownList
-        Me._comboBox.Name = StringTable.GetString(464218720)
+        Me._textFontComboBox.SetBounds(60, 67, 182, 21)
+        Me._textFontComboBox.DropDownStyle = ComboBoxStyle.DropDownList
+        Me._textFontComboBox.Name = StringTable.GetString(464218720)
         Me._stringSizeLabel.AutoSize = True
         Me._stringSizeLabel.Location = New Point(8, 96)
         Me._stringSizeUpDown.SetBounds(60, 93, 50, 20)
@@ -1021,7 +1021,7 @@ Partial Public Class Form1
             Me._specItem2MenuItem, Me._specItem3MenuItem, Me._specItem4MenuItem})
         Me._colorContextMenu.Items.AddRange(New ToolStripItem() {Me._colorColorMenuItem, Me._colorSeparator,
             Me._colorTransparentMenuItem})
-        Me.InputPanel.Controls.AddRange(New Control() {Me._folderCountLabel, Me._listView, Me._filesCountLabel,
+        Me.InputPanel.Controls.AddRange(New Control() {Me._folderCountLabel, Me._folderListView, Me._filesCountLabel,
             Me._filterLabel, Me._imageListView})
         Me._tabControl.Controls.AddRange(New Control() {Me._tabPage1, Me._tabPage2, Me._tabPage3, Me._tabPage4,
             Me._tabPage5, Me._tabPage6, Me._tabPage7})
@@ -1049,8 +1049,8 @@ Partial Public Class Form1
             Me._textPreviewPictureBox})
         Me._textSetGroupBox.Controls.AddRange(New Control() {Me._textListBox, Me._textAddButton,
             Me._textRemoveButton, Me._textTypeComboBox})
-        Me._textTextGroupBox.Controls.AddRange(New Control() {Me._textLabel, Me._textBox, Me._textInsertButton,
-            Me._fontNameLabel, Me._comboBox, Me._stringSizeLabel, Me._stringSizeUpDown, Me._textColorButton,
+        Me._textTextGroupBox.Controls.AddRange(New Control() {Me._textLabel, Me._textValueBox, Me._textInsertButton,
+            Me._fontNameLabel, Me._textFontComboBox, Me._stringSizeLabel, Me._stringSizeUpDown, Me._textColorButton,
             Me._stringBoldCheckBox, Me._stringItalicCheckBox, Me._stringUnderlineCheckBox, Me._textPresetLabel,
             Me._textCharComboBox, Me._addPresetButton})
         Me._backgroundGroupBox.Controls.AddRange(New Control() {Me._textTransparencyLabel, Me._textTransHScrollBar,

@@ -138,7 +138,7 @@ Partial Public Class Form1
 
         _maskRadius1UpDown.Value = 100
         _maskRadius2UpDown.Value = 100
-        LoadFontList(_comboBox) : LoadFontList(_markTextComboBox)
+        LoadFontList(_textFontComboBox) : LoadFontList(_markTextComboBox)
         _stringSizeUpDown.Value = 12
         CreateRadioButtons(StringTable.GetString(464193840), AdjustmentsGroup)
         CreateRadioButtons(StringTable.GetString(464193985), _markGroupBox)
@@ -376,8 +376,8 @@ Partial Public Class Form1
         Next
     End Sub
 
-    Private Sub OnItemActivated(ByVal sender As Object, ByVal e As EventArgs) Handles _listView.ItemActivate
-        Nacti(_listView.FocusedItem.Text, ListingMode.None)
+    Private Sub OnItemActivated(ByVal sender As Object, ByVal e As EventArgs) Handles _folderListView.ItemActivate
+        Nacti(_folderListView.FocusedItem.Text, ListingMode.None)
     End Sub
 
 End Class

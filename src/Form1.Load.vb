@@ -7,7 +7,7 @@ Partial Public Class Form1
 #Region " STYL- MES"
     ''' <summary>
     ''' Escape drops both the dirty and the locked flag and restores the working state, and it
-    ''' always stops _timer. F5 saves the paint option only in style mode.
+    ''' always stops _batchTimer. F5 saves the paint option only in style mode.
     ''' </summary>
     Private Sub HandleKeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles Me.KeyDown
         If e.KeyCode = Keys.Escape Then
@@ -16,7 +16,7 @@ Partial Public Class Form1
                 _isLocked = False
                 SetWorkingState()
             End If
-            _timer.Enabled = False
+            _batchTimer.Enabled = False
         End If
         If rezim = _rezim.styl Then
             If e.KeyCode = Keys.F5 Then AppConfig.ActivateStyle(AppConfig.ActiveStyle, True)
@@ -233,7 +233,7 @@ Partial Public Class Form1
                                         loadingForm.Dispose()
                                         SetBusyState(False)
 
-                                        _runTimer.Enabled = True
+                                        _selectionTimer.Enabled = True
                                         Exit Sub
                                     End If
                                 End If

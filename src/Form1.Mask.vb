@@ -103,13 +103,13 @@ Partial Public Class Form1
 
         Dim target As TextBox
         ' The target box is chosen from the sender's name; any sender other than these two buttons
-        ' writes into _textBox.
+        ' writes into _textValueBox.
         If clicked.Name = "Button37" Then
             target = Me._fileNamePatternTextBox
         ElseIf clicked.Name = "Button34" Then
             target = Me._markTextValueBox
         Else
-            target = Me._textBox
+            target = Me._textValueBox
         End If
 
         ' The dialog is disposed on both branches, after it has been read.

@@ -259,11 +259,11 @@ failed: MsgBox(ResourceTable.Messages(1034), MsgBoxStyle.Exclamation)
                         _overwriteAll = True
                     End If
                 End If
-                ' Processing restarts from the first list item and is driven by _timer,
+                ' Processing restarts from the first list item and is driven by _batchTimer,
                 ' which is disabled again on stop.
-                FileIndex = 0 : _isLocked = True : SetWorkingState() : _timer.Enabled = True
+                FileIndex = 0 : _isLocked = True : SetWorkingState() : _batchTimer.Enabled = True
             End If
-        Else : _isLocked = False : SetWorkingState() : _timer.Enabled = False
+        Else : _isLocked = False : SetWorkingState() : _batchTimer.Enabled = False
         End If
 
     End Sub
@@ -286,7 +286,7 @@ failed: MsgBox(ResourceTable.Messages(1034), MsgBoxStyle.Exclamation)
             _mark3RadioButton.Checked = True
         End If
     End Sub
-    Private Sub AddTextFormatIfEmpty(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles _textBox.Enter
+    Private Sub AddTextFormatIfEmpty(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles _textValueBox.Enter
         ' When the queue is empty, a text format is added first.
         If _textListBox.Items.Count = 0 Then
             AddTextFormat()
@@ -340,7 +340,7 @@ failed: MsgBox(ResourceTable.Messages(1034), MsgBoxStyle.Exclamation)
         _textBackgroundProcUpDown.Value = _textBackgroundProcUpDown.Minimum
         _textTransUpDown.Value = _textTransUpDown.Minimum
         _textBackgroundCheckBox.Checked = False
-        _textBox.Text = String.Empty
+        _textValueBox.Text = String.Empty
         _borderWidthUpDown.Value = 0
         _mask0RadioButton.Checked = True
         _maskPosCheckBox.Checked = False

@@ -361,7 +361,7 @@ Partial Public Class Form1
         _texty()
 
     End Sub
-    Private Sub DrawFontItem(ByVal sender As Object, ByVal e As DrawItemEventArgs) Handles _comboBox.DrawItem, _markTextComboBox.DrawItem
+    Private Sub DrawFontItem(ByVal sender As Object, ByVal e As DrawItemEventArgs) Handles _textFontComboBox.DrawItem, _markTextComboBox.DrawItem
         Dim itemText As String = String.Empty
         Try
             e.DrawBackground()
@@ -394,7 +394,7 @@ Partial Public Class Form1
         End Try
 
     End Sub
-    Private Sub OnFontFamilyChanged(ByVal sender As Object, ByVal e As EventArgs) Handles _comboBox.SelectedIndexChanged, _markTextComboBox.SelectedIndexChanged
+    Private Sub OnFontFamilyChanged(ByVal sender As Object, ByVal e As EventArgs) Handles _textFontComboBox.SelectedIndexChanged, _markTextComboBox.SelectedIndexChanged
         Try
             Dim fontCombo As ComboBox = sender
             Dim family As FontFamily = New FontFamily(fontCombo.Text)
@@ -441,11 +441,11 @@ Partial Public Class Form1
 
 
             If fontCombo.Name = StringTable.GetString(464218720) Then
-                If _textListBox.Items.Count > 0 AndAlso _comboBox.Items.Count > 0 Then
+                If _textListBox.Items.Count > 0 AndAlso _textFontComboBox.Items.Count > 0 Then
                     ' Texty is indexed one above _textListBox, so entry SelectedIndex + 1 belongs to
                     ' the selected queue item.
-                    Texty(_textListBox.SelectedIndex + 1)._FontFamily = _comboBox.Items.Item(_comboBox.SelectedIndex)
-                    Texty(_textListBox.SelectedIndex + 1)._FontFamilyIndex = _comboBox.SelectedIndex
+                    Texty(_textListBox.SelectedIndex + 1)._FontFamily = _textFontComboBox.Items.Item(_textFontComboBox.SelectedIndex)
+                    Texty(_textListBox.SelectedIndex + 1)._FontFamilyIndex = _textFontComboBox.SelectedIndex
                 End If
                 _texty()
             Else
@@ -540,7 +540,7 @@ Partial Public Class Form1
     ' The selection (names of the selected files and the list's count) the last tick saw.
     Private _tickSelection As String
 
-    Private Sub OnSelectionTimerTick(ByVal sender As Object, ByVal e As EventArgs) Handles _runTimer.Tick
+    Private Sub OnSelectionTimerTick(ByVal sender As Object, ByVal e As EventArgs) Handles _selectionTimer.Tick
         If Created AndAlso _autoRefresh = True Then
             ' The status and the target names are rebuilt only for a changed selection: with many
             ' files selected that takes longer than a tick.

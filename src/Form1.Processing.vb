@@ -357,8 +357,8 @@ Partial Public Class Form1
     ''' at full size and into PreviewFolder resized. Names the user chose not to overwrite are
     ''' skipped; failures go to FailedConversions and _fileNamePreviewTextBox. After the last file: idle.
     ''' </summary>
-    Private Sub OnRunTimerTick(ByVal sender As Object, ByVal e As EventArgs) Handles _timer.Tick
-        _timer.Enabled = False
+    Private Sub OnBatchTimerTick(ByVal sender As Object, ByVal e As EventArgs) Handles _batchTimer.Tick
+        _batchTimer.Enabled = False
         If Not (_isDirty Or _isLocked) Then Exit Sub
         Dim count As Integer
         If _isDirty Then count = _imageListView.SelectedItems.Count Else count = _imageListView.Items.Count
@@ -395,7 +395,7 @@ Partial Public Class Form1
             _isLocked = False
             SetWorkingState()
         ElseIf _isDirty Or _isLocked Then
-            _timer.Enabled = True
+            _batchTimer.Enabled = True
         End If
     End Sub
 

@@ -246,13 +246,13 @@ Partial Public Class Form1
                                         ' The timer then runs the job from FileIndex 0.
                                         _isDirty = True
                                         SetWorkingState()
-                                        _timer.Enabled = True
+                                        _batchTimer.Enabled = True
                                     End If
                                 Else
                                     FileIndex = 0
                                     _isDirty = True
                                     SetWorkingState()
-                                    _timer.Enabled = True
+                                    _batchTimer.Enabled = True
                                 End If
                             Else
                                 MessageBox.Show(CStr(ResourceTable.Messages.Item(1004)), Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Warning)
@@ -268,7 +268,7 @@ Partial Public Class Form1
                 _isDirty = False
                 _isLocked = False
                 SetWorkingState()
-                _timer.Enabled = False
+                _batchTimer.Enabled = False
             End If
             If timerWasEnabled Then
                 SetThumbnailsPaused(False)
@@ -345,9 +345,9 @@ Partial Public Class Form1
         Application.DoEvents()
     End Sub
     Private Sub SetControlsEnabled(ByVal enabled As Boolean)
-        _listView.Enabled = enabled
+        _folderListView.Enabled = enabled
         _imageListView.Enabled = enabled
-        _listView.Enabled = enabled
+        _folderListView.Enabled = enabled
         _pathToolStripTextBox.Enabled = enabled
         _tabMenuStrip.Enabled = enabled
         _toolStrip.Enabled = enabled

@@ -3,7 +3,7 @@ Partial Public Class Form1
 
 #Region "Zdroje - nacteni slozky"
     ''' <summary>
-    ''' Lists a folder: its sub-folders go into _listView ("..", the way up, first) and its files
+    ''' Lists a folder: its sub-folders go into _folderListView ("..", the way up, first) and its files
     ''' of the program's formats (ImageFormats column 2) that the filter lets through into the file
     ''' list, with the columns the list shows (name, type, date, path) and the full path as the
     ''' item's Name. An empty folder means the folder listed now; a name from the folder list is
@@ -47,13 +47,13 @@ Partial Public Class Form1
             If mode <> ListingMode.Texty Then
                 Dim folders() As IO.DirectoryInfo = dir.GetDirectories()
                 Array.Sort(folders, Function(a As IO.DirectoryInfo, b As IO.DirectoryInfo) String.Compare(a.Name, b.Name, StringComparison.CurrentCultureIgnoreCase))
-                _listView.BeginUpdate()
-                _listView.Items.Clear()
-                _listView.Items.Add("..")
+                _folderListView.BeginUpdate()
+                _folderListView.Items.Clear()
+                _folderListView.Items.Add("..")
                 For Each d As IO.DirectoryInfo In folders
-                    If (d.Attributes And IO.FileAttributes.Hidden) = 0 Then _listView.Items.Add(d.Name).Name = d.FullName
+                    If (d.Attributes And IO.FileAttributes.Hidden) = 0 Then _folderListView.Items.Add(d.Name).Name = d.FullName
                 Next
-                _listView.EndUpdate()
+                _folderListView.EndUpdate()
             End If
 
             ' The formats the filter lets through: FilterDialog writes "файлы" & ext joined by "|",
@@ -96,13 +96,13 @@ Partial Public Class Form1
         End Try
         ' The selection timer runs again after a reload, as the load leaves it (the local folder
         ' button stops it first).
-        _runTimer.Enabled = True
+        _selectionTimer.Enabled = True
     End Sub
 
     ' The folder count (the ".." row is not counted), the file count in the status bar and the
     ' "n of m" selection label.
     Private Sub ShowListCounts()
-        If _listView.Enabled AndAlso _listView.Items.Count > 0 Then _folderCountLabel.Text = Config.FormatCount(_listView.Items.Count - 1, String.Empty)
+        If _folderListView.Enabled AndAlso _folderListView.Items.Count > 0 Then _folderCountLabel.Text = Config.FormatCount(_folderListView.Items.Count - 1, String.Empty)
         _fileCountStatusLabel.Text = StringTable.GetString(464194432) & CStr(_imageListView.Items.Count)
         RefreshStatus(StatusMode.Normal)
     End Sub

@@ -214,16 +214,16 @@ Partial Public Class Form1
     End Sub
     Sub _slozka_mistni_vlastni(ByVal mistni As Boolean)
         ' True reloads the local folder. False shows the custom file list and disables
-        ' _listView.
+        ' _folderListView.
         If mistni Then
             _thumbTimer.Enabled = False
-            _runTimer.Enabled = False
+            _selectionTimer.Enabled = False
             _imageList2Thumb.Images.Clear()
             _imageList.Images.Clear()
             thumbCounter = 0
             _localFolderToolStripButton.Checked = True
             _folderSelectionToolStripButton.Checked = False
-            _listView.Enabled = True
+            _folderListView.Enabled = True
             _refreshToolStripButton.Enabled = True
             Nacti(String.Empty, ListingMode._k_analyze)
         Else
@@ -236,9 +236,9 @@ Partial Public Class Form1
 
             thumbCounter = 0
 
-            _listView.Items.Clear()
-            _listView.Items.Add(ResourceTable.Messages(1903))
-            _listView.Enabled = False
+            _folderListView.Items.Clear()
+            _folderListView.Items.Add(ResourceTable.Messages(1903))
+            _folderListView.Enabled = False
             _refreshToolStripButton.Enabled = False
             _imageListView.Items.Clear()
             f_dat.Clear()
@@ -268,7 +268,7 @@ Partial Public Class Form1
                 If _imageListView.Items.Count > 0 Then
                     createThumbs()
                 End If
-                _listView.Focus()
+                _folderListView.Focus()
             End If
         End If
     End Sub

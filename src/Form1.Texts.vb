@@ -70,7 +70,7 @@ Partial Public Class Form1
             _toolTip.SetToolTip(_rotateR3RadioButton, ResourceTable.Messages(111))
 
             _fontNameLabel.Text = ResourceTable.Messages(151) & ""
-            Helpers.PlaceBeside(_comboBox, _fontNameLabel, 0, True)
+            Helpers.PlaceBeside(_textFontComboBox, _fontNameLabel, 0, True)
 
             _stringSizeLabel.Text = ResourceTable.Messages(152) & ""
             Helpers.PlaceBeside(_stringSizeUpDown, _stringSizeLabel, 0, True)
@@ -102,7 +102,7 @@ Partial Public Class Form1
             _textBackgroundColorButton.Text = ResourceTable.Messages(34)
 
             _textLabel.Text = ResourceTable.Messages(158) & ""
-            Helpers.PlaceBeside(_textBox, _textLabel, 0, True)
+            Helpers.PlaceBeside(_textValueBox, _textLabel, 0, True)
 
             _textStrokeGroupBox.Text = ResourceTable.Messages(153)
 
@@ -170,8 +170,8 @@ Partial Public Class Form1
             ' The guard keeps Count - 1 from reaching -1. CUShort still throws
             ' OverflowException once Count - 1 exceeds 65535, and the Catch block handles it.
             ' Example: 12 items pass 11.
-            If _listView.Items.Count > 0 Then
-                _folderCountLabel.Text = Config.FormatCount(CUShort(_listView.Items.Count - 1), "")
+            If _folderListView.Items.Count > 0 Then
+                _folderCountLabel.Text = Config.FormatCount(CUShort(_folderListView.Items.Count - 1), "")
             End If
             If _imageListView.Items.Count > 0 Then
                 _filesCountLabel.Text = Config.FormatCount(CUShort(_imageListView.Items.Count - 1), "")

@@ -19,7 +19,7 @@ Partial Public Class Form1
     ''' to it and detaches them from the old one. These controls may be read or changed only on the
     ''' UI thread; other threads must go through Invoke or BeginInvoke.
     ''' </summary>
-    Friend WithEvents _listView As System.Windows.Forms.ListView
+    Friend WithEvents _folderListView As System.Windows.Forms.ListView
     Friend WithEvents _pathStatusLabel As System.Windows.Forms.ToolStripStatusLabel
     ''' <summary>
     ''' Each ImageList dimension is limited to 256 pixels; a larger ImageSize throws
@@ -37,7 +37,7 @@ Partial Public Class Form1
     ''' handlers may touch controls directly. No tick runs while the UI thread is busy. A long
     ''' handler delays the next tick rather than overlapping it.
     ''' </summary>
-    Friend WithEvents _timer As System.Windows.Forms.Timer
+    Friend WithEvents _batchTimer As System.Windows.Forms.Timer
     Friend WithEvents _folderCountLabel As System.Windows.Forms.Label
     Friend WithEvents _previewPictureBox As System.Windows.Forms.PictureBox
     Friend WithEvents _playButton As System.Windows.Forms.Button
@@ -88,9 +88,9 @@ Partial Public Class Form1
     Friend WithEvents _textGroupBox As System.Windows.Forms.GroupBox
     Friend WithEvents _textAlignLabel As System.Windows.Forms.Label
     Friend WithEvents _fontNameLabel As System.Windows.Forms.Label
-    Friend WithEvents _textBox As System.Windows.Forms.TextBox
+    Friend WithEvents _textValueBox As System.Windows.Forms.TextBox
     Friend WithEvents _textLabel As System.Windows.Forms.Label
-    Friend WithEvents _comboBox As System.Windows.Forms.ComboBox
+    Friend WithEvents _textFontComboBox As System.Windows.Forms.ComboBox
     Friend WithEvents _stringSizeLabel As System.Windows.Forms.Label
     Friend WithEvents _stringBoldCheckBox As System.Windows.Forms.CheckBox
     Friend WithEvents _stringUnderlineCheckBox As System.Windows.Forms.CheckBox
@@ -276,7 +276,7 @@ Partial Public Class Form1
     Friend WithEvents _descHeightUpDown As System.Windows.Forms.NumericUpDown
     Friend WithEvents _toolbarSeparator5 As System.Windows.Forms.ToolStripSeparator
     Friend WithEvents _previewMoreLabel As System.Windows.Forms.Label
-    Friend WithEvents _runTimer As System.Windows.Forms.Timer
+    Friend WithEvents _selectionTimer As System.Windows.Forms.Timer
     Friend WithEvents _borderGroupBox As System.Windows.Forms.GroupBox
     Friend WithEvents _specContextMenu As System.Windows.Forms.ContextMenuStrip
     Friend WithEvents _specItem1MenuItem As System.Windows.Forms.ToolStripMenuItem

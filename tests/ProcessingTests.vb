@@ -249,8 +249,8 @@ Public Class ProcessingTests
         Caption("WWWW", Form1._text_align.TopLeft)
         form._pathToolStripTextBox.Text = Path.Combine(folder, "out")
         Press(form._playButton)
-        Assert.True(form._timer.Enabled)
-        TestProgram.Pump(Function() Not form._timer.Enabled, 20)
+        Assert.True(form._batchTimer.Enabled)
+        TestProgram.Pump(Function() Not form._batchTimer.Enabled, 20)
 
         Dim written As String = Path.Combine(folder, "out", AppConfig.SubfolderName)
         Using landscape As Bitmap = Load(Path.Combine(written, names(0))), portrait As Bitmap = Load(Path.Combine(written, names(1)))
@@ -274,13 +274,13 @@ Public Class ProcessingTests
             AppConfig.SubfolderName = String.Empty
             form._pathToolStripTextBox.Text = folder
             Answering(Nothing, Sub() Press(form._playButton))
-            Assert.False(form._timer.Enabled)
+            Assert.False(form._batchTimer.Enabled)
 
             AppConfig.SubfolderName = subfolder
             form._pathToolStripTextBox.Text = Picture("taken.png", 4, 4)
             form._thumbTimer.Enabled = True
             Answering(Nothing, Sub() Press(form._playButton))
-            Assert.False(form._timer.Enabled)
+            Assert.False(form._batchTimer.Enabled)
             Assert.True(form._thumbTimer.Enabled)
         Finally
             AppConfig.SubfolderName = subfolder

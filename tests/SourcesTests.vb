@@ -15,7 +15,7 @@ Public Class SourcesTests
 
     Public Sub New()
         ' Selection works on created lists; the form itself is not shown (see TestProgram).
-        Dim handle As IntPtr = form._imageListView.Handle : handle = form._listView.Handle
+        Dim handle As IntPtr = form._imageListView.Handle : handle = form._folderListView.Handle
         Directory.CreateDirectory(Path.Combine(folder, "sub"))
         first = Picture("a", 0, 40, 30)
         second = Picture("b", 1, 30, 40)
@@ -56,7 +56,7 @@ Public Class SourcesTests
     End Function
 
     Private Function Folders() As List(Of String)
-        Return form._listView.Items.Cast(Of ListViewItem).Select(Function(i) i.Text).ToList()
+        Return form._folderListView.Items.Cast(Of ListViewItem).Select(Function(i) i.Text).ToList()
     End Function
 
     Private Sub Focus(ByVal file As String)
@@ -83,7 +83,7 @@ Public Class SourcesTests
         form._pridej_soubor(first)
         form._pridej_soubor(text)
         Assert.True(form._folderSelectionToolStripButton.Checked)
-        Assert.False(form._listView.Enabled)
+        Assert.False(form._folderListView.Enabled)
         Assert.Equal(New String() {CStr(ResourceTable.Messages(1903))}, Folders().ToArray())
         Assert.DoesNotContain(text, Listed())
         form._localFolderToolStripButton.PerformClick()
@@ -158,12 +158,12 @@ Public Class SourcesTests
     <Fact>
     Public Sub SubFolderOpensTheWayUpReturnsAndRefreshShowsNewFiles()
         Dim inner As String = Picture("d", 0, 10, 10, Path.Combine(folder, "sub"))
-        form._listView.Items(Folders().IndexOf("sub")).Focused = True
-        TestProgram.Raise(form._listView, "OnItemActivate", EventArgs.Empty)
+        form._folderListView.Items(Folders().IndexOf("sub")).Focused = True
+        TestProgram.Raise(form._folderListView, "OnItemActivate", EventArgs.Empty)
         Assert.Equal(New String() {inner}, Listed().ToArray())
 
-        form._listView.Items(0).Focused = True
-        TestProgram.Raise(form._listView, "OnItemActivate", EventArgs.Empty)
+        form._folderListView.Items(0).Focused = True
+        TestProgram.Raise(form._folderListView, "OnItemActivate", EventArgs.Empty)
         Dim added As String = Picture("e", 1, 10, 10)
         form._refreshToolStripButton.PerformClick()
         Assert.Equal(New String() {first, second, added}, Listed().ToArray())
@@ -171,11 +171,11 @@ Public Class SourcesTests
 
     <Fact>
     Public Sub AFolderThatCannotBeReadLeavesTheListedOne()
-        form._listView.Items(Folders().IndexOf("sub")).Focused = True
+        form._folderListView.Items(Folders().IndexOf("sub")).Focused = True
         Directory.Delete(Path.Combine(folder, "sub"))
         Dim added As String = Picture("e", 1, 10, 10)
         Using t As Timer = Modal(Sub(box) box.Close())
-            TestProgram.Raise(form._listView, "OnItemActivate", EventArgs.Empty)
+            TestProgram.Raise(form._folderListView, "OnItemActivate", EventArgs.Empty)
             form._refreshToolStripButton.PerformClick()
         End Using
         Assert.Equal(New String() {first, second, added}, Listed().ToArray())
@@ -184,12 +184,12 @@ Public Class SourcesTests
     <Fact>
     Public Sub LocalFolderLeavesTheSelectionTimerRunning()
         ' Running, as the load leaves it.
-        form._runTimer.Enabled = True
+        form._selectionTimer.Enabled = True
         Try
             form._localFolderToolStripButton.PerformClick()
-            Assert.True(form._runTimer.Enabled)
+            Assert.True(form._selectionTimer.Enabled)
         Finally
-            form._runTimer.Enabled = False
+            form._selectionTimer.Enabled = False
         End Try
     End Sub
 
@@ -203,7 +203,7 @@ Public Class SourcesTests
             custom.Add(New String() {file, Path.GetFileName(file), "20240102030405", Path.GetExtension(file).Substring(1).ToUpper})
         Next
         form._folderSelectionToolStripButton.PerformClick()
-        Assert.False(form._listView.Enabled)
+        Assert.False(form._folderListView.Enabled)
         Assert.Equal(New String() {first, second}, Listed().ToArray())
         ' Each listed file keeps its time stamp beside it.
         Assert.Equal(Listed().Count, form.f_dat.Count)
@@ -218,7 +218,7 @@ Public Class SourcesTests
         Assert.Equal(Listed().Count, form.f_dat.Count)
 
         form._localFolderToolStripButton.PerformClick()
-        Assert.True(form._listView.Enabled)
+        Assert.True(form._folderListView.Enabled)
         Assert.Equal(New String() {first, second}, Listed().ToArray())
         form._folderSelectionToolStripButton.PerformClick()
         Assert.Equal(New String() {second}, Listed().ToArray())
