@@ -15,8 +15,8 @@ Partial Public Class Form1
         Me._batchTimer = New Timer(Me._components)
         Me._thumbTimer = New Timer(Me._components)
         Me._selectionTimer = New Timer(Me._components)
-        Me._imageList = New ImageList(Me._components)
-        Me._imageList2Thumb = New ImageList(Me._components)
+        Me._largeIconList = New ImageList(Me._components)
+        Me._smallIconList = New ImageList(Me._components)
         Me._listViewImageList = New ImageList(Me._components)
         Me._imageList2 = New ImageList(Me._components)
         Me._notifyIcon = New NotifyIcon(Me._components)
@@ -69,7 +69,7 @@ Partial Public Class Form1
         Me._helpUpdateMenuItem = New ToolStripMenuItem
         Me._separator7 = New ToolStripSeparator
         Me._helpAboutMenuItem = New ToolStripMenuItem
-        Me._toolStrip = New ToolStrip
+        Me._sourceToolStrip = New ToolStrip
         Me._hddToolStripSplitButton = New ToolStripSplitButton
         Me._folderToolStripSplitButton = New ToolStripSplitButton
         Me._folderDocumentsMenuItem = New ToolStripMenuItem
@@ -84,7 +84,7 @@ Partial Public Class Form1
         Me._stopToolStripButton = New ToolStripButton
         Me._formatToolStripButton = New ToolStripDropDownButton
         Me._imageDimToolStripLabel = New ToolStripLabel
-        Me._toolStrip2 = New ToolStrip
+        Me._fileToolStrip = New ToolStrip
         Me._rotLeftToolStripButton = New ToolStripButton
         Me._rotRightToolStripButton = New ToolStripButton
         Me._rotOptToolStripDropDownButton = New ToolStripDropDownButton
@@ -385,8 +385,8 @@ Partial Public Class Form1
         Me._separator14 = New ToolStripSeparator
         Me._separator15 = New ToolStripSeparator
         Me._mainMenuBar.SuspendLayout()
-        Me._toolStrip.SuspendLayout()
-        Me._toolStrip2.SuspendLayout()
+        Me._sourceToolStrip.SuspendLayout()
+        Me._fileToolStrip.SuspendLayout()
         Me._statusBar.SuspendLayout()
         Me._tabMenuStrip.SuspendLayout()
         Me._resizePresetToolStrip.SuspendLayout()
@@ -394,10 +394,10 @@ Partial Public Class Form1
         Me._batchTimer.Interval = 100
         Me._thumbTimer.Interval = 50
         Me._selectionTimer.Interval = 300
-        Me._imageList.ColorDepth = ColorDepth.Depth32Bit
-        Me._imageList.ImageSize = New Size(48, 48)
-        Me._imageList2Thumb.ColorDepth = ColorDepth.Depth32Bit
-        Me._imageList2Thumb.ImageSize = New Size(16, 16)
+        Me._largeIconList.ColorDepth = ColorDepth.Depth32Bit
+        Me._largeIconList.ImageSize = New Size(48, 48)
+        Me._smallIconList.ColorDepth = ColorDepth.Depth32Bit
+        Me._smallIconList.ImageSize = New Size(16, 16)
         Me._projectSaveMenuItem.Enabled = False
         Me._projectCloseMenuItem.Enabled = False
         Me._view1MenuItem.Tag = 1
@@ -440,8 +440,8 @@ Partial Public Class Form1
         Me._imageListView.SetBounds(210, 18, 350, 208)
         Me._imageListView.LabelEdit = True
         Me._imageListView.HideSelection = False
-        Me._imageListView.LargeImageList = Me._imageList
-        Me._imageListView.SmallImageList = Me._imageList2Thumb
+        Me._imageListView.LargeImageList = Me._largeIconList
+        Me._imageListView.SmallImageList = Me._smallIconList
         Me._tabMenuStrip.SetBounds(10, 308, 560, 24)
         Me._tabMenuStrip.Dock = DockStyle.None
         Me._tabMenuStrip.AutoSize = False
@@ -981,7 +981,7 @@ Partial Public Class Form1
         Me._exportColorButton.Name = "_LabelTemplateBGColor"
         Me.Controls.AddRange(New Control() {Me._toolTipLabel, Me.InputPanel, Me._tabMenuStrip, Me._previewPictureBox,
             Me._previewMoreLabel, Me._progressLabel, Me._styleRefreshButton, Me._saveImageButton, Me._previewButton,
-            Me._playButton, Me._tabControl, Me._statusBar, Me._toolStrip2, Me._toolStrip, Me._mainMenuBar})
+            Me._playButton, Me._tabControl, Me._statusBar, Me._fileToolStrip, Me._sourceToolStrip, Me._mainMenuBar})
         Me._mainMenuBar.Items.AddRange(New ToolStripItem() {Me._programMenuItem, Me._fileMenuItem,
             Me._selectMenuItem, Me._commandMenuItem, Me._viewMenuItem, Me._helpMenuItem})
         Me._programMenuItem.DropDownItems.AddRange(New ToolStripItem() {Me._programOptionsMenuItem,
@@ -1000,13 +1000,13 @@ Partial Public Class Form1
             Me._view5MenuItem})
         Me._helpMenuItem.DropDownItems.AddRange(New ToolStripItem() {Me._helpOnlineMenuItem, Me._helpUpdateMenuItem,
             Me._separator7, Me._helpAboutMenuItem})
-        Me._toolStrip.Items.AddRange(New ToolStripItem() {Me._hddToolStripSplitButton,
+        Me._sourceToolStrip.Items.AddRange(New ToolStripItem() {Me._hddToolStripSplitButton,
             Me._folderToolStripSplitButton, Me._toolbarSeparator14, Me._localFolderToolStripButton,
             Me._folderSelectionToolStripButton, Me._toolbarSeparator15, Me._refreshToolStripButton,
             Me._startToolStripButton, Me._stopToolStripButton, Me._formatToolStripButton, Me._imageDimToolStripLabel})
         Me._folderToolStripSplitButton.DropDownItems.AddRange(New ToolStripItem() {Me._folderDocumentsMenuItem,
             Me._folderImagesMenuItem, Me._folderSeparator})
-        Me._toolStrip2.Items.AddRange(New ToolStripItem() {Me._rotLeftToolStripButton, Me._rotRightToolStripButton,
+        Me._fileToolStrip.Items.AddRange(New ToolStripItem() {Me._rotLeftToolStripButton, Me._rotRightToolStripButton,
             Me._rotOptToolStripDropDownButton, Me._toolbarSeparator4, Me._leftToolStripButton,
             Me._rightToolStripButton, Me._toolbarSeparator5, Me._pathAddToolStripButton, Me._pathToolStripTextBox,
             Me._locateToolStripButton, Me._toolbarSeparator1})
@@ -1121,10 +1121,10 @@ Partial Public Class Form1
         Me._tabMenuStrip.PerformLayout()
         Me._statusBar.ResumeLayout(False)
         Me._statusBar.PerformLayout()
-        Me._toolStrip2.ResumeLayout(False)
-        Me._toolStrip2.PerformLayout()
-        Me._toolStrip.ResumeLayout(False)
-        Me._toolStrip.PerformLayout()
+        Me._fileToolStrip.ResumeLayout(False)
+        Me._fileToolStrip.PerformLayout()
+        Me._sourceToolStrip.ResumeLayout(False)
+        Me._sourceToolStrip.PerformLayout()
         Me._mainMenuBar.ResumeLayout(False)
         Me._mainMenuBar.PerformLayout()
         Me.ResumeLayout(False)

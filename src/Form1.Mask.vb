@@ -583,8 +583,8 @@ Partial Public Class Form1
     End Sub
     Public Sub nastaveni() 'nastaveni designu
         _mainMenuBar.RenderMode = ToolStripRenderMode.Professional
-        _toolStrip.RenderMode = ToolStripRenderMode.Professional
-        _toolStrip2.RenderMode = ToolStripRenderMode.Professional
+        _sourceToolStrip.RenderMode = ToolStripRenderMode.Professional
+        _fileToolStrip.RenderMode = ToolStripRenderMode.Professional
     End Sub
     Private Sub OnMaskColor2Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles _maskColor2Button.Click
         ShowColorMenu(sender)

@@ -7,8 +7,8 @@ Partial Public Class Form1
         Dim i As Byte, panelIndex As Byte
         PaintHandlers.ApplyTheme(Me)
         PaintHandlers.ApplyTheme(_resizePresetToolStrip)
-        PaintHandlers.ApplyTheme(_toolStrip)
-        PaintHandlers.ApplyTheme(_toolStrip2)
+        PaintHandlers.ApplyTheme(_sourceToolStrip)
+        PaintHandlers.ApplyTheme(_fileToolStrip)
         PaintHandlers.ApplyTheme(_mainMenuBar)
         PaintHandlers.ApplyTheme(_specContextMenu)
         PaintHandlers.ApplyTheme(_specContextMenu)
@@ -19,9 +19,9 @@ Partial Public Class Form1
         PaintHandlers.ApplyTheme(_folderToolStripSplitButton)
         PaintHandlers.ApplyTheme(_hddToolStripSplitButton)
         PaintHandlers.ApplyStyle(_mainMenuBar)
-        PaintHandlers.ApplyStyle(_toolStrip)
+        PaintHandlers.ApplyStyle(_sourceToolStrip)
         PaintHandlers.ApplyStyle(_resizePresetToolStrip)
-        PaintHandlers.ApplyStyle(_toolStrip2)
+        PaintHandlers.ApplyStyle(_fileToolStrip)
         PaintHandlers.ApplyStyle(_tabMenuStrip)
         PaintHandlers.ApplyStyle(_statusBar)
         ' Tag holds the menu position, and OnModeItemClick passes it to ShowModePanel as a

@@ -497,11 +497,11 @@ Partial Public Class Form1
                 ' at (0, 8), because 24 - 32/2 = 8.
                 gra.DrawImage(original_image, CSng(24.0# - (ne_rozmer(0) / 2.0#)), CSng(24.0# - (ne_rozmer(1) / 2.0#)), ne_rozmer(0), ne_rozmer(1)) 'Draw original image to new small image canvas
                 ' The same key is used in both image lists and as the item's ImageKey.
-                _imageList2Thumb.Images.Add(StringTable.GetString(464194517) & index.ToString, new_image)
-                _imageList.Images.Add(StringTable.GetString(464194517) & index.ToString, new_image)
+                _smallIconList.Images.Add(StringTable.GetString(464194517) & index.ToString, new_image)
+                _largeIconList.Images.Add(StringTable.GetString(464194517) & index.ToString, new_image)
                 ' The tag is set on the last entry, which relies on the Add above having appended
                 ' the image at the end.
-                _imageList2Thumb.Images.Item(_imageList2Thumb.Images.Count - 1).Tag = ne_rozmer(0) & StringTable.GetString(464221236) & ne_rozmer(1)
+                _smallIconList.Images.Item(_smallIconList.Images.Count - 1).Tag = ne_rozmer(0) & StringTable.GetString(464221236) & ne_rozmer(1)
                 _imageListView.Items.Item(index).ImageKey = StringTable.GetString(464194517) & index.ToString
                 original_image.Dispose() 'Immediately free resource (garbage collector)
                 gra.Dispose() 'Immediately free resource (garbage collector)

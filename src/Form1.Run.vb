@@ -350,8 +350,8 @@ Partial Public Class Form1
         _folderListView.Enabled = enabled
         _pathToolStripTextBox.Enabled = enabled
         _tabMenuStrip.Enabled = enabled
-        _toolStrip.Enabled = enabled
-        _toolStrip2.Enabled = enabled
+        _sourceToolStrip.Enabled = enabled
+        _fileToolStrip.Enabled = enabled
         InputPanel.Enabled = enabled
         Dim panelIndex As Byte
         ' _previewPanels must hold between 1 and 256 panels, because a Byte counter cannot hold

@@ -121,10 +121,10 @@ Partial Public Class Form1
     Private Sub createThumbs()
         _thumbTimer.Enabled = False
         PageIndex = 0
-        _imageList2Thumb.Images.Clear()
-        _imageList.Images.Clear()
-        _imageList2Thumb.Images.Add(StringTable.GetString(464194492), Icons.DefaultThumbnail)
-        _imageList.Images.Add(StringTable.GetString(464194492), Icons.DefaultThumbnail)
+        _smallIconList.Images.Clear()
+        _largeIconList.Images.Clear()
+        _smallIconList.Images.Add(StringTable.GetString(464194492), Icons.DefaultThumbnail)
+        _largeIconList.Images.Add(StringTable.GetString(464194492), Icons.DefaultThumbnail)
         For Each itm As ListViewItem In _imageListView.Items
             itm.ImageKey = StringTable.GetString(464194492)
         Next

@@ -218,8 +218,8 @@ Partial Public Class Form1
         If mistni Then
             _thumbTimer.Enabled = False
             _selectionTimer.Enabled = False
-            _imageList2Thumb.Images.Clear()
-            _imageList.Images.Clear()
+            _smallIconList.Images.Clear()
+            _largeIconList.Images.Clear()
             thumbCounter = 0
             _localFolderToolStripButton.Checked = True
             _folderSelectionToolStripButton.Checked = False
@@ -228,8 +228,8 @@ Partial Public Class Form1
             Nacti(String.Empty, ListingMode._k_analyze)
         Else
             _thumbTimer.Enabled = False
-            _imageList2Thumb.Images.Clear()
-            _imageList.Images.Clear()
+            _smallIconList.Images.Clear()
+            _largeIconList.Images.Clear()
             _localFolderToolStripButton.Checked = False
             _folderSelectionToolStripButton.Checked = True
             _folderCountLabel.Text = String.Empty
@@ -289,10 +289,10 @@ Partial Public Class Form1
             ' files simply append.
             If My.Application.SourceMode = 0 Then
                 _slozka_mistni_vlastni(False)
-                _imageList2Thumb.Images.Clear()
-                _imageList.Images.Clear()
-                _imageList2Thumb.Images.Add(StringTable.GetString(464194492), Icons.DefaultThumbnail)
-                _imageList.Images.Add(StringTable.GetString(464194492), Icons.DefaultThumbnail)
+                _smallIconList.Images.Clear()
+                _largeIconList.Images.Clear()
+                _smallIconList.Images.Add(StringTable.GetString(464194492), Icons.DefaultThumbnail)
+                _largeIconList.Images.Add(StringTable.GetString(464194492), Icons.DefaultThumbnail)
                 My.Application.SourceMode = -1
             End If
             Dim supported As Boolean = False
@@ -424,8 +424,8 @@ Partial Public Class Form1
 
                     ' Both image lists share the item's ImageKey, so the thumbnail and the icon
                     ' are dropped together.
-                    _imageList2Thumb.Images.RemoveByKey(_imageListView.SelectedItems.Item(yi).ImageKey)
-                    _imageList.Images.RemoveByKey(_imageListView.SelectedItems.Item(yi).ImageKey)
+                    _smallIconList.Images.RemoveByKey(_imageListView.SelectedItems.Item(yi).ImageKey)
+                    _largeIconList.Images.RemoveByKey(_imageListView.SelectedItems.Item(yi).ImageKey)
                     ' The custom selection is rebuilt from customFiles, so the file leaves it too.
                     For Each entry As Object In customFiles.ToArray()
                         If _folderSelectionToolStripButton.Checked AndAlso entry(0) = _imageListView.SelectedItems.Item(yi).Name Then customFiles.Remove(entry)

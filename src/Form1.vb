@@ -27,10 +27,10 @@ Partial Public Class Form1
     ''' ColorDepth is raised.
     ''' </summary>
     ''' <summary>
-    ''' _imageList, _listViewImageList and _imageList2Thumb are separate ImageList instances, so an
+    ''' _largeIconList, _listViewImageList and _smallIconList are separate ImageList instances, so an
     ''' image index only has meaning within the list it came from.
     ''' </summary>
-    Friend WithEvents _imageList As System.Windows.Forms.ImageList
+    Friend WithEvents _largeIconList As System.Windows.Forms.ImageList
     Friend WithEvents _listViewImageList As System.Windows.Forms.ImageList
     ''' <summary>
     ''' A System.Windows.Forms.Timer raises Tick on the UI thread through the message loop, so its
@@ -94,8 +94,8 @@ Partial Public Class Form1
     Friend WithEvents _stringSizeLabel As System.Windows.Forms.Label
     Friend WithEvents _stringBoldCheckBox As System.Windows.Forms.CheckBox
     Friend WithEvents _stringUnderlineCheckBox As System.Windows.Forms.CheckBox
-    Friend WithEvents _toolStrip As System.Windows.Forms.ToolStrip
-    Friend WithEvents _imageList2Thumb As System.Windows.Forms.ImageList
+    Friend WithEvents _sourceToolStrip As System.Windows.Forms.ToolStrip
+    Friend WithEvents _smallIconList As System.Windows.Forms.ImageList
     Friend WithEvents _thumbTimer As System.Windows.Forms.Timer
     ''' <summary>
     ''' NumericUpDown.Value is a Decimal. Setting it outside Minimum..Maximum from code throws
@@ -264,7 +264,7 @@ Partial Public Class Form1
     Friend WithEvents _rotNextMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents _pathAddToolStripButton As System.Windows.Forms.ToolStripButton
     Friend WithEvents _pathToolStripTextBox As System.Windows.Forms.ToolStripTextBox
-    Friend WithEvents _toolStrip2 As System.Windows.Forms.ToolStrip
+    Friend WithEvents _fileToolStrip As System.Windows.Forms.ToolStrip
     Friend WithEvents _rotLeftToolStripButton As System.Windows.Forms.ToolStripButton
     Friend WithEvents _rotRightToolStripButton As System.Windows.Forms.ToolStripButton
     Friend WithEvents _leftToolStripButton As System.Windows.Forms.ToolStripButton

@@ -256,7 +256,7 @@ Public Class SourcesTests
     Public Sub ThumbnailsBuildInTheBackgroundAndTheButtonsStartAndStopThem()
         TestProgram.Pump(Function() Not form._thumbTimer.Enabled, 10)
         Dim keys As String() = form._imageListView.Items.Cast(Of ListViewItem).Select(Function(i) i.ImageKey).ToArray()
-        Assert.All(keys, Sub(k) Assert.True(form._imageList.Images.ContainsKey(k)))
+        Assert.All(keys, Sub(k) Assert.True(form._largeIconList.Images.ContainsKey(k)))
         Assert.NotEqual(keys(0), keys(1))
 
         form._startToolStripButton.PerformClick()
