@@ -1,7 +1,8 @@
 ''' <summary>
 ''' Projects: saving the tabs to a file and the recent list, on the main form the program creates
-''' after the start (TestProgram). The load stops in inicializace (Form1.Initialization:148) before its last
-''' steps (Form1.Load:258), so MainForm takes those two: the project table and the recent menu.
+''' after the start (TestProgram). The load stops in inicializace (Form1.Initialization:148)
+''' before its last steps (Form1.Load:225), so MainForm takes those two: the project table and
+''' the recent menu.
 ''' Opening a project, New/Close, the options dialog's Save and styles stop on that same stop: the
 ''' lists LoadProject and ResetAllControls select in (LoadDefaults) and the mode menu items
 ''' DesignStart walks (inicializace) are filled after it.
